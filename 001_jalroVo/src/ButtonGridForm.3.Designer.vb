@@ -1,0 +1,42 @@
+Partial Public NotInheritable Class ButtonGridForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SecondTabButton10 As Button
+    Friend WithEvents SecondTabButton11 As Button
+    Friend WithEvents SecondTabButton12 As Button
+    Friend WithEvents SecondTabButton13 As Button
+    Friend WithEvents SecondTabButton14 As Button
+    Friend WithEvents SecondTabButton15 As Button
+    Friend WithEvents SecondTabButton16 As Button
+    Friend WithEvents SecondTabButton17 As Button
+    Friend WithEvents SecondTabButton18 As Button
+    Friend WithEvents SecondTabButton19 As Button
+    Friend WithEvents SecondTabButton20 As Button
+    Friend WithEvents SecondTabButton21 As Button
+    Friend WithEvents SecondTabButton22 As Button
+    Friend WithEvents SecondTabButton23 As Button
+    Friend WithEvents SecondTabButton24 As Button
+    Friend WithEvents SecondTabButton25 As Button
+    Friend WithEvents SecondTabButton26 As Button
+    Friend WithEvents SecondTabButton27 As Button
+    Friend WithEvents SecondTabButton28 As Button
+    Friend WithEvents SecondTabButton29 As Button
+    Friend WithEvents SecondTabButton30 As Button
+    Friend WithEvents ThirdTab As TabPage
+    Friend WithEvents ThirdTabButton01 As Button
+    Friend WithEvents ThirdTabButton02 As Button
+    Friend WithEvents ThirdTabButton03 As Button
+    Friend WithEvents ThirdTabButton04 As Button
+    Friend WithEvents ThirdTabButton05 As Button
+    Friend WithEvents ThirdTabButton06 As Button
+    Friend WithEvents ThirdTabButton07 As Button
+    Friend WithEvents ThirdTabButton08 As Button
+    Friend WithEvents ThirdTabButton09 As Button
+    Friend WithEvents ThirdTabButton10 As Button
+    Friend WithEvents ThirdTabButton11 As Button
+    Friend WithEvents ThirdTabButton12 As Button
+    Friend WithEvents ThirdTabButton13 As Button
+    Friend WithEvents ThirdTabButton14 As Button
+    Friend WithEvents ThirdTabButton15 As Button
+    Friend WithEvents ThirdTabButton16 As Button
+End Class

@@ -1,0 +1,194 @@
+Partial Public NotInheritable Class ButtonGridForm
+    Inherits System.Windows.Forms.Form
+
+    'Click to re-print receipts
+    'Remember the button Back Color i.e. if record paid or not
+
+    Private Sub ConfirmButtonClick(sender As Object, e As EventArgs)
+        ' Returns early unless GetButton1 is both enabled and visible. Both sides of Or are always
+        ' evaluated, which is harmless because neither has side effects.
+        If GetButton1.Enabled = False Or GetButton1.Visible = False Then Exit Sub
+        'Only if there is a sale in receipt
+        If SelectedButton IsNot Nothing Then
+            'verify login and access rights to re-printing of receipt
+            If RefreshTableStatus(Me.SelectedButton.Tag, SelectedButton, Me.SelectedButton.AccessibleDescription) = False Then
+                Me.Close()
+                Exit Sub
+            End If
+            'Check button color to determine if coming from paid receipts
+            If Not (CType(Me.OriginalColor, Drawing.Color) <> Drawing.Color.LightGreen Or Me.SelectedButton.Enabled = False) Then
+                With AppContext.Current.SalesForm.Journal
+                    .TerminalId = Me.SelectedButton.Tag
+                    .Grade = Me.SelectedButton.AccessibleName
+                    .ShiftCode = .TerminalId
+                End With
+
+                With AppContext.Current.SalesForm.Journal
+                    'Select records for the respective receipt
+                    CloseOnExit = False
+                    If .LoadOrderDetails(._saleNumber, .TerminalId,
+                                         AppContext.Current.MainScreen.MiscOptionsVal, .KeyValue,
+                                         .[Operator], .Header, .Footer,
+                                         .Caption, .Comment, .Attachment,
+                                         .Location2, .Folder, .Department,
+                                         .Notes, ._barcode, ._remarkOne,
+                                         ._barcode, .Interest, .Term,
+                                         .Plan, .Scheme, .Cap,
+                                         .Auditor, .Floor, .Ceiling,
+                                         .Spread, .Premium, .Penalty,
+                                         .Bonus, .Commission, .Fare,
+                                         .Charge, .Supervisor, .ClosureNote,
+                                         .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) = False Then
+
+                        AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                        ' On a failed load the form closes only when Flag01 is True; otherwise it
+                        ' stays open for another choice.
+                        If Flag01 = True Then
+                            Me.Close()
+                        End If
+                        Exit Sub
+                    End If
+                    CloseOnExit = True
+                End With
+
+                'Just redisplay even if no record, because the layout will have to be created
+                AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.Reprint
+                AppContext.Current.SalesForm.Mode = OrderMode.Recall
+                If AppContext.Current.SalesForm.Mode = OrderMode.Recall Then
+                    With AppContext.Current.SalesForm.Journal
+                        If .ReadRecordFields(._saleNumber, .TerminalId, .Grade,
+                                             AppContext.Current.SalesForm.Mode, True,
+                                             .KeyValue, .[Operator], .Header,
+                                             .Footer, .Caption, .Comment,
+                                             .Attachment, .Location2, .Folder,
+                                             .Department, .Approver, .Operator2,
+                                             ._barcode, ._remarkOne, ._remarkTwo,
+                                             .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) = False Then
+                            AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                            Me.Close()
+                            Exit Sub
+                        End If
+                        ' IsArchived is True only while LoadSaleRows runs. If that call fails, the
+                        ' method exits before the flag is reset.
+                        .IsArchived = True
+                        If .LoadSaleRows(._saleNumber, .TerminalId, .Grade,
+                                         AppContext.Current.MainScreen.MiscOptionsVal,
+                                         AppContext.Current.SalesForm.Mode,
+                                         AppContext.Current.SalesForm.SalesGrid,
+                                         AppContext.Current.SalesForm.SourceConnection,
+                                         AppContext.Current.SalesForm.TargetConnection,
+                                         AppContext.Current.MainScreen.StationName,
+                                         AppContext.Current.SalesForm.TotalAmount,
+                                         AppContext.Current.SalesForm.DiscountAmount,
+                                         AppContext.Current.SalesForm.TaxAmount,
+                                         AppContext.Current.SalesForm.StatusText) = False Then
+                            AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                            Me.Close()
+                            Exit Sub
+                        End If
+                        .IsArchived = False
+                        ' The next row goes after the loaded ones, e.g. 4 loaded rows give 5.
+                        AppContext.Current.SalesForm.NextRowNumber = AppContext.Current.SalesForm.SalesGrid.RowCount + 1
+                        .IsVerified = True
+                        If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
+                            .IsVerified = False
+                        End If
+                    End With
+                End If
+
+                CloseOnExit = True
+
+                'This is to make sure the Sale was successfuly reversed
+                If AppContext.Current.SalesForm.Journal._remarkOne <> String.Empty And Flag05 = False Then
+                    Flag03 = True
+                    'Verify the return has not been Done
+                    _command = New MySql.Data.MySqlClient.MySqlCommand("SELECT ItmRPa FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm", AppContext.Current.SalesForm.Connection)
+                    _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
+                    _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                    _dataReader = _command.ExecuteReader
+                    ' Existing return rows clear Flag03, so the password step is skipped unless
+                    ' the role check below sets it again.
+                    If _dataReader.HasRows Then
+                        Flag03 = False
+                        _dataReader.Close()
+                    End If
+                    _dataReader.Close()
+
+                    'If reprint is unathorised Reversals have to also be.
+                    If AppContext.Current.MainScreen.UserRole = "owner" Then Flag03 = True
+
+                    If Flag03 = True Then
+
+                        ' Both are cleared before the dialog, so values from an earlier run are
+                        ' never reused. If they are still unconfirmed afterwards, the form closes.
+                        _dialogConfirmed = False
+                        _selectedCode = String.Empty
+                        'Password entry Dialog box
+                        AppContext.Current.EnterPassword.Caller = 1
+                        AppContext.Current.EnterPassword.ShowDialog()
+
+                        If _dialogConfirmed = False Then
+                            Me.Close()
+                            AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                            Exit Sub
+                        End If
+                        'Delete Reversal record deleting the FLAGGED ROW numbers
+                        Try
+                            If Flag06 Then
+                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm.Connection)
+                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
+                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                                _command.Parameters.AddWithValue("@Authorisation", _selectedCode)
+                            Else
+                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm.Connection)
+                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
+                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                                _command.Parameters.AddWithValue("@Authorisation", _selectedCode)
+                            End If
+                            _dataReader = _command.ExecuteReader
+                            If _dataReader.HasRows = False Then
+                                TimedMessageBox.ShowTimedMessageBox("Reversal selection error, program terminating!", "Tills error!", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                _dataReader.Close()
+                                AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                                Me.Close()
+                                Exit Sub
+                            Else
+                                While _dataReader.Read
+                                    ' VB string = compares case-sensitively under the default
+                                    ' Option Compare Binary, so only this exact spelling matches.
+                                    If _dataReader.Item("Authorisation") = "FInal" Then
+                                        TimedMessageBox.ShowTimedMessageBox("Some reversals already packed and approved, program terminating!", "Tills error!", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                        _dataReader.Close()
+                                        AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                                        Me.Close()
+                                        Exit Sub
+                                    End If
+                                End While
+                            End If
+                            _dataReader.Close()
+                        Catch ex As Exception
+                            ' Capture in Finally runs even if showing the message throws. When the
+                            ' message does show, Capture runs twice.
+                            Try
+                                ' Display message.
+                                TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "frmSales_ReversalDisplay.vb", "frmSales_ReversalDisplay.Reversal_Acknowledged_Click", 3297, String.Empty, String.Empty, String.Empty, -1L, False).Message, "System error : " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                            Finally
+                                jalroVo.AppErrorDiagnostics.Capture(ex, "frmSales_ReversalDisplay.vb", "frmSales_ReversalDisplay.Reversal_Acknowledged_Click", 3299, String.Empty, String.Empty, String.Empty, -1L, False)
+                            End Try
+                        End Try
+                    End If
+                End If
+
+                ' Reset before the dialog. The form closes only if Flag07 is True afterwards and
+                ' the sale loaded fully.
+                Me.Flag07 = False
+                AppContext.Current.RecallSaleMessage.ShowDialog()
+                If Me.Flag07 = True AndAlso CloseOnExit = True Then
+                    AppContext.Current.SalesForm.Mode = OrderMode.Recall
+                    Me.Close()
+                End If
+            End If
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,60 @@
+Partial Class FRMPOS101
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grdSale As System.Windows.Forms.DataGridView
+    Friend WithEvents btnProdSearch As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblDateTime As System.Windows.Forms.Label
+    Friend WithEvents lblHeader As System.Windows.Forms.Label
+    Friend WithEvents tmrDate As System.Windows.Forms.Timer
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnDelLine As System.Windows.Forms.Button
+    Friend WithEvents btnLogout As System.Windows.Forms.Button
+    Friend WithEvents btnTender As System.Windows.Forms.Button
+    Friend WithEvents lblTillNo As System.Windows.Forms.Label
+    Friend WithEvents LBLdUEnOW As System.Windows.Forms.Label
+    Friend WithEvents btnPettyCash As System.Windows.Forms.Button
+    Friend WithEvents btnSale As System.Windows.Forms.Button
+    Friend WithEvents btnCashUp As System.Windows.Forms.Button
+    Friend WithEvents lblGrandTotal As System.Windows.Forms.Label
+    Friend WithEvents lblQty As System.Windows.Forms.Label
+    Friend WithEvents tmrFlash As System.Windows.Forms.Timer
+    Friend WithEvents btnTelOrders As System.Windows.Forms.Button
+    Friend WithEvents picPictures As System.Windows.Forms.PictureBox
+    Friend WithEvents rptTills As CrystalDecisions.CrystalReports.Engine.ReportDocument
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lblUser As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblVAT2 As System.Windows.Forms.Label
+    Friend WithEvents lblVAT As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents lblCo As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents PrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents btnDept1 As System.Windows.Forms.Button
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btnDept5 As System.Windows.Forms.Button
+    Friend WithEvents btnDept4 As System.Windows.Forms.Button
+    Friend WithEvents btnDept3 As System.Windows.Forms.Button
+    Friend WithEvents btnDept2 As System.Windows.Forms.Button
+    Friend WithEvents btnDept6 As System.Windows.Forms.Button
+
+    Friend WithEvents btnDept24 As Button
+    Friend WithEvents btnDept23 As Button
+    Friend WithEvents btnDept22 As Button
+    Friend WithEvents btnDept20 As Button
+    Friend WithEvents btnDept19 As Button
+    Friend WithEvents btnDept18 As Button
+    Friend WithEvents btnDept17 As Button
+    Friend WithEvents btnDept16 As Button
+    Friend WithEvents btnDept15 As Button
+    Friend WithEvents btnDept14 As Button
+    Friend WithEvents btnDept13 As Button
+    Friend WithEvents btnDept12 As Button
+    Friend WithEvents btnDept11 As Button
+    Friend WithEvents btnDept10 As Button
+    Friend WithEvents btnDept9 As Button
+    Friend WithEvents btnDept8 As Button
+    Friend WithEvents btnDept7 As Button
+End Class

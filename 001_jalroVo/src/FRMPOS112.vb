@@ -1,0 +1,51 @@
+Imports System.Drawing.Printing
+Imports MySql.Data.MySqlClient
+Imports System.Math
+Imports System.Runtime.Serialization.Formatters.Binary
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class FRMPOS112
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+
+    Friend WithEvents btnTable178 As System.Windows.Forms.Button
+    Friend WithEvents btnTable160 As System.Windows.Forms.Button
+    Friend WithEvents btnTable174 As System.Windows.Forms.Button
+    Friend WithEvents btnTable173 As System.Windows.Forms.Button
+    Friend WithEvents btnTable177 As System.Windows.Forms.Button
+    Friend WithEvents btnTable172 As System.Windows.Forms.Button
+    Friend WithEvents btnTable161 As System.Windows.Forms.Button
+    Friend WithEvents btnTable176 As System.Windows.Forms.Button
+    Friend WithEvents btnTable162 As System.Windows.Forms.Button
+    Friend WithEvents btnTable175 As System.Windows.Forms.Button
+    Friend WithEvents btnTable163 As System.Windows.Forms.Button
+    Friend WithEvents btnTable164 As System.Windows.Forms.Button
+    Friend WithEvents btnTable165 As System.Windows.Forms.Button
+    Friend WithEvents btnTable166 As System.Windows.Forms.Button
+    Friend WithEvents btnTable171 As System.Windows.Forms.Button
+    Friend WithEvents btnTable167 As System.Windows.Forms.Button
+    Friend WithEvents btnTable170 As System.Windows.Forms.Button
+    Friend WithEvents btnTable168 As System.Windows.Forms.Button
+    Friend WithEvents btnTable169 As System.Windows.Forms.Button
+
+    Public sStaffPwd As String
+    Public bContinue As Boolean
+    Public bPwd As Boolean
+    ''' <summary>
+    ''' This field holds a Button but is not WithEvents. Assigning a button here wires no handlers,
+    ''' and no Handles clause can name this field. It is Nothing until something assigns it.
+    ''' </summary>
+    Public btnTable As Button
+    Public bDebtorContinue As Boolean
+    Public bOverridePWD As Boolean
+    Public bAutoLogOn As Boolean
+    ''' <summary>
+    ''' This field is typed Object, so any value can be stored and nothing checks at compile time
+    ''' that it holds a colour. Code that uses it as a colour converts it at run time and fails
+    ''' there if the stored value is of another type.
+    ''' </summary>
+    Public sBackColour As Object
+    Public bNewSplitTableSelected As Boolean
+    Dim bAccountSale As Boolean
+
+End Class

@@ -1,0 +1,456 @@
+Imports System.Text.RegularExpressions
+Imports System.Net.Mail
+Imports MySql.Data.MySqlClient
+Imports System.IO
+Imports CrystalDecisions.CrystalReports.Engine
+Imports MySqlBackup
+
+Partial Public NotInheritable Class SalesJournal
+
+    Dim _auditConnection As MySqlConnection
+
+    ''' <summary>
+    ''' Returns True once both transactions have committed. Returns False when a posting step fails,
+    ''' or when an exception is raised before Execute is set. Exceptions are shown to the user and
+    ''' not rethrown, unless the error handling itself throws.
+    ''' </summary>
+    Public Function Execute() As Boolean
+
+        ' The context tracks the connections and transactions opened below. It is disposed in the
+        ' outer Finally on every exit path, including each early Exit Function.
+        Dim ___ctx As New jalroVo.AppTransactionResources("cj", "cbhBackupSingleTransactionRecovery", 5896)
+        Try
+        Try
+            _connection = ___ctx.TrackConnection(New MySqlConnection(AppConfig.ConnectionString))
+            ___ctx.OpenConnection(_connection)
+            ' The second connection takes its connection string from SettingText28. It carries
+            ' ___tr2 and stays open until the replay has finished.
+            _secondaryConnection = ___ctx.TrackConnection(New MySqlConnection(AppConfig.SettingText28))
+            ___ctx.OpenConnection(_secondaryConnection)
+
+            ' These statements run before any transaction begins. If one fails, for example for
+            ' lack of privilege to set a global variable, control goes to the Catch with nothing
+            ' to roll back.
+            _command = New MySqlCommand("set global net_write_timeout=10000000;", _connection)
+            _command.ExecuteNonQuery()
+            _command = New MySqlCommand("set global net_write_timeout=10000000;", _secondaryConnection)
+            _command.ExecuteNonQuery()
+
+            Dim ___tr1 As MySqlTransaction = ___ctx.TrackTransaction(_connection.BeginTransaction(), "cbhCash1")
+            Dim ___tr2 As MySqlTransaction = ___ctx.TrackTransaction(_secondaryConnection.BeginTransaction(), "cbhAudit1")
+
+            ' This runs on ___tr1, so any writes it makes there share ___tr1's commit or rollback.
+            SqlHelper.BackupTransit(_connection, AppConfig.SettingText01, "transit", ___tr1)
+
+            ' Each step through PostDailySummary follows one pattern. On False, both transactions
+            ' are rolled back, both connections are closed, and the function returns False.
+            If Not LoadBatchId(___tr1) Then
+                ___ctx.Rollback(___tr1)
+                ___ctx.Rollback(___tr2)
+                ___ctx.CloseConnection(_connection)
+                ___ctx.CloseConnection(_secondaryConnection)
+                Exit Function
+
+            Else
+
+                ' The date label receives the step name. The time label receives the current time
+                ' on a 12-hour clock with an AM/PM marker. DoEvents repaints the form while the
+                ' transactions stay open on the UI thread, and it also processes any pending user
+                ' input at that point.
+                AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupTransit"
+                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                Application.DoEvents()
+
+                If Not ExportDailyTotals(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+
+
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupHistoryTrail"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                ' Steps given ___tr2 write through the secondary connection. A failure in any step
+                ' still rolls back both transactions.
+                If Not SaveGroupedTotals(___tr2) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupHistoryTrail"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not ApplyDailyTotals(___tr2) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupPosAudit"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not ApplyGroupedTotals(___tr2) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupMealSessions"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+
+                If Not SaveDetailedTotals(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDepartments"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not PostDailyTotals(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDiscounts"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+
+                If Not SyncHeaderRecords(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupForeignCurrency"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+
+                If Not SaveEntry(___tr1, TransactionKind.JournalTotals) Then
+
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitJrnlTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                ' Status is a public field set by the caller, and only the exact text "Yes"
+                ' enables item sync. The progress label below is updated whether or not this step
+                ' ran.
+                If Status = "Yes" Then
+
+                    If Not SyncItemRecords(___tr1) Then
+
+                        ___ctx.Rollback(___tr1)
+                        ___ctx.Rollback(___tr2)
+                        ___ctx.CloseConnection(_connection)
+                        ___ctx.CloseConnection(_secondaryConnection)
+                        Exit Function
+
+                    End If
+
+
+                End If
+                AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitProducts"
+                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                Application.DoEvents()
+
+                If Not SyncSalesEntries(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitPayments"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncPaymentEntries(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitReceipts"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncDiscountRecords(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+
+                    Exit Function
+
+
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupCashUps"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncTaxRecords(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDepartmentTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SaveDiscountTotals(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDiscountTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not EnsureDailyRecord(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupPaymentTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncCashDrawerRecords(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupVatTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+
+                If Not ValidateWeekday(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupProductTotals"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncRefundEntries(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Logistical_Data"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not SyncWeeklySchedule(___tr2) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Tax_tbl"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+                End If
+
+                ' The progress label is set after the If, so it is shown only when this step
+                ' succeeds.
+                If Not ApplyTransactionUpdate(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+
+                End If
+                AppContext.Current.frmMy.cbhLastBackupDate.Text = "Manual_Reasons"
+                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                Application.DoEvents()
+
+                If Not ApplyLocalChanges(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Local_Changes"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not PostDailySummary(___tr1) Then
+                    ___ctx.Rollback(___tr1)
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+                Else
+                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Summary Tables"
+                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    Application.DoEvents()
+
+                End If
+
+                If Not AdjustStockLevels(___tr2) Then
+                    ___ctx.Rollback(___tr2)
+                    ___ctx.CloseConnection(_connection)
+                    ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Function
+
+                End If
+
+
+            End If
+
+            ' Nothing is committed before this point, and it is reached only after every step has
+            ' returned True. ___tr1 is committed before ___tr2.
+            ___ctx.Commit(___tr1, "cbhCash1")
+            ___ctx.Commit(___tr2, "cbhAudit1")
+
+
+            AppContext.Current.frmMy.cbhLastBackupDate.Text = "Backup Files..."
+            AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+            Application.DoEvents()
+
+            ' The primary connection is closed right after the commits. _secondaryConnection stays
+            ' open for the replay.
+            ___ctx.CloseConnection(_connection)
+
+
+            AppContext.Current.frmMy.cbhLastBackupDate.Text = "Backup File..."
+            AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+            Application.DoEvents()
+
+            ' Replay runs after both commits, so its failure cannot undo the posted data. The
+            ' function still reports True on that path and skips the optional sync.
+            If Not ReplayStockMovements() Then
+                ___ctx.CloseConnection(_secondaryConnection)
+                Execute = True
+                Exit Try
+            End If
+
+            ___ctx.CloseConnection(_secondaryConnection)
+            Execute = True
+            ' Sync runs only when SettingText19 is "Yes" and SettingText22 is exactly "Sip" or
+            ' "SiP". Under the default binary string comparison, other casings such as "SIP" do
+            ' not match.
+            If AppConfig.SettingText19 = "Yes" And (AppConfig.SettingText22 = "Sip" Or AppConfig.SettingText22 = "SiP") Then
+                ' Execute is already True here, so the result stays True whether or not sync
+                ' succeeds. Both branches close whichever connections are still open.
+                If Not RunSync() Then
+                    If _connection.State = ConnectionState.Open Then ___ctx.CloseConnection(_connection)
+                    If _auditConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_auditConnection)
+                    If _secondaryConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_secondaryConnection)
+                    Exit Try
+                Else
+                    If _connection.State = ConnectionState.Open Then ___ctx.CloseConnection(_connection)
+                    If _auditConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_auditConnection)
+                    If _secondaryConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_secondaryConnection)
+                End If
+            End If
+            Execute = True
+
+        Catch ex As Exception
+
+            ' The message stays up for 8000 ms. Diagnostics are captured again in the Finally, so
+            ' the capture still runs if showing the message throws.
+            Try
+                TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "cj", "cbhBackupSingleTransactionRecovery", 6400, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Transaction Error in cbhBackupSingleTransactionRecovery Cash in function cbhBackupSingleTransactionRecovery Error" + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
+            Finally
+                jalroVo.AppErrorDiagnostics.Capture(ex, "cj", "cbhBackupSingleTransactionRecovery", 6402, String.Empty, String.Empty, String.Empty, -1L, False)
+            End Try
+
+
+        End Try
+        Catch ___ex As Exception
+            ' This is reached only if the inner error handling throws. The exception is recorded
+            ' and rethrown, so no value is returned on that path.
+            ___ctx.RecordFailure(___ex)
+            Throw
+        Finally
+            ___ctx.Dispose()
+        End Try
+        ' Execute holds whatever was set before leaving. It is False after a failed step or an
+        ' exception raised before any assignment, and True once the commits are done.
+        Return Execute
+    End Function
+
+
+End Class

@@ -1,0 +1,163 @@
+Imports myPOSACLLicensing
+Imports CrystalDecisions.CrystalReports.Engine
+Imports System.Drawing.Printing
+Imports System.Drawing.Text
+Imports System.Security.Cryptography
+Imports System.Globalization
+Imports MySql.Data.MySqlClient
+Imports jalroVo.AppErrorDiagnostics
+Imports jalroVo.AppTrace
+
+Partial Public NotInheritable Class SalesJournal
+    Public Reference As String
+
+    Private Function SaveSaleLines(ByVal tr As MySqlTransaction, ByVal dgw As DataGridView, ByVal ds As TransactionKind) As Boolean
+        Try
+            Dim itemType As String = String.Empty
+            _command.Transaction = tr
+            For rowIndex = 0 To dgw.RowCount - 1
+                Select Case ds
+                    Case TransactionKind.FOODITEMS
+                        itemType = gi.ef.cad
+                    Case TransactionKind.DRINKSITEMS
+                        itemType = gi.ef.cae
+                    Case TransactionKind.FOODCOURTITEMS
+                        itemType = gi.ef.caf
+                    Case TransactionKind.BBQ
+                        itemType = gi.ef.cag
+                End Select
+
+                Dim lineStatus As String
+                If dgw(q.rj, rowIndex).Value = q.rk Then
+                    lineStatus = q.rl
+                Else
+                    lineStatus = q.rm
+                End If
+
+                Dim discountPercent As Double
+                If dgw(q.rd, rowIndex).Value = q.rf Then
+                    discountPercent = dgw(q.re, rowIndex).Value
+                ElseIf dgw(q.rg, rowIndex).Value = 0 Then
+                    discountPercent = 0
+                Else
+                    discountPercent = CDbl(Format((dgw(q.re, rowIndex).Value / dgw(q.rg, rowIndex).Value) * 100, "00.00"))
+                End If
+
+                _command = New MySqlCommand(br.ahb + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + dgw(q.mi, rowIndex).Value + q.tr + dgw(q.ad, rowIndex).Value + q.tr + dgw(q.ah, rowIndex).Value + q.gn + dgw(q.ag, rowIndex).Value.ToString + q.gp + dgw(q.mj, rowIndex).Value.ToString + q.tw + dgw(q.bn, rowIndex).Value.ToString + q.gp + dgw(q.ev, rowIndex).Value.ToString + q.gp + dgw(q.rg, rowIndex).Value.ToString + q.gp + dgw(q.hu, rowIndex).Value.ToString + q.tw + dgw(q.mu, rowIndex).Value.ToString + q.gp + dgw(q.gi, rowIndex).Value.ToString + q.gp + dgw(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + dgw(q.aj, rowIndex).Value + q.gn + dgw(q.jg, rowIndex).Value.ToString + q.gp + dgw(q.ke, rowIndex).Value.ToString + q.go + dgw(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + dgw(q.oh, rowIndex).Value.ToString + q.tr + dgw(q.pe, rowIndex).Value.ToString + q.tr + dgw(q.ow, rowIndex).Value.ToString + q.tr + dgw(q.oy, rowIndex).Value + q.tr + dgw(q.ov, rowIndex).Value + q.tr + dgw(q.qg, rowIndex).Value + q.tr + dgw(q.oj, rowIndex).Value + q.tr + _notes + q.tr + dgw(q.mn, rowIndex).Value + q.tr + dgw(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + dgw(q.tg, rowIndex).Value + q.gn + dgw(q.vc, rowIndex).Value.ToString + q.gp + dgw(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
+
+                If _command.ExecuteNonQuery = 0 Then
+                    TimedMessageBox.ShowTimedMessageBox(CaptureFailure("Saving Room Sales – DataGridView [PlayStationCharges]", "Insert Room Sales Records", "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8496).Message, "Insert Room Sales Records", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                    Return False
+                End If
+
+                ItemsTotal += CDbl(Format(dgw(q.bn, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
+                _serviceCharge += CDbl(Format(dgw(q.ev, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
+                TaxTotal += CDbl(Format(dgw(q.gi, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
+                If dgw(q.ke, rowIndex).Value = 0 Then
+                    RoundingTotal += dgw(q.ry, rowIndex).Value
+                End If
+
+            Next
+
+            SaveSaleLines = True
+            _itemCount = dgw.RowCount
+
+        Catch ex As Exception
+            Try
+                TimedMessageBox.ShowTimedMessageBox(Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8515, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Delete Room Sales Records" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                _hasError = True
+            Finally
+                Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8518, String.Empty, String.Empty, String.Empty, -1L, False)
+            End Try
+        End Try
+    End Function
+
+    Private Function SaveSummary(ByVal tr As MySqlTransaction, ByVal ds As TransactionKind) As Boolean
+        Try
+            Dim itemType As String = String.Empty
+            Select Case ds
+                Case TransactionKind.FOODITEMS
+                    itemType = gi.ef.cad
+                Case TransactionKind.DRINKSITEMS
+                    itemType = gi.ef.cae
+                Case TransactionKind.FOODCOURTITEMS
+                    itemType = gi.ef.caf
+                Case TransactionKind.BBQ
+                    itemType = gi.ef.cag
+            End Select
+
+            Dim netTotal As Double = _amount - _discountAmount - ItemsTotal
+            netTotal = CDbl(Format(netTotal, "00.00"))
+            _command.Transaction = tr
+            _command = New MySqlCommand(br.agy & _saleNumber & q.tr & AccountCode & q.tr & itemType & q.tr & TerminalId & q.tr & Format(BusinessDate, "dd-MMM-yyyy") & q.tr & Format(Now, "dd-MMM-yyyy hh:mm:ss tt") & q.tr & AppConfig.SettingText17 & q.tr & AppConfig.SettingNumber01.ToString & q.tr & DiscountMode & q.tr & KeyValue & q.tr & [Operator] & q.tr & Header & q.tr & Footer & q.tr & Reference & q.tr & Comment & q.tr & Attachment & q.tr & Location2 & q.tr & Folder & q.tr & Department & q.tr & _barcode & q.gn & _itemCount.ToString & q.gp & _amount.ToString(CultureInfo.InvariantCulture) & q.gp & ItemsTotal.ToString(CultureInfo.InvariantCulture) & q.gp & _serviceCharge.ToString(CultureInfo.InvariantCulture) & q.tw & netTotal.ToString(CultureInfo.InvariantCulture) & q.gp & TaxTotal.ToString(CultureInfo.InvariantCulture) & q.gp & (BaseAmount + CardIn).ToString(CultureInfo.InvariantCulture) & q.gp & _discountAmount.ToString(CultureInfo.InvariantCulture) & q.gp & RoundingTotal.ToString(CultureInfo.InvariantCulture) & q.gp & (Limit - Offset).ToString(CultureInfo.InvariantCulture) & q.go & AppConfig.SettingText53 & q.tr & Approver & q.tr & Operator2 & q.tr & Creator & q.tr & Checker & q.tr & _remarkOne & q.tr & _remarkTwo & q.tr & _notes & q.ti, _connection)
+
+            If _command.ExecuteNonQuery = 0 Then
+                TimedMessageBox.ShowTimedMessageBox(CaptureFailure("Saving Room Sales – DataGridView [PlayStationCharges]", "Insert Room Sales Totals", "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8556).Message, "Insert Room Sales Totals", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                Return False
+            End If
+            SaveSummary = True
+
+        Catch ex As Exception
+            Try
+                TimedMessageBox.ShowTimedMessageBox(Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8565, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Delete Room Sales Records" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                _hasError = True
+            Finally
+                Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8568, String.Empty, String.Empty, String.Empty, -1L, False)
+            End Try
+        End Try
+    End Function
+
+    Private Function SavePaymentLines(ByVal tr As MySqlTransaction, ByVal dgw As DataGridView, ByVal ds As TransactionKind) As Boolean
+        Try
+            Dim itemType As String = String.Empty
+            _command.Transaction = tr
+
+            For rowIndex = 0 To dgw.RowCount - 1
+                Select Case ds
+                    Case TransactionKind.FOODITEMS
+                        itemType = gi.ef.cad
+                    Case TransactionKind.DRINKSITEMS
+                        itemType = gi.ef.cae
+                    Case TransactionKind.FOODCOURTITEMS
+                        itemType = gi.ef.caf
+                    Case TransactionKind.BBQ
+                        itemType = gi.ef.cag
+                End Select
+
+                Dim lineStatus As String
+                If dgw(q.rj, rowIndex).Value = q.rk Then
+                    lineStatus = q.rl
+                Else
+                    lineStatus = q.rm
+                End If
+
+                Dim discountPercent As Double
+                If dgw(q.rd, rowIndex).Value = q.rf Then
+                    discountPercent = dgw(q.re, rowIndex).Value
+                ElseIf dgw(q.rg, rowIndex).Value = 0 Then
+                    discountPercent = 0
+                Else
+                    discountPercent = CDbl(Format((dgw(q.re, rowIndex).Value / dgw(q.rg, rowIndex).Value) * 100, "00.00"))
+                End If
+
+                _command = New MySqlCommand(br.ahc + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + dgw(q.mi, rowIndex).Value + q.tr + dgw(q.ad, rowIndex).Value + q.tr + dgw(q.ah, rowIndex).Value + q.gn + dgw(q.ag, rowIndex).Value.ToString + q.gp + dgw(q.mj, rowIndex).Value.ToString + q.tw + dgw(q.bn, rowIndex).Value.ToString + q.gp + dgw(q.ev, rowIndex).Value.ToString + q.gp + dgw(q.rg, rowIndex).Value.ToString + q.gp + dgw(q.hu, rowIndex).Value.ToString + q.tw + dgw(q.mu, rowIndex).Value.ToString + q.gp + dgw(q.gi, rowIndex).Value.ToString + q.gp + dgw(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + dgw(q.aj, rowIndex).Value + q.gn + dgw(q.jg, rowIndex).Value.ToString + q.gp + dgw(q.ke, rowIndex).Value.ToString + q.go + dgw(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + dgw(q.oh, rowIndex).Value.ToString + q.tr + dgw(q.pe, rowIndex).Value.ToString + q.tr + dgw(q.ow, rowIndex).Value.ToString + q.tr + dgw(q.oy, rowIndex).Value + q.tr + dgw(q.ov, rowIndex).Value + q.tr + dgw(q.qg, rowIndex).Value + q.tr + dgw(q.oj, rowIndex).Value + q.tr + _notes + q.tr + dgw(q.mn, rowIndex).Value + q.tr + dgw(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + dgw(q.tg, rowIndex).Value + q.gn + dgw(q.vc, rowIndex).Value.ToString + q.gp + dgw(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
+
+                If _command.ExecuteNonQuery = 0 Then
+                    TimedMessageBox.ShowTimedMessageBox(CaptureFailure("Saving Room Sales – DataGridView [PlayStationCharges]", "Insert Room Sales Records", "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8616).Message, "Insert Room Sales Records", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                    Return False
+                End If
+
+            Next
+
+            SavePaymentLines = True
+        Catch ex As Exception
+            Try
+                TimedMessageBox.ShowTimedMessageBox(Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8633, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Delete Room Sales Records" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                _hasError = True
+            Finally
+                Capture(ex, "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8636, String.Empty, String.Empty, String.Empty, -1L, False)
+            End Try
+        End Try
+    End Function
+
+End Class

@@ -1,0 +1,30 @@
+Public NotInheritable Class TimedMessageBox
+
+    Public Shared Function ShowTimedMessageBox(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon, timeoutMs As Single) As DialogResult
+        Using ownerForm As New Form()
+            Using tickTimer As New Timer()
+                ownerForm.FormBorderStyle = FormBorderStyle.None
+                ownerForm.ShowInTaskbar = False
+                ownerForm.StartPosition = FormStartPosition.Manual
+                ownerForm.Size = New Size(1, 1)
+                Dim screenBounds As Object = SystemInformation.VirtualScreen
+                ownerForm.Location = New Point(CInt(CallByName(screenBounds, "", CallType.Get) + 10), CInt(CallByName(screenBounds, "", CallType.Get) + 10))
+                ownerForm.TopMost = True
+                ownerForm.Show()
+                If timeoutMs > 0.0F Then
+                    tickTimer.Interval = CInt(Math.Min(2147483647.0, Math.Max(1.0, CDbl(timeoutMs))))
+                    AddHandler tickTimer.Tick, Sub(sender As Object, e As EventArgs)
+                                                   tickTimer.Stop()
+                                                   ownerForm.Dispose()
+                                               End Sub
+                    tickTimer.Start()
+                End If
+                Try
+                    Return MessageBox.Show(ownerForm, text, caption, buttons, icon)
+                Finally
+                    tickTimer.Stop()
+                End Try
+            End Using
+        End Using
+    End Function
+End Class
