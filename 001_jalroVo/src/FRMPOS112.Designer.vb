@@ -5,7 +5,6 @@ Partial Class FRMPOS112
     Private components As System.ComponentModel.IContainer
 
     Private ESCPOSTrans As ESCPOSFunct = New ESCPOSFunct()
-    Private mySQLCmd As MySql.Data.MySqlClient.MySqlCommand = New MySql.Data.MySqlClient.MySqlCommand()
 
     Public Sub New()
         InitializeComponent()

@@ -4,17 +4,17 @@ Partial Public Class POSFunct
     ''' Writes the single POSINVHD header row for a cash sale ("CS") or a cash return ("CR").
     ''' Returns True only when the row was inserted.
     ''' </summary>
-    Private Function POSINVHDCashSaleRetupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal SalesType As POSFunct.SalesTrans) As Boolean
+    Private Function POSINVHDCashSaleRetupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal SalesType As SalesTrans) As Boolean
         Try
             Dim dCOSIP As Double
             Dim sTrType As String
 
             sTrType = ""
             Select Case SalesType
-                Case POSFunct.SalesTrans.CashSale
+                Case SalesTrans.CashSale
                     sTrType = "CS"
 
-                Case POSFunct.SalesTrans.CashRet
+                Case SalesTrans.CashRet
                     sTrType = "CR"
             End Select
 
@@ -53,7 +53,7 @@ Partial Public Class POSFunct
     ''' Writes DTRANS rows. When bSalePayment is False, it writes one line per stock-bearing grid
     ''' row. When it is True, it writes one payment or refund line for the grand total.
     ''' </summary>
-    Private Function DTRANSCashSaleRetupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal SalesType As POSFunct.SalesTrans, ByVal bSalePayment As Boolean, ByVal grdSale As System.Windows.Forms.DataGridView) As Boolean
+    Private Function DTRANSCashSaleRetupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal SalesType As SalesTrans, ByVal bSalePayment As Boolean, ByVal grdSale As System.Windows.Forms.DataGridView) As Boolean
         Try
             Dim iRow As Integer
             Dim sTrType As String
@@ -75,14 +75,14 @@ Partial Public Class POSFunct
             Select Case bSalePayment
                 Case False
                     Select Case SalesType
-                        Case POSFunct.SalesTrans.CashSale
+                        Case SalesTrans.CashSale
                             sTrType = "CS"
                             sDescr = "Cash Sale"
                             ' If SalesType is neither value, svatind stays 0 and the amounts below
                             ' are written as zero.
                             svatind = 1
 
-                        Case POSFunct.SalesTrans.CashRet
+                        Case SalesTrans.CashRet
                             sTrType = "CR"
                             sDescr = "Cash Return"
                             svatind = -1
@@ -92,12 +92,12 @@ Partial Public Class POSFunct
                 ' single payment line instead of item lines.
                 Case bPOPayment
                     Select Case SalesType
-                        Case POSFunct.SalesTrans.CashSale
+                        Case SalesTrans.CashSale
                             sTrType = "P1"
                             sDescr = "Payment - Cash Sale"
                             svatind = 1
 
-                        Case POSFunct.SalesTrans.CashRet
+                        Case SalesTrans.CashRet
                             sTrType = "P2"
                             sDescr = "Refund - Cash Return"
                             svatind = -1
@@ -201,7 +201,7 @@ Partial Public Class POSFunct
     ''' Writes the STKTRANS movements for each stock-bearing grid row. Kit types 3 and 4 are written
     ''' as one line per component from STKKITLINKDT instead of a line for the kit itself.
     ''' </summary>
-    Private Function STKTRANSCashSaleReturnupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal grdSale As System.Windows.Forms.DataGridView, ByVal SalesType As POSFunct.SalesTrans) As Boolean
+    Private Function STKTRANSCashSaleReturnupdate(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal grdSale As System.Windows.Forms.DataGridView, ByVal SalesType As SalesTrans) As Boolean
         Try
             Dim sTrType As String
             Dim sDescr As String
@@ -238,7 +238,7 @@ Partial Public Class POSFunct
 
                     Case Else
                         Select Case SalesType
-                            Case POSFunct.SalesTrans.CashSale
+                            Case SalesTrans.CashSale
                                 sTrType = "CS"
                                 sDescr = "Cash Sale"
                                 dcostexcl = grdSale("COSTEXCL", iRow).Value
@@ -257,7 +257,7 @@ Partial Public Class POSFunct
                                     sDescr = sDescr & " - KIT Build"
                                 End If
 
-                            Case POSFunct.SalesTrans.CashRet
+                            Case SalesTrans.CashRet
                                 sTrType = "CR"
                                 sDescr = "Cash Return"
                                 dcostexcl = grdSale("COSTEXCL", iRow).Value
@@ -290,7 +290,7 @@ Partial Public Class POSFunct
                                         ' and dQty -6.
                                         dQty = dPPQty * !UNITS
                                         dQty = Format(dQty, "0.000")
-                                        If SalesType = POSFunct.SalesTrans.CashSale Then
+                                        If SalesType = SalesTrans.CashSale Then
                                             ' The left join keeps a link row even when STKMAST has
                                             ' no matching item.
                                             dcostexcl = !LCSTEXCL * -1

@@ -131,7 +131,7 @@ Partial Public Class POSFunct
     ''' 4 move their linked components, and matrix items also move their size/colour row. Returns
     ''' False on the first row that fails to write.
     ''' </summary>
-    Private Function STKWHSEONHANDSCashSaleRetDebtorupdate(ByVal SQLTrans As MySqlTransaction, ByVal grdSale As DataGridView, ByVal SalesType As POSFunct.SalesTrans) As Boolean
+    Private Function STKWHSEONHANDSCashSaleRetDebtorupdate(ByVal SQLTrans As MySqlTransaction, ByVal grdSale As DataGridView, ByVal SalesType As SalesTrans) As Boolean
         'Updates STKWHSEONHANDS and STKWHSEMATRIXONHANDS tables - i.e. the Stock On Hands in the warehouse
         Dim m As Integer  'Loop for orders
         Dim dQty As Double = 0.0
@@ -325,7 +325,7 @@ Partial Public Class POSFunct
     ''' the cash reduction and the daily transaction. Any step that returns False rolls back all of
     ''' them.
     ''' </summary>
-    Public Function UpdateTillDrawingsTrans(ByVal SalesType As POSFunct.SalesTrans) As Boolean
+    Public Function UpdateTillDrawingsTrans(ByVal SalesType As SalesTrans) As Boolean
         Dim mySQLTrans As MySqlTransaction
         Dim ClassFunctions As New GlbFunct
         Try
@@ -460,7 +460,7 @@ Partial Public Class POSFunct
     ''' Posts document discount plus rounding-down as one DTRANS line, as type CS for a cash sale or
     ''' CR for a cash return.
     ''' </summary>
-    Private Function DTRANSCashSaleRetDocDiscountupdate(ByVal SQLTrans As MySqlTransaction, ByVal SalesType As POSFunct.SalesTrans) As Boolean
+    Private Function DTRANSCashSaleRetDocDiscountupdate(ByVal SQLTrans As MySqlTransaction, ByVal SalesType As SalesTrans) As Boolean
         'Adds the records to the DTRANS table for sales to the debtors...printed via the debtors line totals to make sure that we have the same documents....not printing back up when there could be a mismatch in records
         Dim sTransType As String = ""
         Dim sTransDescr As String = ""

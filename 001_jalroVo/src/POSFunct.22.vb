@@ -10,7 +10,7 @@ Partial Public Class POSFunct
     ''' only after both commits. Each checked failure rolls back both transactions, closes both
     ''' connections and returns False.
     ''' </summary>
-    Public Function UpdateDebtorSalesOrderTrans(grdSale As DataGridView, ActType As POSFunct.ActionType) As Boolean
+    Public Function UpdateDebtorSalesOrderTrans(grdSale As DataGridView, ActType As ActionType) As Boolean
 
         Dim objGlbFunctions As New GlbFunct
 

@@ -1,0 +1,2 @@
+Public Class DebPrint
+End Class

@@ -1,0 +1,2 @@
+Public Class GlbFunct
+End Class

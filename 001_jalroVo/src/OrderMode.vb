@@ -1,0 +1,3 @@
+Public Enum OrderMode
+    Sale
+End Enum

@@ -1,0 +1,2 @@
+Public Class ReceiptPrinter
+End Class

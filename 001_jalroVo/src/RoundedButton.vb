@@ -1,0 +1,3 @@
+Public Class RoundedButton
+    Inherits Button
+End Class

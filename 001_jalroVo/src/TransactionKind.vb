@@ -1,0 +1,3 @@
+Public Enum TransactionKind
+    None
+End Enum
