@@ -491,8 +491,8 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
         Dim N As TillEntryForm = AppContext.Current.Get_AppInfo()
 
         ' sender is a late-bound Object. Tag and Text come from whichever button raised the click.
-        N.Sale.Tag = sender.Tag
-        N.Sale.Text = sender.Text
+        N.Sale.Barcode = sender.Tag
+        N.Sale.Brand = sender.Text
         ' The tag and caption are stored before the choice is marked confirmed, and Close comes
         ' last. The cancel path never reaches here.
         N.PaymentConfirmed = True

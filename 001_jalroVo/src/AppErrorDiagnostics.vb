@@ -337,7 +337,7 @@ Public NotInheritable Class AppErrorDiagnostics
 
     Private Shared Function DescribeConnection(connection As MySqlConnection) As String
         Try
-            Dim builder = New MySqlConnectionStringBuilder(connection.ConnectionString, False)
+            Dim builder = New MySqlConnectionStringBuilder(connection.ConnectionString)
             Return "Database target: " & builder.Server & ":" & builder.Port.ToString(CultureInfo.InvariantCulture) & "/" & builder.Database & ", timeout=" & builder.ConnectionTimeout.ToString(CultureInfo.InvariantCulture) & "s, pooling=" & builder.Pooling.ToString() & ", max pool=" & builder.MaximumPoolSize.ToString(CultureInfo.InvariantCulture)
         Catch
             ' Reached when the connection is Nothing or its string cannot be parsed. No password

@@ -27,7 +27,7 @@ Partial Public Class ButtonGridForm
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
                 ' open unless Flag01 is set by then.
                 CloseOnExit = False
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .del, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .dev, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, Flag08) Then
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, Flag08) Then
                     AppContext.Current.dnz().CurrentState = TransactionKind.None
                     If Flag01 Then Me.Close() : Exit Sub
                     Exit Sub
@@ -37,7 +37,7 @@ Partial Public Class ButtonGridForm
             End With
             If AppContext.Current.doa().aha = OrderMode.Saved Then
                 With AppContext.Current.doa().aex
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .del, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                         AppContext.Current.dnz().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
@@ -183,7 +183,7 @@ Partial Public Class ButtonGridForm
                 ' On failure the state goes back to None and the handler always exits, closing the
                 ' form only when Flag01 is set. CloseOnExit becomes True only when the load
                 ' succeeds. Unlike recall, this call passes False where recall passes Flag08.
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .del, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .dev, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If Flag01 Then Me.Close() : Exit Sub Else Exit Sub
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If Flag01 Then Me.Close() : Exit Sub Else Exit Sub
                 CloseOnExit = True
             End With
 
@@ -212,7 +212,7 @@ Partial Public Class ButtonGridForm
                 ' earlier order.
                 AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5.Rows.Clear()
                 With AppContext.Current.doa().aex
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .del, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
                     .IsArchived = True
                     If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().aha, AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5, AppContext.Current.doa().aep, AppContext.Current.doa().aer, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().agh, AppContext.Current.doa().agi, AppContext.Current.doa().ago, AppContext.Current.doa().aio) Then Me.Close() : Exit Sub
                     .IsArchived = False

@@ -295,7 +295,7 @@ Public NotInheritable Class CheckoutForm
                     For iCopy As Byte = 1 To result.SessionCode005
                         ' Only a SessionText040 starting with "1111" prints. A failed print
                         ' returns False, and the caller then closes the form.
-                        If Left(result.SessionText040, 4) = "1111" AndAlso
+                        If Strings.Left(result.SessionText040, 4) = "1111" AndAlso
                            Not clsCustomOrders.CustomOrderLoadedEx(result.SessionText040, tPrinterSelected, Me.ItemsGrid) Then
                             Return False
                         End If

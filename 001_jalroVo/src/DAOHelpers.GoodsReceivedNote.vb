@@ -4,6 +4,25 @@
 Public NotInheritable Class SqlHelper
     Private Sub New()
     End Sub
+
+    ''' <summary>Escapes a value for SQL text; Nothing and DBNull give ifNull.</summary>
+    Public Shared Function cep(value As Object, Optional ifNull As String = "") As String
+        Return If(value Is Nothing OrElse IsDBNull(value), ifNull, MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value)))
+    End Function
+
+    ''' <summary>A parameter value: Nothing or an empty string is sent as NULL.</summary>
+    Public Shared Function ToDbValue(value As String) As Object
+        Return If(String.IsNullOrEmpty(value), CObj(DBNull.Value), value)
+    End Function
+
+    ''' <summary>The signed-in user, as the login row gave it.</summary>
+    Public Shared Function GetCurrentCashierId() As String
+        Return AppConfig.SettingText17
+    End Function
+
+    ''' <summary>No statement for this backup is in the tree, so nothing is copied.</summary>
+    Public Shared Sub BackupTransit(con As MySql.Data.MySqlClient.MySqlConnection, database As String, tableName As String, transaction As MySql.Data.MySqlClient.MySqlTransaction)
+    End Sub
     Public Shared Function NewGoodsReceivedNoteID() As String
         ' The "N" format gives 32 lower-case hex digits with no hyphens, the same form
         ' NormaliseGoodsReceivedNoteID returns.

@@ -20,7 +20,7 @@ Partial Public Class ESCPOSFunct
             Select Case FRMPOS100.sUserSlipLogo.Substring(0, 1)
                 Case "F"
                     'If the user has selected a text header - print it in the header on the slip
-                    StrmWrter.WriteLine(vbEsc & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & vbEsc & "a0")
+                    StrmWrter.WriteLine(EscCmd & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & EscCmd & "a0")
                 Case "B"
                     'Get and print the Till Slip Logo on the slip
                     If File.Exists(FRMPOS100.sUserTillSlipLogoPath) Then
@@ -32,18 +32,18 @@ Partial Public Class ESCPOSFunct
             End Select
 
             'Set the slip text font and size
-            StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & vbEsc & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & "!" & Chr(0) & vbLf)
 
             'Check if we have to print company details
             If GlbConst.gsPrintCoDetails = "Y" Then
 
                 ' ESC @ resets the printer to defaults, including the font. That is why ESC M 1
                 ' (font B) is sent again after every ESC @ on the slip.
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "!" & Chr(24))
-                StrmWrter.WriteLine(GlbConst.gsSYSCoName & vbEsc & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "!" & Chr(24))
+                StrmWrter.WriteLine(GlbConst.gsSYSCoName & EscCmd & "!" & Chr(0))
                 'Set the shop address & vat no details as set for system
                 If GlbConst.gsSYSCoAddress1.Trim <> "" Then
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & GlbConst.gsSYSCoAddress1)
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & GlbConst.gsSYSCoAddress1)
                 End If
                 If GlbConst.gsSYSCoAddress2.Trim <> "" Then
                     StrmWrter.WriteLine(GlbConst.gsSYSCoAddress2)
@@ -66,20 +66,20 @@ Partial Public Class ESCPOSFunct
                 If SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebCashSale _
                 Or SalesType = SalesTrans.DebAccSale Then
                     If GlbConst.gsChargeVAT = "Y" Then
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "TAX INVOICE" & Space(5) & "VAT NO: " & GlbConst.gsSYSCOTaxNo & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "TAX INVOICE" & Space(5) & "VAT NO: " & GlbConst.gsSYSCOTaxNo & EscCmd & "!" & Chr(0))
                     Else
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "@" & vbEsc & "E" & Chr(1) & "INVOICE" & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "@" & EscCmd & "E" & Chr(1) & "INVOICE" & EscCmd & "!" & Chr(0))
                     End If
                 ElseIf SalesType = SalesTrans.CashRet Or SalesType = SalesTrans.DebCashRet _
                 Or SalesType = SalesTrans.DebAccRet Then
                     If GlbConst.gsChargeVAT = "Y" Then
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "TAX CREDIT NOTE" & Space(5) & "VAT NO: " & GlbConst.gsSYSCOTaxNo & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "TAX CREDIT NOTE" & Space(5) & "VAT NO: " & GlbConst.gsSYSCOTaxNo & EscCmd & "!" & Chr(0))
                     Else
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "CREDIT NOTE" & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "CREDIT NOTE" & EscCmd & "!" & Chr(0))
                     End If
                 End If
 
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "------------------------------------------")
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "------------------------------------------")
 
             End If
 
@@ -89,32 +89,32 @@ Partial Public Class ESCPOSFunct
                     ' column. For example, "CASH RETURN" (11) + 10 spaces = 21, and 21 + 10 (date)
                     ' + 2 + 8 (time) = 41. The time is the print time from Now, not the
                     ' transaction time.
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "CASH SALE" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "CASH SALE" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.DebCashRet
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "CASH RETURN" & Space(10) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "CASH RETURN" & Space(10) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.DebAccSale
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "ACCOUNT SALE" & Space(9) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "ACCOUNT SALE" & Space(9) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.DebAccRet
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "ACCOUNT RETURN" & Space(7) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "ACCOUNT RETURN" & Space(7) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.CashSale
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "CASH SALE" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "CASH SALE" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.CashRet
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "CASH RETURN" & Space(10) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "CASH RETURN" & Space(10) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.DebQuote
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "QUOTATION" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "QUOTATION" & Space(12) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
                 Case SalesTrans.DebSalesOrd
-                    StrmWrter.WriteLine(vbEsc & "E" & Chr(1) & Chr(24) & "PROFORMA INVOICE" & Space(5) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & Chr(24) & "PROFORMA INVOICE" & Space(5) & Format(POSTrans.dTransDate, "dd/MM/yyyy") & Space(2) & Format(Now, "HH:mm:ss"))
 
             End Select
 
-            StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & sProdName & "TRANS NO: " & POSTrans.sTransNo & Space(5) & "TILL: " & GlbConst.giTillNo.ToString & vbEsc & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & sProdName & "TRANS NO: " & POSTrans.sTransNo & Space(5) & "TILL: " & GlbConst.giTillNo.ToString & EscCmd & "!" & Chr(0))
 
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebCashRet _
             Or SalesType = SalesTrans.DebAccSale Or SalesType = SalesTrans.DebAccRet _
@@ -123,15 +123,15 @@ Partial Public Class ESCPOSFunct
                 ' The TELORDFC reason prints the account name as a telephone order with its
                 ' reference. Otherwise the account name is printed as the table.
                 If POSTrans.sDebRetReason = "TELORDFC" Then
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "TEL ORD : " & POSTrans.sDebAccName & vbEsc & "!" & Chr(0))
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "REF     : " & POSTrans.sDebRef & vbEsc & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "TEL ORD : " & POSTrans.sDebAccName & EscCmd & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "REF     : " & POSTrans.sDebRef & EscCmd & "!" & Chr(0))
                 Else
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "TABLE   : " & POSTrans.sDebAccName & vbEsc & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "TABLE   : " & POSTrans.sDebAccName & EscCmd & "!" & Chr(0))
 
                 End If
 
                 If POSTrans.sDebRef2 <> "" Then
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & vbEsc & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & EscCmd & "!" & Chr(0))
                 End If
 
 
@@ -160,7 +160,7 @@ Partial Public Class ESCPOSFunct
             End If
 
             If POSTrans.sRepCode <> "" Then
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "SALES REP: " & POSTrans.sRepCode & "/" & POSTrans.sRepName)
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "SALES REP: " & POSTrans.sRepCode & "/" & POSTrans.sRepName)
             End If
 
             StrmWrter.WriteLine("------------------------------------------")
@@ -192,13 +192,13 @@ Partial Public Class ESCPOSFunct
         Try
 
             ' ESC E 1 at the end leaves emphasis on for the total lines that follow.
-            StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "==========================================" & vbEsc & "E" & Chr(1))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "==========================================" & EscCmd & "E" & Chr(1))
 
             If POSTrans.dDocDiscTotal > 0 Then
                 ' " ROUNDING & DOC. DISCOUNT" is 25 characters, and the amount is right-aligned in
                 ' 16 more. The discount is stored positive and printed negated, for example 12.50
                 ' prints as -12.50.
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & " ROUNDING & DOC. DISCOUNT" & _
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & " ROUNDING & DOC. DISCOUNT" & _
                                     Space(16 - Len(Format(POSTrans.dDocDiscTotal * -1, "Standard"))) & Format(POSTrans.dDocDiscTotal * -1, "Standard"))
             End If
 
@@ -207,7 +207,7 @@ Partial Public Class ESCPOSFunct
                 ' 20 spaces plus TOTAL make 25 characters, then the amount is padded to 16. For
                 ' example, "1,234.56" (8 characters) gets 8 spaces. An amount longer than 16
                 ' characters makes Space throw, and the footer returns False.
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & sProdPrice & "                    TOTAL" & _
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & sProdPrice & "                    TOTAL" & _
                                     Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & sProdName)
 
                 If POSTrans.dTendered > 0 Then
@@ -249,26 +249,26 @@ Partial Public Class ESCPOSFunct
                     If SalesType = SalesTrans.DebCashSale And POSTrans.dDebAmntCrAlloc > 0 Then
                         ' The 26-character label plus 15 for the amount keeps this line at 41
                         ' characters like the others.
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "*CREDIT BAL PAYMENT ALLOC " & Space(15 - Len(Format(POSTrans.dDebAmntCrAlloc, "Standard"))) & Format(POSTrans.dDebAmntCrAlloc, "Standard"))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "*CREDIT BAL PAYMENT ALLOC " & Space(15 - Len(Format(POSTrans.dDebAmntCrAlloc, "Standard"))) & Format(POSTrans.dDebAmntCrAlloc, "Standard"))
                     End If
 
                     ' Space(19) plus CHANGE is 25 characters. dChange is printed with its sign
                     ' flipped, and ESC ! 0 ends the emphasis started above.
-                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * -1, "Standard"))) & Format(POSTrans.dChange * -1, "Standard") & vbEsc & "!" & Chr(0))
+                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * -1, "Standard"))) & Format(POSTrans.dChange * -1, "Standard") & EscCmd & "!" & Chr(0))
 
                 End If
 
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "------------------------------------------")
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "------------------------------------------")
 
                 If POSTrans.dVATTotal <> 0 Then
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & " # NON VAT            VAT" & Space(16 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard"))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & " # NON VAT            VAT" & Space(16 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard"))
                 Else
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & " # NON VAT")
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & " # NON VAT")
                 End If
 
                 ' Space(16) plus "NO. ITEMS" is 25 characters. The count is formatted as money, so
                 ' 3 items print as 3.00.
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & Space(16) & sProdPrice & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & vbEsc & "!" & Chr(0) & sProdName)
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & Space(16) & sProdPrice & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0) & sProdName)
 
             End If
 
@@ -317,15 +317,15 @@ Partial Public Class ESCPOSFunct
 
                 End If
 
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "------------------------------------------" & vbEsc & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "------------------------------------------" & EscCmd & "!" & Chr(0))
 
                 If POSTrans.dVATTotal <> 0 Then
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & " # NON VAT            VAT" & Space(16 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard"))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & " # NON VAT            VAT" & Space(16 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard"))
                 Else
-                    StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & " # NON VAT")
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & " # NON VAT")
                 End If
 
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & Space(16) & sProdPrice & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & vbEsc & "!" & Chr(0) & sProdName)
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & Space(16) & sProdPrice & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0) & sProdName)
 
             End If
 
@@ -335,15 +335,15 @@ Partial Public Class ESCPOSFunct
             Select Case SalesType
                 Case SalesTrans.CashSale, SalesTrans.DebCashSale
                     If FRMPOS100.sCshSaleMessg <> "" Then
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & FRMPOS100.sCshSaleMessg & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & FRMPOS100.sCshSaleMessg & EscCmd & "!" & Chr(0))
                     End If
                 Case SalesTrans.CashRet
                     If FRMPOS100.sCshReturnMessg <> "" Then
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & FRMPOS100.sCshReturnMessg & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & FRMPOS100.sCshReturnMessg & EscCmd & "!" & Chr(0))
                     End If
                 Case SalesTrans.DebAccSale
                     If FRMPOS100.sDebAccSaleMessg <> "" Then
-                        StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & FRMPOS100.sDebAccSaleMessg & vbEsc & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & FRMPOS100.sDebAccSaleMessg & EscCmd & "!" & Chr(0))
                     End If
             End Select
 
@@ -355,7 +355,7 @@ Partial Public Class ESCPOSFunct
 
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "DATE     : " + "____________________________" + vbLf & vbCrLf)
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "DATE     : " + "____________________________" + vbLf & vbCrLf)
                 StrmWrter.WriteLine("NAME     : " + "____________________________" + vbLf & vbCrLf)
                 StrmWrter.WriteLine("SIGNATURE: " + "____________________________" + vbLf)
             End If
@@ -364,13 +364,13 @@ Partial Public Class ESCPOSFunct
             If SalesType = SalesTrans.CashRet Then
 
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====")
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====")
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("NAME           : " + "______________________" + vbLf)
                 StrmWrter.WriteLine("CONTACT NUMBER : " + "______________________" + vbLf)
                 StrmWrter.WriteLine("SIGNATURE      : " + "______________________" + vbLf)
 
-                StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & vbEsc & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====")
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====")
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("DATE PURCHASED   : " + "____________________" + vbLf)
                 StrmWrter.WriteLine("CASH SLIP NUMBER : " + "____________________" + vbLf)
@@ -379,7 +379,7 @@ Partial Public Class ESCPOSFunct
 
             End If
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine(vbEsc & "@" & vbEsc & "M" & Chr(1) & "Software: www.tillsoftware.example" & vbEsc & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
 
             ' The loop is inclusive, so a cut-off of 3 feeds 4 blank lines before the cut.
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff

@@ -127,7 +127,7 @@ Partial Public Class ESCPOSFunct
 
             ' Centres a Code 128 barcode of the transaction number, then returns to left
             ' alignment.
-            StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintBarCode(POSTrans.sTransNo, 80, Printer_Renamed.BCHT_2MM, Printer_Renamed.BTextPos.None, Printer_Renamed.BCodeType.Code128) + Chr(27) + "a" + "0")
+            StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) + Chr(27) + "a" + "0")
 
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("CASHIER: " + GlbConst.gsUserName + Chr(10))

@@ -28,6 +28,63 @@ Partial Public Class ESCPOSFunct
 
     End Function
 
+    ''' <summary>
+    ''' The slip printers below build a slip with the builders of the form type on one writer and
+    ''' send it to the printer as one job. "Slip Paper Form 1" to "4" share the Form1 header and
+    ''' footer, "Slip Paper Form 6" has its own; any other form type prints the standard slip.
+    ''' </summary>
+    Public Function ESCPOSSaleSlipPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal SalesType As SalesTrans, ByVal POSTrans As POSFunct, ByVal grdSale As DataGridView) As Boolean
+        Return SendSlip(PrinterName, Function(w)
+                                         Select Case FormType
+                                             Case "Slip Paper Form 1", "Slip Paper Form 2", "Slip Paper Form 3", "Slip Paper Form 4"
+                                                 If Not PrintSaleHeaderForm1(w, SalesType, POSTrans, FormType <> "Slip Paper Form 4", PrinterName) Then Return False
+                                                 Select Case FormType
+                                                     Case "Slip Paper Form 2" : If Not PrintSaleDetailsForm2(w, SalesType, grdSale) Then Return False
+                                                     Case "Slip Paper Form 3" : If Not PrintSaleDetailsForm3(w, SalesType, grdSale) Then Return False
+                                                     Case "Slip Paper Form 4" : If Not PrintSaleDetailsForm4(w, SalesType, grdSale) Then Return False
+                                                     Case Else : If Not PrintSaleDetailsStandardForm(w, SalesType, grdSale) Then Return False
+                                                 End Select
+                                                 Return PrintSaleFooterForm1(w, SalesType, POSTrans, FormType)
+                                             Case "Slip Paper Form 6"
+                                                 Return PrintSaleHeaderForm6(w, SalesType, POSTrans, True, PrinterName) AndAlso PrintSaleDetailsForm6(w, SalesType, grdSale) AndAlso PrintSaleFooterForm6(w, SalesType, POSTrans, FormType)
+                                         End Select
+                                         Return PrintSaleHeaderStandardForm(w, SalesType, POSTrans, True, PrinterName) AndAlso PrintSaleDetailsStandardForm(w, SalesType, grdSale) AndAlso PrintSaleFooterStandardForm(w, SalesType, POSTrans)
+                                     End Function)
+    End Function
+
+    Public Function ESCPOSTillDrawSlipPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal POSTrans As POSFunct) As Boolean
+        Return SendSlip(PrinterName, Function(w) PrintTillDrawHeaderStandardForm(w, POSTrans) AndAlso PrintTillDrawFooterStandardForm(w, POSTrans))
+    End Function
+
+    Public Function ESCPOSTillCashUpSlipPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal CashUpNo As Single, ByVal CashUpNo2 As Single, ByVal dClosingFloat As Double, ByVal dOpeningFloat As Double,
+                                                ByVal aPaymType As Array, ByVal grdCoinage As DataGridView, ByVal grdStkCount As DataGridView, ByVal POSTrans As POSFunct, ByVal StockShortOverValue As Double) As Boolean
+        Return SendSlip(PrinterName, Function(w) PrintTillCashUpHeaderStandardForm(w, CashUpNo, CashUpNo2, POSTrans) AndAlso
+                            If(FormType = "Slip Paper Form 1", PrintTillCashUpFooterForm1(w, dClosingFloat, dOpeningFloat, aPaymType, grdCoinage, grdStkCount, StockShortOverValue, POSTrans),
+                               PrintTillCashUpFooterStandardForm(w, dClosingFloat, dOpeningFloat, aPaymType, grdCoinage)))
+    End Function
+
+    Public Function ESCPOSStaffCashupSlipPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal POSTrans As POSFunct, ByVal StaffCode As String, ByVal StaffName As String) As Boolean
+        Return SendSlip(PrinterName, Function(w) PrintStaffCashupStandardForm(w, POSTrans, StaffCode, StaffName))
+    End Function
+
+    Public Function ESCPOSItemsSoldPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal POSTrans As POSFunct) As Boolean
+        Return SendSlip(PrinterName, Function(w) PrintItemsSoldStandardForm(w, POSTrans))
+    End Function
+
+    Public Function ESCPOSItemsSoldClassificationPrinter(ByVal FormType As String, ByVal PrinterName As String, ByVal POSTrans As POSFunct) As Boolean
+        Return SendSlip(PrinterName, Function(w) PrintItemsSoldClassificationStandardForm(w, POSTrans))
+    End Function
+
+    ''' <summary>Nothing is sent when a builder fails.</summary>
+    Private Function SendSlip(ByVal PrinterName As String, ByVal Build As Func(Of StreamWriter, Boolean)) As Boolean
+        Dim enc As Text.Encoding = Text.Encoding.GetEncoding(28591)
+        Using ms As New MemoryStream(), w As New StreamWriter(ms, enc)
+            If Not Build(w) Then Return False
+            w.Flush()
+            Return RawPrinterHelper.SendStringToPrinter(PrinterName, enc.GetString(ms.ToArray()))
+        End Using
+    End Function
+
 #Region "Private Subs "
 
     ''' <summary>

@@ -137,6 +137,7 @@ Partial Class FRMPOS101
         Me.btnQty = New System.Windows.Forms.Button()
         Me.btnCancelKitchenPrint = New System.Windows.Forms.Button()
         Me.btnScan = New System.Windows.Forms.Button()
+        Me.txtScan = New System.Windows.Forms.TextBox()
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.lblVersion = New System.Windows.Forms.Label()
         Me.picLogo = New System.Windows.Forms.PictureBox()
@@ -1338,6 +1339,14 @@ Partial Class FRMPOS101
         Me.btnCancelKitchenPrint.Text = "CANCEL LINE ITEM PRINT" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "TO KITCHEN PRINTER" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
         Me.btnCancelKitchenPrint.UseVisualStyleBackColor = False
         Me.btnCancelKitchenPrint.Visible = False
+        'txtScan
+        '
+        Me.txtScan.Font = New System.Drawing.Font("Microsoft Sans Serif", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtScan.Location = New System.Drawing.Point(210, 81)
+        Me.txtScan.Name = "txtScan"
+        Me.txtScan.Size = New System.Drawing.Size(165, 31)
+        Me.txtScan.TabIndex = 0
+        '
         'btnScan
         Me.btnScan.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnScan.BackColor = System.Drawing.Color.LightSteelBlue
@@ -1517,6 +1526,7 @@ Partial Class FRMPOS101
         Me.Controls.Add(Me.btnParkSale)
         Me.Controls.Add(Me.btnNote)
         Me.Controls.Add(Me.btnScan)
+        Me.Controls.Add(Me.txtScan)
         Me.Controls.Add(Me.lblDocDisc)
         Me.Controls.Add(Me.btnDocDisc)
         Me.Controls.Add(Me.btnSuperUser)

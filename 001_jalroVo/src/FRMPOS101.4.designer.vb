@@ -8,6 +8,7 @@ Partial Class FRMPOS101
     Friend WithEvents btnQty As System.Windows.Forms.Button
     Friend WithEvents btnCancelKitchenPrint As System.Windows.Forms.Button
     Friend WithEvents btnScan As System.Windows.Forms.Button
+    Friend WithEvents txtScan As System.Windows.Forms.TextBox
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents lblVersion As System.Windows.Forms.Label
     Friend WithEvents picLogo As System.Windows.Forms.PictureBox

@@ -2,7 +2,6 @@ Imports System.Runtime.InteropServices
 Imports MySql.Data.MySqlClient
 Imports DPUruNet
 Imports System.Drawing.Imaging
-Imports MySqlBackup
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Partial Public Class FRMPOS101

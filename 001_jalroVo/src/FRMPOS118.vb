@@ -64,7 +64,7 @@ Public Class FRMPOS118
                 End With
 
             Case Is = 20
-                btnContinue.Text = "COMPANY LICENCE WILL BE EXPIRING IN : " & FRMLOGIN.iDays.ToString & " DAY(S)" & vbCrLf & vbCrLf & _
+                btnContinue.Text = "COMPANY LICENCE WILL BE EXPIRING IN : " & FRMPOS100.iDays.ToString & " DAY(S)" & vbCrLf & vbCrLf & _
                     "PLEASE CONTACT SOFTWARE VENDOR BEFORE 0 DAYS LEFT" & vbCrLf & vbCrLf & _
                     "PRESS HERE OR (ENTER) TO PROCEED"
                 ' The height grows by 200 and the top moves up by 100, so the vertical centre

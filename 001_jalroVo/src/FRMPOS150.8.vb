@@ -59,7 +59,7 @@ Partial Public Class FRMPOS150
                         For iCopies = 1 To iLoops
 
                             ' Only form types starting with "Slip" produce output.
-                            If Left$(.sCashUpFormType, 4) = "Slip" Then
+                            If Strings.Left(.sCashUpFormType, 4) = "Slip" Then
                                 If Not ESCDebTrans.ESCPOSItemsSoldClassificationPrinter(.sCashUpFormType, sPrinter, POSTrans) Then
 
                                     ' Ends with the default False, skipping any remaining copies

@@ -160,8 +160,8 @@ Public NotInheritable Class FingerprintCaptureForm
                                 ElseIf (score.Indexes.Length >= 1) Then
                                     BeginInvoke(Function()
                                                     FingerprintPictureBox.BackColor = Color.LightGreen
-                                                    VerifyMember.Finger = "yes"
-                                                    VerifyMember.TbMemberIn.Text = _MemberNumber(score.Indexes(0)(0))
+                                                    KioskForm.Finger = "yes"
+                                                    KioskForm.TbMemberIn.Text = _MemberNumber(score.Indexes(0)(0))
                                                     Me.Close()
                                                     Return True
                                                 End Function)
@@ -192,11 +192,11 @@ Public NotInheritable Class FingerprintCaptureForm
                                 ElseIf (score.Indexes.Length >= 1) Then
                                     BeginInvoke(Function()
                                                     FingerprintPictureBox.BackColor = Color.LightGreen
-                                                    VerifyMember.Finger = "no"
+                                                    KioskForm.Finger = "no"
                                                     ' The "euro-" prefix and Finger = "no" tell the
                                                     ' verification screen that the match came from the
                                                     ' euro list.
-                                                    VerifyMember.TbMemberIn.Text = "euro-" & _farList(score.Indexes(0)(0))
+                                                    KioskForm.TbMemberIn.Text = "euro-" & _farList(score.Indexes(0)(0))
                                                     Me.Close()
                                                     Return True
                                                 End Function)

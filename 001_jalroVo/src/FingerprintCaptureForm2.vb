@@ -42,7 +42,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                 ' Controls belong to the UI thread. BeginInvoke queues the close without waiting,
                 ' so this thread goes straight on to Exit Sub.
-                Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                  Close()
                                                                  Return True
                                                              End Function))  'have to use a delegate, cant just execute Me.Close
@@ -55,7 +55,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
             If readerOpenStatus <> Constants.ResultCode.DP_SUCCESS Then
 
-                Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                  TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("Unable to open the Reader. ", "Error", "StartToListenForFingerPrint", "FingerPrintVerify", 48).Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
                                                                  Close()
                                                                  Return True
@@ -75,7 +75,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("Failed to query Reader status. ", "Error", "StartToListenForFingerPrint", "FingerPrintVerify", 64).Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
 
-                    Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                    Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                      Close()
                                                                      Return True
                                                                  End Function)) 'as above, have to use a delegate, cant just execute Me.Close
@@ -111,7 +111,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("Failed to query Reader status. ", "Error", "StartToListenForFingerPrint", "FingerPrintVerify", 98).Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
 
-                        Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                        Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                          Close()
                                                                          Return True
                                                                      End Function)) ' did not work, close
@@ -165,7 +165,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                 ' Posted, not waited on; the label may update after identification
                                 ' below has already started.
-                                Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                  lblStatus.Text = "Got Data!"
                                                                                  Return True
                                                                              End Function))
@@ -183,7 +183,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                         ' The timer restores the waiting text after its 1000 ms
                                         ' interval.
-                                        Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                        Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                          lblStatus.Text = "Waiting For Fingerprint.."
                                                                                          m_timer.Tag = "Waiting For Fingerprint.."
                                                                                          m_timer.Enabled = True
@@ -198,15 +198,15 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                     If idResult.Indexes.Length >= 1 Then
 
-                                        Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                        Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                          lblStatus.BackColor = Color.LightGreen
                                                                                          ' Indexes(0)(0) is the gallery position of the first
                                                                                          ' candidate. Both lists were filled in the same
                                                                                          ' order, so it maps to the staff number at the same
                                                                                          ' position.
                                                                                          lblStatus.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
-                                                                                         AppContext.Current.LoginForm.FingerprintVerified = True
-                                                                                         AppContext.Current.LoginForm.txtStaffNumber.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         AppContext.Current.LoginForm.IsEditMode = True
+                                                                                         AppContext.Current.LoginForm.PinEntry.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          Close()
                                                                                          Return False
                                                                                      End Function))
@@ -232,7 +232,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                     ElseIf idResult.Indexes.Length = 0 Then
 
-                                        Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                        Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                          lblStatus.BackColor = Color.Red
                                                                                          lblStatus.Text = "Fingerprint Not Recognised!"
                                                                                          m_timer.Tag = "Please Try Again.."
@@ -243,11 +243,11 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                     ElseIf idResult.Indexes.Length >= 1 Then
 
-                                        Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                        Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                          lblStatus.BackColor = Color.LightGreen
                                                                                          lblStatus.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
-                                                                                         AppContext.Current.LoginForm.FingerprintVerified = True
-                                                                                         AppContext.Current.LoginForm.txtStaffNumber.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         AppContext.Current.LoginForm.IsEditMode = True
+                                                                                         AppContext.Current.LoginForm.PinEntry.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          Close()
                                                                                          Return False
                                                                                      End Function))
@@ -259,7 +259,7 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                     ' The second list is empty, so a scan that reaches this point
                                     ' always ends as not recognised.
-                                    Me.BeginInvoke(New ResultFactory(Of Boolean)(Function()
+                                    Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                      lblStatus.BackColor = Color.Red
                                                                                      lblStatus.Text = "Fingerprint Not Recognised!"
                                                                                      m_timer.Tag = "Please Try Again.."

@@ -21,7 +21,7 @@ Public Class FRMPOS154
     Dim bError As Boolean
 
     Private Sub FRMPOS154_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        gfFrmMain = FRMLOGIN
+        gfFrmMain = FRMPOS100
     End Sub
 
     Private Sub FRMPOS154_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -1,4 +1,4 @@
-Module GlbConst
+Public Module GlbConst
 
     Public gsSYSCo As String
 

@@ -48,26 +48,34 @@ Public Module ImageResources
     '  Looks up a localized resource of type System.Drawing.Bitmap.
     '</summary>
     Public Function PrimaryBitmap() As System.Drawing.Bitmap
-        ' A name absent from the resources yields Nothing, while a resource that is not a Bitmap
-        ' makes CType throw InvalidCastException.
-        Dim obj As Object = GetResourceManager().GetObject(CallerInspector.us(-599003357), resourceCulture)
-        Return CType(obj, System.Drawing.Bitmap)
+        Return LoadBitmap(CallerInspector.us(-599003357))
     End Function
 
     '<summary>
     '  Looks up a localized resource of type System.Drawing.Bitmap.
     '</summary>
     Public Function SecondaryBitmap() As System.Drawing.Bitmap
-        Dim obj As Object = GetResourceManager().GetObject(CallerInspector.us(-599003374), resourceCulture)
-        Return CType(obj, System.Drawing.Bitmap)
+        Return LoadBitmap(CallerInspector.us(-599003374))
     End Function
 
     '<summary>
     '  Looks up a localized resource of type System.Drawing.Bitmap.
     '</summary>
     Public Function TertiaryBitmap() As System.Drawing.Bitmap
-        Dim obj As Object = GetResourceManager().GetObject(CallerInspector.us(-599003385), resourceCulture)
-        Return CType(obj, System.Drawing.Bitmap)
+        Return LoadBitmap(CallerInspector.us(-599003385))
+    End Function
+
+    ''' <summary>
+    ''' The resource file is not in the tree: a missing image is a blank 1x1 placeholder. A resource
+    ''' that is not a Bitmap makes CType throw InvalidCastException.
+    ''' </summary>
+    Private Function LoadBitmap(ByVal name As String) As System.Drawing.Bitmap
+        Try
+            Dim obj As Object = GetResourceManager().GetObject(name, resourceCulture)
+            If obj IsNot Nothing Then Return CType(obj, System.Drawing.Bitmap)
+        Catch ex As MissingManifestResourceException
+        End Try
+        Return New System.Drawing.Bitmap(1, 1)
     End Function
 
 End Module

@@ -21,11 +21,18 @@ Partial Class KioskForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.RefreshTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.TbMemberIn = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
         '
         'RefreshTimer
         '
         Me.RefreshTimer.Enabled = True
+        '
+        'TbMemberIn
+        '
+        Me.TbMemberIn.Location = New System.Drawing.Point(12, 12)
+        Me.TbMemberIn.Name = "TbMemberIn"
+        Me.TbMemberIn.Size = New System.Drawing.Size(200, 20)
         '
         'KioskForm
         '
@@ -34,6 +41,7 @@ Partial Class KioskForm
         Me.BackColor = System.Drawing.Color.Gainsboro
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.ClientSize = New System.Drawing.Size(994, 569)
+        Me.Controls.Add(Me.TbMemberIn)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.KeyPreview = True
         Me.Name = "frmVerify"
@@ -41,7 +49,9 @@ Partial Class KioskForm
         Me.Text = "Verify"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
     Friend WithEvents RefreshTimer As Timer
+    Friend WithEvents TbMemberIn As TextBox
 End Class

@@ -92,8 +92,8 @@ Partial Public NotInheritable Class MainForm4
             ' Column 2 of every detail row is zeroed first, so a method left blank on this submit
             ' keeps no amount from an earlier one.
             fg = 0
-            For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                bs.Session.DetailRows(fg, 2) = 0
+            For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                bs.Session.LineItems(fg, 2) = 0
             Next
             ' When a rate is set and _extraAmount is positive, the amount owed is BaseAmount plus
             ' the converted tax. For example, a base of 100,000 plus tax 5 at rate 15,000 gives
@@ -152,11 +152,11 @@ Partial Public NotInheritable Class MainForm4
                 ' Only the first row whose column 0 equals the slot button's Tag is written.
                 ' _hasValidEntry is set only when that row's column 3 is "POK". _lastStatus is
                 ' overwritten by each method, so it ends holding the last one processed.
-                For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                    If bs.Session.DetailRows(fg, 0) = Button15.Tag Then
-                        bs.Session.DetailRows(fg, 2) = KI
-                        bs.Session.DetailRows(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.DetailRows(fg, 3)
+                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                    If bs.Session.LineItems(fg, 0) = Button15.Tag Then
+                        bs.Session.LineItems(fg, 2) = KI
+                        bs.Session.LineItems(fg, 11) = tmpNil
+                        _lastStatus = bs.Session.LineItems(fg, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -172,11 +172,11 @@ Partial Public NotInheritable Class MainForm4
                 TextBox01.Text = Format(KI, "##0")
                 TextBox01.Refresh()
                 bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                    If bs.Session.DetailRows(fg, 0) = Button16.Tag Then
-                        bs.Session.DetailRows(fg, 2) = KI
-                        bs.Session.DetailRows(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.DetailRows(fg, 3)
+                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                    If bs.Session.LineItems(fg, 0) = Button16.Tag Then
+                        bs.Session.LineItems(fg, 2) = KI
+                        bs.Session.LineItems(fg, 11) = tmpNil
+                        _lastStatus = bs.Session.LineItems(fg, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -192,11 +192,11 @@ Partial Public NotInheritable Class MainForm4
                 TextBox02.Text = Format(KI, "##0")
                 TextBox02.Refresh()
                 bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                    If bs.Session.DetailRows(fg, 0) = Button17.Tag Then
-                        bs.Session.DetailRows(fg, 2) = KI
-                        bs.Session.DetailRows(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.DetailRows(fg, 3)
+                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                    If bs.Session.LineItems(fg, 0) = Button17.Tag Then
+                        bs.Session.LineItems(fg, 2) = KI
+                        bs.Session.LineItems(fg, 11) = tmpNil
+                        _lastStatus = bs.Session.LineItems(fg, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -212,11 +212,11 @@ Partial Public NotInheritable Class MainForm4
                 TextBox03.Text = Format(KI, "##0")
                 TextBox03.Refresh()
                 bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                    If bs.Session.DetailRows(fg, 0) = Button18.Tag Then
-                        bs.Session.DetailRows(fg, 2) = KI
-                        bs.Session.DetailRows(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.DetailRows(fg, 3)
+                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                    If bs.Session.LineItems(fg, 0) = Button18.Tag Then
+                        bs.Session.LineItems(fg, 2) = KI
+                        bs.Session.LineItems(fg, 11) = tmpNil
+                        _lastStatus = bs.Session.LineItems(fg, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -232,11 +232,11 @@ Partial Public NotInheritable Class MainForm4
                 TextBox04.Text = Format(KI, "##0")
                 TextBox04.Refresh()
                 bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.DetailRows.GetUpperBound(0)
-                    If bs.Session.DetailRows(fg, 0) = Button19.Tag Then
-                        bs.Session.DetailRows(fg, 2) = KI
-                        bs.Session.DetailRows(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.DetailRows(fg, 3)
+                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
+                    If bs.Session.LineItems(fg, 0) = Button19.Tag Then
+                        bs.Session.LineItems(fg, 2) = KI
+                        bs.Session.LineItems(fg, 11) = tmpNil
+                        _lastStatus = bs.Session.LineItems(fg, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -255,10 +255,10 @@ Partial Public NotInheritable Class MainForm4
                 ' The later slots check one fixed row instead of searching. If that row's column 0
                 ' does not match the button's Tag, the amount still counts toward CashTendered but
                 ' no row is written.
-                If bs.Session.DetailRows(5, 0) = Button22.Tag Then
-                    bs.Session.DetailRows(5, 2) = KI
-                    bs.Session.DetailRows(5, 11) = tmpNil
-                    _lastStatus = bs.Session.DetailRows(5, 3)
+                If bs.Session.LineItems(5, 0) = Button22.Tag Then
+                    bs.Session.LineItems(5, 2) = KI
+                    bs.Session.LineItems(5, 11) = tmpNil
+                    _lastStatus = bs.Session.LineItems(5, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -272,10 +272,10 @@ Partial Public NotInheritable Class MainForm4
                 TextBox08.Text = Format(KI, "##0")
                 TextBox08.Refresh()
                 bs.CashTendered += KI
-                If bs.Session.DetailRows(6, 0) = Button23.Tag Then
-                    bs.Session.DetailRows(6, 2) = KI
-                    bs.Session.DetailRows(6, 11) = tmpNil
-                    _lastStatus = bs.Session.DetailRows(6, 3)
+                If bs.Session.LineItems(6, 0) = Button23.Tag Then
+                    bs.Session.LineItems(6, 2) = KI
+                    bs.Session.LineItems(6, 11) = tmpNil
+                    _lastStatus = bs.Session.LineItems(6, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -289,10 +289,10 @@ Partial Public NotInheritable Class MainForm4
                 TextBox09.Text = Format(KI, "##0")
                 TextBox09.Refresh()
                 bs.CashTendered += KI
-                If bs.Session.DetailRows(7, 0) = Button24.Tag Then
-                    bs.Session.DetailRows(7, 2) = KI
-                    bs.Session.DetailRows(7, 11) = tmpNil
-                    _lastStatus = bs.Session.DetailRows(7, 3)
+                If bs.Session.LineItems(7, 0) = Button24.Tag Then
+                    bs.Session.LineItems(7, 2) = KI
+                    bs.Session.LineItems(7, 11) = tmpNil
+                    _lastStatus = bs.Session.LineItems(7, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -305,8 +305,8 @@ Partial Public NotInheritable Class MainForm4
             If TextBox06.Visible And IsNumeric(TextBox06.Text.Trim) Then
                 KI = CDbl(Format(CType(TextBox06.Text, Double), "##0"))
                 If AppContext.Current.ActiveSale.Session.ExchangeRate <> 0 Then KI = CDbl(Format(KI * Convert.ToDouble(AppContext.Current.ActiveSale.Session.ExchangeRate), "##0"))
-                bs.Session.DetailRows(15, 2) = KI * -1
-                bs.Session.DetailRows(15, 11) = KI * -1
+                bs.Session.LineItems(15, 2) = KI * -1
+                bs.Session.LineItems(15, 11) = KI * -1
             End If
             ' Free and non-free user transactions may not tender more than BaseAmount, so they
             ' never produce change.

@@ -14,20 +14,20 @@ Partial Public NotInheritable Class MainForm4
 
         ' Runs over every row of the first dimension of Lines; column 0 is the description and
         ' column 9 the display format.
-        For intI = 0 To tableEatIn.Session.Lines.GetUpperBound(0)
+        For intI = 0 To tableEatIn.Session.Schedules.GetUpperBound(0)
             ' With no layout code set, every row is used; with one set, only rows whose column 10
             ' equals it fill a slot.
-            If tableEatIn.Session.LayoutCode <> String.Empty And tableEatIn.Session.Lines(intI, 10) <> tableEatIn.Session.LayoutCode Then
+            If tableEatIn.Session.CurrencyCode <> String.Empty And tableEatIn.Session.Schedules(intI, 10) <> tableEatIn.Session.CurrencyCode Then
                 Continue For
             End If
             strDescription = String.Empty
             strDisplayFormat = CallerInspector.GetText(-599125475)
-            strDescription = tableEatIn.Session.Lines(intI, 0)
-            strDisplayFormat = tableEatIn.Session.Lines(intI, 9)
+            strDescription = tableEatIn.Session.Schedules(intI, 0)
+            strDisplayFormat = tableEatIn.Session.Schedules(intI, 9)
             ' A set layout code overrides the per-row format from column 9, so all slots of that
             ' layout share LayoutFont.
-            If tableEatIn.Session.LayoutCode <> String.Empty Then
-                strDisplayFormat = tableEatIn.Session.LayoutFont
+            If tableEatIn.Session.CurrencyCode <> String.Empty Then
+                strDisplayFormat = tableEatIn.Session.ExchangeRate
             End If
 
             ' Any non-numeric format, including an empty one, falls back to the same default text

@@ -136,18 +136,18 @@ Partial Public NotInheritable Class MainForm4
         Dim ComNO As Byte
         With AppContext.Current.GetSalesForm()
 
-            For Idx = 0 To .Session.DPMReport.GetUpperBound(0)
+            For Idx = 0 To .Session.Schedules.GetUpperBound(0)
                 ' With a session currency set, only rows whose column 10 matches it are used, and
                 ' their rate comes from the session exchange rate instead of column 9.
-                If ((.Session.CurrencyCode <> String.Empty) And (.Session.DPMReport(Idx, 10) <> .Session.CurrencyCode)) Then
+                If ((.Session.CurrencyCode <> String.Empty) And (.Session.Schedules(Idx, 10) <> .Session.CurrencyCode)) Then
                     GoTo L
                 End If
                 Dat = String.Empty
                 Tmp = String.Empty
                 Value = ChrW(49)
-                Dat = .Session.DPMReport(Idx, 0)
-                Tmp = .Session.DPMReport(Idx, 1)
-                Value = .Session.DPMReport(Idx, 9)
+                Dat = .Session.Schedules(Idx, 0)
+                Tmp = .Session.Schedules(Idx, 1)
+                Value = .Session.Schedules(Idx, 9)
 
                 If .Session.CurrencyCode <> String.Empty Then
                     Value = .Session.ExchangeRate
@@ -283,7 +283,7 @@ L:
         If Button26.Visible And Button26.Enabled Then
             ' The exact amount is written only while Button26 is visible and enabled, into
             ' whichever box HighlightFields last stored.
-            _activeBox.Text = Format(AppContext.Current.GetSalesForm().Session.ExactAmount, "###0.00")
+            _activeBox.Text = Format(AppContext.Current.GetSalesForm().Session.Maximum, "###0.00")
         End If
     End Sub
 End Class

@@ -5,6 +5,9 @@ Imports MySql.Data.MySqlClient
 ''' Tag as the session area code on the sales screen.
 ''' </summary>
 Public NotInheritable Class MenuForm
+    Private NotInheritable Class SystemKeys
+        Public Const Tab As String = "{TAB}"
+    End Class
     ''' <summary>
     ''' When True, the Shown handler calls Close. Close does not end that handler, so LoadButtons
     ''' still runs after it.

@@ -40,16 +40,16 @@ Public NotInheritable Class OverlayForm
         End If
         ' Cash excess or shortage, pending-order alerts and mode 20 leave here for any key but
         ' Escape, so Enter cannot dismiss them.
-        If (AppContext.Current.TransactionForm.Kind = TransactionKind.PendingOrderAlert Or AppContext.Current.TransactionForm.Kind = TransactionKind.CashExcess Or AppContext.Current.TransactionForm.Kind = TransactionKind.CashShortage Or _displayMode = 20) And e.KeyCode <> Keys.Escape Then
+        If (AppContext.Current.TransactionForm.CurrentState = TransactionKind.PendingOrderAlert Or AppContext.Current.TransactionForm.CurrentState = TransactionKind.CashExcess Or AppContext.Current.TransactionForm.CurrentState = TransactionKind.CashShortage Or _displayMode = 20) And e.KeyCode <> Keys.Escape Then
             e.SuppressKeyPress = True
             Exit Sub
         End If
         ' Escape works only for these kinds and modes. For SystemLocked, End below stops the whole
         ' program at once without closing forms.
-        If (e.KeyCode = Keys.Escape And (AppContext.Current.TransactionForm.Kind = TransactionKind.ReportPreview Or AppContext.Current.TransactionForm.Kind = TransactionKind.PendingOrderAlert Or AppContext.Current.TransactionForm.Kind = TransactionKind.CashExcess Or AppContext.Current.TransactionForm.Kind = TransactionKind.CashShortage Or _displayMode = 20 Or _displayMode = 30)) Then
-            If AppContext.Current.TransactionForm.Kind = TransactionKind.ReportPreview Then AppContext.Current.SalesForm2.ExitRequested = True
+        If (e.KeyCode = Keys.Escape And (AppContext.Current.TransactionForm.CurrentState = TransactionKind.ReportPreview Or AppContext.Current.TransactionForm.CurrentState = TransactionKind.PendingOrderAlert Or AppContext.Current.TransactionForm.CurrentState = TransactionKind.CashExcess Or AppContext.Current.TransactionForm.CurrentState = TransactionKind.CashShortage Or _displayMode = 20 Or _displayMode = 30)) Then
+            If AppContext.Current.TransactionForm.CurrentState = TransactionKind.ReportPreview Then AppContext.Current.SalesForm2.ExitRequested = True
             Me.Close()
-        ElseIf (e.KeyCode = Keys.Escape And AppContext.Current.TransactionForm.Kind = TransactionKind.SystemLocked) Then
+        ElseIf (e.KeyCode = Keys.Escape And AppContext.Current.TransactionForm.CurrentState = TransactionKind.SystemLocked) Then
             End
         End If
 
@@ -58,7 +58,7 @@ Public NotInheritable Class OverlayForm
             CloseButton_Click(Me.CloseButton, Nothing)
         End If
         ' Does the same as ExtraButton.
-        If e.KeyCode = Keys.F5 And AppContext.Current.TransactionForm.Kind = TransactionKind.ReportPreview Then
+        If e.KeyCode = Keys.F5 And AppContext.Current.TransactionForm.CurrentState = TransactionKind.ReportPreview Then
             AppContext.Current.ReportForm.NextStep = 10
             Me.Close()
         End If
@@ -86,7 +86,7 @@ Public NotInheritable Class OverlayForm
                 ' Growing by 200 and moving up by 100 keeps the middle of the window where it was.
                 Me.Top -= 100
             Case Else
-                Select Case AppContext.Current.TransactionForm.Kind
+                Select Case AppContext.Current.TransactionForm.CurrentState
                     Case TransactionKind.ReportPreview
                         Me.CloseButton.Text = CallerInspector.GetString(-599082381)
                         Dim reportView As ReportForm = AppContext.Current.ReportForm
@@ -267,7 +267,7 @@ Public NotInheritable Class OverlayForm
             Me.CloseButton.BackColor = Color.LightGray
         End If
         ' The clock text is refreshed only while the system is locked.
-        If AppContext.Current.TransactionForm.Kind = TransactionKind.SystemLocked Then
+        If AppContext.Current.TransactionForm.CurrentState = TransactionKind.SystemLocked Then
             Me.CloseButton.Text = CallerInspector.GetString(-599095782) + Format(Now, CallerInspector.GetString(-599082315)) + CallerInspector.GetString(-599095573) + Format(Now, CallerInspector.GetString(-599095593)) + CallerInspector.GetString(-599095630)
         End If
     End Sub

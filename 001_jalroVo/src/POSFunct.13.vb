@@ -4,7 +4,6 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Drawing.Printing
 Imports System.Drawing
-Imports MySqlBackup
 
 Partial Public Class POSFunct
     '-----------------------------------------------------------------------------------------------------------------------------------------------------------------

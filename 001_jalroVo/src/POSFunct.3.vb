@@ -15,7 +15,7 @@ Partial Public Class POSFunct
     ''' read overwrite the earlier ones.
     ''' </summary>
     Private Function UserPrintingExceptions(UserCode As String, Transaction As String, ByRef PrinterInterface As String, ByRef PrinterLDN As String, ByRef Print As String,
-                                            ByRef Copies As Byte, ByRef Reprint As String, ByRef FormType As String, ByRef PaperSize As String) As Boolean
+                                            ByRef Copies As Byte, ByRef Reprint As String, Optional ByRef FormType As String = "", Optional ByRef PaperSize As String = "") As Boolean
 
         Try
             ' This runs on the class-level mySQLconn and never opens it, so the field must already

@@ -708,5 +708,17 @@ Partial Public Class POSFunct
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, 8000)
         End Try
     End Function
+    ''' <summary>The header rows of the same parked sale, as POSINVDTTEMPCashSaleClear does for the lines.</summary>
+    Private Function POSINVHDTEMPCashSaleClear(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction, ByVal ParkedCashSaleNo As String) As Boolean
+        Try
+            mySQLCmd = New MySqlCommand("DELETE FROM POSINVHDTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn, SQLTrans)
+            mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
+            mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(ParkedCashSaleNo, ""))
+            mySQLCmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, 8000)
+        End Try
+    End Function
 #End Region
 End Class

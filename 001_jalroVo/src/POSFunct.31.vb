@@ -278,6 +278,20 @@ Partial Public Class POSFunct
         End Try
     End Function
 
+    ''' <summary>The header rows of the parked CS sales that POSINVDTTEMPEODClearSales clears.</summary>
+    Private Function POSINVHDTEMPClearSales(ByVal SQLTrans As MySqlTransaction) As Boolean
+        Try
+            mySQLCmd = New MySqlCommand("DELETE FROM POSINVHDTEMP WHERE CO = @CO AND TTYPE = 'CS' AND DATEDIFF(@TDATE,DATE) > @DAYS", mySQLconn, SQLTrans)
+            mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
+            mySQLCmd.Parameters.AddWithValue("@TDATE", Format(dTransDate, "yyyy-MM-dd"))
+            mySQLCmd.Parameters.AddWithValue("@DAYS", giParkedSaleDaysClear)
+            mySQLCmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        End Try
+    End Function
+
     ''' <summary>
     ''' Deletes parked CS sales more than giParkedSaleDaysClear days older than dTransDate. With the
     ''' setting at 7, a sale parked 8 days before is removed and one parked 7 days before is kept.

@@ -4,7 +4,6 @@ Imports System.Drawing.Printing
 Imports System.Drawing.Text
 Imports System.IO.Ports
 Imports System.IO
-Imports MySqlBackup
 Imports DPUruNet
 Imports System.Data.SqlClient
 
@@ -408,6 +407,50 @@ Partial Public Class POSFunct
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' The branch's unsent STKDEPTSALES and STKADJHD rows (stock database) go to head office marked
+    ''' as sent, with the branch in SYNCBRACC, and are then marked as sent here, as
+    ''' STKMOVEHeadOfficesyncronize does for STKMOVE. Both sides commit only when every row is copied.
+    ''' </summary>
+    Private Function STKDEPTSALESHeadOfficesyncronize() As Boolean
+        Return HeadOfficeCopyUnsent("STKDEPTSALES", "DATE,DEPC,TOTQTY,TOTEXCL,TOTINCL,COSTEXCL,COSTINCL,PROFIT,TOTEXEMPT,ACCPERIOD")
+    End Function
+
+    Private Function STKADJHDHOHeadOfficesyncronize() As Boolean
+        Return HeadOfficeCopyUnsent("STKADJHD", "TRANSNO,TTYPE,WH,TDATE,REF,CAPTDOC,VATIND,COSTCALC,TRANSLINES,ADJEXCL,ADJINCL,ADJVAT,STATUS,COMMENTS,USERC,USERN,USERDATE,USERTIME,ACCPERIOD,CLASSC")
+    End Function
+
+    Private Function HeadOfficeCopyUnsent(ByVal Table As String, ByVal Cols As String) As Boolean
+        Try
+            Using cnBr As New MySqlConnection(gsmySQLStockConnectString), cnHO As New MySqlConnection(gsSYSCoBranchHODBPath)
+                cnBr.Open()
+                cnHO.Open()
+                Dim trBr As MySqlTransaction = cnBr.BeginTransaction(), trHO As MySqlTransaction = cnHO.BeginTransaction()
+                Dim cmd As New MySqlCommand("SELECT " & Cols & " FROM " & Table & " WHERE CO = @CO AND SYNC = 'N'", cnBr, trBr)
+                cmd.Parameters.AddWithValue("@CO", gsSYSCo)
+                Dim dt As New DataTable
+                dt.Load(cmd.ExecuteReader())
+                Dim aCol() As String = Cols.Split(","c)
+                For Each r As DataRow In dt.Rows
+                    Dim cmdHO As New MySqlCommand("INSERT INTO " & Table & " (CO,SYNCBRACC,SYNC," & Cols & ") VALUES(@CO,@SYNCBRACC,'Y',@" & String.Join(",@", aCol) & ")", cnHO, trHO)
+                    cmdHO.Parameters.AddWithValue("@CO", gsSYSCo)
+                    cmdHO.Parameters.AddWithValue("@SYNCBRACC", gsSYSCoBranchCode)
+                    For Each c As String In aCol
+                        cmdHO.Parameters.AddWithValue("@" & c, r(c))
+                    Next
+                    cmdHO.ExecuteNonQuery()
+                Next
+                cmd.CommandText = "UPDATE " & Table & " SET SYNC = 'Y' WHERE CO = @CO AND SYNC = 'N'"
+                cmd.ExecuteNonQuery()
+                trBr.Commit()
+                trHO.Commit()
+            End Using
+            Return True
+        Catch ex As Exception
+            clsTopMostMessageBox.Show("Error: " & ex.Message, "UPDATING HEAD OFFICE " & Table, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        End Try
     End Function
 
 End Class

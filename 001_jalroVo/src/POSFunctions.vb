@@ -1,5 +1,4 @@
 Imports MySql.Data.MySqlClient
-Imports MySqlBackup
 Imports System.Drawing.Printing
 Imports DPUruNet
 

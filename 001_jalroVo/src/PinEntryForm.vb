@@ -21,7 +21,7 @@ Public NotInheritable Class PinEntryForm
                 posForm.Category = posForm.ResultsGrid(1, posForm.ResultsGrid.CurrentCell.RowIndex).Value
                 posForm.RemovedAmount = posForm.ResultsGrid("Qty", posForm.ResultsGrid.CurrentCell.RowIndex).Value
                 posForm.Balance = posForm.ResultsGrid("Total", posForm.ResultsGrid.CurrentCell.RowIndex).Value
-                posForm.ItemPrice = posForm.ResultsGrid("Price", posForm.ResultsGrid.CurrentCell.RowIndex).Value
+                posForm.RemovedPrice = posForm.ResultsGrid("Price", posForm.ResultsGrid.CurrentCell.RowIndex).Value
                 posForm.CommitSaleLine()
                 Close()
                 Exit Sub
@@ -75,7 +75,7 @@ Public NotInheritable Class PinEntryForm
                     Exit Sub
                 End If
                 Dim mainForm As MainForm3 = AppContext.Current.MainForm3
-                mainForm.IsActive = True
+                mainForm.RepeatMenu = True
                 mainForm._showReports = False
                 mainForm.CurrentState = TransactionKind.Refund
                 posForm.Close()
@@ -85,7 +85,7 @@ Public NotInheritable Class PinEntryForm
                 If CallerForm Is AppContext.Current.m_SalesForm2 Then
                     Dim mainForm As MainForm3 = AppContext.Current.MainForm3
                     mainForm.CurrentState = TransactionKind.Tender
-                    mainForm.IsActive = True
+                    mainForm.RepeatMenu = True
                     mainForm._showReports = False
                     mainForm._showStatistics = False
                     posForm.NextButton.Enabled = True
@@ -96,7 +96,7 @@ Public NotInheritable Class PinEntryForm
                 Dim mainForm As MainForm3 = AppContext.Current.MainForm3
                 TimedMessageBox.ShowTimedMessageBox("Void Receipt Selected", "Void Receipt", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000.0F)
                 mainForm.CurrentState = TransactionKind.Training
-                mainForm.IsActive = True
+                mainForm.RepeatMenu = True
                 mainForm._showReports = False
                 mainForm._showStatistics = False
                 mainForm._isDisabled = True
@@ -108,7 +108,7 @@ Public NotInheritable Class PinEntryForm
                     Close()
                     Exit Sub
                 End If
-                AppContext.Current.MainForm3.IsActive = False
+                AppContext.Current.MainForm3.RepeatMenu = False
                 AppContext.Current.MainForm3._showReports = False
                 AppContext.Current.MainForm3._showStatistics = False
                 posForm.Close()

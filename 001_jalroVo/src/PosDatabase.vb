@@ -1554,7 +1554,7 @@ Public NotInheritable Class PosDatabase
     ''' does not find keep whatever value the caller passed in. If the main query returns no rows,
     ''' the method shows a message and returns False before the other steps run.
     ''' </summary>
-    Public Function LoadShiftRecord(ByVal shiftKey As String, ByRef employeeName As String, ByRef shiftValue As Double, ByRef branchAnalysis As String, ByRef analysis As String, ByRef shiftNote As String, ByRef owner As String, ByRef shiftClosed As String, ByRef employeeExists As Byte, ByRef customerExists As Byte, ByRef supplierExists As Byte, ByRef salesmanExists As Byte, ByRef saleslady As String, ByRef waitron As String, ByRef shiftUser As String, ByRef shiftOther As String, ByRef personalAccount As String, ByRef drawer As String, ByRef msos As Integer, ByRef tlos As Byte, ByRef password As String, ByRef discountRate As Double, ByRef till As String, ByRef customerName As String, ByRef customerId As String, ByRef salesPersonCode As String, ByRef creditCardTip As Double, ByRef salesPersonName As String, ByRef salesPersonId As String, ByRef shiftName As String, ByRef tillEmployee As String, ByRef shiftTime As String, ByRef telephone As String, ByRef cellPhone As String, ByRef workstationIndex As String) As Boolean
+    Public Function LoadStoreSettings(ByVal shiftKey As String, ByRef employeeName As String, ByRef shiftValue As Double, ByRef branchAnalysis As String, ByRef analysis As String, ByRef shiftNote As String, ByRef owner As String, ByRef shiftClosed As String, ByRef employeeExists As Byte, ByRef customerExists As Byte, ByRef supplierExists As Byte, ByRef salesmanExists As Byte, ByRef saleslady As String, ByRef waitron As String, ByRef shiftUser As String, ByRef shiftOther As String, ByRef personalAccount As String, ByRef drawer As String, ByRef msos As Integer, ByRef tlos As Byte, ByRef password As String, ByRef discountRate As Double, ByRef till As String, ByRef customerName As String, ByRef customerId As String, ByRef salesPersonCode As String, ByRef creditCardTip As Double, ByRef salesPersonName As String, ByRef salesPersonId As String, ByRef shiftName As String, ByRef tillEmployee As String, ByRef shiftTime As String, ByRef telephone As String, ByRef cellPhone As String, ByRef workstationIndex As String) As Boolean
         Try
             connection = New MySqlConnection(AppConfig.ConnectionString)
             connection.Open()
@@ -1729,7 +1729,7 @@ CheckDone:
     ''' the method still returns True. It returns False only when an exception occurs, and then the
     ''' outputs may hold a mix of defaults and read values.
     ''' </summary>
-    Public Function LoadTerminalRecord(ByVal terminalKey As String, ByRef terminalCode As String, ByRef terminalId As String, ByRef ipAddress As String, ByRef userName As String, ByRef password As String, ByRef status As Single, ByRef jobId As String, ByRef lastLogin As String) As Boolean
+    Public Function LoadMailSettings(ByVal terminalKey As String, ByRef terminalCode As String, ByRef terminalId As String, ByRef ipAddress As String, ByRef userName As String, ByRef password As String, ByRef status As Single, ByRef jobId As String, ByRef lastLogin As String) As Boolean
         terminalCode = String.Empty
         terminalId = "0000000"
         ipAddress = String.Empty

@@ -449,7 +449,7 @@ Public NotInheritable Class PriceEntryForm
 
         ' With inclusive tax the entered price already contains tax. Example: 10.90 at a rate of 9
         ' gives gross 10.90 and net 10.00. With exclusive tax, net 10.00 gives gross 10.90.
-        If SalesForm2.Session.TaxMode = "Inclusive" Then
+        If SalesForm2.Session.DiscountMode = "Inclusive" Then
             Me.itmGrossPrice = CDbl(Format(Me.itmPrice - Me.discAmount, "#0.00"))
             Me.itmNetPrice = CDbl(Format(Me.itmGrossPrice / (1 + Me.taxrte / 100), "#0.00"))
         Else
@@ -461,10 +461,10 @@ Public NotInheritable Class PriceEntryForm
         ' Tax is taken from the rounded line amount. Example: 2 x 10.90 = 21.80, and 21.80 / 109 *
         ' 9 = 1.80 inclusive. Exclusive: 2 x 10.00 = 20.00, and 20.00 * 0.09 = 1.80. Any other tax
         ' mode gives no tax.
-        If SalesForm2.Session.TaxMode = "Inclusive" Then
+        If SalesForm2.Session.DiscountMode = "Inclusive" Then
             lineAmount = CDbl(Format((Me.itmPrice - Me.discAmount) * Me.itmqty, "#0.00"))
             Me.taxamt = lineAmount / (100 + Me.taxrte) * Me.taxrte
-        ElseIf SalesForm2.Session.TaxMode = "Exclusive" Then
+        ElseIf SalesForm2.Session.DiscountMode = "Exclusive" Then
             lineAmount = CDbl(Format((Me.itmPrice - Me.discAmount) * Me.itmqty, "#0.00"))
             Me.taxamt = lineAmount * (Me.taxrte / 100)
         Else

@@ -5,6 +5,7 @@ Imports MySql.Data.MySqlClient
 ''' and a dine-in order is opened for that table's id.
 ''' </summary>
 Public NotInheritable Class ProductSelectionForm
+    Private Const PayPalPaymentComplete As String = "{TAB}" ' Enter moves on, as in MenuForm
 
     Public _exitAfterSelection As Boolean
     Public _isBusy As Boolean
@@ -515,7 +516,7 @@ Public NotInheritable Class ProductSelectionForm
 
                 ' The transaction kind and dine-in mode are set before LoadOrderDetails, which
                 ' receives SelectIndex as an argument.
-                AppContext.Current.MainInstance.SelectIndex = TransactionKind.TableOrder
+                AppContext.Current.MainInstance.CurrentState = TransactionKind.TableOrder
                 AppContext.Current.Session.ActiveOrderMode = OrderMode.DineIn
 
                 ' The table id becomes the TerminalId that is passed to LoadOrderDetails.
@@ -525,10 +526,10 @@ Public NotInheritable Class ProductSelectionForm
                     _isOrderPlaced = False
                     ' String.Empty and the final False are passed as they stand.
                     ' _exitAfterSelection is passed along with the other order settings.
-                    If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainInstance.SelectIndex, .KeyValue, .[Operator], .Header, .Footer, .Caption, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, String.Empty, .Interest, .Term, .Plan, .PlanName, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, _exitAfterSelection, False) Then
+                    If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainInstance.CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Caption, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, String.Empty, .Interest, .Term, .Plan, .PlanName, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, _exitAfterSelection, False) Then
                         ' On failure the transaction kind goes back to None, and the form stays
                         ' open unless an exit after selection was asked for.
-                        AppContext.Current.MainInstance.SelectIndex = TransactionKind.None
+                        AppContext.Current.MainInstance.CurrentState = TransactionKind.None
                         If _exitAfterSelection Then Me.Close()
                         Exit Sub
                     End If

@@ -263,4 +263,16 @@ Public NotInheritable Class ReceiptReport
             End Try
         End Try
     End Function
+
+    ''' <summary>
+    ''' Writes the account summary of the grid as text and sends it to the printer as one job.
+    ''' Nothing is sent when writing fails.
+    ''' </summary>
+    Public Function PrintScreen(ByVal formType As String, ByVal printerName As String, ByVal dgv As DataGridView, ByVal cInfo As SalesJournal) As Boolean
+        Using ms As New System.IO.MemoryStream(), w As New System.IO.StreamWriter(ms)
+            If Not fPrintCustAcct(w, dgv, cInfo) Then Return False
+            w.Flush()
+            Return RawPrinterHelper.SendStringToPrinter(printerName, w.Encoding.GetString(ms.ToArray()))
+        End Using
+    End Function
 End Class

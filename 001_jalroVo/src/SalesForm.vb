@@ -50,7 +50,7 @@ Public NotInheritable Class SalesForm
 
         If e.KeyCode = Keys.F1 Then
             ' HelpScreen is told which form called it before it is shown modally.
-            AppContext.Current.HelpScreen().CallingForm = Me
+            AppContext.Current.HelpScreen().CallerForm = Me
             AppContext.Current.HelpScreen().ShowDialog()
         End If
     End Sub
@@ -158,19 +158,19 @@ Public NotInheritable Class SalesForm
         ' The state must be set before LoadOrderDetails, because that state is passed into the
         ' call.
         AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
-        AppContext.Current.SalesScreen().Mode = OrderMode.Archived
-        With AppContext.Current.SalesScreen().Journal
+        AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
+        With AppContext.Current.SalesScreen().Session
             .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
             .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
         End With
 
-        With AppContext.Current.SalesScreen().Journal
+        With AppContext.Current.SalesScreen().Session
             IsConfirmed = False
             ' CloseRequested is passed in and checked after a failed load, so that call decides
             ' whether the form closes or stays open.
             If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainScreen().CurrentState, _
-                                     .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
-                                     .Interest, .Term, .Plan, .PlanCode, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
+                                     .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
+                                     .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
                                      .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, CloseRequested, .IsLocked) Then
                 ' Resetting to None keeps the main screen from staying in Recall after a failed
                 ' load.
@@ -181,10 +181,10 @@ Public NotInheritable Class SalesForm
             IsConfirmed = True
         End With
 
-        If AppContext.Current.SalesScreen().Mode = OrderMode.Archived Then
-            With AppContext.Current.SalesScreen().Journal
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode, True, _
-                                         .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, _
+        If AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived Then
+            With AppContext.Current.SalesScreen().Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+                                         .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                     Me.Close()
@@ -193,8 +193,8 @@ Public NotInheritable Class SalesForm
                 ' IsArchived is True only while the sale rows load, and is set back to False once
                 ' they succeed.
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode, _
-                                     AppContext.Current.SalesScreen().LinesGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().RemoteConnection, _
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
+                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
                                      AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
                                      AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
@@ -204,7 +204,7 @@ Public NotInheritable Class SalesForm
                 .IsArchived = False
                 ' The next line continues after the loaded rows. For example, 3 recalled lines
                 ' give NextLineNumber 4.
-                AppContext.Current.SalesScreen().NextLineNumber = AppContext.Current.SalesScreen().LinesGrid.RowCount + 1
+                AppContext.Current.SalesScreen().LineNumber = AppContext.Current.SalesScreen().ResultsGrid.RowCount + 1
                 .IsVerified = True
                 If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                     .IsVerified = False
@@ -225,17 +225,17 @@ Public NotInheritable Class SalesForm
         If ExchangeButton.Enabled = False Or ExchangeButton.Visible = False Or resultsGrid.RowCount = 0 Then Exit Sub
 
         AppContext.Current.MainScreen().CurrentState = TransactionKind.Exchange
-        AppContext.Current.SalesScreen().Mode = OrderMode.Archived
-        With AppContext.Current.SalesScreen().Journal
+        AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
+        With AppContext.Current.SalesScreen().Session
             .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
             .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
         End With
 
-        With AppContext.Current.SalesScreen().Journal
+        With AppContext.Current.SalesScreen().Session
             IsConfirmed = False
             If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainScreen().CurrentState, _
-                                     .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
-                                     .Interest, .Term, .Plan, .PlanCode, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
+                                     .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
+                                     .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
                                      .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, CloseRequested, mbAddItem) Then
                 AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                 If CloseRequested = True Then Me.Close()
@@ -244,18 +244,18 @@ Public NotInheritable Class SalesForm
             IsConfirmed = True
         End With
 
-        If AppContext.Current.SalesScreen().Mode = OrderMode.Archived Then
-            With AppContext.Current.SalesScreen().Journal
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode, True, _
-                                         .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, _
+        If AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived Then
+            With AppContext.Current.SalesScreen().Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+                                         .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode, _
-                                     AppContext.Current.SalesScreen().LinesGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().RemoteConnection, _
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
+                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
                                      AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
                                      AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
@@ -264,7 +264,7 @@ Public NotInheritable Class SalesForm
                 End If
                 .IsArchived = False
                 AppContext.Current.SalesScreen().IsRecalled = True
-                AppContext.Current.SalesScreen().NextLineNumber = AppContext.Current.SalesScreen().LinesGrid.RowCount + 1
+                AppContext.Current.SalesScreen().LineNumber = AppContext.Current.SalesScreen().ResultsGrid.RowCount + 1
                 .IsVerified = True
                 If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                     .IsVerified = False
@@ -294,13 +294,13 @@ Public NotInheritable Class SalesForm
             AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
             ' Unlike payment, exchange and reprint, the looked-up sale is opened in Active mode,
             ' not Archived.
-            AppContext.Current.SalesScreen().Mode = OrderMode.Active
+            AppContext.Current.SalesScreen().Mode2 = OrderMode.Active
 
-            With AppContext.Current.SalesScreen().Journal
+            With AppContext.Current.SalesScreen().Session
                 IsConfirmed = False
                 If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainScreen().CurrentState, _
-                                         .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
-                                         .Interest, .Term, .Plan, .PlanCode, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
+                                         .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
+                                         .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, _
                                          .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, CloseRequested, .IsLocked) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                     If CloseRequested = True Then Me.Close()
@@ -311,7 +311,7 @@ Public NotInheritable Class SalesForm
 
             If IsConfirmed = True Then
                 ' Checker is cleared before the recalled sale is handed back.
-                AppContext.Current.SalesScreen().Journal.Checker = ""
+                AppContext.Current.SalesScreen().Session.Checker = ""
                 Me.Close()
             End If
         End If
@@ -340,26 +340,26 @@ Public NotInheritable Class SalesForm
 
         Try
             AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
-            AppContext.Current.SalesScreen().Mode = OrderMode.Archived
-            With AppContext.Current.SalesScreen().Journal
+            AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
+            With AppContext.Current.SalesScreen().Session
                 .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
                 .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
                 .AccountCode = .Grade
             End With
             ' LinesGrid is emptied first, so the receipt holds only the lines of the sale being
             ' reprinted.
-            AppContext.Current.SalesScreen().LinesGrid.Rows.Clear()
+            AppContext.Current.SalesScreen().ResultsGrid.Rows.Clear()
 
-            With AppContext.Current.SalesScreen().Journal
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode, True, _
-                                         .KeyValue, .[Operator], .Header, .Footer, .Location1, .Comment, .Attachment, .Location2, .Folder, .Department, _
+            With AppContext.Current.SalesScreen().Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+                                         .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode, _
-                                     AppContext.Current.SalesScreen().LinesGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().RemoteConnection, _
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
+                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
                                      AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
                                      AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
                     Me.Close()
@@ -407,7 +407,7 @@ Public NotInheritable Class SalesForm
                     End If
                     ' AndAlso means PrintReceipt runs only when the prefix test passes. A failed
                     ' print closes the form.
-                    If Strings.Left(.SessionText177, 4) = "" AndAlso Not moReceiptPrinter.PrintReceipt(.SessionText177, printerName, .CurrentState, AppContext.Current.SalesScreen().Journal, AppContext.Current.SalesScreen().LinesGrid) Then
+                    If Strings.Left(.SessionText177, 4) = "" AndAlso Not moReceiptPrinter.PrintReceipt(.SessionText177, printerName, .CurrentState, AppContext.Current.SalesScreen().Session, AppContext.Current.SalesScreen().ResultsGrid) Then
                         Me.Close()
                         Exit Sub
                     End If

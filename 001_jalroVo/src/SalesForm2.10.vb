@@ -117,13 +117,13 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                     Case 4
                         If dbReader.Item(My.Resources.STR_Cell) <> String.Empty Then
-                            Me.CategoryButton4.Visible = True
-                            Me.CategoryButton4.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
-                            Me.CategoryButton4.Tag = dbReader.Item(My.Resources.STR_Cell)
-                            Me.CategoryButton4.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
-                            Me.CategoryButton4.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
+                            Me.ZoomOutButton.Visible = True
+                            Me.ZoomOutButton.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
+                            Me.ZoomOutButton.Tag = dbReader.Item(My.Resources.STR_Cell)
+                            Me.ZoomOutButton.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
+                            Me.ZoomOutButton.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
                             If dbReader.Item(My.Resources.STR_ButtonColor) <> String.Empty Then
-                                Me.CategoryButton4.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
+                                Me.ZoomOutButton.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
                             End If
                         End If
                     Case 5
@@ -150,13 +150,13 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                     Case 7
                         If dbReader.Item(My.Resources.STR_Cell) <> String.Empty Then
-                            Me.CategoryButton7.Visible = True
-                            Me.CategoryButton7.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
-                            Me.CategoryButton7.Tag = dbReader.Item(My.Resources.STR_Cell)
-                            Me.CategoryButton7.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
-                            Me.CategoryButton7.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
+                            Me.ToolButton18.Visible = True
+                            Me.ToolButton18.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
+                            Me.ToolButton18.Tag = dbReader.Item(My.Resources.STR_Cell)
+                            Me.ToolButton18.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
+                            Me.ToolButton18.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
                             If dbReader.Item(My.Resources.STR_ButtonColor) <> String.Empty Then
-                                Me.CategoryButton7.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
+                                Me.ToolButton18.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
                             End If
                         End If
                     Case 8
@@ -183,13 +183,13 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                     Case 10
                         If dbReader.Item(My.Resources.STR_Cell) <> String.Empty Then
-                            Me.CategoryButton10.Visible = True
-                            Me.CategoryButton10.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
-                            Me.CategoryButton10.Tag = dbReader.Item(My.Resources.STR_Cell)
-                            Me.CategoryButton10.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
-                            Me.CategoryButton10.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
+                            Me.ToolButton15.Visible = True
+                            Me.ToolButton15.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
+                            Me.ToolButton15.Tag = dbReader.Item(My.Resources.STR_Cell)
+                            Me.ToolButton15.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
+                            Me.ToolButton15.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
                             If dbReader.Item(My.Resources.STR_ButtonColor) <> String.Empty Then
-                                Me.CategoryButton10.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
+                                Me.ToolButton15.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
                             End If
                         End If
                     Case 11
@@ -274,13 +274,13 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                     Case 18
                         If dbReader.Item(My.Resources.STR_Cell) <> String.Empty Then
-                            Me.CategoryButton18.Visible = True
-                            Me.CategoryButton18.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
-                            Me.CategoryButton18.Tag = dbReader.Item(My.Resources.STR_Cell)
-                            Me.CategoryButton18.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
-                            Me.CategoryButton18.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
+                            Me.ToolButton7.Visible = True
+                            Me.ToolButton7.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
+                            Me.ToolButton7.Tag = dbReader.Item(My.Resources.STR_Cell)
+                            Me.ToolButton7.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
+                            Me.ToolButton7.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
                             If dbReader.Item(My.Resources.STR_ButtonColor) <> String.Empty Then
-                                Me.CategoryButton18.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
+                                Me.ToolButton7.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
                             End If
                         End If
                     Case 19
@@ -296,13 +296,13 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                     Case 20
                         If dbReader.Item(My.Resources.STR_Cell) <> String.Empty Then
-                            Me.CategoryButton20.Visible = True
-                            Me.CategoryButton20.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
-                            Me.CategoryButton20.Tag = dbReader.Item(My.Resources.STR_Cell)
-                            Me.CategoryButton20.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
-                            Me.CategoryButton20.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
+                            Me.ToolButton5.Visible = True
+                            Me.ToolButton5.Text = CStr(dbReader.Item(My.Resources.STR_CellName))
+                            Me.ToolButton5.Tag = dbReader.Item(My.Resources.STR_Cell)
+                            Me.ToolButton5.AccessibleDescription = CStr(dbReader.Item(My.Resources.STR_CellID))
+                            Me.ToolButton5.AccessibleName = CStr(dbReader.Item(My.Resources.STR_DBID))
                             If dbReader.Item(My.Resources.STR_ButtonColor) <> String.Empty Then
-                                Me.CategoryButton20.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
+                                Me.ToolButton5.BackColor = Color.FromArgb(CInt(dbReader.Item(My.Resources.STR_ButtonColor)))
                             End If
                         End If
 

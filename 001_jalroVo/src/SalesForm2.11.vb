@@ -166,7 +166,7 @@ Partial Public NotInheritable Class SalesForm2
         Loop
     End Sub
 
-    Private Sub OnToggleClick(sender As Object, e As System.EventArgs)
+    Private Sub OnToggleClick(sender As Object, e As System.EventArgs) Handles ToolButton20.Click
         ' Exactly one of the two blocks runs per click, because ReceiptPending does not change
         ' between them. IsAuthenticated, Session.Code and the button face always flip together.
         ' With a receipt pending, Session.Creator is set as well.
@@ -200,15 +200,15 @@ Partial Public NotInheritable Class SalesForm2
         End If
     End Sub
 
-    Private Sub OnOpenDialogClick(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenDialogClick(sender As Object, e As System.EventArgs) Handles ToolButton21.Click
         If Not Me.ToolButton21.Enabled Or Not Me.ToolButton21.Visible Then Exit Sub
         AppContext.Current.DriverList.ShowDialog()
     End Sub
 
-    Private Sub OnCheckoutClick(sender As Object, e As System.EventArgs)
+    Private Sub OnCheckoutClick(sender As Object, e As System.EventArgs) Handles ToolButton22.Click
         If Not Me.ToolButton22.Enabled Or Not Me.ToolButton22.Visible Then Exit Sub
-        Me.GetRefreshButton.Enabled = False
-        Me.GetRefreshButton.Visible = False
+        Me.CashButton.Enabled = False
+        Me.CashButton.Visible = False
         Me.AutoRefreshTimer.Enabled = False
         Me.TotalAmountLbl.ForeColor = Color.Black
         Me.TotalAmountLbl.Text = " ITEM(S)  = "
@@ -231,11 +231,11 @@ Partial Public NotInheritable Class SalesForm2
                     ' Cancelled closes the form without resetting the flags. Any other abandoned
                     ' state is first reset to None with both report flags cleared.
                     If .CurrentState = TransactionKind.Cancelled Then
-                        .Proceed = True
+                        .RepeatMenu = True
                         Me.Close()
                         Exit Sub
                     End If
-                    .Proceed = True
+                    .RepeatMenu = True
                     ._showReports = False
                     ._showStatistics = False
                     .CurrentState = TransactionKind.None
@@ -271,8 +271,8 @@ Partial Public NotInheritable Class SalesForm2
                             Me.TotalAmountLbl.Text = "TABLE NO PLEASE " & Session.KeyValue & " PLEASE WAIT"
                             Me.TotalAmountLbl.ForeColor = Color.Black
                             Me.TotalAmountLbl.Font = FontFactory.CreateFont(Me, Me.TotalAmountLbl, "Arial", 22, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
-                            Me.GetRefreshButton.Enabled = True
-                            Me.GetRefreshButton.Visible = True
+                            Me.CashButton.Enabled = True
+                            Me.CashButton.Visible = True
                         Case OrderMode.Table
                             Me.TotalAmountLbl.Text = "TABLE NO: " & Session.KeyValue & " PLEASE WAIT"
                             Me.TotalAmountLbl.ForeColor = Color.Black
@@ -333,14 +333,14 @@ Partial Public NotInheritable Class SalesForm2
         Me.NextButton.Enabled = False
         Me.PreviousButton.Enabled = False
         Me.FirstPageButton.Enabled = False
-        Me.IntegrateAccountsBtn.Enabled = False
+        Me.CashButton.Enabled = False
         Me.ToolButton22.Enabled = False
         Me.PrintButton.Text = "MUST ORDER"
         '
         Me.NextButton.Visible = False
         Me.PreviousButton.Visible = False
         Me.FirstPageButton.Visible = False
-        Me.IntegrateAccountsBtn.Visible = False
+        Me.CashButton.Visible = False
         Me.ToolButton22.Visible = False
         Me.ToolButton24.Visible = True
         Me.IsCommandRunning = True
@@ -355,11 +355,11 @@ Partial Public NotInheritable Class SalesForm2
         End If
     End Sub
 
-    Private Sub OnOpenOptionsClick(sender As Object, e As System.EventArgs)
+    Private Sub OnOpenOptionsClick(sender As Object, e As System.EventArgs) Handles ToolButton23.Click
         AppContext.Current.CustomerOrders.ShowDialog()
     End Sub
 
-    Private Sub OnHighlightRowClick(sender As Object, e As System.EventArgs)
+    Private Sub OnHighlightRowClick(sender As Object, e As System.EventArgs) Handles ToolButton24.Click
         If Not Me.ToolButton24.Enabled Or Not Me.ToolButton24.Visible Or Me.ResultsGrid.RowCount = 0 Then Exit Sub
         Me.ResultsGrid.CurrentRow.DefaultCellStyle.BackColor = Color.Gold
         Me.ResultsGrid.CurrentRow.DefaultCellStyle.SelectionBackColor = Color.Orange
@@ -396,7 +396,7 @@ Partial Public NotInheritable Class SalesForm2
         Margin = Depth
         Depth = Margin
         AppContext.Current.ShowNetTotal.ShowDialog()
-        Me.GetCountLabel.Text = Format(PendingAmount, "F")
+        Me.StatusCountLabel.Text = Format(PendingAmount, "F")
         ' This replaces the old pending amount with the new one. Example: BaseAmount 50, with
         ' PendingAmount 10 before and 15 after the dialog, gives 50 - 15 + 10 = 45.
         BaseAmount = (BaseAmount - PendingAmount) + Height
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class SalesForm2
         ' amount drops back to zero.
         If PendingAmount > 0 Then
             Me.ChangeLabel.Visible = True
-            Me.GetCountLabel.Visible = True
+            Me.StatusCountLabel.Visible = True
         End If
         ' DoEvents lets the labels and the customer display repaint before the method returns.
         Application.DoEvents()

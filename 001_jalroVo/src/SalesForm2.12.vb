@@ -3,6 +3,7 @@ Imports System.Globalization
 
 Partial Public NotInheritable Class SalesForm2
     Inherits Form
+    Private age As Double
 
     ''' <summary>
     ''' Recalculates every sale line and its promotion lines. The order matters. First, lines
@@ -55,7 +56,7 @@ Partial Public NotInheritable Class SalesForm2
 
         ' These two transaction kinds return before the form is disabled and before any grid row
         ' or total is touched.
-        If AppContext.Current.dnz().cok = TransactionKind.BulkQtyDiscount Or AppContext.Current.dnz().cok = TransactionKind.BuyQtyGetLowerPrice Then Exit Sub
+        If AppContext.Current.dnz().CurrentState = TransactionKind.BulkQtyDiscount Or AppContext.Current.dnz().CurrentState = TransactionKind.BuyQtyGetLowerPrice Then Exit Sub
         Try
             ' The form stays disabled while rows are removed and inserted. It is re-enabled on
             ' both normal exits, and on the error path the form is closed instead.
@@ -91,7 +92,7 @@ Partial Public NotInheritable Class SalesForm2
                         BaseAmount = BaseAmount + RemovedAmount
                         Discount2 = AmountPaid
                         AmountPaid = AmountPaid + age
-                        If Session.dcg = CallerInspector.us(-599114902) Then
+                        If Session.DiscountMode = CallerInspector.us(-599114902) Then
                             BaseAmount = BaseAmount + AmountPaid - Discount2
                             Discount2 = AmountPaid
                         End If
@@ -122,7 +123,7 @@ Partial Public NotInheritable Class SalesForm2
                     ' 100. In every other case, the stored price is net and the gross price is
                     ' derived: 100 × 1.16 = 116.
                     Distance = ResultsGrid(CallerInspector.us(-599107044), CurrentRow).Value
-                    Select Case Session.dcg
+                    Select Case Session.DiscountMode
                         Case CallerInspector.us(-599116748)
                             Cost = ResultsGrid(CallerInspector.us(-599071804), CurrentRow).Value
                             Bonus = Cost
@@ -148,10 +149,10 @@ Partial Public NotInheritable Class SalesForm2
                     ' 16, the tax is 348 / 116 × 16 = 48. With a net total of 300 in the
                     ' CallerInspector.us(-599114902) case, it is 300 × 0.16 = 48. Any other dcg
                     ' value gives zero tax.
-                    If Session.dcg = CallerInspector.us(-599116748) Then
+                    If Session.DiscountMode = CallerInspector.us(-599116748) Then
                         lineTotal = Format((Cost - BasePrice) * Balance, CallerInspector.us(-599106999))
                         Amount = lineTotal / (100 + Distance) * Distance
-                    ElseIf Session.dcg = CallerInspector.us(-599114902) Then
+                    ElseIf Session.DiscountMode = CallerInspector.us(-599114902) Then
                         lineTotal = Format((Cost - BasePrice) * Balance, CallerInspector.us(-599106999))
                         Amount = lineTotal * (Distance / 100)
                     Else
@@ -164,7 +165,7 @@ Partial Public NotInheritable Class SalesForm2
                     ' non-inclusive case, BaseAmount also takes the change in AmountPaid since
                     ' Discount2 was last set.
                     AmountPaid = AmountPaid + Amount - age
-                    If Session.dcg = CallerInspector.us(-599116748) Then
+                    If Session.DiscountMode = CallerInspector.us(-599116748) Then
                         BaseAmount = BaseAmount + Discount - RemovedAmount
                     Else
                         BaseAmount = BaseAmount + Discount - RemovedAmount + AmountPaid - Discount2
@@ -185,8 +186,8 @@ Partial Public NotInheritable Class SalesForm2
             ' The outer reader stays open on LocalConnection for the whole loop, and every nested
             ' query uses ReaderConnection. MySQL Connector/NET allows only one open reader per
             ' connection, so running a nested command on LocalConnection would throw. Both date
-            ' bounds use Session.dch formatted with the same pattern.
-            Command = New MySqlCommand(CallerInspector.us(-599079888) & Session.dfn & CallerInspector.us(-599079732) & Format(Session.dch, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format(Session.dch, CallerInspector.us(-599122830)) & CallerInspector.us(-599100291), LocalConnection)
+            ' bounds use Session.BusinessDate formatted with the same pattern.
+            Command = New MySqlCommand(CallerInspector.us(-599079888) & Session._saleNumber & CallerInspector.us(-599079732) & Format(Session.BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format(Session.BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599100291), LocalConnection)
             DataReader = Command.ExecuteReader
             ' With no promotion rows, the method re-enables the form and returns without calling
             ' RefreshSaleView, even though the two passes above may already have changed the grid.
@@ -209,14 +210,14 @@ Partial Public NotInheritable Class SalesForm2
                     ' comparison only if the CallerInspector.us(-599128870) pattern has
                     ' fixed-width fields ordered from most to least significant. A row whose
                     ' CallerInspector.us(-599080091) value equals CallerInspector.us(-599109261)
-                    ' is skipped when Session.dda is True. It is also skipped unless the
+                    ' is skipped when Session.IsLocked is True. It is also skipped unless the
                     ' transaction kind is BulkQtyDiscount, StaffMeal, Refund, VoidSale or
                     ' TrainingMode. The inner And and Or operators do not short-circuit, so every
                     ' operand is evaluated.
-                    If Format(Now, CallerInspector.us(-599128870)) >= Format(startDate, CallerInspector.us(-599128870)) AndAlso Format(Now, CallerInspector.us(-599128870)) <= Format(endDate, CallerInspector.us(-599128870)) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And (Not (AppContext.Current.dnz().cok = TransactionKind.BulkQtyDiscount) And Not (AppContext.Current.dnz().cok = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().cok = TransactionKind.Refund) And Not (AppContext.Current.dnz().cok = TransactionKind.VoidSale) And Not (AppContext.Current.dnz().cok = TransactionKind.TrainingMode))) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And Session.dda) Then
+                    If Format(Now, CallerInspector.us(-599128870)) >= Format(startDate, CallerInspector.us(-599128870)) AndAlso Format(Now, CallerInspector.us(-599128870)) <= Format(endDate, CallerInspector.us(-599128870)) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And (Not (AppContext.Current.dnz().CurrentState = TransactionKind.BulkQtyDiscount) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.Refund) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.VoidSale) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.TrainingMode))) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And Session.IsLocked) Then
                         ' The promotion applies when its CallerInspector.us(-599080110) value is
-                        ' empty or equal to Session.deg.
-                        If Not (.Item(CallerInspector.us(-599080110)) <> String.Empty) OrElse Not (Session.deg <> .Item(CallerInspector.us(-599080110))) Then
+                        ' empty or equal to Session.TerminalId.
+                        If Not (.Item(CallerInspector.us(-599080110)) <> String.Empty) OrElse Not (Session.TerminalId <> .Item(CallerInspector.us(-599080110))) Then
 
                             ' VB array bounds are inclusive, so this array has 5001 rows. The read
                             ' stops at 5000 entries, so at least one slot stays Nothing. VB's =
@@ -225,7 +226,7 @@ Partial Public NotInheritable Class SalesForm2
                             ' way.
                             Dim groups(5000, 1) As String
                             groupIndex = 0
-                            Command = New MySqlCommand(CallerInspector.us(-599080114) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599079949), ReaderConnection)
+                            Command = New MySqlCommand(CallerInspector.us(-599080114) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599079949), ReaderConnection)
                             reader = Command.ExecuteReader
                             While reader.Read
                                 With reader
@@ -247,7 +248,7 @@ Partial Public NotInheritable Class SalesForm2
 
                                 Select Case groups(groupIndex, 1)
                                     Case CStr(2)
-                                        Command = New MySqlCommand(CallerInspector.us(-599080011) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080372), ReaderConnection)
+                                        Command = New MySqlCommand(CallerInspector.us(-599080011) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080372), ReaderConnection)
                                         reader = Command.ExecuteReader
                                         While reader.Read
                                             With reader
@@ -271,7 +272,7 @@ Partial Public NotInheritable Class SalesForm2
                                             ' so the decimal separator in the query text does not
                                             ' depend on the Windows locale. When several rows come
                                             ' back, the values from the last row read win.
-                                            Command = New MySqlCommand(CallerInspector.us(-599080396) & Session.dcj & CallerInspector.us(-599080221) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080259) & totalQty.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599080288) & totalQty.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599080300), ReaderConnection)
+                                            Command = New MySqlCommand(CallerInspector.us(-599080396) & Session.SiteCode & CallerInspector.us(-599080221) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080259) & totalQty.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599080288) & totalQty.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599080300), ReaderConnection)
                                             reader = Command.ExecuteReader
                                             If reader.HasRows Then
                                                 While reader.Read
@@ -290,7 +291,7 @@ Partial Public NotInheritable Class SalesForm2
                                             ' does not exceed maxQty, or the transaction is
                                             ' StaffMeal or Wholesale, in which case the cap is
                                             ' ignored.
-                                            If Not (discountPrice = 0 And discountGross = 0) AndAlso (maxQty = 0 OrElse Not (maxQty < totalQty And (Not (AppContext.Current.dnz().cok = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().cok = TransactionKind.Wholesale)))) Then
+                                            If Not (discountPrice = 0 And discountGross = 0) AndAlso (maxQty = 0 OrElse Not (maxQty < totalQty And (Not (AppContext.Current.dnz().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.Wholesale)))) Then
                                                 CurrentRow = 0
                                                 For CurrentRow = 0 To ResultsGrid.RowCount - 1
                                                     articleIndex = 0
@@ -314,14 +315,14 @@ Partial Public NotInheritable Class SalesForm2
                                                             ' the CallerInspector.us(-599116748) case and the
                                                             ' net column otherwise, so a promotion never raises
                                                             ' a line.
-                                                            If (discountGross < ResultsGrid(CallerInspector.us(-599124602), CurrentRow).Value And Session.dcg = CallerInspector.us(-599116748)) Or (discountPrice < ResultsGrid(CallerInspector.us(-599071462), CurrentRow).Value And Session.dcg <> CallerInspector.us(-599116748)) Then
+                                                            If (discountGross < ResultsGrid(CallerInspector.us(-599124602), CurrentRow).Value And Session.DiscountMode = CallerInspector.us(-599116748)) Or (discountPrice < ResultsGrid(CallerInspector.us(-599071462), CurrentRow).Value And Session.DiscountMode <> CallerInspector.us(-599116748)) Then
 
                                                                 IsCleared = True
                                                                 ' Setting IsCommandRunning makes the next call run
                                                                 ' the removal and repricing passes. This matters
                                                                 ' because the grid now holds a changed price.
                                                                 IsCommandRunning = True
-                                                                Select Case Session.dcg
+                                                                Select Case Session.DiscountMode
                                                                     Case CallerInspector.us(-599116748)
                                                                         Cost = discountGross
                                                                         ' The derived price overwrites discountPrice or
@@ -348,10 +349,10 @@ Partial Public NotInheritable Class SalesForm2
                                                                 Discount = Cost
                                                                 Discount = Balance * (Cost - BasePrice)
                                                                 Discount = Format(Discount, CallerInspector.us(-599106999))
-                                                                If Session.dcg = CallerInspector.us(-599116748) Then
+                                                                If Session.DiscountMode = CallerInspector.us(-599116748) Then
                                                                     lineTotal = Format((Cost - BasePrice) * Balance, CallerInspector.us(-599106999))
                                                                     Amount = lineTotal / (100 + vatRate) * vatRate
-                                                                ElseIf Session.dcg = CallerInspector.us(-599114902) Then
+                                                                ElseIf Session.DiscountMode = CallerInspector.us(-599114902) Then
                                                                     lineTotal = Format((Cost - BasePrice) * Balance, CallerInspector.us(-599106999))
                                                                     Amount = lineTotal * (vatRate / 100)
                                                                 Else
@@ -361,7 +362,7 @@ Partial Public NotInheritable Class SalesForm2
 
                                                                 AmountPaid = AmountPaid + Amount - age
 
-                                                                If Session.dcg = CallerInspector.us(-599116748) Then
+                                                                If Session.DiscountMode = CallerInspector.us(-599116748) Then
                                                                     BaseAmount = BaseAmount + Discount - RemovedAmount
                                                                 Else
                                                                     BaseAmount = BaseAmount + Discount - RemovedAmount + AmountPaid - Discount2
@@ -395,7 +396,7 @@ Partial Public NotInheritable Class SalesForm2
                                         Dim bulkGroups(5000, 5) As String
                                         Dim bulkArticles(5000, 1) As String
                                         listIndex = 0
-                                        Command = New MySqlCommand(CallerInspector.us(-599080631) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080460), ReaderConnection)
+                                        Command = New MySqlCommand(CallerInspector.us(-599080631) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080460), ReaderConnection)
                                         reader = Command.ExecuteReader
                                         While reader.Read
                                             With reader
@@ -416,7 +417,7 @@ Partial Public NotInheritable Class SalesForm2
                                         End While
                                         reader.Close()
                                         listIndex = 0
-                                        Command = New MySqlCommand(CallerInspector.us(-599080836) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080903), ReaderConnection)
+                                        Command = New MySqlCommand(CallerInspector.us(-599080836) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080903), ReaderConnection)
                                         reader = Command.ExecuteReader
                                         While reader.Read
                                             With reader
@@ -463,7 +464,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                 If CDbl(bulkGroups(checkIndex, 4)) >= CDbl(bulkGroups(checkIndex, 1)) Then groupComplete = True
                                                                 groupTotal += bulkGroups(checkIndex, 1) * bulkGroups(checkIndex, 5)
                                                                 groupTotal = Format(groupTotal, CallerInspector.us(-599106999))
-                                                                Select Case Session.dcg
+                                                                Select Case Session.DiscountMode
                                                                     Case CallerInspector.us(-599114902)
                                                                         Discount = groupTotal - bulkGroups(checkIndex, 2)
                                                                     Case Else
@@ -484,7 +485,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                 Discount = Format(Discount * -1, CallerInspector.us(-599106999))
 
                                                                 groupTotal = 0
-                                                                Select Case Session.dcg
+                                                                Select Case Session.DiscountMode
                                                                     Case CallerInspector.us(-599114902)
                                                                         ' The discount is split into tax in proportion to
                                                                         ' the sale's current totals. For a discount of -10
@@ -518,7 +519,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                 BaseAmount = BaseAmount + Discount
                                                                 Discount2 = AmountPaid
                                                                 AmountPaid = AmountPaid + Amount
-                                                                If Session.dcg = CallerInspector.us(-599114902) Then
+                                                                If Session.DiscountMode = CallerInspector.us(-599114902) Then
                                                                     BaseAmount = BaseAmount + AmountPaid - Discount2
                                                                     Discount2 = AmountPaid
                                                                 End If
@@ -539,7 +540,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                     If CDbl(bulkGroups(checkIndex, 4)) >= CDbl(bulkGroups(checkIndex, 1)) Then groupComplete = True
                                                                     groupTotal += bulkGroups(checkIndex, 1) * bulkGroups(checkIndex, 5)
                                                                     groupTotal = Format(groupTotal, CallerInspector.us(-599106999))
-                                                                    Select Case Session.dcg
+                                                                    Select Case Session.DiscountMode
                                                                         Case CallerInspector.us(-599114902)
                                                                             Discount = groupTotal - bulkGroups(checkIndex, 2)
                                                                         Case Else
@@ -573,7 +574,7 @@ NextRow:
                                         setCount = 0
                                         cheapestIndex = 0
                                         listIndex = 0
-                                        Command = New MySqlCommand(CallerInspector.us(-599080944) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080739) & groups(groupIndex, 1) & CallerInspector.us(-599098608), ReaderConnection)
+                                        Command = New MySqlCommand(CallerInspector.us(-599080944) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080739) & groups(groupIndex, 1) & CallerInspector.us(-599098608), ReaderConnection)
                                         reader = Command.ExecuteReader
                                         While reader.Read
                                             With reader
@@ -587,7 +588,7 @@ NextRow:
                                         End While
                                         reader.Close()
                                         listIndex = 0
-                                        Command = New MySqlCommand(CallerInspector.us(-599080765) & Session.dfn & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080739) & groups(groupIndex, 1) & CallerInspector.us(-599100291), ReaderConnection)
+                                        Command = New MySqlCommand(CallerInspector.us(-599080765) & Session._saleNumber & CallerInspector.us(-599080183) & counterId & CallerInspector.us(-599080345) & groups(groupIndex, 0) & CallerInspector.us(-599080739) & groups(groupIndex, 1) & CallerInspector.us(-599100291), ReaderConnection)
                                         reader = Command.ExecuteReader
                                         While reader.Read
                                             With reader
@@ -713,7 +714,7 @@ NextRow:
 
                                                         priceItems(cheapestIndex, 2) = priceItems(cheapestIndex, 2) + 1
                                                         Discount = Format(Discount * -1, CallerInspector.us(-599106999))
-                                                        Select Case Session.dcg
+                                                        Select Case Session.DiscountMode
                                                             Case CallerInspector.us(-599114902)
                                                                 Amount = Discount / (BaseAmount - AmountPaid) * AmountPaid
                                                                 Amount = Format(Amount, CallerInspector.us(-599106999))
@@ -734,7 +735,7 @@ NextRow:
                                                         BaseAmount = BaseAmount + Discount
                                                         Discount2 = AmountPaid
                                                         AmountPaid = AmountPaid + Amount
-                                                        If Session.dcg = CallerInspector.us(-599114902) Then
+                                                        If Session.DiscountMode = CallerInspector.us(-599114902) Then
                                                             BaseAmount = BaseAmount + AmountPaid - Discount2
                                                             Discount2 = AmountPaid
                                                         End If
@@ -764,7 +765,7 @@ NextRow:
                                                                 ' change to the totals.
                                                                 If Discount <> 0 Then
 
-                                                                    Select Case Session.dcg
+                                                                    Select Case Session.DiscountMode
                                                                         Case CallerInspector.us(-599114902)
                                                                             Amount = Discount / (BaseAmount - AmountPaid) * AmountPaid
                                                                             Amount = Format(Amount, CallerInspector.us(-599106999))
@@ -786,7 +787,7 @@ NextRow:
                                                                     BaseAmount = BaseAmount + Discount
                                                                     Discount2 = AmountPaid
                                                                     AmountPaid = AmountPaid + Amount
-                                                                    If Session.dcg = CallerInspector.us(-599114902) Then
+                                                                    If Session.DiscountMode = CallerInspector.us(-599114902) Then
                                                                         BaseAmount = BaseAmount + AmountPaid - Discount2
                                                                         Discount2 = AmountPaid
                                                                     End If
@@ -816,7 +817,7 @@ NextRow:
 
                                                         Amount = Format(Amount * -1, CallerInspector.us(-599106999))
 
-                                                        Select Case Session.dcg
+                                                        Select Case Session.DiscountMode
                                                             Case CallerInspector.us(-599114902)
                                                                 Discount -= Amount
                                                                 Score = Discount
@@ -839,7 +840,7 @@ NextRow:
                                                             BaseAmount = BaseAmount + Discount
                                                             Discount2 = AmountPaid
                                                             AmountPaid = AmountPaid + Amount
-                                                            If Session.dcg = CallerInspector.us(-599114902) Then
+                                                            If Session.DiscountMode = CallerInspector.us(-599114902) Then
                                                                 BaseAmount = BaseAmount + AmountPaid - Discount2
                                                                 Discount2 = AmountPaid
                                                             End If

@@ -15,7 +15,7 @@ Partial Public Class SalesForm2
         End If
     End Sub
     Public Sub CompleteSale(sender As Object, e As EventArgs)
-        If GetRefreshButton.Enabled Then
+        If CashButton.Enabled Then
             ' Cleared before the dialog, so only a choice made in this dialog lets the sale be
             ' saved.
             IsRefreshing = False
@@ -102,7 +102,7 @@ Partial Public Class SalesForm2
         End With
     End Function
 
-    Private Sub RefreshLayout(sender As Object, e As EventArgs)
+    Private Sub RefreshLayout(sender As Object, e As EventArgs) Handles CloseButton.Click
         If Me.Visible = False Or Me.Enabled = False Then
             Exit Sub
         End If

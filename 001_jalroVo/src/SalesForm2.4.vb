@@ -21,7 +21,7 @@ Partial Public NotInheritable Class SalesForm2
         ' The customer display is closed even when Level was 0 and it was never shown.
         AppContext.Current.CustomerDisplayForm.Close()
 
-        If _closeRequested Then AppContext.Current.MainForm3.CloseFlag = True
+        If _closeRequested Then AppContext.Current.MainForm3.RepeatMenu = True
         MyBase.Dispose()
 
     End Sub
@@ -51,10 +51,10 @@ Partial Public NotInheritable Class SalesForm2
                 OnAutoRefreshTick(PrintClientCopy, Nothing)
                 Exit Sub
             End If
-            ' F10 goes to CompleteSale only while GetRefreshButton is visible, and returns so no
+            ' F10 goes to CompleteSale only while CashButton is visible, and returns so no
             ' later shortcut also fires.
-            If e.KeyCode = Keys.F10 And GetRefreshButton.Visible Then
-                CompleteSale(GetRefreshButton, Nothing)
+            If e.KeyCode = Keys.F10 And CashButton.Visible Then
+                CompleteSale(CashButton, Nothing)
                 Exit Sub
             End If
             If e.KeyCode = Keys.F4 Then
@@ -64,7 +64,7 @@ Partial Public NotInheritable Class SalesForm2
                 HandleLogout(FirstPageButton, Nothing)
             End If
             If e.KeyCode = Keys.F6 Then
-                HandleCompleteSale(SplitBill, Nothing)
+                HandleCompleteSale(CashButton, Nothing)
             End If
             If e.KeyCode = Keys.F9 Then
                 OpenDialogHandler(ExecuteButton, Nothing)
@@ -85,9 +85,9 @@ Partial Public NotInheritable Class SalesForm2
                 ConfirmPayment(ExportButton, Nothing)
             End If
             ' The bracket shortcuts only work when SettingText58 matches, the same setting that
-            ' shows GetCloseButton on load.
+            ' shows CloseButton on load.
             If e.KeyCode = Keys.OemOpenBrackets And AppConfig.SettingText58 = CallerInspector.GetString(-599109261) Then
-                RefreshLayout(GetCloseButton, Nothing)
+                RefreshLayout(CloseButton, Nothing)
                 e.SuppressKeyPress = True
                 Exit Sub
             End If
@@ -127,8 +127,8 @@ Partial Public NotInheritable Class SalesForm2
                 NextButton.Visible = False
             End If
             If .SessionText106 = CallerInspector.GetString(-599103835) Then
-                SplitBill.Enabled = False
-                SplitBill.Visible = False
+                CashButton.Enabled = False
+                CashButton.Visible = False
             End If
             If .SessionText114 = CallerInspector.GetString(-599103835) And .SessionText089 = CallerInspector.GetString(-599103835) Then
                 FirstPageButton.Enabled = False
@@ -148,8 +148,8 @@ Partial Public NotInheritable Class SalesForm2
             End If
 
             If AppConfig.SettingText58 = CallerInspector.GetString(-599109261) Then
-                GetCloseButton.Visible = True
-                GetCloseButton.Enabled = True
+                CloseButton.Visible = True
+                CloseButton.Enabled = True
             End If
         End With
 
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class SalesForm2
                 GetTitleLabel.Text = CallerInspector.GetString(-599069973) & AppContext.Application.Info.Version.Major.ToString() & CallerInspector.GetString(-599101827) & AppContext.Application.Info.Version.Minor.ToString() & CallerInspector.GetString(-599101827) & AppContext.Application.Info.Version.MinorRevision.ToString() & CallerInspector.GetString(-599100926) & CStr(AppConfig.SettingDate02) & CallerInspector.GetString(-599104783)
 
                 If AppConfig.SettingText23 <> String.Empty Then
-                    TrademarkLogo.ImageLocation = AppConfig.SettingText23
+                    BannerPictureBox.ImageLocation = AppConfig.SettingText23
                 End If
 
                 ' Formatting Now and parsing it back means BusinessDate keeps only what that
@@ -336,7 +336,7 @@ Partial Public NotInheritable Class SalesForm2
             End If
 
             If Session.DiscountMode = CallerInspector.GetString(-599114902) And AppConfig.SettingText30 = CallerInspector.GetString(-599109261) Then
-                CashbackBalanceLabel.Visible = True
+                CardNameLabel.Visible = True
                 EndDateLabel.Visible = True
             End If
 
@@ -362,8 +362,8 @@ Partial Public NotInheritable Class SalesForm2
                         _savedCodeTwo = CallerInspector.GetString(-599103835)
                         _reportTitle = CallerInspector.GetString(-599103835)
                     End If
-                    GetRefreshButton.Enabled = True
-                    GetRefreshButton.Visible = True
+                    CashButton.Enabled = True
+                    CashButton.Visible = True
                 Case TransactionKind.Waiter
                     If AppContext.Current.MainForm3.SessionText098 = CallerInspector.GetString(-599109261) Then
                         PreviousButton.Text = CallerInspector.GetString(-599070390)
@@ -465,7 +465,7 @@ Partial Public NotInheritable Class SalesForm2
                                 HandleLogout(FirstPageButton, Nothing)
                             Case Keys.F6
                                 StatusCode = 0
-                                HandleCompleteSale(SplitBill, Nothing)
+                                HandleCompleteSale(CashButton, Nothing)
                         End Select
                     End If
                 End If
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class SalesForm2
             End Try
         End Try
     End Sub
-    Private Sub OnClockTick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnClockTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
         ' The caption clock shows the current time in the fixed format.
         TitleLabel.Text = Format(Now, CallerInspector.GetString(-599071207))
     End Sub

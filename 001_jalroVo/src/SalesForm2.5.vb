@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class SalesForm2
     Inherits Form
 
-    Private Sub ConfirmPayment(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConfirmPayment(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportButton.Click
         ' Stops while the button or form is disabled, while a recalculation is running, or when
         ' the grid is empty unless EmptyGridAllowed is set.
         If Not ExportButton.Enabled = True Or Not Enabled Or IsProcessing = True Or (ResultsGrid.RowCount = 0 And Not EmptyGridAllowed) Then
@@ -60,7 +60,7 @@ Partial Public NotInheritable Class SalesForm2
                 PendingAmount = 0
                 PendingChange = 0
                 Depth = 0
-                GetCountLabel.Text = CallerInspector.us(-599106999)
+                StatusCountLabel.Text = CallerInspector.us(-599106999)
                 If Session.DiscountMode = CallerInspector.us(-599114902) Then
                     BaseAmount = BaseAmount + AmountPaid - Discount2
                 End If
@@ -77,7 +77,7 @@ Partial Public NotInheritable Class SalesForm2
                 Exit Sub
             End If
             AppContext.Current.TenderForm.ShowDialog()
-            AppContext.Current.MainForm3.IsReady = True
+            AppContext.Current.MainForm3.RepeatMenu = True
             AppContext.Current.MainForm3.CurrentState = TransactionKind.Sale
             Close()
             Exit Sub
@@ -301,7 +301,7 @@ Partial Public NotInheritable Class SalesForm2
         st = Nothing
         ' Shown only after a full success, then MainForm3 is put back to the Sale state.
         AppContext.Current.TenderForm.ShowDialog()
-        AppContext.Current.MainForm3.IsReady = True
+        AppContext.Current.MainForm3.RepeatMenu = True
         AppContext.Current.MainForm3.CurrentState = TransactionKind.Sale
         Close()
     End Sub

@@ -338,7 +338,7 @@ LNKReceiptGROUP:
     ''' Loads the selected grid row into the form fields and hands it to CommitSaleLine. Nothing
     ''' happens while the grid is empty or the Save button is disabled or hidden.
     ''' </summary>
-    Private Sub GridSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GridSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
 
         If ResultsGrid.RowCount = 0 Or Not SaveButton.Enabled Or Not SaveButton.Visible Then Return
 

@@ -255,7 +255,7 @@ Partial Public NotInheritable Class SalesForm2
         RecalculateOrderLines()
     End Sub
 
-    Private Sub OpenDialogHandler(sender As Object, e As EventArgs)
+    Private Sub OpenDialogHandler(sender As Object, e As EventArgs) Handles ExecuteButton.Click
 
         ' The dialog is not shown while ExecuteButton is disabled.
         If ExecuteButton.Enabled Then
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class SalesForm2
                 ExportButton.Enabled = False
                 ToolButton24.Enabled = False
                 PendingTitleLabel.Visible = False
-                GetCountLabel.Visible = False
+                StatusCountLabel.Visible = False
                 PendingPanel.Visible = False
             Else
                 SaveButton.Enabled = True
@@ -287,7 +287,7 @@ Partial Public NotInheritable Class SalesForm2
                 If BaseAmount = 0 Then
                     ExportButton.Enabled = False
                     PendingTitleLabel.Visible = False
-                    GetCountLabel.Visible = False
+                    StatusCountLabel.Visible = False
                     PendingPanel.Visible = False
                 End If
             End If
@@ -319,9 +319,9 @@ Partial Public NotInheritable Class SalesForm2
                 PendingAmount = 0
                 PendingChange = 0
                 Depth = 0
-                GetCountLabel.Text = CallerInspector.GetText(-599106999)
+                StatusCountLabel.Text = CallerInspector.GetText(-599106999)
                 PendingTitleLabel.Visible = False
-                GetCountLabel.Visible = False
+                StatusCountLabel.Visible = False
                 PendingPanel.Visible = False
             End If
 
@@ -331,7 +331,7 @@ Partial Public NotInheritable Class SalesForm2
                 PreviousButton.Enabled = False
                 FirstPageButton.Enabled = False
                 ToolButton22.Enabled = False
-                GetRefreshButton.Enabled = False
+                CashButton.Enabled = False
                 If Not AppContext.Current.MainScreen()._showReports Then
                     CancelSaleButton.Enabled = False
                 End If
@@ -339,7 +339,7 @@ Partial Public NotInheritable Class SalesForm2
                 PreviousButton.Visible = False
                 FirstPageButton.Visible = False
                 ToolButton22.Visible = False
-                GetRefreshButton.Visible = False
+                CashButton.Visible = False
                 If Not AppContext.Current.MainScreen()._showReports Then
                     CancelSaleButton.Visible = False
                     ToolButton24.Visible = True
@@ -416,7 +416,7 @@ Partial Public NotInheritable Class SalesForm2
         End Try
     End Sub
 
-    Private Sub OnCloseClicked(sender As Object, e As EventArgs)
+    Private Sub OnCloseClicked(sender As Object, e As EventArgs) Handles PrintButton.Click
 
         ' Closing does nothing unless PrintButton is both enabled and visible.
         If PrintButton.Enabled And PrintButton.Visible Then
@@ -424,7 +424,7 @@ Partial Public NotInheritable Class SalesForm2
                 ' No line was committed in this form, so there is no print run.
                 If AutoRefresh = False Then
                     If ._showReports = True Then
-                        .RefreshPending = True
+                        .RepeatMenu = True
                         .CurrentState = TransactionKind.Till
                         ._showReports = False
                         Me.Close()
@@ -443,7 +443,7 @@ Partial Public NotInheritable Class SalesForm2
                         Exit Sub
                     End If
 
-                    .RefreshPending = False
+                    .RepeatMenu = False
                     ._showReports = False
                     ._showStatistics = False
                     Me.Close()
@@ -466,7 +466,7 @@ Partial Public NotInheritable Class SalesForm2
                     Exit Sub
                 End If
 
-                .RefreshPending = True
+                .RepeatMenu = True
                 ._showReports = False
                 .CurrentState = TransactionKind.Till
 

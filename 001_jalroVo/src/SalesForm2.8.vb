@@ -387,7 +387,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' The close only runs when PreviousButton is enabled and visible. It switches between
     ''' Cancelled and Open and closes the form.
     ''' </summary>
-    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviousButton.Click
         If PreviousButton.Enabled = True And PreviousButton.Visible = True Then
             Dim mainState As MainForm3
             mainState = AppContext.Current.MainForm3
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class SalesForm2
             Else
                 mainState.CurrentState = TransactionKind.Cancelled
             End If
-            mainState._closeRequested = True
+            mainState.RepeatMenu = True
             mainState._showReports = False
             mainState._showStatistics = False
             mainState._isDisabled = True
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' Logs out, or completes and exports, through the exit dialog. The main form's state decides
     ''' what happens when this form closes.
     ''' </summary>
-    Private Sub HandleLogout(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleLogout(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstPageButton.Click
         If FirstPageButton.Enabled = True Then
             With AppContext.Current.CustomerDisplayForm
                 .HeaderLabel.Text = CallerInspector.GetText(-599065404)
@@ -434,7 +434,7 @@ Partial Public NotInheritable Class SalesForm2
                     Me.Close()
                     Exit Sub
                 End If
-                AppContext.Current.MainForm3._closeRequested = False
+                AppContext.Current.MainForm3.RepeatMenu = False
                 AppContext.Current.MainForm3._showReports = False
                 AppContext.Current.MainForm3._showStatistics = False
                 Me.Close()
@@ -447,7 +447,7 @@ Partial Public NotInheritable Class SalesForm2
                         Me.Close()
                         Exit Sub
                     End If
-                    AppContext.Current.MainForm3._closeRequested = False
+                    AppContext.Current.MainForm3.RepeatMenu = False
                     AppContext.Current.MainForm3._showReports = False
                     AppContext.Current.MainForm3._showStatistics = False
                     Me.Close()
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class SalesForm2
             ' The fallback when neither exit nor export is confirmed: the main form returns to
             ' Open with a close requested.
             With AppContext.Current.MainForm3
-                ._closeRequested = True
+                .RepeatMenu = True
                 ._showReports = False
                 ._showStatistics = False
                 .CurrentState = TransactionKind.Open
@@ -470,7 +470,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' Switches to lay-by entry. Whatever the lay-by dialog does, the main form always returns to
     ''' Open afterwards.
     ''' </summary>
-    Public Sub ShowSecondaryDialog(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub ShowSecondaryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextButton.Click
         If NextButton.Enabled = True Then
             ' Set before the dialog opens, so the dialog runs in lay-by state.
             AppContext.Current.MainForm3.CurrentState = TransactionKind.Layby
@@ -484,7 +484,7 @@ Partial Public NotInheritable Class SalesForm2
             Me.Hide()
             AppContext.Current.LaybyDialog.ShowDialog()
             With AppContext.Current.MainForm3
-                ._closeRequested = True
+                .RepeatMenu = True
                 ._showReports = False
                 ._showStatistics = False
                 .CurrentState = TransactionKind.Open
@@ -494,7 +494,7 @@ Partial Public NotInheritable Class SalesForm2
         End If
     End Sub
 
-    Private Sub ToggleHighlight(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToggleHighlight(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoRefreshTimer.Tick
         If StatusLabel.ForeColor = Color.Red Then
             StatusLabel.ForeColor = Color.Black
         Else
@@ -508,7 +508,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' after payment. The listed kinds stay open for the receipt and payment steps.
     ''' </summary>
     Private Sub HandleCompleteSale(ByVal sender As Object, ByVal e As System.EventArgs)
-        If TenderButton.Enabled = True And TenderButton.Visible = True Then
+        If CashButton.Enabled = True And CashButton.Visible = True Then
             ' Stopped first so the timer cannot change the status label while the tender dialog is
             ' open.
             AutoRefreshTimer.Enabled = False
@@ -535,11 +535,11 @@ Partial Public NotInheritable Class SalesForm2
                 closingState = AppContext.Current.MainForm3
                 ' A Closed state only requests the close and leaves the other flags unchanged.
                 If closingState.CurrentState = TransactionKind.Closed Then
-                    closingState._closeRequested = True
+                    closingState.RepeatMenu = True
                     Me.Close()
                     Exit Sub
                 End If
-                closingState._closeRequested = True
+                closingState.RepeatMenu = True
                 closingState._showReports = False
                 closingState._showStatistics = False
                 closingState.CurrentState = TransactionKind.Open
@@ -631,13 +631,13 @@ Partial Public NotInheritable Class SalesForm2
             NextButton.Enabled = False
             PreviousButton.Enabled = False
             FirstPageButton.Enabled = False
-            TenderButton.Enabled = False
+            CashButton.Enabled = False
             ToolButton22.Enabled = False
             PrintButton.Text = CallerInspector.GetText(-599068238)
             NextButton.Visible = False
             PreviousButton.Visible = False
             FirstPageButton.Visible = False
-            TenderButton.Visible = False
+            CashButton.Visible = False
             ToolButton22.Visible = False
             ToolButton24.Visible = True
 

@@ -7,7 +7,7 @@ Partial Public NotInheritable Class SalesForm2
     Public PreviousAmount As Decimal
 #End Region
 #Region "Grill Stuff"
-    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ResultsGrid.SelectionChanged
         If ResultsGrid.RowCount <> 0 Then
             Try
                 Dim oMenuManagement As CustomerDisplayForm = AppContext.Current.CustomerDisplay
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class SalesForm2
                 End If
                 Amount = CStr(Format(Amount, CallerInspector.GetString(-599106999)))
 
-                If AppContext.Current.Terminal.SaleKind = TransactionKind.Account Then
+                If AppContext.Current.Terminal.CurrentState = TransactionKind.Account Then
                     If Mode2 = OrderMode.Sale Then
                         ' From here lineTotal is reused as the amount to test against the limit.
                         ' In Sale mode it is the running BaseAmount plus this entry. In any other
@@ -330,7 +330,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' This fires on every row state change, including selection, so the customer display is fully
     ''' rebuilt each time. Level 0 leaves it as it is.
     ''' </summary>
-    Private Sub OnRowStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowStateChangedEventArgs)
+    Private Sub OnRowStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowStateChangedEventArgs) Handles ResultsGrid.RowStateChanged
         If Level <> 0 Then
             Dim oMenuManagement As CustomerDisplayForm = AppContext.Current.CustomerDisplay
             oMenuManagement.ItemsGrid.Rows.Clear()

@@ -1823,7 +1823,7 @@ Partial Public NotInheritable Class SalesForm2
       Me.DoubleBuffered = True
       Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
       Me.KeyPreview = True
-      Me.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
+      MyBase.Margin = New System.Windows.Forms.Padding(2, 3, 2, 3)
       Me.MaximizeBox = False
       Me.MinimizeBox = False
       Me.Name = CallerInspector.GetString(-599070123)
@@ -1848,4 +1848,15 @@ Partial Public NotInheritable Class SalesForm2
 
   End Sub
 
+  Friend WithEvents GridColumn01, GridColumn02, GridColumn03, GridColumn04, GridColumn05, GridColumn06, GridColumn07, GridColumn08, GridColumn09, GridColumn10, GridColumn11, GridColumn12, GridColumn13, GridColumn14, GridColumn15, GridColumn16, GridColumn17, GridColumn18, GridColumn19, GridColumn20, GridColumn21, GridColumn22, GridColumn23, GridColumn24, GridColumn25, GridColumn26, GridColumn27, GridColumn28, GridColumn29, GridColumn30, GridColumn31, GridColumn32, GridColumn33, GridColumn34, GridColumn35, GridColumn36, GridColumn37, GridColumn38, GridColumn39, GridColumn40, GridColumn41, GridColumn42, GridColumn43, GridColumn44, GridColumn45, GridColumn46, GridColumn47, GridColumn48, GridColumn49, GridColumn50, GridColumn51, GridColumn52, GridColumn53, GridColumn54, GridColumn55, GridColumn56, GridColumn57 As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents HeadingLabel, CardNameLabel, ContentTitleLabel, StatusCountLabel As System.Windows.Forms.Label
+  Friend WithEvents CashButton, SearchButton, FilterButton, BackspaceButton, ToolButton25, ToolButton26, ToolButton27, ManualRefreshButton, HelpInfoButton As System.Windows.Forms.Button
+  Friend WithEvents RefreshTimer As System.Windows.Forms.Timer
+  Friend WithEvents ContentPanel As System.Windows.Forms.Panel
+  Friend WithEvents BannerPictureBox As System.Windows.Forms.PictureBox
+  ' Named by the code but not made by InitializeComponent: free-standing controls, never shown, so the code runs.
+  Friend PayButton, GetHelpButton, GetSearchButton, CancelSaleButton, TillModeButton, TotalsButton As New System.Windows.Forms.Button
+  Friend PrintClientCopy As New System.Windows.Forms.Button With {.Visible = False}
+  Friend TotalAmountLbl, ChangeLabel, GetTitleLabel, AmountPaidLabel, PaidLabel, DriverVatableTb, TotalCaptionLabel, PendingTitleLabel As New System.Windows.Forms.Label
+  Friend PendingPanel As New System.Windows.Forms.Panel
 End Class

@@ -19,7 +19,6 @@ Partial Public NotInheritable Class SalesForm2
     Private _summaryLabel1 As System.Windows.Forms.Label
     Private _summaryLabel2 As System.Windows.Forms.Label
     Private _printDialog As System.Windows.Forms.PrintDialog
-    Private _searchButton As System.Windows.Forms.Button
     Private _actionPanel As System.Windows.Forms.Panel
     Private _addButton As System.Windows.Forms.Button
     Private _editButton As System.Windows.Forms.Button
@@ -30,7 +29,6 @@ Partial Public NotInheritable Class SalesForm2
     Private _copyButton As System.Windows.Forms.Button
     Private _pasteButton As System.Windows.Forms.Button
     Private _sortButton As System.Windows.Forms.Button
-    Private _filterButton As System.Windows.Forms.Button
     Private _groupButton As System.Windows.Forms.Button
     Private _exportCsvButton As System.Windows.Forms.Button
     Private _importButton As System.Windows.Forms.Button

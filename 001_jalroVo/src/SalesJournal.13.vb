@@ -88,7 +88,7 @@ Partial Public NotInheritable Class SalesJournal
                                                _remarkOne + My.Resources.Resource.cp_Comma7 + _
                                                _notes + My.Resources.Resource.cp_Comma7 + _
                                                firstRow.ToString + My.Resources.Resource.cp_Closing_Parenthesis, _connection, transaction)
-                        _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.GetTillCode(CashierId))
+                        _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.ToDbValue(CashierId))
                         If _command.ExecuteNonQuery = 0 Then
                             TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(My.Resources.Resource.ec29_VerCol, My.Resources.Resource.ec83_AddNewCashBalItem, My.Resources.Resource.ec84_AddNewCashBalItem, My.Resources.Resource.cd77, 3777).Message, My.Resources.Resource.ec83_AddNewCashBalItem, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                             Exit Function
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class SalesJournal
                                                    entryType + My.Resources.Resource.cp_Comma7 + Format(BusinessDate, My.Resources.Resource.cz_DateTime) + My.Resources.Resource.cp_Comma7 + _
                                                    Format(Now, My.Resources.Resource.da2_DateTimeSeconds) + My.Resources.Resource.cp_Comma7 + AppConfig.SettingText17 + My.Resources.Resource.cp_Comma7 + AppConfig.SettingNumber01.ToString + My.Resources.Resource.cp_Comma3 + (_amount * multiplier).ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma9 + AppConfig.SettingText53 + My.Resources.Resource.cp_Comma7 + _
                                                    description + My.Resources.Resource.cp_Closing_Parenthesis, _connection, transaction)
-                _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.GetTillCode(CashierId))
+                _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.ToDbValue(CashierId))
             End If
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(My.Resources.Resource.ec29_VerCol, My.Resources.Resource.ec83_AddNewCashBalItem, My.Resources.Resource.ec84_AddNewCashBalItem, My.Resources.Resource.cd77, 3800).Message, My.Resources.Resource.ec83_AddNewCashBalItem, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -192,7 +192,7 @@ Partial Public NotInheritable Class SalesJournal
                                                  AppConfig.SettingText53 + My.Resources.Resource.cp_Comma7 + _
                                                  lineId + My.Resources.Resource.cp_Comma7 + _
                                                  lineNumber + My.Resources.Resource.cp_Closing_Parenthesis, _secondaryConnection, transaction)
-                                _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.GetTillCode(CashierId))
+                                _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.ToDbValue(CashierId))
                                 If _command.ExecuteNonQuery = 0 Then
                                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(My.Resources.Resource.eb9_VerCol, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + .Item(My.Resources.Resource.cg) + My.Resources.Resource.ea4_VALUES_ + .Item("itmDtlId"), My.Resources.Resource.eb8_INSERT_INTO_floatBalItems, My.Resources.Resource.cd77, 3889).Message, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + .Item(My.Resources.Resource.cg) + My.Resources.Resource.ea4_VALUES_ + .Item("itmDtlId"), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                                     reader.Close()
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class SalesJournal
                                              AppConfig.SettingText53 + My.Resources.Resource.cp_Comma7 + _
                                              lineId + My.Resources.Resource.cp_Comma7 + _
                                              lineNumber + My.Resources.Resource.cp_Closing_Parenthesis, _secondaryConnection, transaction)
-                        _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.GetTillCode(CashierId))
+                        _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.ToDbValue(CashierId))
                         If _command.ExecuteNonQuery = 0 Then
                             TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(My.Resources.Resource.eb9_VerCol, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + grid("cshBalTrnsId", rowIndex).Value + My.Resources.Resource.ea4_VALUES_ + grid("itmDtlId", rowIndex).Value, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems, My.Resources.Resource.cd77, 3907).Message, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + grid("cshBalTrnsId", rowIndex).Value + My.Resources.Resource.ea4_VALUES_ + grid("itmDtlId", rowIndex).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                             _lookupConnection.Close()

@@ -2,6 +2,7 @@ Imports MySql.Data.MySqlClient
 Imports System.Reflection
 
 Partial Public NotInheritable Class SalesJournal
+    Private Const FormName As String = "SalesJournal"
 
     'Saving a transfer
     Public Function RunTransfer(dgv As DataGridView, kind As TransactionKind, primaryOnly As Boolean) As Boolean

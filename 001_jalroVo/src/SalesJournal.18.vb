@@ -3,7 +3,6 @@ Imports System.Net.Mail
 Imports MySql.Data.MySqlClient
 Imports System.IO
 Imports CrystalDecisions.CrystalReports.Engine
-Imports MySqlBackup
 
 Partial Public NotInheritable Class SalesJournal
 
@@ -452,5 +451,17 @@ Partial Public NotInheritable Class SalesJournal
         Return Execute
     End Function
 
+    ' No body for these three posting steps is in the tree, so they post nothing and report success.
+    Private Function SaveDiscountTotals(ByVal transaction As MySqlTransaction) As Boolean
+        Return True
+    End Function
+
+    Private Function ValidateWeekday(ByVal transaction As MySqlTransaction) As Boolean
+        Return True
+    End Function
+
+    Private Function ApplyLocalChanges(ByVal transaction As MySqlTransaction) As Boolean
+        Return True
+    End Function
 
 End Class

@@ -246,7 +246,7 @@ Partial Public NotInheritable Class SalesJournal
             ' order: 18, 19, 20, 22 and 24 come before 4. The parameter order of
             ' LoadOptionSettings decides which option receives which value. option54 and option55
             ' are not passed, so this method leaves them unchanged.
-            If LoadOptionSettings(userId, recordId, option1, option2, option3, option18, option19, option20, option22, option24, option25, option26, option27, option28, option29, option30, option31, option32, option33, option34, option35, option36, option37, option38, option39, option40, option41, option42, option43, option44, option45, option46, option47, option48, option49, option50, option51, option52, option53, option4, option5, option6, option7, option8, option9, option10, option11, option12, option13, option14, option15, option16, option17, option21, option23, option56, option57, option58, option59, option60, option61, option62) = False Then
+            If GetGroupRecord(userId, recordId, option1, option2, option3, option18, option19, option20, option22, option24, option25, option26, option27, option28, option29, option30, option31, option32, option33, option34, option35, option36, option37, option38, option39, option40, option41, option42, option43, option44, option45, option46, option47, option48, option49, option50, option51, option52, option53, option4, option5, option6, option7, option8, option9, option10, option11, option12, option13, option14, option15, option16, option17, option21, option23, option56, option57, option58, option59, option60, option61, option62) = False Then
                 _reader.Close()
                 _connection.Close()
                 Return False

@@ -140,7 +140,7 @@ Partial Public NotInheritable Class SalesJournal
         Try
             ' BuildLookupClause is called again for the copy statement, so each statement gets its
             ' own result from that call.
-            _command = New MySqlCommand(CallerInspector.GetString(-599016832) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102291), transaction) & CallerInspector.GetString(-599100960), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599016832) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102291), transaction) & CallerInspector.GetString(-599100960), _connection)
             _reader = _command.ExecuteReader
             If Not _reader.HasRows Then
                 _reader.Close()
@@ -149,7 +149,7 @@ Partial Public NotInheritable Class SalesJournal
             _reader.Close()
 
             _command.Transaction = transaction
-            _command = New MySqlCommand(CallerInspector.GetString(-599017161) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102291), transaction), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599017161) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102291), transaction), _connection)
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599017201), CallerInspector.GetString(-599016997), CallerInspector.GetString(-599017071), CallerInspector.GetString(-599004355), 7747).Message, CallerInspector.GetString(-599016997), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
@@ -172,7 +172,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' </summary>
     Private Function SyncPaymentEntries(ByVal transaction As MySqlTransaction) As Boolean
         Try
-            _command = New MySqlCommand(CallerInspector.GetString(-599017356) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102326), transaction) & CallerInspector.GetString(-599100960), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599017356) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102326), transaction) & CallerInspector.GetString(-599100960), _connection)
             _reader = _command.ExecuteReader
             If Not _reader.HasRows Then
                 _reader.Close()
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class SalesJournal
             End If
             _reader.Close()
             _command.Transaction = transaction
-            _command = New MySqlCommand(CallerInspector.GetString(-599017405) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102326), transaction), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599017405) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102326), transaction), _connection)
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599017445), CallerInspector.GetString(-599016997), CallerInspector.GetString(-599017225), CallerInspector.GetString(-599004355), 7786).Message, CallerInspector.GetString(-599016997), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
@@ -264,7 +264,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' </summary>
     Private Function SyncRefundEntries(ByVal transaction As MySqlTransaction) As Boolean
         Try
-            _command = New MySqlCommand(CallerInspector.GetString(-599030235) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102597), transaction) & CallerInspector.GetString(-599100960), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599030235) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102597), transaction) & CallerInspector.GetString(-599100960), _connection)
             _reader = _command.ExecuteReader
             If Not _reader.HasRows Then
                 _reader.Close()
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class SalesJournal
             End If
             _reader.Close()
             _command.Transaction = transaction
-            _command = New MySqlCommand(CallerInspector.GetString(-599030032) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.BuildLookupClause(_connection, CallerInspector.GetString(-599102597), transaction), _connection)
+            _command = New MySqlCommand(CallerInspector.GetString(-599030032) & AppConfig.SettingText01 & CallerInspector.GetString(-599017121) & Format(BusinessDate, CallerInspector.GetString(-599122830)) & CallerInspector.GetString(-599017148) & Priority.ToString & SqlHelper.GetIDInitialisation(_connection, CallerInspector.GetString(-599102597), transaction), _connection)
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599030072), CallerInspector.GetString(-599016997), CallerInspector.GetString(-599030108), CallerInspector.GetString(-599004355), 7903).Message, CallerInspector.GetString(-599016997), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
@@ -370,7 +370,7 @@ Partial Public NotInheritable Class SalesJournal
             ' example, on a Tuesday Weekday returns 3, and WeekdayName(3) gives that culture's
             ' name for Tuesday. SettingText56 must be spelled exactly that way for the step to
             ' run.
-            If AppConfig.SettingText56 = WeekdayName(Weekday(Today, FirstDayOfWeek.Sunday), False, FirstDayOfWeek.Sunday) Then
+            If AppConfig.SettingText56 = WeekdayName(Weekday(Date.Today, FirstDayOfWeek.Sunday), False, FirstDayOfWeek.Sunday) Then
                 _command = New MySqlCommand(CallerInspector.GetString(-599031500) & SiteCode & CallerInspector.GetString(-599100291), _secondaryConnection)
 
                 If _command.ExecuteNonQuery = 0 Then

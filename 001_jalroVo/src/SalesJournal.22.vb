@@ -1,4 +1,3 @@
-Imports myPOSACLLicensing
 Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Drawing.Printing
 Imports System.Drawing.Text
@@ -9,8 +8,6 @@ Imports jalroVo.AppErrorDiagnostics
 Imports jalroVo.AppTrace
 
 Partial Public NotInheritable Class SalesJournal
-    Public Reference As String
-
     Private Function SaveSaleLines(ByVal tr As MySqlTransaction, ByVal dgw As DataGridView, ByVal ds As TransactionKind) As Boolean
         Try
             Dim itemType As String = String.Empty

@@ -2,7 +2,6 @@ Imports MySql.Data.MySqlClient
 
 Partial Public NotInheritable Class SalesJournal
 
-    Public Location1 As String
 
     ''' <summary>
     ''' Writes the single header row for the sale. Returns False when no row is affected or on any
@@ -58,7 +57,7 @@ Partial Public NotInheritable Class SalesJournal
                 MySqlHelper.EscapeString(Me.[Operator] & "") & "', '" &
                 MySqlHelper.EscapeString(Me.Header & "") & "', '" &
                 MySqlHelper.EscapeString(Me.Footer & "") & "', '" &
-                MySqlHelper.EscapeString(Me.Location1 & "") & "', '" &
+                MySqlHelper.EscapeString(Me.Reference & "") & "', '" &
                 MySqlHelper.EscapeString(Me.Comment & "") & "', '" &
                 MySqlHelper.EscapeString(Me.Attachment & "") & "', '" &
                 MySqlHelper.EscapeString(Me.Location2 & "") & "', '" &

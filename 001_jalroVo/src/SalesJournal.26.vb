@@ -29,7 +29,7 @@ Partial Public NotInheritable Class SalesJournal
                         Case OrderMode.Edit, OrderMode.Delete
                             ' Edit and Delete load the stored record first. A zero result stops
                             ' the save before any transaction is started.
-                            result = LoadRecord(_saleNumber, TerminalId, Serial, mode, False, KeyValue, [Operator], Header, Footer, Memo, Comment, Attachment, Location2, Folder, Department, Approver, Operator2, _barcode, _remarkOne, _remarkTwo, VerifiedBy, ApprovedOn)
+                            result = LoadRecord(_saleNumber, TerminalId, Serial, mode, False, KeyValue, [Operator], Header, Footer, Reference, Comment, Attachment, Location2, Folder, Department, Approver, Operator2, _barcode, _remarkOne, _remarkTwo, VerifiedBy, ApprovedOn)
                             If result = 0 Then
                                 AppTransactionResources.CloseConnection(_connection)
                                 Exit Function
@@ -78,7 +78,7 @@ Partial Public NotInheritable Class SalesJournal
                                 Exit Function
                             End If
 
-                            result = PostCodeEntry(transaction, Codes(RowIndex, 0))
+                            result = InsertCodeEntry(transaction, Codes(RowIndex, 0))
                             If result = 0 Then
                                 AppTransactionResources.Rollback(transaction)
                                 AppTransactionResources.CloseConnection(_connection)
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class SalesJournal
                         Case OrderMode.Edit, OrderMode.Delete
                             ' Edit and Delete load the stored record before any connection is
                             ' opened. A zero result stops the save.
-                            result = ReadRecordFields(_saleNumber, TerminalId, Grade, mode, False, KeyValue, [Operator], Header, Footer, Memo, Comment, Attachment, Location2, Folder, Department, Approver, Operator2, _barcode, _remarkOne, _remarkTwo, ApprovedOn, ExpiresOn, ReceivedOn, Creator)
+                            result = ReadRecordFields(_saleNumber, TerminalId, Grade, mode, False, KeyValue, [Operator], Header, Footer, Reference, Comment, Attachment, Location2, Folder, Department, Approver, Operator2, _barcode, _remarkOne, _remarkTwo, ApprovedOn, ExpiresOn, ReceivedOn, Creator)
                             If result = 0 Then
                                 AppTransactionResources.CloseConnection(_connection)
                                 Exit Function
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class SalesJournal
                                 Exit Function
                             End If
 
-                            result = PostCodeEntry(transaction, Codes(RowIndex, 0))
+                            result = InsertCodeEntry(transaction, Codes(RowIndex, 0))
                             If result = 0 Then
                                 AppTransactionResources.Rollback(transaction)
                                 AppTransactionResources.CloseConnection(_connection)
@@ -335,7 +335,7 @@ Partial Public NotInheritable Class SalesJournal
                     _command.Parameters.AddWithValue("@Operator", [Operator])
                     _command.Parameters.AddWithValue("@Header", Header)
                     _command.Parameters.AddWithValue("@Footer", Footer)
-                    _command.Parameters.AddWithValue("@Memo", Memo)
+                    _command.Parameters.AddWithValue("@Memo", Reference)
                     _command.Parameters.AddWithValue("@Comment", Comment)
                     _command.Parameters.AddWithValue("@Attachment", Attachment)
                     _command.Parameters.AddWithValue("@Location2", Location2)
@@ -376,7 +376,7 @@ Partial Public NotInheritable Class SalesJournal
                     _command.Parameters.AddWithValue("@Operator", [Operator])
                     _command.Parameters.AddWithValue("@Header", Header)
                     _command.Parameters.AddWithValue("@Footer", Footer)
-                    _command.Parameters.AddWithValue("@Memo", Memo)
+                    _command.Parameters.AddWithValue("@Memo", Reference)
                     _command.Parameters.AddWithValue("@Comment", Comment)
                     _command.Parameters.AddWithValue("@Attachment", Attachment)
                     _command.Parameters.AddWithValue("@Location2", Location2)

@@ -3,6 +3,7 @@ Imports MySql.Data.MySqlClient
 Partial Public NotInheritable Class SalesJournal
 
     Dim _accountsConnection As MySqlConnection 'for opening database
+    Private Const EARCDateFormat As String = "yyyy-MM-dd HH:mm:ss", OTHER_IT As String = "OTHER_IT", COMMUNICATION As String = "COMMUNICATION", SALES_RE As String = "SALES_RE"
 
     ''' <summary>
     ''' Copies each local tblgcash row into tblinventoryout on the accounts database, updating a row

@@ -157,12 +157,12 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function ExecuteCustomerUpdate(trx As MySqlTransaction) As Boolean
+    Private Function PostCustomerCharge(trx As MySqlTransaction) As Boolean
         Try
             _command.Transaction = trx
             _command = New MySqlCommand(My.Resources.cai & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
-            ExecuteCustomerUpdate = True
+            PostCustomerCharge = True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex).Message, My.Resources.e07 & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
@@ -171,12 +171,12 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function ExecuteCustomerUpdate2(trx As MySqlTransaction) As Boolean
+    Private Function PostCustomerBalance(trx As MySqlTransaction) As Boolean
         Try
             _command.Transaction = trx
             _command = New MySqlCommand(My.Resources.caj & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
-            ExecuteCustomerUpdate2 = True
+            PostCustomerBalance = True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex).Message, My.Resources.e07 & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
@@ -185,12 +185,12 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function ExecuteDocumentUpdate(trx As MySqlTransaction, cot As String) As Boolean
+    Private Function RemoveCodeEntry(trx As MySqlTransaction, cot As String) As Boolean
         Try
             _command.Transaction = trx
             _command = New MySqlCommand(My.Resources.cak & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
-            ExecuteDocumentUpdate = True
+            RemoveCodeEntry = True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex).Message, My.Resources.e07 & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
@@ -199,12 +199,12 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function ExecuteDocumentUpdate2(trx As MySqlTransaction, cot As String) As Boolean
+    Private Function InsertCodeEntry(trx As MySqlTransaction, cot As String) As Boolean
         Try
             _command.Transaction = trx
             _command = New MySqlCommand(My.Resources.cal & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
-            ExecuteDocumentUpdate2 = True
+            InsertCodeEntry = True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex).Message, My.Resources.e07 & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
@@ -215,7 +215,7 @@ Partial Public NotInheritable Class SalesJournal
     End Function
 
 
-    Public Function LoadShareDetails(cot As String, share As String, ByRef loadValues As Boolean, ByRef pos As String, ByRef out As String) As Boolean
+    Public Function LoadSaleHeader(cot As String, share As String, ByRef loadValues As Boolean, ByRef pos As String, ByRef out As String) As Boolean
         Try
 
             _connection = New MySqlConnection(AppConfig.ConnectionString)
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class SalesJournal
 
             _reader.Close()
             _connection.Close()
-            LoadShareDetails = True
+            LoadSaleHeader = True
 
         Catch ex As Exception
             Try
@@ -252,6 +252,15 @@ Partial Public NotInheritable Class SalesJournal
                 jalroVo.AppErrorDiagnostics.Capture(ex)
             End Try
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Meant to load the lines of the sale that LoadSaleHeader read into the grid and add them to
+    ''' the totals. No body for it is in the tree, so it loads nothing and returns False, and the
+    ''' caller cancels the sale.
+    ''' </summary>
+    Public Function LoadSaleLines(ByVal documentType As String, ByVal customerCode As String, ByVal kind As TransactionKind, ByVal grid As DataGridView, ByVal sourceConnection As MySqlConnection, ByVal targetConnection As MySqlConnection, ByVal tillCode As String, ByRef totalAmount As Decimal, ByRef amountPaid As Decimal, ByRef itemCount As Decimal, ByRef imagePath As String, ByRef lineNumber As Single) As Boolean
+        Return False
     End Function
 
 End Class

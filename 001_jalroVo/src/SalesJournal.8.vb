@@ -271,7 +271,7 @@ Partial Public NotInheritable Class SalesJournal
                             _command.Parameters.AddWithValue("?description", LineItems(rowIndex, 2))
                             _command.Parameters.AddWithValue("?glAction", DocumentType)
                             _command.Parameters.AddWithValue("?capturedBy", LineItems(rowIndex, 11))
-                            _command.Parameters.AddWithValue("?userid", SqlHelper.CleanValue(CashierId))
+                            _command.Parameters.AddWithValue("?userid", SqlHelper.ToDbValue(CashierId))
                         Case TransactionKind.Void
                             ' The void row uses Credit_Amount and writes column 11 negated into
                             ' Captured_By, so "40" becomes '-40'.
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class SalesJournal
                             _command.Parameters.AddWithValue("?reference", LineItems(rowIndex, 0))
                             _command.Parameters.AddWithValue("?description", LineItems(rowIndex, 2))
                             _command.Parameters.AddWithValue("?glAction", DocumentType)
-                            _command.Parameters.AddWithValue("?userid", SqlHelper.CleanValue(CashierId))
+                            _command.Parameters.AddWithValue("?userid", SqlHelper.ToDbValue(CashierId))
                     End Select
                     If _command.ExecuteNonQuery = 0 Then
                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Critical", "Error Updating Franchise Ledger Account", "TransactionsVoid", "Transactions", 2965).Message, "Error Updating Franchise Ledger Account", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
@@ -295,7 +295,7 @@ Partial Public NotInheritable Class SalesJournal
                 _command = New MySqlCommand("INSERT INTO Ledger_1100 SET Ledger_Name = ?ledgerName,Source_Code = '" & sourceCode & "',Ledger_Posting_Date = '" & Format(BusinessDate, "yyyy-MM-dd") & "',Captured_Date = '" & Format(Now(), "yyyy-MM-dd HH:mm:ss") & "',Description = '" & "null" & "',Credit_Amount = " & (Offset * -1).ToString(CultureInfo.InvariantCulture) & ",GL_Code = " & AppConfig.SettingNumber01.ToString & ",GL_Action = ?glAction,Captured_By = '" & (Offset * -1).ToString(CultureInfo.InvariantCulture) & "',User_ID = ?userid;", _connection, transaction)
                 _command.Parameters.AddWithValue("?ledgerName", AccountCode)
                 _command.Parameters.AddWithValue("?glAction", DocumentType)
-                _command.Parameters.AddWithValue("?userid", SqlHelper.CleanValue(CashierId))
+                _command.Parameters.AddWithValue("?userid", SqlHelper.ToDbValue(CashierId))
                 If _command.ExecuteNonQuery = 0 Then
                     TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Critical", "Error Updating Franchise Ledger Account", "TransactionsVoid", "Transactions", 2981).Message, "Error Updating Franchise Ledger Account", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
                     Return False

@@ -125,7 +125,7 @@ Partial Public NotInheritable Class SalesJournal
     Public [Operator] As String
     Public Header As String
     Public Footer As String
-    Public Memo As String
+    Public Reference As String
     Public Comment As String
     Public Attachment As String
     Public Location2 As String
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class SalesJournal
     Public Interest As Double
     Public Term As Integer
     Public Plan As String
-    Public Tier As String
+    Public Schedule As String
     Public Cap As Double
     Public Floor As Double
     Public Ceiling As Double
@@ -191,6 +191,8 @@ Partial Public NotInheritable Class SalesJournal
     Public Comments As String
     Public [Alias] As String
     Public Nickname As String
+    Public AreaCode, AreaName, SelectedCode, SelectedName, NewUserName, NewPassword, CurrencyCode, TableName, s_Database_prefix, Company_registration_number As String
+    Public ExchangeRate, ServiceTotal, MaxDiscountPercent, AmountTendered As Double
     Private _lastWeight As Double
     Private _itemCount2 As Integer
 #End Region

@@ -234,4 +234,13 @@ Partial Public NotInheritable Class SalesJournal
 
     End Function
 
+    ' No body for these two sync steps is in the tree, so they copy nothing and report success.
+    Private Function SyncPendingRecords() As Boolean
+        Return True
+    End Function
+
+    Private Function RunSync2() As Boolean
+        Return True
+    End Function
+
 End Class

@@ -13,6 +13,8 @@ Public Class TillEntryForm
     Private oObject As Control
     Private cSpacebarPressed As Boolean
     Private sPrinter As String
+    Private Const gs_DATE_FORMAT As String = "yyyy-MM-dd"
+    Private gsSQLQuery As String
 
 #Region "Form Events"
     ''' <summary>
@@ -98,7 +100,7 @@ Public Class TillEntryForm
             Else
                 With AppContext.Current.MainForm3
                     ' Tells the main form to return to the main menu before this form closes.
-                    .ReturnRequested = True : .CurrentState = TransactionKind.MainMenu
+                    .RepeatMenu = True : .CurrentState = TransactionKind.MainMenu
                 End With
                 Me.Close()
             End If
@@ -229,7 +231,7 @@ Public Class TillEntryForm
                     ' answers Yes.
                     Do
                         For i As Byte = 1 To .SessionCode004
-                            If Left(.SessionText035, 4) = "ITEM" Then
+                            If Strings.Left(.SessionText035, 4) = "ITEM" Then
                                 ' Exit Function returns False here, and the caller then closes the
                                 ' form.
                                 If Not classReport.CreateReportTTXItems(.SessionText035, sPrinter, Sale) Then Exit Function
@@ -322,7 +324,7 @@ Public Class TillEntryForm
         End If
     End Sub
 
-    Private Sub txtReportOption_Enter(sender As Object, e As EventArgs)
+    Private Sub txtReportOption_Enter(sender As Object, e As EventArgs) Handles txtReportOption.Enter
         cSpacebarPressed = False
     End Sub
 

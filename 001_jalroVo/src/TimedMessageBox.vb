@@ -8,13 +8,14 @@ Public NotInheritable Class TimedMessageBox
                 ownerForm.StartPosition = FormStartPosition.Manual
                 ownerForm.Size = New Size(1, 1)
                 Dim screenBounds As Object = SystemInformation.VirtualScreen
-                ownerForm.Location = New Point(CInt(CallByName(screenBounds, "", CallType.Get) + 10), CInt(CallByName(screenBounds, "", CallType.Get) + 10))
+                ownerForm.Location = New Point(CInt(CallByName(screenBounds, "Left", CallType.Get) + 10), CInt(CallByName(screenBounds, "Top", CallType.Get) + 10))
                 ownerForm.TopMost = True
                 ownerForm.Show()
                 If timeoutMs > 0.0F Then
                     tickTimer.Interval = CInt(Math.Min(2147483647.0, Math.Max(1.0, CDbl(timeoutMs))))
                     AddHandler tickTimer.Tick, Sub(sender As Object, e As EventArgs)
                                                    tickTimer.Stop()
+                                                   For Each f As Form In ownerForm.OwnedForms : f.Close() : Next ' Mono's message box is an owned form
                                                    ownerForm.Dispose()
                                                End Sub
                     tickTimer.Start()
@@ -26,5 +27,12 @@ Public NotInheritable Class TimedMessageBox
                 End Try
             End Using
         End Using
+    End Function
+End Class
+
+''' <summary>The till's top-most message box: the timed message box above.</summary>
+Public NotInheritable Class clsTopMostMessageBox
+    Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon, Optional timeoutMs As Single = 0) As DialogResult
+        Return TimedMessageBox.ShowTimedMessageBox(text, caption, buttons, icon, timeoutMs)
     End Function
 End Class

@@ -1,0 +1,1 @@
+Public Class AccessForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class AdminOverrideForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class AreaControl : End Class

@@ -1,0 +1,1 @@
+Public Class AuthorizationForm : Inherits Form : End Class

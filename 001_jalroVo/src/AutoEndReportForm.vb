@@ -1,0 +1,1 @@
+Public Class AutoEndReportForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class BackupProgressForm : Inherits Form : End Class

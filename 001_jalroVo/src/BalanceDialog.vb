@@ -1,0 +1,1 @@
+Public Class BalanceDialog : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class CashDenominationForm : Inherits Form : End Class

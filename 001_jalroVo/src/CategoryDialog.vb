@@ -1,0 +1,1 @@
+Public Class CategoryDialog : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class CompGuidForm : Inherits Form : End Class

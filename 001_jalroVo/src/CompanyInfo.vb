@@ -1,0 +1,1 @@
+Public Class CompanyInfo : End Class

@@ -1,0 +1,1 @@
+Public Class CountSettings : End Class

@@ -1,0 +1,1 @@
+Public Class Counter : End Class

@@ -1,0 +1,1 @@
+Public Class CurrentUserForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class CustomerOrders : Inherits Form : End Class

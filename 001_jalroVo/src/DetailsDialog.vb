@@ -1,0 +1,1 @@
+Public Class DetailsDialog : Inherits Form : End Class

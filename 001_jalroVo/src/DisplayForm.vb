@@ -1,0 +1,1 @@
+Public Class DisplayForm : Inherits Form : End Class

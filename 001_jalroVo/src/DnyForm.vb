@@ -1,0 +1,1 @@
+Public Class DnyForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class EndOfDayForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class EndReportSelectionForm : Inherits Form : End Class

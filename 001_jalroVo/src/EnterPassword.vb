@@ -1,0 +1,1 @@
+Public Class EnterPassword : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class EntrySession : End Class

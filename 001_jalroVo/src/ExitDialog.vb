@@ -1,0 +1,1 @@
+Public Class ExitDialog : Inherits Form : End Class

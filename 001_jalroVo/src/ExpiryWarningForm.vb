@@ -1,0 +1,1 @@
+Public Class ExpiryWarningForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class ExportDialog : Inherits Form : End Class

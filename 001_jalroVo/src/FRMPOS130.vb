@@ -1,0 +1,18 @@
+''' <summary>
+''' End of day. Shown by FRMPOS101 after the cash-up asked for it (iSalesTrans = EndOfDay): runs
+''' POSFunct.UpdateEndOfDayTrans, whose steps write to lblProcess2/lblProcessTime2, leaves the
+''' result in FRMPOS101.bEndOFDayOK and, on success, shows the FRMPOS118 end-of-day message.
+''' </summary>
+Public Class FRMPOS130
+    Private Sub FRMPOS130_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.Dispose()
+    End Sub
+
+    Private Sub FRMPOS130_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        lblProcessTime1.Text = Format(Now, "dd/MM/yyyy HH:mm:ss")
+        Application.DoEvents()
+        FRMPOS101.bEndOFDayOK = FRMPOS101.POSTrans.UpdateEndOfDayTrans()
+        If FRMPOS101.bEndOFDayOK Then FRMPOS118.ShowDialog()
+        Me.Close()
+    End Sub
+End Class

@@ -1,0 +1,1 @@
+Public Class ItemOptionsForm : Inherits Form : End Class

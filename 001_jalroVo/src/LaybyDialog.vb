@@ -1,0 +1,1 @@
+Public Class LaybyDialog : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class LoginMenu : End Class

@@ -1,0 +1,1 @@
+Public Class ManagerApprovalForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class MerchantForm : Inherits Form : End Class

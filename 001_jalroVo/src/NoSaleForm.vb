@@ -1,0 +1,1 @@
+Public Class NoSaleForm : Inherits Form : End Class

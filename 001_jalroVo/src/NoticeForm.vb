@@ -1,0 +1,1 @@
+Public Class NoticeForm : Inherits Form : End Class

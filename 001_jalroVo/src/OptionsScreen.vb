@@ -1,0 +1,1 @@
+Public Class OptionsScreen : Inherits Form : End Class

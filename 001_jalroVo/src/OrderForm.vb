@@ -1,0 +1,1 @@
+Public Class OrderForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class PayingBill : Inherits Form : End Class

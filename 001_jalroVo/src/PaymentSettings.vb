@@ -1,0 +1,1 @@
+Public Class PaymentSettings : End Class

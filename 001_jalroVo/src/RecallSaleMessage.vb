@@ -1,0 +1,1 @@
+Public Class RecallSaleMessage : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class ResidentForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class RestrictionForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class SearchScreen : Inherits Form : End Class

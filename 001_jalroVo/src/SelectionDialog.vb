@@ -1,0 +1,1 @@
+Public Class SelectionDialog : Inherits Form : End Class

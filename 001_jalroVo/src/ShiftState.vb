@@ -1,0 +1,1 @@
+Public Class ShiftState : End Class

@@ -1,0 +1,1 @@
+Public Class SideForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class SummaryForm : Inherits Form : End Class

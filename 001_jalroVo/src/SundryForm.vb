@@ -1,0 +1,1 @@
+Public Class SundryForm : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class TenderDialog : Inherits Form : End Class

@@ -1,0 +1,1 @@
+Public Class ToolbarForm : Inherits Form : End Class

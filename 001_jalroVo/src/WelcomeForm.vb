@@ -1,0 +1,1 @@
+Public Class WelcomeForm : Inherits Form : End Class

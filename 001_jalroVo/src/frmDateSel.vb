@@ -1,0 +1,1 @@
+Public Class frmDateSel : Inherits Form : End Class

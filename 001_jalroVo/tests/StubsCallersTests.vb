@@ -1,0 +1,77 @@
+Imports DPUruNet
+
+''' <summary>Jobs that run through the stand-ins in stubs/: the database backup (MySqlBackup), fingerprint log-in (DPUruNet).</summary>
+Public Class StubsCallersTests
+    Private Const Server As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;"
+
+    Private Shared Sub Sql(db As String, ParamArray statements As String())
+        Using c As New MySqlConnection(Server & "database=" & db)
+            c.Open()
+            For Each s In statements
+                Using cmd As New MySqlCommand(s, c)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ' The last column of the first row.
+    Private Shared Function Scalar(db As String, sql As String) As String
+        Using c As New MySqlConnection(Server & "database=" & db)
+            c.Open()
+            Using r = New MySqlCommand(sql, c).ExecuteReader()
+                r.Read()
+                Return r(r.FieldCount - 1).ToString()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Answers each message box the program shows with Yes (OK boxes take it as OK), while the timer runs.</summary>
+    Private Shared Function AnswerBoxes() As Timer
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
+                                   f.DialogResult = DialogResult.Yes
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Sub Pump(until As Func(Of Boolean))
+        For i = 1 To 100
+            Application.DoEvents()
+            If until() Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BackupFormWritesAFileThatLoadsBackWithTheSameRows()
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "stubs-backup")
+        If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        IO.Directory.CreateDirectory(dir)
+        Sql("mysql", "DROP DATABASE IF EXISTS t_stubs_bk", "CREATE DATABASE t_stubs_bk", "DROP DATABASE IF EXISTS t_stubs_bk2", "CREATE DATABASE t_stubs_bk2")
+        Sql("t_stubs_bk", "CREATE TABLE systemsettings (Id VARCHAR(30))", "CREATE TABLE location (Id VARCHAR(30))",
+            "CREATE TABLE item (id INT AUTO_INCREMENT PRIMARY KEY, name VARCHAR(40), price DECIMAL(10,2), pic BLOB, sold DATETIME)",
+            "INSERT INTO item (name, price, pic, sold) VALUES ('it''s \\ ""one""', 1.5, X'00FF275C', '2024-02-29 23:59:59'), ('ünï; €', NULL, '', NULL), (NULL, 0, NULL, '0000-00-00')",
+            "CREATE TABLE note (t TEXT)", "INSERT INTO note VALUES ('a;b\nc\0d')")
+        AppConfig.ConnectionString = Server & "database=t_stubs_bk"
+        AppConfig.SettingText01 = "1" : AppConfig.SettingText62 = "" : AppConfig.SettingText63 = dir : AppConfig.SettingText64 = "3306" : AppConfig.SettingText65 = "1"
+        Dim answer = AnswerBoxes()
+        Dim f As New BackupForm()
+        f.Show()
+        Pump(Function() f.Controls.Find("DatabaseTextBox", True)(0).Text <> "")
+        CType(f.Controls.Find("BackupButton", True)(0), Button).PerformClick()
+        answer.Stop()
+        Dim dump = IO.Directory.GetFiles(dir, "*.sql").Single()
+        Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mariadb", "-h 127.0.0.1 -ujalrovo -pjalrovo t_stubs_bk2 -e ""source " & dump & """") With {.UseShellExecute = False})
+        p.WaitForExit()
+        Assert.Equal(0, p.ExitCode)
+        Assert.Equal("3", Scalar("t_stubs_bk2", "SELECT COUNT(*) FROM item"))
+        For Each t In {"item", "note", "systemsettings", "location"}
+            Assert.Equal(Scalar("t_stubs_bk", "SELECT COUNT(*) FROM " & t), Scalar("t_stubs_bk2", "SELECT COUNT(*) FROM " & t))
+            Assert.Equal(Scalar("t_stubs_bk", "CHECKSUM TABLE " & t), Scalar("t_stubs_bk2", "CHECKSUM TABLE " & t))
+        Next
+    End Sub
+End Class

@@ -1,0 +1,136 @@
+Imports System.IO
+Imports System.Runtime.CompilerServices
+Imports jalroVo
+
+''' <summary>
+''' The till's dialogs (FRMPOS103-169) opened as the till opens them, on a fresh scratch database
+''' t_tilldialogs loaded from db/schema.sql. Dialogs are driven while they are shown modally.
+''' </summary>
+Public Class TillDialogsTests
+    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_tilldialogs"
+    Private ReadOnly PrinterDir As String = Path.Combine(Path.GetTempPath(), "t_tilldialogs_printer")
+    ''' <summary>Captions and texts of the message boxes shown, one entry per box.</summary>
+    Private ReadOnly Boxes As New List(Of String)
+    Private Answer As DialogResult = DialogResult.Yes
+    ''' <summary>The program's default form instances (My.Forms), late bound.</summary>
+    Private Shared ReadOnly Till As Object = GetType(FRMPOS101).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+
+    Public Sub New()
+        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
+            c.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tilldialogs; CREATE DATABASE t_tilldialogs; USE t_tilldialogs; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
+        End Using
+        If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
+        Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
+        gsmySQLConnectString = Cs : gsmySQLStockConnectString = Cs
+        gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1"
+        giRecordLimitInd = 100 : gsSystemAccPeriod = "P1" : gdSYSCoExpDate = Today
+        Sql("INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 10 DAY)",
+            "INSERT INTO TILLM (CO,TILLNO,TILLVAL,CASHUP,INUSE) VALUES ('01',1,0,0,'Y')")
+        With Till.FRMPOS100
+            .iSalesTrans = SalesTrans.CashSale : .sDrawerIntf = "None" : .sUserDeactivateGratuity = "Y"
+        End With
+        With Till.FRMPOS101.POSTrans
+            .sPOSCo = "01" : .sDebCo = "01" : .sStkCo = "01" : .sVATIndicator = "I"
+            .aPaymType(0, 0) = "CASH" : .aPaymType(0, 3) = "Y"
+        End With
+        If Till.FRMPOS101.mySQLconn.State <> ConnectionState.Open Then Till.FRMPOS101.mySQLconn = New MySqlConnection(Cs) : Till.FRMPOS101.mySQLconn.Open()
+    End Sub
+
+    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
+    End Function
+
+    Private Shared Sub Sql(ParamArray statements As String())
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            For Each s In statements
+                Call New MySqlCommand(s, c).ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(query As String) As String
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar())
+        End Using
+    End Function
+
+    Private Function Printed() As String
+        Return If(Directory.Exists(PrinterDir), String.Join("", Directory.GetFiles(PrinterDir).Select(AddressOf File.ReadAllText)), "")
+    End Function
+
+    ''' <summary>
+    ''' While the code under test runs: acts once on each dialog in steps, in turn, as soon as it is
+    ''' shown; answers every message box with Answer, noting its text in Boxes.
+    ''' </summary>
+    Private Function Drive(ParamArray steps As Action(Of Form)()) As Timer
+        Dim done As New HashSet(Of Form), i As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       Boxes.Add(f.Text & ": " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
+                                       f.DialogResult = Answer
+                                   ElseIf i < steps.Length AndAlso f.Visible AndAlso f.GetType().Assembly Is GetType(FRMPOS101).Assembly AndAlso Not done.Contains(f) AndAlso f IsNot Till.FRMPOS101 Then
+                                       done.Add(f) : i += 1 : steps(i - 1)(f)
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        DirectCast(f.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
+
+    Private Shared Sub Type(f As Form, name As String, text As String)
+        f.Controls.Find(name, True)(0).Text = text
+    End Sub
+
+    <Fact>
+    Public Sub TenderCashPaysTheSaleAndGivesChange()
+        Till.FRMPOS101.dGrandTotal = 18.4D : Till.FRMPOS101.POSTrans.dGrandTotal = 18.4
+        Using Drive(Sub(f)
+                        Type(f, "txtPaymAmnt1", "20")
+                        Click(f, "btnContinue")
+                    End Sub)
+            Till.FRMPOS104.ShowDialog()
+        End Using
+        Assert.True(Till.FRMPOS101.bTendered)
+        Assert.Equal(1.6, Till.FRMPOS101.dChange, 2)
+        Assert.Equal("20", Till.FRMPOS101.POSTrans.aPaymType(0, 2))
+    End Sub
+
+    <Fact>
+    Public Sub TenderShortOfTheTotalIsRefused()
+        Till.FRMPOS101.dGrandTotal = 18.4D : Till.FRMPOS101.POSTrans.dGrandTotal = 18.4
+        Using Drive(Sub(f)
+                        Type(f, "txtPaymAmnt1", "10")
+                        Click(f, "btnContinue")
+                        Click(f, "btnClose")
+                    End Sub)
+            Till.FRMPOS104.ShowDialog()
+        End Using
+        Assert.False(Till.FRMPOS101.bTendered)
+        Assert.Contains(Boxes, Function(b) b.Contains("Insufficient funds"))
+    End Sub
+
+    <Fact>
+    Public Sub TillDrawingIsSavedAndPrinted()
+        Sql("INSERT INTO DRAWEXPM (EXPC,EDESCR) VALUES ('MILK','MILK FOR STAFF')")
+        Till.FRMPOS100.iSalesTrans = SalesTrans.TillDraw
+        Till.FRMPOS100.sTillDrawPrint = "A" : Till.FRMPOS100.sTillDrawPrinterIntf = "SLIP1" : Till.FRMPOS100.sTillDrawFormType = "Slip1" : Till.FRMPOS100.iTillDrawCopies = 1
+        Using Drive(Sub(f)
+                        Type(f, "txtDrawAmnt", "12.50")
+                        Type(f, "txtDrawDetails", "2 litres")
+                        Click(f, "btnContinue")
+                    End Sub, Sub(f) Click(f, "btnExp1"))
+            Till.FRMPOS140.ShowDialog()
+        End Using
+        Assert.Equal("12.5000", Scalar("SELECT AMNTINCL FROM DRAWEXPDT WHERE EXPCODE = 'MILK' AND TILLNO = 1"))
+        Assert.Contains("MILK", Printed())
+    End Sub
+End Class

@@ -1,0 +1,165 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports jalroVo
+
+''' <summary>
+''' The program's start: the login FRMPOS100 as the program starts it (its default instance, settings
+''' from the shipped mySQL.ini), and the till FRMPOS101 as the login opens it, on a scratch database
+''' t_tillstart loaded from db/schema.sql. Forms are driven while they are shown modally.
+''' </summary>
+Public Class TillStartTests
+    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_tillstart"
+    Private ReadOnly PrinterDir As String = Path.Combine(Path.GetTempPath(), "t_tillstart_printer")
+    ''' <summary>Texts of the message boxes shown, one entry per box.</summary>
+    Private ReadOnly Boxes As New List(Of String)
+
+    Public Sub New()
+        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
+            c.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tillstart; CREATE DATABASE t_tillstart; USE t_tillstart; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
+            Call New MySqlCommand("USE t_tillstart; " &
+                "INSERT INTO COMAST (CO,CONAME,EXPDATE,TAXIND,CHARGEVAT,STKSEARCH,ACCPERIOD,RECLIMIT) VALUES ('01','TEST SHOP',CURDATE() + INTERVAL 1 YEAR,'I','Y','N','P1',100);" &
+                "INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 20 DAY);" &
+                "INSERT INTO USERM (USERC,UNAME,PWD,PWDEXP,STATUS,DRAWER,POSPRINTER,POSPRNT,POSCOPY,POSFORM,SLIPLOGO) VALUES ('U1','ANNE',SHA1('secret'),CURDATE() + INTERVAL 30 DAY,'A','None','SLIP1','A',1,'Slip Paper Form 1','N');" &
+                "INSERT INTO TILLM (CO,TILLNO,STATUS,INUSE) VALUES ('01',1,'A','N');" &
+                "INSERT INTO POSPARAM (CO,CASHSALEMOVE) VALUES ('01','Y'); INSERT INTO STKPARAM (CO,ADJMOVE) VALUES ('01','Y');" &
+                "INSERT INTO TAXM (CO,TAXC,TAXPCT) VALUES ('01','S',15); INSERT INTO PAYMTM (CO,PAYMC,DRAWER,SEQ) VALUES ('01','CASH','Y',1);" &
+                "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','COLA','600111','COLA 330ML','S',1,1,'A',10,11.5,10,'Y','Y')", c).ExecuteNonQuery()
+        End Using
+        If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
+        Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
+    End Sub
+
+    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
+    End Function
+
+    Private Shared Function Scalar(query As String) As String
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar())
+        End Using
+    End Function
+
+    ''' <summary>The program's default instance of a form (My.Forms), as the program's own code reaches it.</summary>
+    Private Shared Function Frm(name As String) As Form
+        Dim myForms = GetType(FRMPOS100).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return DirectCast(myForms.GetType().GetProperty(name).GetValue(myForms), Form)
+    End Function
+
+    Private Shared Function Ctl(f As Form, name As String) As Control
+        Return f.Controls.Find(name, True)(0)
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        DirectCast(Ctl(f, name), Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Logs in through the login screen with the password given, while each form of the program shown
+    ''' after it gets the next step in turn (run after the current event, so a dialog a step opens is
+    ''' driven by the next step) and every message box is noted in Boxes and closed.
+    ''' </summary>
+    Private Sub LogIn(password As String, ParamArray steps As Action(Of Form)())
+        Dim login As Form = Frm("FRMPOS100"), done As New HashSet(Of Form), i As Integer
+        login.Show()
+        Assert.Equal("server=127.0.0.1;port=3306;database=jalrovo;user id=jalrovo;password=jalrovo", GlbConst.gsmySQLConnectString)
+        GlbConst.gsmySQLConnectString = Cs : GlbConst.gsmySQLStockConnectString = Cs
+        Ctl(login, "txtUserCode").Text = "U1"
+        Ctl(login, "txtPassword").Text = password
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType().Name.Contains("MessageBox") Then
+                                           Boxes.Add(String.Join(" ", f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
+                                           f.DialogResult = DialogResult.OK
+                                       ElseIf i < steps.Length AndAlso f.Visible AndAlso f IsNot login AndAlso f.GetType().Assembly Is login.GetType().Assembly AndAlso done.Add(f) Then
+                                           Dim fStep As Action(Of Form) = steps(i)
+                                           i += 1
+                                           f.BeginInvoke(New Action(Sub() fStep(f)))
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            Click(login, "btnLogin")
+        End Using
+        Assert.True(login.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Login_RightPasswordOpensTheTill_WrongOneIsRefused()
+        Dim till As Form = Nothing
+        LogIn("wrong")
+        Assert.Contains(Boxes, Function(b) b.Contains("Invalid user code or password"))
+        LogIn("secret", Sub(f)
+                            till = f
+                            Click(f, "btnLogout")
+                        End Sub)
+        Assert.Equal("FRMPOS101", till.Name)
+        Assert.Equal("ANNE", GlbConst.gsUserName)
+        Assert.Equal("N", Scalar("SELECT INUSE FROM TILLM WHERE CO = '01' AND TILLNO = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub Login_ExpiredLicenceIsRefused()
+        Scalar("UPDATE COMAST SET EXPDATE = CURDATE() - INTERVAL 1 DAY")
+        LogIn("secret")
+        Assert.Contains(Boxes, Function(b) b.Contains("LICENCE EXIPRED"))
+        Assert.Equal("N", Scalar("SELECT INUSE FROM TILLM WHERE CO = '01' AND TILLNO = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub Tender_SavesAndPrintsTheSale()
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f)
+                  Ctl(f, "txtPaymAmnt1").Text = "20"
+                  Click(f, "btnContinue")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
+        Assert.Equal("COLA", Scalar("SELECT STCODE FROM POSINVDT WHERE CO = '01'"))
+        Assert.Contains("COLA 330ML", String.Join("", Directory.GetFiles(PrinterDir).Select(AddressOf File.ReadAllText)))
+    End Sub
+
+    <Fact>
+    Public Sub Scan_UnknownBarcodeAddsNoLine()
+        Dim notFound As String = "", lines As Integer = -1
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "999999"
+                  Click(f, "btnScan")
+                  lines = DirectCast(Ctl(f, "grdSale"), DataGridView).RowCount
+                  Click(f, "btnLogout")
+              End Sub,
+              Sub(f)
+                  notFound = Ctl(f, "btnItemNotFound").Text
+                  f.Close()
+              End Sub)
+        Assert.Contains("ITEM NOT FOUND", notFound)
+        Assert.Equal(0, lines)
+    End Sub
+
+    <Fact>
+    Public Sub MultipleQty_EmptyIsRefused_NumberSetsTheNextLine()
+        Dim qty As Object = Nothing
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnQty")
+                  Ctl(f, "txtScan").Text = "3"
+                  Click(f, "btnQty")
+                  Ctl(f, "txtScan").Text = "COLA"
+                  Click(f, "btnScan")
+                  qty = DirectCast(Ctl(f, "grdSale"), DataGridView)("QTY", 0).Value
+                  Click(f, "btnLogout")
+              End Sub)
+        Assert.Contains(Boxes, Function(b) b.Contains("valid quantity"))
+        Assert.Equal(3.0, CDbl(qty))
+    End Sub
+End Class
