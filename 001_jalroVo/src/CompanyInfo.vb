@@ -1,1 +1,4 @@
-Public Class CompanyInfo : End Class
+' Written from its callers (salesforms helper): only the members they use.
+Public Class CompanyInfo
+    Public starting_Card_Values As String
+End Class

@@ -1,1 +1,4 @@
-Public Class ItemOptionsForm : Inherits Form : End Class
+' Written from its callers (salesforms helper): only the members they use.
+Public Class ItemOptionsForm : Inherits Form
+    Public OptionIndex As Integer
+End Class

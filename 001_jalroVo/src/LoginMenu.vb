@@ -1,1 +1,4 @@
-Public Class LoginMenu : End Class
+' Written from its callers (salesforms helper): only the members they use.
+Public Class LoginMenu
+    Public StubModule As Boolean
+End Class

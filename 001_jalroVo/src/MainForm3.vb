@@ -10,6 +10,30 @@ Partial Public NotInheritable Class MainForm3
     ''' Nothing gives the enum its zero value until the Shown handler sets a real state.
     ''' </summary>
     Public CurrentState As TransactionKind = Nothing
+    ' Other files name CurrentState so.
+    Public Property CurrentTransactionKind As TransactionKind
+        Get
+            Return CurrentState
+        End Get
+        Set(value As TransactionKind)
+            CurrentState = value
+        End Set
+    End Property
+    Public Property MiscOptionsVal As TransactionKind
+        Get
+            Return CurrentState
+        End Get
+        Set(value As TransactionKind)
+            CurrentState = value
+        End Set
+    End Property
+    Public ReadOnly OrderSettings As New OrderSettings
+    Public DescriptionMode, UserRole, cwl, UserCode, StationName As String
+    Public LookupAccepted, PosClosed As Boolean
+    Public CashDifference As Double
+    Public ReadOnly CurrentShift As ShiftState = AppContext.Current.ShiftState
+    Public Class LookupOrder : Public SelectedItemName As String, ItemsConfirmed As Boolean : End Class
+    Public ReadOnly Order As New LookupOrder
     Public RepeatMenu As Boolean
     Public _showReports As Boolean
 

@@ -6,7 +6,7 @@ Partial Public NotInheritable Class MainForm4
     ''' method's converted amount into its detail row, computes the change, locks the inputs, and
     ''' may close the form. Any failed check returns early, before anything is locked.
     ''' </summary>
-    Private Sub SubmitClick(sender As Object, e As EventArgs)
+    Private Sub SubmitClick(sender As Object, e As EventArgs) Handles Button12.Click
 
         If Button12.Enabled Then
             Dim bs As SalesForm2

@@ -50,191 +50,191 @@ Partial Public NotInheritable Class MainForm4
                     ' ever makes controls visible and never hides them, so slots shown by an
                     ' earlier call stay visible.
                     If (strDescription <> String.Empty) Then
-                        GetButton15().Visible = True
+                        Button15.Visible = True
                         ' Tag keeps the raw description even when the caption below is replaced,
                         ' so code reading Tag sees the session text, not the display caption.
-                        GetButton15().Tag = strDescription
-                        GetButton15().Text = strDescription
+                        Button15.Tag = strDescription
+                        Button15.Text = strDescription
 
-                        GetTextBox05().Visible = True
+                        TextBox05.Visible = True
                         ' The text box carries the slot's display format in AccessibleDescription
                         ' rather than in its text.
-                        GetTextBox05().AccessibleDescription = strDisplayFormat
+                        TextBox05.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton15().Text = CallerInspector.GetText(-599105977)
+                            Button15.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton15().Text = CallerInspector.GetText(-599106001)
+                            Button15.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton15().Text = CallerInspector.GetText(-599106038)
+                            Button15.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton15().Text = CallerInspector.GetText(-599105804)
+                            Button15.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
                 Case 2
                     If (strDescription <> String.Empty) Then
-                        GetButton16().Visible = True
-                        GetButton16().Tag = strDescription
-                        GetButton16().Text = strDescription
+                        Button16.Visible = True
+                        Button16.Tag = strDescription
+                        Button16.Text = strDescription
 
-                        GetTextBox01().Visible = True
-                        GetTextBox01().AccessibleDescription = strDisplayFormat
+                        TextBox01.Visible = True
+                        TextBox01.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton16().Text = CallerInspector.GetText(-599105977)
+                            Button16.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton16().Text = CallerInspector.GetText(-599106001)
+                            Button16.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton16().Text = CallerInspector.GetText(-599106038)
+                            Button16.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton16().Text = CallerInspector.GetText(-599105804)
+                            Button16.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
 
                 Case 3
                     If (strDescription <> String.Empty) Then
-                        GetButton17().Visible = True
-                        GetButton17().Tag = strDescription
-                        GetButton17().Text = strDescription
+                        Button17.Visible = True
+                        Button17.Tag = strDescription
+                        Button17.Text = strDescription
 
-                        GetTextBox02().Visible = True
-                        GetTextBox02().AccessibleDescription = strDisplayFormat
+                        TextBox02.Visible = True
+                        TextBox02.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton17().Text = CallerInspector.GetText(-599105977)
+                            Button17.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton17().Text = CallerInspector.GetText(-599106001)
+                            Button17.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton17().Text = CallerInspector.GetText(-599106038)
+                            Button17.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton17().Text = CallerInspector.GetText(-599105804)
+                            Button17.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
                 Case 4
                     If (strDescription <> String.Empty) Then
-                        GetButton18().Visible = True
-                        GetButton18().Tag = strDescription
-                        GetButton18().Text = strDescription
+                        Button18.Visible = True
+                        Button18.Tag = strDescription
+                        Button18.Text = strDescription
 
-                        GetTextBox03().Visible = True
-                        GetTextBox03().AccessibleDescription = strDisplayFormat
+                        TextBox03.Visible = True
+                        TextBox03.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton18().Text = CallerInspector.GetText(-599105977)
+                            Button18.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton18().Text = CallerInspector.GetText(-599106001)
+                            Button18.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton18().Text = CallerInspector.GetText(-599106038)
+                            Button18.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton18().Text = CallerInspector.GetText(-599105804)
+                            Button18.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
 
                 Case 5
                     If (strDescription <> String.Empty) Then
-                        GetButton19().Visible = True
-                        GetButton19().Tag = strDescription
-                        GetButton19().Text = strDescription
+                        Button19.Visible = True
+                        Button19.Tag = strDescription
+                        Button19.Text = strDescription
 
-                        GetTextBox04().Visible = True
-                        GetTextBox04().AccessibleDescription = strDisplayFormat
+                        TextBox04.Visible = True
+                        TextBox04.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton19().Text = CallerInspector.GetText(-599105977)
+                            Button19.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton19().Text = CallerInspector.GetText(-599106001)
+                            Button19.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton19().Text = CallerInspector.GetText(-599106038)
+                            Button19.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton19().Text = CallerInspector.GetText(-599105804)
+                            Button19.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
 
                 Case 6
                     If (strDescription <> String.Empty) Then
-                        GetButton20().Visible = True
-                        GetButton20().Tag = strDescription
-                        GetButton20().Text = strDescription
+                        Button20.Visible = True
+                        Button20.Tag = strDescription
+                        Button20.Text = strDescription
 
-                        GetTextBox07().Visible = True
-                        GetTextBox07().AccessibleDescription = strDisplayFormat
+                        TextBox07.Visible = True
+                        TextBox07.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton20().Text = CallerInspector.GetText(-599105977)
+                            Button20.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton20().Text = CallerInspector.GetText(-599106001)
+                            Button20.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton20().Text = CallerInspector.GetText(-599106038)
+                            Button20.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton20().Text = CallerInspector.GetText(-599105804)
+                            Button20.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
 
                 Case 7
                     If (strDescription <> String.Empty) Then
-                        GetButton23().Visible = True
-                        GetButton23().Tag = strDescription
-                        GetButton23().Text = strDescription
+                        Button23.Visible = True
+                        Button23.Tag = strDescription
+                        Button23.Text = strDescription
 
-                        GetTextBox08().Visible = True
-                        GetTextBox08().AccessibleDescription = strDisplayFormat
+                        TextBox08.Visible = True
+                        TextBox08.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton23().Text = CallerInspector.GetText(-599105977)
+                            Button23.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton23().Text = CallerInspector.GetText(-599106001)
+                            Button23.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton23().Text = CallerInspector.GetText(-599106038)
+                            Button23.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton23().Text = CallerInspector.GetText(-599105804)
+                            Button23.Text = CallerInspector.GetText(-599105804)
                         End If
 
                     End If
@@ -242,27 +242,27 @@ Partial Public NotInheritable Class MainForm4
 
                 Case 8
                     If (strDescription <> String.Empty) Then
-                        GetButton24().Visible = True
-                        GetButton24().Tag = strDescription
-                        GetButton24().Text = strDescription
+                        Button24.Visible = True
+                        Button24.Tag = strDescription
+                        Button24.Text = strDescription
 
-                        GetTextBox09().Visible = True
-                        GetTextBox09().AccessibleDescription = strDisplayFormat
+                        TextBox09.Visible = True
+                        TextBox09.AccessibleDescription = strDisplayFormat
 
                         If (strDescription = CallerInspector.GetText(-599105977)) Then
-                            GetButton24().Text = CallerInspector.GetText(-599105977)
+                            Button24.Text = CallerInspector.GetText(-599105977)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106000)) Then
-                            GetButton24().Text = CallerInspector.GetText(-599106001)
+                            Button24.Text = CallerInspector.GetText(-599106001)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599106031)) Then
-                            GetButton24().Text = CallerInspector.GetText(-599106038)
+                            Button24.Text = CallerInspector.GetText(-599106038)
                         End If
 
                         If (strDescription = CallerInspector.GetText(-599105799)) Then
-                            GetButton24().Text = CallerInspector.GetText(-599105804)
+                            Button24.Text = CallerInspector.GetText(-599105804)
                         End If
 
 
@@ -282,145 +282,145 @@ Partial Public NotInheritable Class MainForm4
     ''' other boxes LightGoldenrodYellow, then focuses it. sender and e are not read, so callers may
     ''' pass any button and Nothing.
     ''' </summary>
-    Private Sub SelectSlotOne(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox05()
-        GetTextBox05().BackColor = Color.WhiteSmoke
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
+    Private Sub SelectSlotOne(sender As Object, e As EventArgs) Handles Button15.Click
+        _activeBox = TextBox05
+        TextBox05.BackColor = Color.WhiteSmoke
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
         ' TextBox06 and TextBox10 belong to no populated slot but are reset here so that only one
         ' box of the ten stays highlighted.
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox05().Focus()
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox05.Focus()
     End Sub
 
-    Private Sub SelectSlotTwo(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox01()
-        GetTextBox01().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().Focus()
+    Private Sub SelectSlotTwo(sender As Object, e As EventArgs) Handles Button16.Click
+        _activeBox = TextBox01
+        TextBox01.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox01.Focus()
     End Sub
 
-    Private Sub SelectSlotThree(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox02()
-        GetTextBox02().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().Focus()
+    Private Sub SelectSlotThree(sender As Object, e As EventArgs) Handles Button17.Click
+        _activeBox = TextBox02
+        TextBox02.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox02.Focus()
     End Sub
 
-    Private Sub SelectSlotFour(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox03()
-        GetTextBox03().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().Focus()
+    Private Sub SelectSlotFour(sender As Object, e As EventArgs) Handles Button18.Click
+        _activeBox = TextBox03
+        TextBox03.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox03.Focus()
     End Sub
 
-    Private Sub SelectSlotFive(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox04()
-        GetTextBox04().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().Focus()
+    Private Sub SelectSlotFive(sender As Object, e As EventArgs) Handles Button19.Click
+        _activeBox = TextBox04
+        TextBox04.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox04.Focus()
     End Sub
 
     ''' <summary>
     ''' Targets TextBox06, which PopulateSlots never fills; it is reached from RouteSlotSelection
     ''' with Button21.
     ''' </summary>
-    Private Sub SelectSlotNine(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox06()
-        GetTextBox06().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().Focus()
+    Private Sub SelectSlotNine(sender As Object, e As EventArgs) Handles Button21.Click
+        _activeBox = TextBox06
+        TextBox06.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox06.Focus()
     End Sub
 
-    Private Sub SelectSlotSix(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox07()
-        GetTextBox07().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().Focus()
+    Private Sub SelectSlotSix(sender As Object, e As EventArgs) Handles Button22.Click
+        _activeBox = TextBox07
+        TextBox07.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox07.Focus()
     End Sub
 
-    Private Sub SelectSlotSeven(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox08()
-        GetTextBox08().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().Focus()
+    Private Sub SelectSlotSeven(sender As Object, e As EventArgs) Handles Button23.Click
+        _activeBox = TextBox08
+        TextBox08.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox09.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox08.Focus()
     End Sub
 
-    Private Sub SelectSlotEight(sender As Object, e As EventArgs)
-        _activeBox = GetTextBox09()
-        GetTextBox09().BackColor = Color.WhiteSmoke
-        GetTextBox05().BackColor = Color.LightGoldenrodYellow
-        GetTextBox01().BackColor = Color.LightGoldenrodYellow
-        GetTextBox02().BackColor = Color.LightGoldenrodYellow
-        GetTextBox03().BackColor = Color.LightGoldenrodYellow
-        GetTextBox04().BackColor = Color.LightGoldenrodYellow
-        GetTextBox07().BackColor = Color.LightGoldenrodYellow
-        GetTextBox08().BackColor = Color.LightGoldenrodYellow
-        GetTextBox06().BackColor = Color.LightGoldenrodYellow
-        GetTextBox10().BackColor = Color.LightGoldenrodYellow
-        GetTextBox09().Focus()
+    Private Sub SelectSlotEight(sender As Object, e As EventArgs) Handles Button24.Click
+        _activeBox = TextBox09
+        TextBox09.BackColor = Color.WhiteSmoke
+        TextBox05.BackColor = Color.LightGoldenrodYellow
+        TextBox01.BackColor = Color.LightGoldenrodYellow
+        TextBox02.BackColor = Color.LightGoldenrodYellow
+        TextBox03.BackColor = Color.LightGoldenrodYellow
+        TextBox04.BackColor = Color.LightGoldenrodYellow
+        TextBox07.BackColor = Color.LightGoldenrodYellow
+        TextBox08.BackColor = Color.LightGoldenrodYellow
+        TextBox06.BackColor = Color.LightGoldenrodYellow
+        TextBox10.BackColor = Color.LightGoldenrodYellow
+        TextBox09.Focus()
     End Sub
 
     ''' <summary>
@@ -436,36 +436,36 @@ Partial Public NotInheritable Class MainForm4
 
         ' A name matching none of the ten boxes does nothing, leaving the active box and colors
         ' unchanged.
-        If k = GetTextBox05().Name Then
-            SelectSlotOne(GetButton15(), Nothing)
+        If k = TextBox05.Name Then
+            SelectSlotOne(Button15, Nothing)
 
-        ElseIf k = GetTextBox01().Name Then
-            SelectSlotTwo(GetButton16(), Nothing)
+        ElseIf k = TextBox01.Name Then
+            SelectSlotTwo(Button16, Nothing)
 
-        ElseIf k = GetTextBox02().Name Then
-            SelectSlotThree(GetButton17(), Nothing)
+        ElseIf k = TextBox02.Name Then
+            SelectSlotThree(Button17, Nothing)
 
-        ElseIf k = GetTextBox03().Name Then
-            SelectSlotFour(GetButton18(), Nothing)
+        ElseIf k = TextBox03.Name Then
+            SelectSlotFour(Button18, Nothing)
 
-        ElseIf k = GetTextBox04().Name Then
-            SelectSlotFive(GetButton19(), Nothing)
+        ElseIf k = TextBox04.Name Then
+            SelectSlotFive(Button19, Nothing)
 
-        ElseIf k = GetTextBox07().Name Then
-            SelectSlotSix(GetButton20(), Nothing)
+        ElseIf k = TextBox07.Name Then
+            SelectSlotSix(Button20, Nothing)
 
-        ElseIf k = GetTextBox08().Name Then
-            SelectSlotSeven(GetButton23(), Nothing)
+        ElseIf k = TextBox08.Name Then
+            SelectSlotSeven(Button23, Nothing)
 
-        ElseIf k = GetTextBox09().Name Then
-            SelectSlotEight(GetButton24(), Nothing)
+        ElseIf k = TextBox09.Name Then
+            SelectSlotEight(Button24, Nothing)
 
-        ElseIf k = GetTextBox06().Name Then
-            SelectSlotNine(GetButton21(), Nothing)
+        ElseIf k = TextBox06.Name Then
+            SelectSlotNine(Button21, Nothing)
 
-        ElseIf k = GetTextBox10().Name Then
+        ElseIf k = TextBox10.Name Then
             ' TextBox10 is routed to HighlightFields instead of a SelectSlot handler.
-            HighlightFields(GetButton25(), Nothing)
+            HighlightFields(Button25, Nothing)
         End If
 
     End Sub

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class MainForm4
     Inherits Form
 
-    Private Sub FilterKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub FilterKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox01.KeyPress, TextBox02.KeyPress, TextBox03.KeyPress, TextBox04.KeyPress, TextBox05.KeyPress, TextBox06.KeyPress, TextBox07.KeyPress, TextBox08.KeyPress, TextBox09.KeyPress, TextBox10.KeyPress
         ' Only digits, the dot and backspace get through; any other key is swallowed by setting it
         ' to Chr(0).
         If (e.KeyChar <> Chr(48) And e.KeyChar <> Chr(49) And e.KeyChar <> Chr(50) And e.KeyChar <> Chr(51) And e.KeyChar <> Chr(52) And e.KeyChar <> Chr(53) And e.KeyChar <> Chr(54) And e.KeyChar <> Chr(55) And e.KeyChar <> Chr(56) And e.KeyChar <> Chr(57) And e.KeyChar <> Chr(46) And e.KeyChar <> Chr(8)) Then
@@ -26,7 +26,7 @@ Partial Public NotInheritable Class MainForm4
             End If
         End If
     End Sub
-    Private Sub RecalculateTotals(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub RecalculateTotals(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox05.KeyUp, TextBox01.KeyUp, TextBox02.KeyUp, TextBox03.KeyUp, TextBox04.KeyUp, TextBox07.KeyUp, TextBox08.KeyUp, TextBox09.KeyUp
         If Not IsNumeric(sender.Text) Then
             sender.Text = String.Empty
         End If
@@ -84,7 +84,7 @@ Partial Public NotInheritable Class MainForm4
                 End If
         End Select
     End Sub
-    Private Sub ApplyExtraAmount(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ApplyExtraAmount(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox06.KeyUp
         If Not IsNumeric(sender.Text) Then
             sender.Text = String.Empty
         End If
@@ -108,7 +108,7 @@ Partial Public NotInheritable Class MainForm4
         AppContext.Current.GetSalesForm().TaxAmount = _extraAmount
 
     End Sub
-    Private Sub ApplyQuantity(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ApplyQuantity(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox10.KeyUp
         If Not IsNumeric(sender.Text) Then
             sender.Text = String.Empty
         End If
@@ -262,7 +262,7 @@ L:
         End With
         Return True
     End Function
-    Private Sub HighlightFields(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HighlightFields(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button25.Click
         ' The quantity box becomes the target that RefreshBalance writes into.
         _activeBox = TextBox10
 
@@ -279,7 +279,7 @@ L:
         TextBox10.Focus()
     End Sub
 
-    Private Sub RefreshBalance(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshBalance(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button26.Click
         If Button26.Visible And Button26.Enabled Then
             ' The exact amount is written only while Button26 is visible and enabled, into
             ' whichever box HighlightFields last stored.

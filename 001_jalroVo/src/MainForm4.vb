@@ -4,50 +4,50 @@ Partial Public NotInheritable Class MainForm4
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Private _button01 As Button
-    Private _button02 As Button
-    Private _button03 As Button
-    Private _button04 As Button
-    Private _button05 As Button
-    Private _button06 As Button
-    Private _button07 As Button
-    Private _button08 As Button
-    Private _button09 As Button
-    Private _button10 As Button
-    Private _button11 As Button
-    Private _button12 As Button
-    Private _button13 As Button
-    Private _button14 As Button
-    Private _button15 As Button
-    Private _button16 As Button
-    Private _inputBox1 As TextBox
-    Private _inputBox2 As TextBox
-    Private _button17 As Button
-    Private _label01 As Label
-    Private _inputBox3 As TextBox
-    Private _button18 As Button
-    Private _inputBox4 As TextBox
-    Private _button19 As Button
-    Private _button20 As Button
-    Private _label02 As Label
-    Private _inputBox5 As TextBox
-    Private _label03 As Label
-    Private _label04 As Label
-    Private _label05 As Label
-    Private _label06 As Label
-    Private _label07 As Label
-    Private _label08 As Label
-    Private _inputBox6 As TextBox
-    Private _button21 As Button
-    Private _button22 As Button
-    Private _button23 As Button
-    Private _inputBox7 As TextBox
-    Private _inputBox8 As TextBox
-    Private _button24 As Button
-    Private _inputBox9 As TextBox
-    Private _inputBox10 As TextBox
-    Private _button25 As Button
-    Private _button26 As Button
+    Friend WithEvents Button01 As Button
+    Friend WithEvents Button02 As Button
+    Friend WithEvents Button03 As Button
+    Friend WithEvents Button04 As Button
+    Friend WithEvents Button05 As Button
+    Friend WithEvents Button06 As Button
+    Friend WithEvents Button07 As Button
+    Friend WithEvents Button08 As Button
+    Friend WithEvents Button09 As Button
+    Friend WithEvents Button10 As Button
+    Friend WithEvents Button11 As Button
+    Friend WithEvents Button12 As Button
+    Friend WithEvents Button13 As Button
+    Friend WithEvents Button14 As Button
+    Friend WithEvents Button15 As Button
+    Friend WithEvents Button16 As Button
+    Friend WithEvents TextBox01 As TextBox
+    Friend WithEvents TextBox02 As TextBox
+    Friend WithEvents Button17 As Button
+    Friend WithEvents Label01 As Label
+    Friend WithEvents TextBox03 As TextBox
+    Friend WithEvents Button18 As Button
+    Friend WithEvents TextBox04 As TextBox
+    Friend WithEvents Button19 As Button
+    Friend WithEvents Button20 As Button
+    Friend WithEvents Label02 As Label
+    Friend WithEvents TextBox05 As TextBox
+    Friend WithEvents Label03 As Label
+    Friend WithEvents Label04 As Label
+    Friend WithEvents Label05 As Label
+    Friend WithEvents Label06 As Label
+    Friend WithEvents Label07 As Label
+    Friend WithEvents Label08 As Label
+    Friend WithEvents TextBox06 As TextBox
+    Friend WithEvents Button21 As Button
+    Friend WithEvents Button22 As Button
+    Friend WithEvents Button23 As Button
+    Friend WithEvents TextBox07 As TextBox
+    Friend WithEvents TextBox08 As TextBox
+    Friend WithEvents Button24 As Button
+    Friend WithEvents TextBox09 As TextBox
+    Friend WithEvents TextBox10 As TextBox
+    Friend WithEvents Button25 As Button
+    Friend WithEvents Button26 As Button
 
     Public ExitPending As Boolean
     Public Initialized As Boolean
@@ -63,6 +63,12 @@ Partial Public NotInheritable Class MainForm4
     ''' </summary>
     Private _lastStatus As String
     Private _hasValidEntry As Boolean
+    Private Const FormatNumberInInteger As String = "##0", FormatNumberInThousandSeparator As String = "#,##0"
+    Private ReadOnly Property FontName As String
+        Get
+            Return Font.Name
+        End Get
+    End Property
 
     ''' <summary>
     ''' Every control field stays Nothing until InitializeComponent runs, so no code may touch them

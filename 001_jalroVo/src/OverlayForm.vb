@@ -114,7 +114,7 @@ Public NotInheritable Class OverlayForm
 
                         reportView2 = Nothing
                     Case TransactionKind.OrderHeld
-                        Me.CloseButton.Text = CallerInspector.GetString(-599082672) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082689)
+                        Me.CloseButton.Text = CallerInspector.GetString(-599082672) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082689)
                         Dim salesForm As SalesForm2 = AppContext.Current.SalesForm2
                         Me.Left = salesForm.ToolButton20.Left
                         Me.Top = salesForm.ResultsGrid.Top
@@ -122,7 +122,7 @@ Public NotInheritable Class OverlayForm
                         Me.Height = salesForm.ResultsGrid.Height + 200
                         salesForm = Nothing
                         Dim display As CustomerDisplayForm = AppContext.Current.CustomerDisplayForm
-                        display.MessageLabel.Text = CallerInspector.GetString(-599082497) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082522)
+                        display.MessageLabel.Text = CallerInspector.GetString(-599082497) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082522)
                         display.MessageLabel.Font = FontFactory.CreateFont(Me, display.MessageLabel, CallerInspector.GetString(-599124830), 24, FontStyle.Regular, GraphicsUnit.Point, 0)
                         ' Nothing in this form makes these panels visible again.
                         display.DetailsGrid.Visible = False
@@ -130,7 +130,7 @@ Public NotInheritable Class OverlayForm
                         display.FooterPanel.Visible = False
                         display = Nothing
                     Case TransactionKind.OrderRecalled
-                        Me.CloseButton.Text = CallerInspector.GetString(-599082551) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082689)
+                        Me.CloseButton.Text = CallerInspector.GetString(-599082551) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082689)
                         Dim salesForm As SalesForm2 = AppContext.Current.SalesForm2
                         Me.Left = salesForm.ToolButton20.Left
                         Me.Top = salesForm.ResultsGrid.Top
@@ -138,7 +138,7 @@ Public NotInheritable Class OverlayForm
                         Me.Height = salesForm.ResultsGrid.Height + 200
                         salesForm = Nothing
                         Dim display As CustomerDisplayForm = AppContext.Current.CustomerDisplayForm
-                        display.MessageLabel.Text = CallerInspector.GetString(-599082574) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082522)
+                        display.MessageLabel.Text = CallerInspector.GetString(-599082574) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082522)
                         display.MessageLabel.Font = FontFactory.CreateFont(Me, display.MessageLabel, CallerInspector.GetString(-599124830), 24, FontStyle.Regular, GraphicsUnit.Point, 0)
                         display.DetailsGrid.Visible = False
                         display.TotalPanel.Visible = False
@@ -153,7 +153,7 @@ Public NotInheritable Class OverlayForm
                         Select Case AppContext.Current.SalesForm2.OrderType
                             Case OrderMode.DineIn, OrderMode.TakeAway, OrderMode.Online
 
-                                Me.CloseButton.Text = _statusPrefix + CallerInspector.GetString(-599105018) + AppContext.Current.SalesForm2.Session.ItemText + CallerInspector.GetString(-599082618) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082898)
+                                Me.CloseButton.Text = _statusPrefix + CallerInspector.GetString(-599105018) + AppContext.Current.SalesForm2.Session.ItemText + CallerInspector.GetString(-599082618) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082898)
                                 Dim salesForm As SalesForm2 = AppContext.Current.SalesForm2
                                 Me.Left = salesForm.ToolButton20.Left
                                 Me.Top = salesForm.ResultsGrid.Top
@@ -161,7 +161,7 @@ Public NotInheritable Class OverlayForm
                                 Me.Height = salesForm.ResultsGrid.Height + 200
                                 salesForm = Nothing
                                 Dim display As CustomerDisplayForm = AppContext.Current.CustomerDisplayForm
-                                display.MessageLabel.Text = _statusPrefix + CallerInspector.GetString(-599082957) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082522)
+                                display.MessageLabel.Text = _statusPrefix + CallerInspector.GetString(-599082957) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082522)
                                 display.MessageLabel.Font = FontFactory.CreateFont(Me, display.MessageLabel, CallerInspector.GetString(-599124830), 24, FontStyle.Regular, GraphicsUnit.Point, 0)
                                 display.DetailsGrid.Visible = False
                                 display.TotalPanel.Visible = False
@@ -176,7 +176,7 @@ Public NotInheritable Class OverlayForm
                     Case TransactionKind.PendingOrderAlert
                         ' The last figure is whole days from the record date to today: a date
                         ' three days back shows 3.
-                        Me.CloseButton.Text = CallerInspector.GetString(-599082761) + Format(AppContext.Current.TransactionForm.Record(CallerInspector.GetString(-599100880)), CallerInspector.GetString(-599082315)) + CallerInspector.GetString(-599082819) + (AppContext.Current.TransactionForm.Record(CallerInspector.GetString(-599116009))).ToString + CallerInspector.GetString(-599082835) + AppContext.Current.TransactionForm.Record(CallerInspector.GetString(-599116531)) + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599082851) + DateDiff(DateInterval.Day, AppContext.Current.TransactionForm.Record(CallerInspector.GetString(-599100880)), Today).ToString + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599082869)
+                        Me.CloseButton.Text = CallerInspector.GetString(-599082761) + Format(AppContext.Current.TransactionForm._dataReader(CallerInspector.GetString(-599100880)), CallerInspector.GetString(-599082315)) + CallerInspector.GetString(-599082819) + (AppContext.Current.TransactionForm._dataReader(CallerInspector.GetString(-599116009))).ToString + CallerInspector.GetString(-599082835) + AppContext.Current.TransactionForm._dataReader(CallerInspector.GetString(-599116531)) + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599082851) + DateDiff(DateInterval.Day, AppContext.Current.TransactionForm._dataReader(CallerInspector.GetString(-599100880)), Today).ToString + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599122370) + CallerInspector.GetString(-599082869)
                         Me.Height += 200
                         Me.Top -= 100
                     Case TransactionKind.CashExcess
@@ -198,7 +198,7 @@ Public NotInheritable Class OverlayForm
                         Select Case AppContext.Current.SalesForm2.IsPrintEnabled
                             ' Matches when IsPrintEnabled is True.
                             Case expectedFlag
-                                Me.CloseButton.Text = CallerInspector.GetString(-599095400) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082898)
+                                Me.CloseButton.Text = CallerInspector.GetString(-599095400) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082898)
                                 Dim salesForm As SalesForm2 = AppContext.Current.SalesForm2
                                 Me.Left = salesForm.ToolButton20.Left
                                 Me.Top = salesForm.ResultsGrid.Top
@@ -206,7 +206,7 @@ Public NotInheritable Class OverlayForm
                                 Me.Height = salesForm.ResultsGrid.Height + 200
                                 salesForm = Nothing
                                 Dim display As CustomerDisplayForm = AppContext.Current.CustomerDisplayForm
-                                display.MessageLabel.Text = CallerInspector.GetString(-599095400) + AppContext.Current.SalesForm2.Session.OrderNumber + CallerInspector.GetString(-599082522)
+                                display.MessageLabel.Text = CallerInspector.GetString(-599095400) + AppContext.Current.SalesForm2.Session.KeyValue + CallerInspector.GetString(-599082522)
                                 display.MessageLabel.Font = FontFactory.CreateFont(Me, display.MessageLabel, CallerInspector.GetString(-599124830), 24, FontStyle.Regular, GraphicsUnit.Point, 0)
                                 display.DetailsGrid.Visible = False
                                 display.TotalPanel.Visible = False

@@ -1,1 +1,3 @@
-Public Class PaymentSettings : End Class
+Public Class PaymentSettings
+    Public PaymentMode As Object, TransactionMode As String
+End Class

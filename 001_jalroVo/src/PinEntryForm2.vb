@@ -5,7 +5,7 @@ Public NotInheritable Class PinEntryForm2
     Inherits Form
 
     Dim mysqlconn As MySqlConnection = New MySqlConnection
-    Dim vl_loginAttempts As Byte
+    Public AttemptCount As Byte
     Dim mb_fingerPrint As New PosDatabase
     Dim vl_adminOverride As Boolean
 
@@ -18,7 +18,7 @@ Public NotInheritable Class PinEntryForm2
     Private Sub ButtonConfirm_Click(sender As Object, e As EventArgs) Handles ButtonConfirm.Click
 
         If Not ValidateLogin() Then
-            If vl_loginAttempts = 3 Then
+            If AttemptCount = 3 Then
                 TimedMessageBox.ShowTimedMessageBox(CallerInspector.GetString(-599125359), CallerInspector.GetString(-599125670), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 End
             End If
@@ -70,7 +70,7 @@ Public NotInheritable Class PinEntryForm2
 
             If Not mr_pwdReader.HasRows Then
 
-                vl_loginAttempts += 1
+                AttemptCount += 1
 
                 Beep()
                 Beep()

@@ -81,7 +81,7 @@ Public NotInheritable Class ProductSelectionForm
 
             ' Runs on the session connection, and this reader stays open for the whole loop. Table
             ' names cannot be bound as parameters, so the per-sale prefix is joined into the text.
-            cButtonDataReader = New MySqlCommand("select * from tbl" & AppContext.Current.Session.OrderSettings._saleNumber & "TableMap", AppContext.Current.Session.Connection).ExecuteReader
+            cButtonDataReader = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "TableMap", AppContext.Current.Session.Connection).ExecuteReader
 
             ' No rows leaves every button hidden, since the designer starts them all with Visible
             ' set to False.
@@ -452,7 +452,7 @@ Public NotInheritable Class ProductSelectionForm
             ' reader at a time.
             tillSettingsConn = New MySqlConnection(AppConfig.ConnectionString2)
             tillSettingsConn.Open()
-            cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.OrderSettings._saleNumber & "TableMap" & " where tblCol1 = @tableId", tillSettingsConn)
+            cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "TableMap" & " where tblCol1 = @tableId", tillSettingsConn)
             cButtonCommand.Parameters.AddWithValue("@tableId", argsSupplied)
             cButtonDataReader = cButtonCommand.ExecuteReader()
 
@@ -466,7 +466,7 @@ Public NotInheritable Class ProductSelectionForm
             cButtonDataReader.Close()
             If tableSettingsConnEstablished Then
 
-                cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.OrderSettings._saleNumber & "Orders" & " where tblCol3 = @tableId", tillSettingsConn)
+                cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "Orders" & " where tblCol3 = @tableId", tillSettingsConn)
                 cButtonCommand.Parameters.AddWithValue("@tableId", argsSupplied)
                 cButtonDataReader = cButtonCommand.ExecuteReader()
 
@@ -517,16 +517,16 @@ Public NotInheritable Class ProductSelectionForm
                 ' The transaction kind and dine-in mode are set before LoadOrderDetails, which
                 ' receives SelectIndex as an argument.
                 AppContext.Current.MainInstance.CurrentState = TransactionKind.TableOrder
-                AppContext.Current.Session.ActiveOrderMode = OrderMode.DineIn
+                AppContext.Current.Session.Mode2 = OrderMode.DineIn
 
                 ' The table id becomes the TerminalId that is passed to LoadOrderDetails.
-                AppContext.Current.Session.OrderSettings.TerminalId = CStr(_selectedButton.Tag)
+                AppContext.Current.Session.Session.TerminalId = CStr(_selectedButton.Tag)
 
-                With AppContext.Current.Session.OrderSettings
+                With AppContext.Current.Session.Session
                     _isOrderPlaced = False
                     ' String.Empty and the final False are passed as they stand.
                     ' _exitAfterSelection is passed along with the other order settings.
-                    If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainInstance.CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Caption, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, String.Empty, .Interest, .Term, .Plan, .PlanName, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, _exitAfterSelection, False) Then
+                    If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainInstance.CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, String.Empty, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, _exitAfterSelection, False) Then
                         ' On failure the transaction kind goes back to None, and the form stays
                         ' open unless an exit after selection was asked for.
                         AppContext.Current.MainInstance.CurrentState = TransactionKind.None

@@ -63,7 +63,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
         Try
 
-            recordAdapter.SelectCommand = New MySqlCommand(CallerInspector.us(-599055063), AppContext.Current.doa().aeo)
+            recordAdapter.SelectCommand = New MySqlCommand(CallerInspector.us(-599055063), AppContext.Current.doa().Connection)
             recordAdapter.Fill(recordSet)
             recordSource.DataSource = recordSet.Tables(0)
             ' This must precede binding, or the grid would add its own columns beside the designer
@@ -136,7 +136,7 @@ Partial Public NotInheritable Class RecordPickerForm2
         ' With no rows there is no current cell to read from.
         If ResultGrid.RowCount = 0 Then Exit Sub
 
-        With AppContext.Current.doa().aex
+        With AppContext.Current.doa().Session
 
 
             .Remarks = ResultGrid(CallerInspector.us(-599054669), ResultGrid.CurrentCell.RowIndex).Value
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
             ' This flag is set only here, after a row's values are copied, so closing by Escape or
             ' the exit button leaves it unchanged.
-            AppContext.Current.doa().agn = True
+            AppContext.Current.doa().IsClosed = True
 
         End With
 

@@ -2,8 +2,8 @@ Partial Class ReportForm
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents ActionButton1 As Button
-    Friend WithEvents PreviousButton As Button
-    Friend WithEvents NextButton As Button
+    Friend WithEvents ActionButton2 As Button
+    Friend WithEvents ActionButton3 As Button
     Friend WithEvents InputBox4 As TextBox
     Friend WithEvents InputBox5 As TextBox
     Friend WithEvents ActionButton6 As Button
@@ -11,18 +11,18 @@ Partial Class ReportForm
     Friend WithEvents ActionButton8 As Button
     Friend WithEvents InputBox9 As TextBox
     Friend WithEvents ActionButton10 As Button
-    Friend WithEvents EditButton As Button
+    Friend WithEvents ActionButton11 As Button
     Friend WithEvents InputBox12 As TextBox
     Friend WithEvents InfoLabel13 As Label
     Friend WithEvents ActionButton14 As Button
     Friend WithEvents InputBox15 As TextBox
-    Friend WithEvents ExitButton As Button
+    Friend WithEvents ActionButton16 As Button
     Friend WithEvents InputBox17 As TextBox
     Friend WithEvents InputBox18 As TextBox
     Friend WithEvents InfoLabel19 As Label
     Friend WithEvents InfoLabel20 As Label
     Friend WithEvents InfoLabel21 As Label
-    Friend WithEvents RemarkTextBox As TextBox
+    Friend WithEvents InputBox22 As TextBox
     Friend WithEvents InputBox23 As TextBox
     Friend WithEvents InputBox24 As TextBox
     Friend WithEvents InputBox25 As TextBox

@@ -3,17 +3,17 @@ Imports MySql.Data.MySqlClient
 Partial Public Class ReportForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents SaveButton As System.Windows.Forms.Button
-    Friend WithEvents DeleteButton As System.Windows.Forms.Button
-    Friend WithEvents PrintButton As System.Windows.Forms.Button
-    Friend WithEvents ExportButton As System.Windows.Forms.Button
-    Friend WithEvents SearchButton As System.Windows.Forms.Button
-    Friend WithEvents RefreshButton As System.Windows.Forms.Button
-    Friend WithEvents ResetButton As System.Windows.Forms.Button
-    Friend WithEvents OpenPanelButton As System.Windows.Forms.Button
-    Friend WithEvents StartButton As System.Windows.Forms.Button
-    Friend WithEvents TotalLabel As System.Windows.Forms.Label
-    Friend WithEvents CountLabel As System.Windows.Forms.Label
+    Friend WithEvents GetEditButton As System.Windows.Forms.Button
+    Friend WithEvents GetDeleteButton As System.Windows.Forms.Button
+    Friend WithEvents GetPrintButton As System.Windows.Forms.Button
+    Friend WithEvents GetExportButton As System.Windows.Forms.Button
+    Friend WithEvents GetSearchButton As System.Windows.Forms.Button
+    Friend WithEvents GetRefreshButton As System.Windows.Forms.Button
+    Friend WithEvents GetResetButton As System.Windows.Forms.Button
+    Friend WithEvents GetOpenPanelButton As System.Windows.Forms.Button
+    Friend WithEvents GetStartButton As System.Windows.Forms.Button
+    Friend WithEvents GetTotalLabel As System.Windows.Forms.Label
+    Friend WithEvents GetCountLabel As System.Windows.Forms.Label
 
     ''' <summary>
     ''' This handles Activated, so ParentForm is pointed back here every time the form regains
@@ -33,15 +33,15 @@ Partial Public Class ReportForm
     Private Sub OnKeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' SuppressKeyPress keeps the arrow key from reaching the box, so only the focus move
         ' happens.
-        If e.KeyCode = Keys.Down And (ActiveControl Is InputBox12 Or ActiveControl Is InputBox4 Or ActiveControl Is InputBox5 Or ActiveControl Is InputBox7 Or ActiveControl Is InputBox9 Or ActiveControl Is ExtraInputBox Or ActiveControl Is InputBox17 Or ActiveControl Is InputBox18) Then : e.SuppressKeyPress = True : SendKeys.Send("{TAB}") : End If
-        If e.KeyCode = Keys.Up And (ActiveControl Is InputBox12 Or ActiveControl Is InputBox4 Or ActiveControl Is InputBox5 Or ActiveControl Is InputBox7 Or ActiveControl Is InputBox9 Or ActiveControl Is ExtraInputBox Or ActiveControl Is InputBox17 Or ActiveControl Is InputBox18) Then : e.SuppressKeyPress = True : SendKeys.Send("+{TAB}") : End If
+        If e.KeyCode = Keys.Down And (ActiveControl Is InputBox12 Or ActiveControl Is InputBox4 Or ActiveControl Is InputBox5 Or ActiveControl Is InputBox7 Or ActiveControl Is InputBox9 Or ActiveControl Is InputBox15 Or ActiveControl Is InputBox17 Or ActiveControl Is InputBox18) Then : e.SuppressKeyPress = True : SendKeys.Send("{TAB}") : End If
+        If e.KeyCode = Keys.Up And (ActiveControl Is InputBox12 Or ActiveControl Is InputBox4 Or ActiveControl Is InputBox5 Or ActiveControl Is InputBox7 Or ActiveControl Is InputBox9 Or ActiveControl Is InputBox15 Or ActiveControl Is InputBox17 Or ActiveControl Is InputBox18) Then : e.SuppressKeyPress = True : SendKeys.Send("+{TAB}") : End If
         ' Enter moves focus like Tab for every control on the form.
         If e.KeyCode = Keys.Enter Then : e.SuppressKeyPress = True : SendKeys.Send("{TAB}") : End If
         If e.KeyCode = Keys.F5 Then : ExitButtonClick(ActionButton47, Nothing) : End If
-        If e.KeyCode = Keys.F7 Then : ShowTotalDialog(StartButton, Nothing) : End If
+        If e.KeyCode = Keys.F7 Then : ShowTotalDialog(GetStartButton, Nothing) : End If
         If e.KeyCode = Keys.F8 Then : HidePanelAndFocus(ActionButton48, Nothing) : End If
         If e.KeyCode = Keys.F9 Then : PreviewClick(ActionButton49, Nothing) : End If
-        If e.KeyCode = Keys.Escape Then : OnExitClick(ExitButton, Nothing) : End If
+        If e.KeyCode = Keys.Escape Then : OnExitClick(ActionButton11, Nothing) : End If
         ' Moving focus first lets the active box's Leave and validation run before saving.
         If e.KeyCode = Keys.F11 Then : ActionButton1.Focus() : OnSaveClick(ActionButton1, Nothing) : End If
     End Sub
@@ -58,9 +58,9 @@ Partial Public Class ReportForm
         ' This runs last, so if both flags are set, this branch decides the mode and which buttons
         ' show.
         If df._isLicensed Then : _currentMode = "0" : ActionButton47.Enabled = True : ActionButton47.Visible = True : df._isLicensed = False : ActionButton1.Enabled = False : ActionButton1.Visible = False : ActionButton49.Enabled = False : ActionButton49.Visible = False : End If
-        If df.SessionText142 = "1" Then : StartButton.Visible = True : StartButton.Enabled = True : TotalLabel.Visible = True : CountLabel.Visible = True : End If
+        If df.SessionText142 = "1" Then : GetStartButton.Visible = True : GetStartButton.Enabled = True : GetTotalLabel.Visible = True : GetCountLabel.Visible = True : End If
         ' This reads _currentMode after the flag overrides above, so it must stay below them.
-        If df.SessionText121 = "1" And _currentMode = "1" Then : InputBox18.Visible = True : BillTotalBox.Visible = True : InputBox30.Visible = True : ActionButton42.Visible = True : End If
+        If df.SessionText121 = "1" And _currentMode = "1" Then : InputBox18.Visible = True : InputBox22.Visible = True : InputBox30.Visible = True : ActionButton42.Visible = True : End If
         df = Nothing
     End Sub
 
@@ -89,7 +89,7 @@ Partial Public Class ReportForm
                 ' while the text boxes get the formatted copy.
                 While .Read
                     InputBox18.Text = Format(.Item("total_bill"), "#,##0.00")
-                    BillTotalBox.Text = Format(.Item("total_bill"), "#,##0.00")
+                    InputBox22.Text = Format(.Item("total_bill"), "#,##0.00")
                     Total = .Item("total_bill")
                 End While
             End With
@@ -99,18 +99,18 @@ Partial Public Class ReportForm
             ' If prices fail to load, the rest of the setup is skipped.
             If _currentMode = "1" AndAlso LoadPrices() = False Then : Exit Sub : End If
             If _currentMode = "0" Then
-                InfoLabel13.Visible = False : ExtraInfoLabel.Visible = False : InfoLabel43.Visible = False : InfoLabel39.Visible = False : InfoLabel40.Visible = False : InfoLabel41.Visible = False : InfoLabel20.Visible = False : InfoLabel21.Visible = False : InfoLabel38.Visible = False
+                InfoLabel13.Visible = False : InfoLabel44.Visible = False : InfoLabel43.Visible = False : InfoLabel39.Visible = False : InfoLabel40.Visible = False : InfoLabel41.Visible = False : InfoLabel20.Visible = False : InfoLabel21.Visible = False : InfoLabel38.Visible = False
             End If
             If AppContext.Current.MainForm3.SessionText142 = "1" Then : AppContext.Current.TenderDialog.ShowDialog() : End If
             ' Balance is read only after the modal tender dialog has returned.
-            CountLabel.Text = Format(Balance, "#,##0.00")
-            If InputBox18.Visible = True Then : InitializeRowColors(ActionButton42, Nothing) : InputBox18.SelectAll() : ElseIf InputBox12.Visible = True Then : OnItem1Enter(Item1Box, Nothing) : End If
+            GetCountLabel.Text = Format(Balance, "#,##0.00")
+            If InputBox18.Visible = True Then : InitializeRowColors(ActionButton42, Nothing) : InputBox18.SelectAll() : ElseIf InputBox12.Visible = True Then : OnItem1Enter(InputBox12, Nothing) : End If
         End If
     End Sub
 
     Private Sub OnExitClick(sender As Object, e As EventArgs)
         ' When the exit button is disabled, Escape does nothing.
-        If ExitButton.Enabled = True Then : If TimedMessageBox.ShowTimedMessageBox("Do you really want to exit the Point-of-Sale?", "Exit", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then : InputBox12.Focus() : Exit Sub : End If : Else : Exit Sub : End If
+        If ActionButton11.Enabled = True Then : If TimedMessageBox.ShowTimedMessageBox("Do you really want to exit the Point-of-Sale?", "Exit", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then : InputBox12.Focus() : Exit Sub : End If : Else : Exit Sub : End If
         ' The main form's flags are set before Close, so they are already in place when the close
         ' handlers run.
         With AppContext.Current.MainForm3 : .PosClosed = True : .CurrentState = TransactionKind.Idle : End With

@@ -24,19 +24,19 @@ Partial Public NotInheritable Class ReportForm
                             ' exits.
                             Select Case oControl.Name
                                 Case Me.InputBox12.Name
-                                    OnItem1Enter(Me.TenderButton1, Nothing)
+                                    OnItem1Enter(Me.ActionButton2, Nothing)
                                 Case Me.InputBox4.Name
-                                    OnItem2Enter(Me.TenderButton2, Nothing)
+                                    OnItem2Enter(Me.ActionButton3, Nothing)
                                 Case Me.InputBox5.Name
                                     OnItem3Enter(Me.ActionButton6, Nothing)
                                 Case Me.InputBox7.Name
                                     SelectFirstField(Me.ActionButton8, Nothing)
                                 Case Me.InputBox9.Name
                                     SelectSecondField(Me.ActionButton10, Nothing)
-                                Case Me.TenderBox6.Name
+                                Case Me.InputBox15.Name
                                     SelectThirdField(Me.ActionButton14, Nothing)
                                 Case Me.InputBox17.Name
-                                    SelectFourthField(Me.TenderButton7, Nothing)
+                                    SelectFourthField(Me.ActionButton16, Nothing)
                                 Case Me.InputBox18.Name
                                     InitializeRowColors(Me.ActionButton42, Nothing)
                             End Select
@@ -63,7 +63,7 @@ Partial Public NotInheritable Class ReportForm
                         ' Column 0 is matched against the tender button's Tag. Only the first
                         ' matching row gets the amount, and with no match the amount is not
                         ' recorded.
-                        If .LineItems(_rowIndex, 0) = Me.TenderButton1.Tag Then
+                        If .LineItems(_rowIndex, 0) = Me.ActionButton2.Tag Then
                             .LineItems(_rowIndex, 2) = amount
                             Exit For
                         End If
@@ -75,7 +75,7 @@ Partial Public NotInheritable Class ReportForm
                     Me.InputBox4.Refresh()
                     _rowIndex = 0
                     For _rowIndex = 0 To .LineItems.GetUpperBound(0)
-                        If .LineItems(_rowIndex, 0) = Me.TenderButton2.Tag Then
+                        If .LineItems(_rowIndex, 0) = Me.ActionButton3.Tag Then
                             .LineItems(_rowIndex, 2) = amount
                             Exit For
                         End If
@@ -117,10 +117,10 @@ Partial Public NotInheritable Class ReportForm
                         End If
                     Next _rowIndex
                 End If
-                If Me.TenderBox6.Visible And IsNumeric(Me.TenderBox6.Text.Trim) Then
-                    amount = Format(CDbl(Me.TenderBox6.Text), "#,##0.00")
-                    Me.TenderBox6.Text = Format(amount, "#,##0.00")
-                    Me.TenderBox6.Refresh()
+                If Me.InputBox15.Visible And IsNumeric(Me.InputBox15.Text.Trim) Then
+                    amount = Format(CDbl(Me.InputBox15.Text), "#,##0.00")
+                    Me.InputBox15.Text = Format(amount, "#,##0.00")
+                    Me.InputBox15.Refresh()
                     _rowIndex = 0
                     For _rowIndex = 0 To .LineItems.GetUpperBound(0)
                         If .LineItems(_rowIndex, 0) = Me.ActionButton14.Tag Then
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class ReportForm
                     Me.InputBox17.Refresh()
                     _rowIndex = 0
                     For _rowIndex = 0 To .LineItems.GetUpperBound(0)
-                        If .LineItems(_rowIndex, 0) = Me.TenderButton7.Tag Then
+                        If .LineItems(_rowIndex, 0) = Me.ActionButton16.Tag Then
                             .LineItems(_rowIndex, 2) = amount
                             Exit For
                         End If
@@ -177,7 +177,7 @@ Partial Public NotInheritable Class ReportForm
                 End If
             End With
             ' If saving fails, the form closes without printing.
-            If Not Grid.SaveSale(CDbl(Me.InputBox18.Text), CDbl(Me.ChangeAmountBox.Text), IsLocked, IsAudited, IsArchived, AppContext.Current.CashDenominationForm.DenominationGrid) Then
+            If Not Grid.SaveSale(CDbl(Me.InputBox18.Text), CDbl(Me.InputBox22.Text), IsLocked, IsAudited, IsArchived, AppContext.Current.CashDenominationForm.DenominationGrid) Then
                 Me.Close()
                 Exit Sub
             End If

@@ -77,7 +77,7 @@ Partial Public NotInheritable Class ReportForm
                         ' rows therefore also leave their slot hidden.
                         If methodName = String.Empty Then Continue For
                         ' Tag keeps the raw method name even when Text is relabelled below.
-                        ACash.Visible = True : ACash.Tag = methodName : ACash.Text = methodName
+                        ActionButton2.Visible = True : ActionButton2.Tag = methodName : ActionButton2.Text = methodName
                         InputBox12.Visible = True
                         InputBox25.Visible = True : InputBox33.Visible = True
                         ' The difference starts at minus the expected amount, as if nothing has
@@ -89,25 +89,25 @@ Partial Public NotInheritable Class ReportForm
                         If AppContext.Current.GetSettings().setReasons = "No" Then InputBox12.Text = Format(lineAmount, "0.00") : InputBox33.Text = "0.00"
                         ' The InputBox assignment also belongs to this If, so InputBox only points
                         ' at this slot's entry box when the method is "Bank Deposit".
-                        If methodName = "Bank Deposit" Then ACash.Text = "Bank Deposit" : InputBox = InputBox12
-                        If methodName = "Cash Drop" Then ACash.Text = "Cash Drop"
+                        If methodName = "Bank Deposit" Then ActionButton2.Text = "Bank Deposit" : InputBox = InputBox12
+                        If methodName = "Cash Drop" Then ActionButton2.Text = "Cash Drop"
                         ' The database name "Money In" is shown with a hyphen. Tag still holds
                         ' "Money In".
-                        If methodName = "Money In" Then ACash.Text = "Money-In"
-                        If methodName = "Change" Then ACash.Text = "Change"
+                        If methodName = "Money In" Then ActionButton2.Text = "Money-In"
+                        If methodName = "Change" Then ActionButton2.Text = "Change"
 
                     Case 2
 
                         If methodName = String.Empty Then Continue For
-                        ABankCard.Visible = True : ABankCard.Tag = methodName : ABankCard.Text = methodName
+                        ActionButton3.Visible = True : ActionButton3.Tag = methodName : ActionButton3.Text = methodName
                         InputBox4.Visible = True
                         InputBox29.Visible = True : InputBox37.Visible = True
                         InputBox29.Text = Format(lineAmount, "0.00") : InputBox37.Text = Format(lineAmount * -1, "0.00")
                         If AppContext.Current.GetSettings().setReasons = "No" Then InputBox4.Text = Format(lineAmount, "0.00") : InputBox37.Text = "0.00"
-                        If methodName = "Bank Deposit" Then ABankCard.Text = "Bank Deposit" : InputBox = InputBox4
-                        If methodName = "Cash Drop" Then ABankCard.Text = "Cash Drop"
-                        If methodName = "Money In" Then ABankCard.Text = "Money-In"
-                        If methodName = "Change" Then ABankCard.Text = "Change"
+                        If methodName = "Bank Deposit" Then ActionButton3.Text = "Bank Deposit" : InputBox = InputBox4
+                        If methodName = "Cash Drop" Then ActionButton3.Text = "Cash Drop"
+                        If methodName = "Money In" Then ActionButton3.Text = "Money-In"
+                        If methodName = "Change" Then ActionButton3.Text = "Change"
 
                     Case 3
 
@@ -152,11 +152,11 @@ Partial Public NotInheritable Class ReportForm
 
                         If methodName = String.Empty Then Continue For
                         ActionButton14.Visible = True : ActionButton14.Tag = methodName : ActionButton14.Text = methodName
-                        noVouchers.Visible = True
+                        InputBox15.Visible = True
                         InputBox24.Visible = True : InputBox32.Visible = True
                         InputBox24.Text = Format(lineAmount, "0.00") : InputBox32.Text = Format(lineAmount * -1, "0.00")
-                        If AppContext.Current.GetSettings().setReasons = "No" Then noVouchers.Text = Format(lineAmount, "0.00") : InputBox32.Text = "0.00"
-                        If methodName = "Bank Deposit" Then ActionButton14.Text = "Bank Deposit" : InputBox = noVouchers
+                        If AppContext.Current.GetSettings().setReasons = "No" Then InputBox15.Text = Format(lineAmount, "0.00") : InputBox32.Text = "0.00"
+                        If methodName = "Bank Deposit" Then ActionButton14.Text = "Bank Deposit" : InputBox = InputBox15
                         If methodName = "Cash Drop" Then ActionButton14.Text = "Cash Drop"
                         If methodName = "Money In" Then ActionButton14.Text = "Money-In"
                         If methodName = "Change" Then ActionButton14.Text = "Change"
@@ -164,15 +164,15 @@ Partial Public NotInheritable Class ReportForm
                     Case 7
 
                         If methodName = String.Empty Then Continue For
-                        AOC.Visible = True : AOC.Tag = methodName : AOC.Text = methodName
+                        ActionButton16.Visible = True : ActionButton16.Tag = methodName : ActionButton16.Text = methodName
                         InputBox17.Visible = True
                         InputBox23.Visible = True : InputBox31.Visible = True
                         InputBox23.Text = Format(lineAmount, "0.00") : InputBox31.Text = Format(lineAmount * -1, "0.00")
                         If AppContext.Current.GetSettings().setReasons = "No" Then InputBox17.Text = Format(lineAmount, "0.00") : InputBox31.Text = "0.00"
-                        If methodName = "Bank Deposit" Then AOC.Text = "Bank Deposit" : InputBox = InputBox17
-                        If methodName = "Cash Drop" Then AOC.Text = "Cash Drop"
-                        If methodName = "Money In" Then AOC.Text = "Money-In"
-                        If methodName = "Change" Then AOC.Text = "Change"
+                        If methodName = "Bank Deposit" Then ActionButton16.Text = "Bank Deposit" : InputBox = InputBox17
+                        If methodName = "Cash Drop" Then ActionButton16.Text = "Cash Drop"
+                        If methodName = "Money In" Then ActionButton16.Text = "Money-In"
+                        If methodName = "Change" Then ActionButton16.Text = "Change"
 
                 End Select
 
@@ -196,7 +196,7 @@ Partial Public NotInheritable Class ReportForm
             If AppContext.Current.GetSettings().setReasons = "No" Then
                 InputBox12.Enabled = False : InputBox4.Enabled = False
                 InputBox5.Enabled = False : InputBox7.Enabled = False
-                InputBox9.Enabled = False : noVouchers.Enabled = False
+                InputBox9.Enabled = False : InputBox15.Enabled = False
                 InputBox17.Enabled = False : InfoLabel13.Text = InfoLabel43.Text
             End If
 
@@ -228,7 +228,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        noVouchers.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
 
@@ -248,7 +248,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        noVouchers.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
 
@@ -295,7 +295,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox4.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        noVouchers.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
 

@@ -22,7 +22,7 @@ Partial Public NotInheritable Class ReportForm
                 If IsNumeric(InputBox5.Text) And InputBox5.Visible = True Then _runningTotal = _runningTotal + InputBox5.Text : InputBox36.Text = Format(InputBox5.Text - InputBox28.Text, "0.00")
                 If IsNumeric(InputBox7.Text) And InputBox7.Visible = True Then _runningTotal = _runningTotal + InputBox7.Text : InputBox35.Text = Format(InputBox7.Text - InputBox27.Text, "0.00")
                 If IsNumeric(InputBox9.Text) And InputBox9.Visible = True Then _runningTotal = _runningTotal + InputBox9.Text : InputBox34.Text = Format(InputBox9.Text - InputBox26.Text, "0.00")
-                If IsNumeric(AmountInputBox.Text) And AmountInputBox.Visible = True Then _runningTotal = _runningTotal + AmountInputBox.Text : InputBox32.Text = Format(AmountInputBox.Text - InputBox24.Text, "0.00")
+                If IsNumeric(InputBox15.Text) And InputBox15.Visible = True Then _runningTotal = _runningTotal + InputBox15.Text : InputBox32.Text = Format(InputBox15.Text - InputBox24.Text, "0.00")
                 If IsNumeric(InputBox17.Text) And InputBox17.Visible = True Then _runningTotal = _runningTotal + InputBox17.Text : InputBox31.Text = Format(InputBox17.Text - InputBox23.Text, "0.00")
                 ' The amount still owing is the total minus InfoLabel43. A total of 30 against
                 ' 25.00 shows "5.00".
@@ -44,14 +44,14 @@ Partial Public NotInheritable Class ReportForm
             If InputBox5.Text = String.Empty And InputBox5.Visible = True Then InputBox36.Text = InputBox28.Text * -1
             If InputBox7.Text = String.Empty And InputBox7.Visible = True Then InputBox35.Text = InputBox27.Text * -1
             If InputBox9.Text = String.Empty And InputBox9.Visible = True Then InputBox34.Text = InputBox26.Text * -1
-            If AmountInputBox.Text = String.Empty And AmountInputBox.Visible = True Then InputBox32.Text = InputBox24.Text * -1
+            If InputBox15.Text = String.Empty And InputBox15.Visible = True Then InputBox32.Text = InputBox24.Text * -1
             If InputBox17.Text = String.Empty And InputBox17.Visible = True Then InputBox31.Text = InputBox23.Text * -1
             If IsNumeric(InputBox12.Text) And InputBox12.Visible = True Then _runningTotal = _runningTotal + InputBox12.Text : InputBox33.Text = Format(InputBox12.Text - InputBox25.Text, "0.00")
             If IsNumeric(InputBox4.Text) And InputBox4.Visible = True Then _runningTotal = _runningTotal + InputBox4.Text : InputBox37.Text = Format(InputBox4.Text - InputBox29.Text, "0.00")
             If IsNumeric(InputBox5.Text) And InputBox5.Visible = True Then _runningTotal = _runningTotal + InputBox5.Text : InputBox36.Text = Format(InputBox5.Text - InputBox28.Text, "0.00")
             If IsNumeric(InputBox7.Text) And InputBox7.Visible = True Then _runningTotal = _runningTotal + InputBox7.Text : InputBox35.Text = Format(InputBox7.Text - InputBox27.Text, "0.00")
             If IsNumeric(InputBox9.Text) And InputBox9.Visible = True Then _runningTotal = _runningTotal + InputBox9.Text : InputBox34.Text = Format(InputBox9.Text - InputBox26.Text, "0.00")
-            If IsNumeric(AmountInputBox.Text) And AmountInputBox.Visible = True Then _runningTotal = _runningTotal + AmountInputBox.Text : InputBox32.Text = Format(AmountInputBox.Text - InputBox24.Text, "0.00")
+            If IsNumeric(InputBox15.Text) And InputBox15.Visible = True Then _runningTotal = _runningTotal + InputBox15.Text : InputBox32.Text = Format(InputBox15.Text - InputBox24.Text, "0.00")
             If IsNumeric(InputBox17.Text) And InputBox17.Visible = True Then _runningTotal = _runningTotal + InputBox17.Text : InputBox31.Text = Format(InputBox17.Text - InputBox23.Text, "0.00")
             InfoLabel13.Text = Format(_runningTotal, "0.00") : InfoLabel39.Text = Format(_runningTotal - InfoLabel43.Text, "0.00")
         End If
@@ -68,14 +68,14 @@ Partial Public NotInheritable Class ReportForm
         If InputBox5.Text = String.Empty And InputBox5.Visible = True Then InputBox36.Text = InputBox28.Text * -1
         If InputBox7.Text = String.Empty And InputBox7.Visible = True Then InputBox35.Text = InputBox27.Text * -1
         If InputBox9.Text = String.Empty And InputBox9.Visible = True Then InputBox34.Text = InputBox26.Text * -1
-        If AmountInputBox.Text = String.Empty And AmountInputBox.Visible = True Then InputBox32.Text = InputBox24.Text * -1
+        If InputBox15.Text = String.Empty And InputBox15.Visible = True Then InputBox32.Text = InputBox24.Text * -1
         If InputBox17.Text = String.Empty And InputBox17.Visible = True Then InputBox31.Text = InputBox23.Text * -1
         If IsNumeric(InputBox12.Text) And InputBox12.Visible = True Then _runningTotal = _runningTotal + InputBox12.Text : InputBox33.Text = Format(InputBox12.Text - InputBox25.Text, "0.00")
         If IsNumeric(InputBox4.Text) And InputBox4.Visible = True Then _runningTotal = _runningTotal + InputBox4.Text : InputBox37.Text = Format(InputBox4.Text - InputBox29.Text, "0.00")
         If IsNumeric(InputBox5.Text) And InputBox5.Visible = True Then _runningTotal = _runningTotal + InputBox5.Text : InputBox36.Text = Format(InputBox5.Text - InputBox28.Text, "0.00")
         If IsNumeric(InputBox7.Text) And InputBox7.Visible = True Then _runningTotal = _runningTotal + InputBox7.Text : InputBox35.Text = Format(InputBox7.Text - InputBox27.Text, "0.00")
         If IsNumeric(InputBox9.Text) And InputBox9.Visible = True Then _runningTotal = _runningTotal + InputBox9.Text : InputBox34.Text = Format(InputBox9.Text - InputBox26.Text, "0.00")
-        If IsNumeric(AmountInputBox.Text) And AmountInputBox.Visible = True Then _runningTotal = _runningTotal + AmountInputBox.Text : InputBox32.Text = Format(AmountInputBox.Text - InputBox24.Text, "0.00")
+        If IsNumeric(InputBox15.Text) And InputBox15.Visible = True Then _runningTotal = _runningTotal + InputBox15.Text : InputBox32.Text = Format(InputBox15.Text - InputBox24.Text, "0.00")
         If IsNumeric(InputBox17.Text) And InputBox17.Visible = True Then _runningTotal = _runningTotal + InputBox17.Text : InputBox31.Text = Format(InputBox17.Text - InputBox23.Text, "0.00")
         InfoLabel13.Text = Format(_runningTotal, "0.00") : InfoLabel39.Text = Format(_runningTotal - InfoLabel43.Text, "0.00")
     End Sub
@@ -94,7 +94,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox4.BackColor = Color.LightGoldenrodYellow
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        AmountInputBox.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
         InputBox7.Focus()
@@ -116,14 +116,14 @@ Partial Public NotInheritable Class ReportForm
         InputBox4.BackColor = Color.LightGoldenrodYellow
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
-        AmountInputBox.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
         InputBox9.Focus()
     End Sub
 
     Private Sub SelectThirdField(ByVal sender As Object, ByVal e As System.EventArgs)
-        FocusedBox = AmountInputBox : AmountInputBox.BackColor = Color.WhiteSmoke
+        FocusedBox = InputBox15 : InputBox15.BackColor = Color.WhiteSmoke
         InputBox12.BackColor = Color.LightGoldenrodYellow
         InputBox4.BackColor = Color.LightGoldenrodYellow
         InputBox5.BackColor = Color.LightGoldenrodYellow
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox9.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
-        AmountInputBox.Focus()
+        InputBox15.Focus()
     End Sub
 
     Private Sub SelectFourthField(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        AmountInputBox.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox18.BackColor = Color.LightGoldenrodYellow
         InputBox17.Focus()
     End Sub

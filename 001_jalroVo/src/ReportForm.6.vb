@@ -13,7 +13,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox5.BackColor = Color.LightGoldenrodYellow
         InputBox7.BackColor = Color.LightGoldenrodYellow
         InputBox9.BackColor = Color.LightGoldenrodYellow
-        CardTenderedBox.BackColor = Color.LightGoldenrodYellow
+        InputBox15.BackColor = Color.LightGoldenrodYellow
         InputBox17.BackColor = Color.LightGoldenrodYellow
 
         'SET FOCUS ON THE CASH TENDERED BOX
@@ -26,13 +26,13 @@ Partial Public NotInheritable Class ReportForm
     ''' </summary>
     Private Sub DispatchByControlName(sender As Object, e As EventArgs)
         Select Case sender.Name
-            Case InputBox12.Name : OnItem1Enter(Item1Button, Nothing)
-            Case InputBox4.Name : OnItem2Enter(Item2Button, Nothing)
+            Case InputBox12.Name : OnItem1Enter(ActionButton2, Nothing)
+            Case InputBox4.Name : OnItem2Enter(ActionButton3, Nothing)
             Case InputBox5.Name : OnItem3Enter(ActionButton6, Nothing)
             Case InputBox7.Name : SelectFirstField(ActionButton8, Nothing)
             Case InputBox9.Name : SelectSecondField(ActionButton10, Nothing)
-            Case CardTenderedBox.Name : SelectThirdField(ActionButton14, Nothing)
-            Case InputBox17.Name : SelectFourthField(FourthFieldButton, Nothing)
+            Case InputBox15.Name : SelectThirdField(ActionButton14, Nothing)
+            Case InputBox17.Name : SelectFourthField(ActionButton16, Nothing)
             Case InputBox18.Name : InitializeRowColors(ActionButton42, Nothing)
         End Select
     End Sub
@@ -113,9 +113,9 @@ Partial Public NotInheritable Class ReportForm
                     InputBox34.Text = Format(CDbl(InputBox9.Text) - CDbl(InputBox26.Text), "##,##0.00")
                 End If
 
-                If IsNumeric(CardTenderedBox.Text) And CardTenderedBox.Visible Then
-                    _runningTotal = _runningTotal + CDbl(CardTenderedBox.Text)
-                    InputBox32.Text = Format(CDbl(CardTenderedBox.Text) - CDbl(InputBox24.Text), "##,##0.00")
+                If IsNumeric(InputBox15.Text) And InputBox15.Visible Then
+                    _runningTotal = _runningTotal + CDbl(InputBox15.Text)
+                    InputBox32.Text = Format(CDbl(InputBox15.Text) - CDbl(InputBox24.Text), "##,##0.00")
                 End If
 
                 If IsNumeric(InputBox17.Text) And InputBox17.Visible Then
@@ -146,7 +146,7 @@ Partial Public NotInheritable Class ReportForm
 
         ' THE CASH ROW IS HANDLED HERE, NOT IN RECALCULATETOTALS.
         If IsNumeric(InputBox18.Text) And InputBox18.Visible Then
-            InputBox30.Text = Format(CDbl(InputBox18.Text) - CDbl(CashDueBox.Text), "##,##0.00")
+            InputBox30.Text = Format(CDbl(InputBox18.Text) - CDbl(InputBox22.Text), "##,##0.00")
         End If
     End Sub
 End Class

@@ -62,7 +62,7 @@ Partial Public NotInheritable Class ReportForm
                     ' The loop counter is a Byte, so SessionCode005 above 255 overflows.
                     For pOrdinalCopy = 1 To pType.SessionCode005
                         'Get the printer reference desired and stop if we had a prob getting it
-                        If Strings.Left(pType.SessionText040, 4) = CallerInspector.GetText(-599067585) AndAlso Not PrintRouter.CheckPrinter(pType.SessionText040, PrinterName, CSng(Grid.SequenceNumber), CSng(Grid.CurrentNumber), CDbl(Me.InputBox18.Text), CDbl(Me.SalesAmountBox.Text), Grid.LineItems, AppContext.Current.GetSundryForm().SundryGrid, AppContext.Current.GetSalesForm().SalesGrid, Grid, Balance) Then
+                        If Strings.Left(pType.SessionText040, 4) = CallerInspector.GetText(-599067585) AndAlso Not PrintRouter.CheckPrinter(pType.SessionText040, PrinterName, CSng(Grid.SequenceNumber), CSng(Grid.CurrentNumber), CDbl(Me.InputBox18.Text), CDbl(Me.InputBox22.Text), Grid.LineItems, AppContext.Current.GetSundryForm().SundryGrid, AppContext.Current.GetSalesForm().SalesGrid, Grid, Balance) Then
                             ' Returning False keeps the form open.
                             Return False
                         End If
@@ -179,14 +179,14 @@ Partial Public NotInheritable Class ReportForm
                             pFormatStringSubTotals = pFormatStringSubTotals & vbCr & vbCr
                             pFormatStringSubTotals = pFormatStringSubTotals & "Cash Total: " & Space(30 - Len(Format(CDbl(Me.InputBox18.Text), "##,##0.00"))) & Format(CDbl(Me.InputBox18.Text), "##,##0.00") & vbCr
 
-                            pFormatStringSubTotals = pFormatStringSubTotals & "Draw Total: " & Space(30 - Len(Format(CDbl(Me.SalesAmountBox.Text), "##,##0.00"))) & Format(CDbl(Me.SalesAmountBox.Text), "##,##0.00") & vbCr
+                            pFormatStringSubTotals = pFormatStringSubTotals & "Draw Total: " & Space(30 - Len(Format(CDbl(Me.InputBox22.Text), "##,##0.00"))) & Format(CDbl(Me.InputBox22.Text), "##,##0.00") & vbCr
 
                             ' CASH DIF is printed only when the two amounts differ. It is counted
                             ' cash minus drawer total, so a positive value means surplus: 1,050.00
                             ' − 1,000.00 = 50.00. If either box holds non-numeric text, CDbl
                             ' raises an error that goes to the Catch.
-                            If CDbl(Me.SalesAmountBox.Text) <> CDbl(Me.InputBox18.Text) Then
-                                pFormatStringSubTotals = pFormatStringSubTotals & "CASH DIF: " & Space(29 - Len(Format(CDbl(Me.InputBox18.Text) - CDbl(Me.SalesAmountBox.Text), "##,##0.00"))) & Format(CDbl(Me.InputBox18.Text) - CDbl(Me.SalesAmountBox.Text), "##,##0.00") & vbCr
+                            If CDbl(Me.InputBox22.Text) <> CDbl(Me.InputBox18.Text) Then
+                                pFormatStringSubTotals = pFormatStringSubTotals & "CASH DIF: " & Space(29 - Len(Format(CDbl(Me.InputBox18.Text) - CDbl(Me.InputBox22.Text), "##,##0.00"))) & Format(CDbl(Me.InputBox18.Text) - CDbl(Me.InputBox22.Text), "##,##0.00") & vbCr
                             End If
 
                             'Create and call connection

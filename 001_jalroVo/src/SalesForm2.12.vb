@@ -3,7 +3,6 @@ Imports System.Globalization
 
 Partial Public NotInheritable Class SalesForm2
     Inherits Form
-    Private age As Double
 
     ''' <summary>
     ''' Recalculates every sale line and its promotion lines. The order matters. First, lines
@@ -80,7 +79,7 @@ Partial Public NotInheritable Class SalesForm2
                         IsCleared = True
                         Scale = ResultsGrid(0, rowIndex).Value
                         RemovedAmount = Math.Round(ResultsGrid(CallerInspector.us(-599107040), rowIndex).Value)
-                        age = Math.Round(ResultsGrid(CallerInspector.us(-599071423), rowIndex).Value)
+                        TotalAmount = Math.Round(ResultsGrid(CallerInspector.us(-599071423), rowIndex).Value)
                         ' Removal uses Scale - 1. This relies on column 0 holding a 1-based line
                         ' number equal to the row's position plus one, which the renumbering loop
                         ' below restores after every removal.
@@ -91,7 +90,7 @@ Partial Public NotInheritable Class SalesForm2
                         ' branch can add just the change in AmountPaid to BaseAmount.
                         BaseAmount = BaseAmount + RemovedAmount
                         Discount2 = AmountPaid
-                        AmountPaid = AmountPaid + age
+                        AmountPaid = AmountPaid + TotalAmount
                         If Session.DiscountMode = CallerInspector.us(-599114902) Then
                             BaseAmount = BaseAmount + AmountPaid - Discount2
                             Discount2 = AmountPaid
@@ -140,7 +139,7 @@ Partial Public NotInheritable Class SalesForm2
                     ' must stay ahead of the grid writes.
                     RemovedAmount = ResultsGrid(CallerInspector.us(-599107040), CurrentRow).Value
                     Balance = ResultsGrid(CallerInspector.us(-599106666), CurrentRow).Value
-                    age = ResultsGrid(CallerInspector.us(-599071423), CurrentRow).Value
+                    TotalAmount = ResultsGrid(CallerInspector.us(-599071423), CurrentRow).Value
                     Discount = Cost
 
                     Discount = Balance * (Cost - BasePrice)
@@ -164,7 +163,7 @@ Partial Public NotInheritable Class SalesForm2
                     ' effect is unchanged when the line's figures are unchanged. In the
                     ' non-inclusive case, BaseAmount also takes the change in AmountPaid since
                     ' Discount2 was last set.
-                    AmountPaid = AmountPaid + Amount - age
+                    AmountPaid = AmountPaid + Amount - TotalAmount
                     If Session.DiscountMode = CallerInspector.us(-599116748) Then
                         BaseAmount = BaseAmount + Discount - RemovedAmount
                     Else
@@ -344,7 +343,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                 Discount2 = AmountPaid
                                                                 RemovedAmount = ResultsGrid(CallerInspector.us(-599107040), CurrentRow).Value
                                                                 Balance = ResultsGrid(CallerInspector.us(-599106666), CurrentRow).Value
-                                                                age = ResultsGrid(CallerInspector.us(-599071423), CurrentRow).Value
+                                                                TotalAmount = ResultsGrid(CallerInspector.us(-599071423), CurrentRow).Value
 
                                                                 Discount = Cost
                                                                 Discount = Balance * (Cost - BasePrice)
@@ -360,7 +359,7 @@ Partial Public NotInheritable Class SalesForm2
                                                                 End If
                                                                 Amount = Format(Amount, CallerInspector.us(-599106999))
 
-                                                                AmountPaid = AmountPaid + Amount - age
+                                                                AmountPaid = AmountPaid + Amount - TotalAmount
 
                                                                 If Session.DiscountMode = CallerInspector.us(-599116748) Then
                                                                     BaseAmount = BaseAmount + Discount - RemovedAmount

@@ -355,8 +355,8 @@ Partial Public NotInheritable Class SalesForm2
             Select Case AppContext.Current.MainForm3.CurrentState
                 Case TransactionKind.Catalogue
                     PreviousButton.Text = CallerInspector.GetString(-599070347)
-                    OrderTotalTextBox.Text = CallerInspector.GetString(-599070374)
-                    OrderTotalTextBox.ForeColor = Color.Black
+                    HeadingLabel.Text = CallerInspector.GetString(-599070374)
+                    HeadingLabel.ForeColor = Color.Black
                     If AppContext.Current.MainForm3.SessionText085 = CallerInspector.GetString(-599109261) Then
                         _reportFooter = CallerInspector.GetString(-599103835)
                         _savedCodeTwo = CallerInspector.GetString(-599103835)
@@ -368,8 +368,8 @@ Partial Public NotInheritable Class SalesForm2
                     If AppContext.Current.MainForm3.SessionText098 = CallerInspector.GetString(-599109261) Then
                         PreviousButton.Text = CallerInspector.GetString(-599070390)
                     End If
-                    OrderTotalTextBox.Text = CallerInspector.GetString(-599072182)
-                    OrderTotalTextBox.ForeColor = Color.Red
+                    HeadingLabel.Text = CallerInspector.GetString(-599072182)
+                    HeadingLabel.ForeColor = Color.Red
                     ' Only the Waiter state restarts the refresh timer that was switched off at
                     ' the top of this handler.
                     AutoRefreshTimer.Enabled = True
@@ -379,7 +379,7 @@ Partial Public NotInheritable Class SalesForm2
                         _reportTitle = CallerInspector.GetString(-599103835)
                     End If
                 Case TransactionKind.OpenPoll
-                    OrderTotalTextBox.Text = String.Empty
+                    HeadingLabel.Text = String.Empty
             End Select
 
             Category = String.Empty

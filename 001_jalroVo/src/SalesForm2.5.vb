@@ -46,7 +46,7 @@ Partial Public NotInheritable Class SalesForm2
             ' out of the total and added to AmountPaid, and AmountPaid less Discount2 is added to
             ' the total afterwards.
             If PendingAmount > 0 Then
-                AppContext.Current.TenderForm.Origin = 10
+                AppContext.Current.TenderForm._displayMode = 10
                 AppContext.Current.TenderForm.ShowDialog()
                 Select Case Session.DiscountMode
                     Case CallerInspector.us(-599114902)

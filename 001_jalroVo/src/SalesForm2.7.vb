@@ -304,7 +304,7 @@ Partial Public NotInheritable Class SalesForm2
             ' Opens the payment dialog in display mode 10, then folds the pending amount into the
             ' totals and clears all pending values.
             If PendingAmount > 0 Then
-                AppContext.Current.PaymentDialog().DisplayMode = 10
+                AppContext.Current.PaymentDialog()._displayMode = 10
                 AppContext.Current.PaymentDialog().ShowDialog()
                 Select Case Session.DiscountMode
                     Case CallerInspector.GetText(-599114902)

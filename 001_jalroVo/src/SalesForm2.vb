@@ -130,6 +130,8 @@ Partial Public NotInheritable Class SalesForm2
     Public IsCommandRunning As Boolean
     Public _receiptPrinter As ReceiptReport = New ReceiptReport()
     Public Session As SalesJournal = New SalesJournal()
+    Public ReadOnly OrderSettings As New OrderSettings
+    Public DiscountTotal As Decimal, TaxTotal As Double, StatusText As String, IsRecalled As Boolean, BaseTotal, DiscountsTotal, CardTotal, RefundTotal As Double
     Public _authService As PosDatabase = New PosDatabase()
     Public IsExporting As Boolean
     Public DialogAccepted As Boolean

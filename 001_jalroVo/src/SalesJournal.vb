@@ -191,7 +191,7 @@ Partial Public NotInheritable Class SalesJournal
     Public Comments As String
     Public [Alias] As String
     Public Nickname As String
-    Public AreaCode, AreaName, SelectedCode, SelectedName, NewUserName, NewPassword, CurrencyCode, TableName, s_Database_prefix, Company_registration_number As String
+    Public AreaCode, AreaName, SelectedCode, SelectedName, NewUserName, NewPassword, CurrencyCode, TableName, s_Database_prefix, Company_registration_number, StatusCode, ItemText, ReferenceText As String
     Public ExchangeRate, ServiceTotal, MaxDiscountPercent, AmountTendered As Double
     Private _lastWeight As Double
     Private _itemCount2 As Integer

@@ -1,1 +1,7 @@
-Public Class SelectionDialog : Inherits Form : End Class
+' Written from its callers (salesforms helper): only the members they use.
+Public Class SelectionDialog : Inherits Form
+    Public ReadOnly SelectionGrid As New DataGridView With {.Dock = DockStyle.Fill}
+    Public Sub New()
+        Controls.Add(SelectionGrid)
+    End Sub
+End Class

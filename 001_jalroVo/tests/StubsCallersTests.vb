@@ -74,4 +74,42 @@ Public Class StubsCallersTests
             Assert.Equal(Scalar("t_stubs_bk", "CHECKSUM TABLE " & t), Scalar("t_stubs_bk2", "CHECKSUM TABLE " & t))
         Next
     End Sub
+
+    ' A 4x4 finger image; its template (the stand-in's Fmd) as the program stores it.
+    Private Shared ReadOnly Finger As Byte() = {0, 9, 200, 30, 7, 7, 7, 7, 1, 2, 3, 4, 255, 0, 255, 0}
+    Private Shared ReadOnly Template As String = Fmd.SerializeXml(New Fmd With {.Bytes = Finger})
+    Private Shared ReadOnly Other As String = Fmd.SerializeXml(New Fmd With {.Bytes = New Byte(15) {}})
+
+    ' Shows the form with a reader attached and the finger laid on it, and waits until the form closes itself.
+    Private Shared Sub Identify(f As Form, table As String)
+        Sql("mysql", "DROP DATABASE IF EXISTS t_stubs_fp", "CREATE DATABASE t_stubs_fp")
+        Sql("t_stubs_fp", "CREATE TABLE " & table)
+        AppConfig.ConnectionString = Server & "database=t_stubs_fp"
+        ReaderCollection.Attached.Add(New Reader With {.Finger = New Fid(Finger, 4, 4)})
+        Try
+            f.Show()
+            Pump(Function() f.IsDisposed)
+        Finally
+            ReaderCollection.Attached.Clear()
+        End Try
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub FingerprintLoginGivesTheLoginFormTheMatchedStaffNumber()
+        Identify(New FingerprintCaptureForm2(), "tblemployees (Staff_No VARCHAR(30), PrintPremium MEDIUMTEXT, PrintFree MEDIUMTEXT, ClientType VARCHAR(20)) AS " &
+                 "SELECT 'S1' Staff_No, '" & Other & "' PrintPremium, '' PrintFree, '' ClientType UNION ALL SELECT 'S2', '" & Template & "', NULL, ''")
+        Dim login = AppContext.Current.LoginForm()
+        Assert.True(login.IsEditMode)
+        Assert.Equal("S2", login.GetType().GetProperty("PinEntry", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(login).Text)
+    End Sub
+
+    <Fact>
+    Public Sub MemberFingerprintPutsTheEuroMemberNumberIntoTheVerifyForm()
+        Identify(New FingerprintCaptureForm(), "fingerprints (MemberNo VARCHAR(30), FingerData MEDIUMTEXT, FingerEuro MEDIUMTEXT) AS " &
+                 "SELECT 'M1' MemberNo, '" & Other & "' FingerData, '" & Template & "' FingerEuro")
+        Dim verify As Form = GetType(AppConfig).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing).KioskForm
+        Assert.Equal("euro-M1", verify.Controls.Find("TbMemberIn", True)(0).Text)
+        Assert.Equal("no", CObj(verify).Finger)
+    End Sub
 End Class
