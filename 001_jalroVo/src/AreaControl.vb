@@ -1,1 +1,3 @@
-Public Class AreaControl : End Class
+Public Class AreaControl
+    Public ReadOnly ScanCodes As New List(Of String)
+End Class

@@ -1,1 +1,1 @@
-Public Class AuthorizationForm : Inherits Form : End Class
+Public Class AuthorizationForm : Inherits Form : Public Mode As Integer : End Class

@@ -22,7 +22,7 @@ Partial Public NotInheritable Class ButtonGridForm
         If e.KeyCode = Keys.F1 Then
             ' Set before ShowDialog, which blocks until the dialog closes, so the dialog can read
             ' which form opened it.
-            AppContext.Current.dox.bpx = Me
+            AppContext.Current.dox.CallerForm = Me
             AppContext.Current.dox.ShowDialog()
         End If
     End Sub

@@ -20,7 +20,7 @@ Partial Public NotInheritable Class ButtonGridForm
             Dim foundButton As Button = Nothing
 
             Dim found As Boolean = False
-            Dim dr1 As MySqlDataReader = New MySqlCommand("Select * from " & AppContext.Current.SalesForm.Journal._saleNumber & ".databaseDefinitionTable where status = ''", AppContext.Current.SalesForm.DbConnection).ExecuteReader
+            Dim dr1 As MySqlDataReader = New MySqlCommand("Select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".databaseDefinitionTable where status = ''", AppContext.Current.SalesForm2.Connection).ExecuteReader
             If dr1.HasRows = True Then
 
                 Dim count As Integer = 0
@@ -37,7 +37,7 @@ Partial Public NotInheritable Class ButtonGridForm
 
                         found = False
                         If found = False Then
-                            For Each control As Control In tab1Cafeterias.Controls
+                            For Each control As Control In FirstTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -46,7 +46,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Next
                         End If
                         If found = False Then
-                            For Each control As Control In GetTabPage2.Controls
+                            For Each control As Control In SecondTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Next
                         End If
                         If found = False Then
-                            For Each control As Control In GetActionTab.Controls
+                            For Each control As Control In ThirdTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -64,7 +64,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Next
                         End If
                         If found = False Then
-                            For Each control As Control In tab14Cafeterias.Controls
+                            For Each control As Control In FourthTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -73,7 +73,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Next
                         End If
                         If found = False Then
-                            For Each control As Control In GetSecondTabPage.Controls
+                            For Each control As Control In FifthTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -82,7 +82,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Next
                         End If
                         If found = False Then
-                            For Each control As Control In GetTabPageOne.Controls
+                            For Each control As Control In SixthTab.Controls
                                 If TypeOf control Is Button And control.Text = count.ToString Then
                                     foundButton = DirectCast(control, Button)
                                     found = True
@@ -170,7 +170,7 @@ Partial Public NotInheritable Class ButtonGridForm
                     ActionButton33.Visible = False
                     ActionButton36.Visible = False
                     ActionButton35.Visible = False
-                    GetButton1.Visible = False
+                    ExtraButton.Visible = False
                     ActionButton32.Visible = True
 
                 Case Color.BurlyWood
@@ -179,7 +179,7 @@ Partial Public NotInheritable Class ButtonGridForm
                     ActionButton33.Visible = False
                     ActionButton36.Visible = False
                     ActionButton35.Visible = True
-                    GetButton1.Visible = False
+                    ExtraButton.Visible = False
                     ActionButton32.Visible = False
                 Case Color.LightGreen
 
@@ -195,7 +195,7 @@ Partial Public NotInheritable Class ButtonGridForm
                     ActionButton33.Visible = False
                     ActionButton36.Visible = False
                     ActionButton35.Visible = False
-                    GetButton1.Visible = False
+                    ExtraButton.Visible = False
                     ActionButton32.Visible = False
             End Select
 
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class ButtonGridForm
             tmpConnection = New MySqlConnection(AppConfig.ConnectionString)
             tmpConnection.Open()
 
-            Dim expiredCommand As New MySqlCommand("Select * from " & AppContext.Current.SalesForm.Journal._saleNumber & ".expired where centralCode = @centralCode", tmpConnection)
+            Dim expiredCommand As New MySqlCommand("Select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".expired where centralCode = @centralCode", tmpConnection)
             expiredCommand.Parameters.AddWithValue("@centralCode", codeValue)
             Dim dr1 As MySqlDataReader = expiredCommand.ExecuteReader
             If dr1.HasRows = True Then
@@ -237,7 +237,7 @@ Partial Public NotInheritable Class ButtonGridForm
             End If
             dr1.Close()
             If GotResults = False Then
-                Dim hoursCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm.Journal._saleNumber & ".availabilityHours where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
+                Dim hoursCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".availabilityHours where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
                 hoursCommand.Parameters.AddWithValue("@centralCode", codeValue)
                 Dim dr As MySqlDataReader = hoursCommand.ExecuteReader
                 If dr.HasRows = True Then
@@ -266,7 +266,7 @@ Partial Public NotInheritable Class ButtonGridForm
 
 
             If GotResults = True Then
-                Dim exceptionCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm.Journal._saleNumber & ".cafeteriaAvailableExceptionDayTable where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
+                Dim exceptionCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".cafeteriaAvailableExceptionDayTable where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
                 exceptionCommand.Parameters.AddWithValue("@centralCode", codeValue)
                 Dim dr5 As MySqlDataReader = exceptionCommand.ExecuteReader
                 If dr5.HasRows = True Then
@@ -292,7 +292,7 @@ Partial Public NotInheritable Class ButtonGridForm
             tmpConnection.Close()
 
 
-            AppContext.Current.SalesForm.Journal.Code = "syncNodb"
+            AppContext.Current.SalesForm2.Session.Code = "syncNodb"
 
             RefreshTableStatus = True
         Catch myerror As Exception
@@ -306,7 +306,7 @@ Partial Public NotInheritable Class ButtonGridForm
 
     End Function
 
-    Private Sub SubmitOrder(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SubmitOrder(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton34.Click
         If ActionButton34.Enabled = False Or ActionButton34.Visible = False Then
             Exit Sub
         End If
@@ -324,13 +324,13 @@ Partial Public NotInheritable Class ButtonGridForm
         End If
 
         AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.TableOrder
-        AppContext.Current.SalesForm.CurrentOrderMode = OrderMode.Table
-        With AppContext.Current.SalesForm.Journal
+        AppContext.Current.SalesForm2.OrderType = OrderMode.Table
+        With AppContext.Current.SalesForm2.Session
             .TerminalId = CStr(SelectedButton.Tag)
             .Grade = SelectedButton.AccessibleName
         End With
 
-        With AppContext.Current.SalesForm.Journal
+        With AppContext.Current.SalesForm2.Session
             CloseOnExit = False
             If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.TillState.CurrentTransactionKind, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) Then
                 AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.None
@@ -342,21 +342,21 @@ Partial Public NotInheritable Class ButtonGridForm
             CloseOnExit = True
         End With
 
-        If AppContext.Current.SalesForm.CurrentOrderMode = OrderMode.Table Then
-            With AppContext.Current.SalesForm.Journal
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm.CurrentOrderMode, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
+        If AppContext.Current.SalesForm2.OrderType = OrderMode.Table Then
+            With AppContext.Current.SalesForm2.Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2.OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.None
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.TillState.CurrentTransactionKind, AppContext.Current.SalesForm.CurrentOrderMode, AppContext.Current.SalesForm.OrderGrid, AppContext.Current.SalesForm.LocalConnection, AppContext.Current.SalesForm.RemoteConnection, AppContext.Current.TillState.UserCode, AppContext.Current.SalesForm.SaleTotal, AppContext.Current.SalesForm.SaleQuantity, AppContext.Current.SalesForm.SaleDiscount, AppContext.Current.SalesForm.SaleMessage) Then
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.TillState.CurrentTransactionKind, AppContext.Current.SalesForm2.OrderType, AppContext.Current.SalesForm2.ResultsGrid, AppContext.Current.SalesForm2.LocalConnection, AppContext.Current.SalesForm2.ReaderConnection, AppContext.Current.TillState.UserCode, AppContext.Current.SalesForm2.BaseAmount, AppContext.Current.SalesForm2.AmountPaid, AppContext.Current.SalesForm2.ItemCount, AppContext.Current.SalesForm2.Category3) Then
                     AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.None
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = False
-                AppContext.Current.SalesForm.LineCount = AppContext.Current.SalesForm.OrderGrid.RowCount + 1
+                AppContext.Current.SalesForm2.LineNumber = AppContext.Current.SalesForm2.ResultsGrid.RowCount + 1
                 .IsVerified = True
                 If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                     .IsVerified = False
@@ -365,9 +365,9 @@ Partial Public NotInheritable Class ButtonGridForm
         End If
 
         CloseOnExit = True
-        If AppContext.Current.SalesForm.Journal._remarkOne <> String.Empty And Flag05 = False Then
+        If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And Flag05 = False Then
             Flag03 = True
-            _command = New MySqlCommand("" & AppContext.Current.SalesForm.Journal._remarkOne & "" & AppContext.Current.SalesForm.Journal.DocumentType & "", AppContext.Current.SalesForm.DbConnection)
+            _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "", AppContext.Current.SalesForm2.Connection)
             _dataReader = _command.ExecuteReader
             If _dataReader.HasRows = True Then
                 Flag03 = False
@@ -391,9 +391,9 @@ Partial Public NotInheritable Class ButtonGridForm
 
                 Try
                     If Flag06 = True Then
-                        _command = New MySqlCommand("" & AppContext.Current.SalesForm.Journal._remarkOne & "" & AppContext.Current.SalesForm.Journal.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm.DbConnection)
+                        _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm2.Connection)
                     Else
-                        _command = New MySqlCommand("" & AppContext.Current.SalesForm.Journal._remarkOne & "" & AppContext.Current.SalesForm.Journal.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm.DbConnection)
+                        _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm2.Connection)
                     End If
                     _dataReader = _command.ExecuteReader
                     If _dataReader.HasRows = True Then

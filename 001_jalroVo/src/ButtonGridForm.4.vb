@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 Partial Public Class ButtonGridForm
     Inherits Form
 
-    Private Sub ActionButton33_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ActionButton33_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton33.Click
         ' The handler does nothing while its button is disabled or hidden, so a call from
         ' elsewhere in that state has no effect.
         If ActionButton33.Enabled = False Or ActionButton33.Visible = False Then Exit Sub
@@ -18,12 +18,12 @@ Partial Public Class ButtonGridForm
             ' happens. Recall needs a LightGreen, enabled table.
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
             AppContext.Current.dnz().CurrentState = TransactionKind.Recall
-            AppContext.Current.doa().aha = OrderMode.Saved
-            With AppContext.Current.doa().aex
+            AppContext.Current.doa().OrderType = OrderMode.Saved
+            With AppContext.Current.doa().Session
                 .TerminalId = SelectedButton.Tag
                 .Grade = SelectedButton.AccessibleName
             End With
-            With AppContext.Current.doa().aex
+            With AppContext.Current.doa().Session
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
                 ' open unless Flag01 is set by then.
                 CloseOnExit = False
@@ -35,23 +35,23 @@ Partial Public Class ButtonGridForm
                     CloseOnExit = True
                 End If
             End With
-            If AppContext.Current.doa().aha = OrderMode.Saved Then
-                With AppContext.Current.doa().aex
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
+            If AppContext.Current.doa().OrderType = OrderMode.Saved Then
+                With AppContext.Current.doa().Session
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                         AppContext.Current.dnz().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     ' IsArchived is True only while LoadSaleRows runs. Both failure paths close
                     ' the form before it is reset.
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().aha, AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5, AppContext.Current.doa().aep, AppContext.Current.doa().aer, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().agh, AppContext.Current.doa().agi, AppContext.Current.doa().ago, AppContext.Current.doa().aio) Then
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then
                         AppContext.Current.dnz().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     .IsArchived = False
                     ' This is the next row number after the loaded rows. For example, 3 rows give
                     ' 4.
-                    AppContext.Current.doa().aft = AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5.RowCount + 1
+                    AppContext.Current.doa().LineNumber = AppContext.Current.doa().ResultsGrid.RowCount + 1
                     .IsVerified = True
                     ' The dates are compared as fixed-width year-month-day strings, which sort in
                     ' date order, so only the calendar day counts and the time of day is ignored.
@@ -64,11 +64,11 @@ Partial Public Class ButtonGridForm
             ' Credit handling runs only when _remarkOne holds a transaction and Flag05 is clear.
             ' The supervisor prompt appears when no Credits row matches this transaction and
             ' department, or when SessionText096 is "Credit Override".
-            If Not AppContext.Current.doa().aex._remarkOne = String.Empty And Not Flag05 Then
+            If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not Flag05 Then
                 Flag03 = True
-                _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
-                _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().aex._remarkOne)
-                _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().aex.DocumentType)
+                _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                 _dataReader = _command.ExecuteReader
                 If _dataReader.HasRows Then Flag03 = False : _dataReader.Close()
                 _dataReader.Close()
@@ -86,13 +86,13 @@ Partial Public Class ButtonGridForm
                         ' to the code the dialog returned, matched on the same transaction and
                         ' department as the lookup.
                         If Flag06 Then
-                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
+                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                         Else
-                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
+                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                         End If
                         _command.Parameters.AddWithValue("@CreditID", _selectedCode)
-                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().aex._remarkOne)
-                        _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().aex.DocumentType)
+                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                        _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                         _dataReader = _command.ExecuteReader
                         If Not _dataReader.HasRows Then
                             TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -118,7 +118,7 @@ Partial Public Class ButtonGridForm
         End If
     End Sub
 
-    Private Sub ActionButton35_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ActionButton35_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton35.Click
         If ActionButton35.Enabled = False Or ActionButton35.Visible = False Then Exit Sub
         If Not SelectedButton Is Nothing Then
             If Not RefreshTableStatus(SelectedButton.Tag, SelectedButton, SelectedButton.AccessibleDescription) Then
@@ -131,7 +131,7 @@ Partial Public Class ButtonGridForm
                 ' A table name cannot be a bound parameter, so the Last table is chosen by
                 ' concatenating _saleNumber. The table tag is bound as a parameter. Clearing
                 ' Activity on the rows that hold this tag releases the lock.
-                With New MySqlCommand("update Last" & AppContext.Current.doa().aex._saleNumber & " set Activity=Null where Activity=@Activity", AppContext.Current.doa().aeo)
+                With New MySqlCommand("update Last" & AppContext.Current.doa().Session._saleNumber & " set Activity=Null where Activity=@Activity", AppContext.Current.doa().Connection)
                     .Parameters.AddWithValue("@Activity", CStr(SelectedButton.Tag))
                     ' If no row held the tag, nothing was locked. The message is shown and the
                     ' button keeps its colour and visible actions.
@@ -149,7 +149,7 @@ Partial Public Class ButtonGridForm
                 OriginalColor = Color.Crimson
                 SelectedButton.BackColor = OriginalColor
                 SelectedButton.Focus()
-                ActionButton34.Visible = False : ActionButton33.Visible = False : GetButton1.Visible = False : ActionButton35.Visible = False : ActionButton32.Visible = True
+                ActionButton34.Visible = False : ActionButton33.Visible = False : ExtraButton.Visible = False : ActionButton35.Visible = False : ActionButton32.Visible = True
             Catch ex As Exception
                 Try
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Button25_Click", "ButtonGridForm", 2850, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -160,7 +160,7 @@ Partial Public Class ButtonGridForm
         End If
     End Sub
 
-    Private Sub ActionButton32_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ActionButton32_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton32.Click
         If ActionButton32.Enabled = False Or ActionButton32.Visible = False Then Exit Sub
         If Not SelectedButton Is Nothing Then
             If Not RefreshTableStatus(SelectedButton.Tag, SelectedButton, SelectedButton.AccessibleDescription) Then
@@ -170,15 +170,15 @@ Partial Public Class ButtonGridForm
             ' Only a Crimson, enabled table can be reprinted from the current order.
             If CType(OriginalColor, Color) <> Color.Crimson Or Not SelectedButton.Enabled Then Exit Sub
             AppContext.Current.dnz().CurrentState = TransactionKind.Reprint
-            AppContext.Current.doa().aha = OrderMode.Current
-            AppContext.Current.doa().aex.TerminalId = SelectedButton.Tag
+            AppContext.Current.doa().OrderType = OrderMode.Current
+            AppContext.Current.doa().Session.TerminalId = SelectedButton.Tag
             ' Under "Credit Override", the session's remarks replace the order's before loading,
             ' so the credit prompt works on those values.
             If AppContext.Current.dnz().SessionText079 = "Credit Override" Then
-                AppContext.Current.doa().aex._remarkOne = AppContext.Current.dnz().SessionText080
-                AppContext.Current.doa().aex._remarkTwo = AppContext.Current.dnz().SessionText081
+                AppContext.Current.doa().Session._remarkOne = AppContext.Current.dnz().SessionText080
+                AppContext.Current.doa().Session._remarkTwo = AppContext.Current.dnz().SessionText081
             End If
-            With AppContext.Current.doa().aex
+            With AppContext.Current.doa().Session
                 CloseOnExit = False
                 ' On failure the state goes back to None and the handler always exits, closing the
                 ' form only when Flag01 is set. CloseOnExit becomes True only when the load
@@ -191,7 +191,7 @@ Partial Public Class ButtonGridForm
         End If
     End Sub
 
-    Private Sub ActionButton36_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ActionButton36_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton36.Click
         If ActionButton36.Enabled = False Or ActionButton36.Visible = False Then Exit Sub
         If Not SelectedButton Is Nothing Then
             If Not RefreshTableStatus(SelectedButton.Tag, SelectedButton, SelectedButton.AccessibleDescription) Then
@@ -202,40 +202,40 @@ Partial Public Class ButtonGridForm
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
             Try
                 AppContext.Current.dnz().CurrentState = TransactionKind.Reprint
-                AppContext.Current.doa().aha = OrderMode.Saved
-                With AppContext.Current.doa().aex
+                AppContext.Current.doa().OrderType = OrderMode.Saved
+                With AppContext.Current.doa().Session
                     .TerminalId = SelectedButton.Tag
                     .Grade = SelectedButton.AccessibleName
                     .AccountCode = SelectedButton.AccessibleName
                 End With
                 ' The rows are cleared first, so a reprint never carries lines left from an
                 ' earlier order.
-                AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5.Rows.Clear()
-                With AppContext.Current.doa().aex
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().aha, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
+                AppContext.Current.doa().ResultsGrid.Rows.Clear()
+                With AppContext.Current.doa().Session
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().aha, AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5, AppContext.Current.doa().aep, AppContext.Current.doa().aer, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().agh, AppContext.Current.doa().agi, AppContext.Current.doa().ago, AppContext.Current.doa().aio) Then Me.Close() : Exit Sub
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then Me.Close() : Exit Sub
                     .IsArchived = False
-                    ._amount = Format(AppContext.Current.doa().agh, "0.00")
-                    ._discountAmount = Format(AppContext.Current.doa().agi, "0.00")
+                    ._amount = Format(AppContext.Current.doa().BaseAmount, "0.00")
+                    ._discountAmount = Format(AppContext.Current.doa().AmountPaid, "0.00")
                     ' Maximum is taken before the Tender adjustment below, so it stays amount
                     ' minus discount. For example, agh 25 and agi 5 give "20.00".
                     .Maximum = Format(._amount - ._discountAmount, "0.00")
-                    .BaseAmount = Format(AppContext.Current.doa().ags, "0.00")
-                    .Discounts = Format(AppContext.Current.doa().agw, "0.00")
-                    .CardIn = Format(AppContext.Current.doa().agy, "0.00")
-                    .Refunds = Format(AppContext.Current.doa().agz, "0.00")
+                    .BaseAmount = Format(AppContext.Current.doa().PendingAmount, "0.00")
+                    .Discounts = Format(AppContext.Current.doa().Depth, "0.00")
+                    .CardIn = Format(AppContext.Current.doa().Padding, "0.00")
+                    .Refunds = Format(AppContext.Current.doa().Offset, "0.00")
                     ' Left returns the whole string when it is shorter than 60 characters. Trim
                     ' then strips spaces left at either end of the cut.
                     ._remarkTwo = Microsoft.VisualBasic.Left(._remarkTwo, 60).Trim
                     ' This runs after Maximum, so only _amount changes for Tender discounts.
                     If .DiscountMode = "Tender" Then ._amount = ._amount + ._discountAmount
                 End With
-                If Not AppContext.Current.doa().aex._remarkOne = String.Empty And Not Flag05 Then
+                If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not Flag05 Then
                     Flag03 = True
-                    _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
-                    _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().aex._remarkOne)
-                    _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().aex.DocumentType)
+                    _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                    _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                    _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                     _dataReader = _command.ExecuteReader
                     If _dataReader.HasRows Then
                         Flag03 = False
@@ -255,13 +255,13 @@ Partial Public Class ButtonGridForm
                         End If
                         Try
                             If Flag06 Then
-                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
+                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                             Else
-                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().aeo)
+                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                             End If
                             _command.Parameters.AddWithValue("@CreditID", _selectedCode)
-                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().aex._remarkOne)
-                            _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().aex.DocumentType)
+                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                            _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                             _dataReader = _command.ExecuteReader
                             If Not _dataReader.HasRows Then
                                 TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -301,7 +301,7 @@ Partial Public Class ButtonGridForm
                         ' Only layouts whose name starts with "Text" are printed here. A failed
                         ' print closes the form.
                         If Microsoft.VisualBasic.Left(.SessionText177, 4) = "Text" Then
-                            If Not Service.aoi(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.doa().aex, AppContext.Current.doa().__n0bc10c7a7bee5dbb32c72ba5) Then
+                            If Not Service.aoi(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.doa().Session, AppContext.Current.doa().ResultsGrid) Then
                                 Me.Close()
                                 Exit Sub
                             End If

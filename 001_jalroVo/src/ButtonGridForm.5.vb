@@ -4,10 +4,10 @@ Partial Public NotInheritable Class ButtonGridForm
     'Click to re-print receipts
     'Remember the button Back Color i.e. if record paid or not
 
-    Private Sub ConfirmButtonClick(sender As Object, e As EventArgs)
-        ' Returns early unless GetButton1 is both enabled and visible. Both sides of Or are always
+    Private Sub ConfirmButtonClick(sender As Object, e As EventArgs) Handles ExtraButton.Click
+        ' Returns early unless ExtraButton is both enabled and visible. Both sides of Or are always
         ' evaluated, which is harmless because neither has side effects.
-        If GetButton1.Enabled = False Or GetButton1.Visible = False Then Exit Sub
+        If ExtraButton.Enabled = False Or ExtraButton.Visible = False Then Exit Sub
         'Only if there is a sale in receipt
         If SelectedButton IsNot Nothing Then
             'verify login and access rights to re-printing of receipt
@@ -17,13 +17,13 @@ Partial Public NotInheritable Class ButtonGridForm
             End If
             'Check button color to determine if coming from paid receipts
             If Not (CType(Me.OriginalColor, Drawing.Color) <> Drawing.Color.LightGreen Or Me.SelectedButton.Enabled = False) Then
-                With AppContext.Current.SalesForm.Journal
+                With AppContext.Current.SalesForm2.Session
                     .TerminalId = Me.SelectedButton.Tag
                     .Grade = Me.SelectedButton.AccessibleName
                     .ShiftCode = .TerminalId
                 End With
 
-                With AppContext.Current.SalesForm.Journal
+                With AppContext.Current.SalesForm2.Session
                     'Select records for the respective receipt
                     CloseOnExit = False
                     If .LoadOrderDetails(._saleNumber, .TerminalId,
@@ -53,11 +53,11 @@ Partial Public NotInheritable Class ButtonGridForm
 
                 'Just redisplay even if no record, because the layout will have to be created
                 AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.Reprint
-                AppContext.Current.SalesForm.Mode = OrderMode.Recall
-                If AppContext.Current.SalesForm.Mode = OrderMode.Recall Then
-                    With AppContext.Current.SalesForm.Journal
+                AppContext.Current.SalesForm2.OrderType = OrderMode.Recall
+                If AppContext.Current.SalesForm2.OrderType = OrderMode.Recall Then
+                    With AppContext.Current.SalesForm2.Session
                         If .ReadRecordFields(._saleNumber, .TerminalId, .Grade,
-                                             AppContext.Current.SalesForm.Mode, True,
+                                             AppContext.Current.SalesForm2.OrderType, True,
                                              .KeyValue, .[Operator], .Header,
                                              .Footer, .Reference, .Comment,
                                              .Attachment, .Location2, .Folder,
@@ -73,22 +73,22 @@ Partial Public NotInheritable Class ButtonGridForm
                         .IsArchived = True
                         If .LoadSaleRows(._saleNumber, .TerminalId, .Grade,
                                          AppContext.Current.MainScreen.MiscOptionsVal,
-                                         AppContext.Current.SalesForm.Mode,
-                                         AppContext.Current.SalesForm.SalesGrid,
-                                         AppContext.Current.SalesForm.SourceConnection,
-                                         AppContext.Current.SalesForm.TargetConnection,
+                                         AppContext.Current.SalesForm2.OrderType,
+                                         AppContext.Current.SalesForm2.ResultsGrid,
+                                         AppContext.Current.SalesForm2.LocalConnection,
+                                         AppContext.Current.SalesForm2.ReaderConnection,
                                          AppContext.Current.MainScreen.StationName,
-                                         AppContext.Current.SalesForm.TotalAmount,
-                                         AppContext.Current.SalesForm.DiscountAmount,
-                                         AppContext.Current.SalesForm.TaxAmount,
-                                         AppContext.Current.SalesForm.StatusText) = False Then
+                                         AppContext.Current.SalesForm2.BaseAmount,
+                                         AppContext.Current.SalesForm2.AmountPaid,
+                                         AppContext.Current.SalesForm2.ItemCount,
+                                         AppContext.Current.SalesForm2.Category3) = False Then
                             AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
                             Me.Close()
                             Exit Sub
                         End If
                         .IsArchived = False
                         ' The next row goes after the loaded ones, e.g. 4 loaded rows give 5.
-                        AppContext.Current.SalesForm.NextRowNumber = AppContext.Current.SalesForm.SalesGrid.RowCount + 1
+                        AppContext.Current.SalesForm2.LineNumber = AppContext.Current.SalesForm2.ResultsGrid.RowCount + 1
                         .IsVerified = True
                         If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                             .IsVerified = False
@@ -99,12 +99,12 @@ Partial Public NotInheritable Class ButtonGridForm
                 CloseOnExit = True
 
                 'This is to make sure the Sale was successfuly reversed
-                If AppContext.Current.SalesForm.Journal._remarkOne <> String.Empty And Flag05 = False Then
+                If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And Flag05 = False Then
                     Flag03 = True
                     'Verify the return has not been Done
-                    _command = New MySql.Data.MySqlClient.MySqlCommand("SELECT ItmRPa FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm", AppContext.Current.SalesForm.Connection)
-                    _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
-                    _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                    _command = New MySql.Data.MySqlClient.MySqlCommand("SELECT ItmRPa FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm", AppContext.Current.SalesForm2.Connection)
+                    _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm2.Session._remarkOne)
+                    _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm2.Session.DocumentType)
                     _dataReader = _command.ExecuteReader
                     ' Existing return rows clear Flag03, so the password step is skipped unless
                     ' the role check below sets it again.
@@ -135,14 +135,14 @@ Partial Public NotInheritable Class ButtonGridForm
                         'Delete Reversal record deleting the FLAGGED ROW numbers
                         Try
                             If Flag06 Then
-                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm.Connection)
-                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
-                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm2.Connection)
+                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm2.Session._remarkOne)
+                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm2.Session.DocumentType)
                                 _command.Parameters.AddWithValue("@Authorisation", _selectedCode)
                             Else
-                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm.Connection)
-                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm.Journal._remarkOne)
-                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm.Journal.DocumentType)
+                                _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm2.Connection)
+                                _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm2.Session._remarkOne)
+                                _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm2.Session.DocumentType)
                                 _command.Parameters.AddWithValue("@Authorisation", _selectedCode)
                             End If
                             _dataReader = _command.ExecuteReader
@@ -184,7 +184,7 @@ Partial Public NotInheritable Class ButtonGridForm
                 Me.Flag07 = False
                 AppContext.Current.RecallSaleMessage.ShowDialog()
                 If Me.Flag07 = True AndAlso CloseOnExit = True Then
-                    AppContext.Current.SalesForm.Mode = OrderMode.Recall
+                    AppContext.Current.SalesForm2.OrderType = OrderMode.Recall
                     Me.Close()
                 End If
             End If

@@ -1,1 +1,3 @@
-Public Class CountSettings : End Class
+Public Class CountSettings
+    Public setReasons, setCountType As String
+End Class

@@ -1,1 +1,3 @@
-Public Class EndOfDayForm : Inherits Form : End Class
+Public Class EndOfDayForm : Inherits Form
+    Public EndOfDayDone As Boolean
+End Class

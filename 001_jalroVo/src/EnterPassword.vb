@@ -1,1 +1,1 @@
-Public Class EnterPassword : Inherits Form : End Class
+Public Class EnterPassword : Inherits Form : Public Caller As Integer : End Class

@@ -30,6 +30,7 @@ Partial Public NotInheritable Class MainForm3
     Public ReadOnly OrderSettings As New OrderSettings
     Public DescriptionMode, UserRole, cwl, UserCode, StationName As String
     Public LookupAccepted, PosClosed As Boolean
+    Public Shadows Leave As Boolean
     Public CashDifference As Double
     Public ReadOnly CurrentShift As ShiftState = AppContext.Current.ShiftState
     Public Class LookupOrder : Public SelectedItemName As String, ItemsConfirmed As Boolean : End Class

@@ -107,8 +107,8 @@ Public NotInheritable Class OverlayForm
                     Case TransactionKind.DayEnd
                         Me.CloseButton.Text = CallerInspector.GetString(-599082266) + Format(Now, CallerInspector.GetString(-599082315)) + CallerInspector.GetString(-599082341) + Format(Now, CallerInspector.GetString(-599128870)) + CallerInspector.GetString(-599082360) + AppConfig.SettingText18 + CallerInspector.GetString(-599082631)
                         Dim reportView2 As ReportForm2 = AppContext.Current.ReportForm2
-                        Me.Left = reportView2.TopPanel.Left - 2
-                        Me.Top = reportView2.TopPanel.Top + reportView2.TopPanel.Height + 5
+                        Me.Left = reportView2.Panel3.Left - 2
+                        Me.Top = reportView2.Panel3.Top + reportView2.Panel3.Height + 5
                         Me.Width = reportView2.Width - 12
                         Me.Height = reportView2.Height - Me.Top - 5
 

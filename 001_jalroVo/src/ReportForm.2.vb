@@ -108,7 +108,7 @@ Partial Public Class ReportForm
         End If
     End Sub
 
-    Private Sub OnExitClick(sender As Object, e As EventArgs)
+    Private Sub OnExitClick(sender As Object, e As EventArgs) Handles ActionButton11.Click
         ' When the exit button is disabled, Escape does nothing.
         If ActionButton11.Enabled = True Then : If TimedMessageBox.ShowTimedMessageBox("Do you really want to exit the Point-of-Sale?", "Exit", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then : InputBox12.Focus() : Exit Sub : End If : Else : Exit Sub : End If
         ' The main form's flags are set before Close, so they are already in place when the close

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class ReportForm
     ''' Runs only while ActionButton1 is enabled. Every visible, non-empty text box must be numeric
     ''' before anything is recorded, saved or printed.
     ''' </summary>
-    Private Sub OnSaveClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles ActionButton1.Click
         Dim amount As Double
         If Me.ActionButton1.Enabled Then
             For Each oControl As Control In Me.Controls

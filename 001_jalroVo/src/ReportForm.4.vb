@@ -219,7 +219,7 @@ Partial Public NotInheritable Class ReportForm
     ''' Marks InputBox12 as the active entry box. It gets WhiteSmoke, and every other entry box,
     ''' including InputBox18, is reset to LightGoldenrodYellow.
     ''' </summary>
-    Private Sub OnItem1Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnItem1Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton2.Click
 
         FocusedBox = InputBox12
 
@@ -239,7 +239,7 @@ Partial Public NotInheritable Class ReportForm
     ''' <summary>
     ''' Same highlighting as OnItem1Enter, with InputBox4 as the active box.
     ''' </summary>
-    Private Sub OnItem2Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnItem2Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton3.Click
 
         FocusedBox = InputBox4
 
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class ReportForm
     ''' <summary>
     ''' Same highlighting as OnItem1Enter, with InputBox5 as the active box.
     ''' </summary>
-    Private Sub OnItem3Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnItem3Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton6.Click
 
         FocusedBox = InputBox5
 

@@ -85,7 +85,7 @@ Partial Public NotInheritable Class ReportForm
         If RunPrintJobDefault() = False Then Close()
     End Sub
 
-    Private Sub SelectFirstField(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectFirstField(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionButton8.Click
         ' This sets the keypad target. The active field is shaded WhiteSmoke and every other entry
         ' field, InputBox18 included, is reset to LightGoldenrodYellow. InputBox18 is recoloured
         ' but never summed.
@@ -100,7 +100,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox7.Focus()
     End Sub
 
-    Private Sub ShowTotalDialog(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowTotalDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles GetStartButton.Click
         ' A disabled or hidden sender is ignored, so the dialog cannot open from a control the
         ' cashier cannot see.
         If Not CBool(sender.Enabled = False Or sender.Visible = False) Then
@@ -110,7 +110,7 @@ Partial Public NotInheritable Class ReportForm
         End If
     End Sub
 
-    Private Sub SelectSecondField(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectSecondField(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionButton10.Click
         FocusedBox = InputBox9 : InputBox9.BackColor = Color.WhiteSmoke
         InputBox12.BackColor = Color.LightGoldenrodYellow
         InputBox4.BackColor = Color.LightGoldenrodYellow
@@ -122,7 +122,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox9.Focus()
     End Sub
 
-    Private Sub SelectThirdField(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectThirdField(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionButton14.Click
         FocusedBox = InputBox15 : InputBox15.BackColor = Color.WhiteSmoke
         InputBox12.BackColor = Color.LightGoldenrodYellow
         InputBox4.BackColor = Color.LightGoldenrodYellow
@@ -134,7 +134,7 @@ Partial Public NotInheritable Class ReportForm
         InputBox15.Focus()
     End Sub
 
-    Private Sub SelectFourthField(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectFourthField(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActionButton16.Click
         FocusedBox = InputBox17 : InputBox17.BackColor = Color.WhiteSmoke
         InputBox12.BackColor = Color.LightGoldenrodYellow
         InputBox4.BackColor = Color.LightGoldenrodYellow

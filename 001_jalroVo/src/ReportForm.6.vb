@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class ReportForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub InitializeRowColors(sender As Object, e As EventArgs)
+    Private Sub InitializeRowColors(sender As Object, e As EventArgs) Handles ActionButton42.Click
         'SET FOCUSEDBOX TO THE CASH TENDERED BOX
         FocusedBox = InputBox18
 

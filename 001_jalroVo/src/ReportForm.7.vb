@@ -62,7 +62,7 @@ Partial Public NotInheritable Class ReportForm
                     ' The loop counter is a Byte, so SessionCode005 above 255 overflows.
                     For pOrdinalCopy = 1 To pType.SessionCode005
                         'Get the printer reference desired and stop if we had a prob getting it
-                        If Strings.Left(pType.SessionText040, 4) = CallerInspector.GetText(-599067585) AndAlso Not PrintRouter.CheckPrinter(pType.SessionText040, PrinterName, CSng(Grid.SequenceNumber), CSng(Grid.CurrentNumber), CDbl(Me.InputBox18.Text), CDbl(Me.InputBox22.Text), Grid.LineItems, AppContext.Current.GetSundryForm().SundryGrid, AppContext.Current.GetSalesForm().SalesGrid, Grid, Balance) Then
+                        If Strings.Left(pType.SessionText040, 4) = CallerInspector.GetText(-599067585) AndAlso Not PrintRouter.CheckPrinter(pType.SessionText040, PrinterName, CSng(Grid.SequenceNumber), CSng(Grid.CurrentNumber), CDbl(Me.InputBox18.Text), CDbl(Me.InputBox22.Text), Grid.LineItems, AppContext.Current.GetSundryForm().SundryGrid, AppContext.Current.GetSalesForm().ResultsGrid, Grid, Balance) Then
                             ' Returning False keeps the form open.
                             Return False
                         End If
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class ReportForm
         End Try
     End Function
 
-    Private Sub ExitButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ExitButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ActionButton47.Click
         ' Nothing happens unless ActionButton47 is enabled and visible. The state is set to
         ' blPrintCancelled before closing so the setup object records the cancellation.
         If Me.ActionButton47.Enabled = False Or Me.ActionButton47.Visible = False Then Exit Sub
@@ -287,7 +287,7 @@ Partial Public NotInheritable Class ReportForm
 
     End Sub
 
-    Private Sub HidePanelAndFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub HidePanelAndFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ActionButton48.Click
         If Me.ActionButton48.Visible = True Then
 
             ' The panel is hidden only when SessionText014 is empty or is one of the area's scan
@@ -299,7 +299,7 @@ Partial Public NotInheritable Class ReportForm
         End If
     End Sub
 
-    Private Sub PreviewClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub PreviewClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ActionButton49.Click
         If Me.ActionButton49.Enabled = False Or Me.ActionButton49.Visible = False Then Exit Sub
         If Me.InputBox IsNot Nothing Then
             InputBox.Enabled = True

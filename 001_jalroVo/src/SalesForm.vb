@@ -33,7 +33,7 @@ Public NotInheritable Class SalesForm
     Public _bindingSource As New BindingSource
 
     Private Sub SalesForm_Activated(sender As System.Object, e As System.EventArgs) Handles MyBase.Activated
-        AppConfig.CurrentUser = AppContext.Current.SalesScreen()
+        AppConfig.CurrentUser = AppContext.Current.SalesForm2
     End Sub
 
     Private Sub SalesForm_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
@@ -64,7 +64,7 @@ Public NotInheritable Class SalesForm
             ' rebound through _bindingSource to the first table.
             resultsGrid.DataSource = mODs
             selectCommand = New MySqlCommand("Select Field_Description, Tables_ID, FieldName, LastTripKM, DATETIME, Balance, FieldDateBegin, FieldDateEnd, FieldID" & _
-                              " FROM Fields WHERE PAPERID = @paperId AND FieldDorF > @fieldDorF", AppContext.Current.SalesScreen().Connection)
+                              " FROM Fields WHERE PAPERID = @paperId AND FieldDorF > @fieldDorF", AppContext.Current.SalesForm2.Connection)
             ' Rows are limited to one PAPERID, and to FieldDorF values strictly greater than
             ' SettingNumber05.
             selectCommand.Parameters.AddWithValue("@paperId", AppConfig.SettingText03)
@@ -158,13 +158,13 @@ Public NotInheritable Class SalesForm
         ' The state must be set before LoadOrderDetails, because that state is passed into the
         ' call.
         AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
-        AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
-        With AppContext.Current.SalesScreen().Session
+        AppContext.Current.SalesForm2.Mode2 = OrderMode.Archived
+        With AppContext.Current.SalesForm2.Session
             .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
             .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
         End With
 
-        With AppContext.Current.SalesScreen().Session
+        With AppContext.Current.SalesForm2.Session
             IsConfirmed = False
             ' CloseRequested is passed in and checked after a failed load, so that call decides
             ' whether the form closes or stays open.
@@ -181,9 +181,9 @@ Public NotInheritable Class SalesForm
             IsConfirmed = True
         End With
 
-        If AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived Then
-            With AppContext.Current.SalesScreen().Session
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+        If AppContext.Current.SalesForm2.Mode2 = OrderMode.Archived Then
+            With AppContext.Current.SalesForm2.Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2.Mode2, True, _
                                          .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
@@ -193,10 +193,10 @@ Public NotInheritable Class SalesForm
                 ' IsArchived is True only while the sale rows load, and is set back to False once
                 ' they succeed.
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
-                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
-                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
-                                     AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesForm2.Mode2, _
+                                     AppContext.Current.SalesForm2.ResultsGrid, AppContext.Current.SalesForm2.LocalConnection, AppContext.Current.SalesForm2.ReaderConnection, _
+                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesForm2.TotalAmount, AppContext.Current.SalesForm2.DiscountTotal, _
+                                     AppContext.Current.SalesForm2.TaxTotal, AppContext.Current.SalesForm2.StatusText) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                     Me.Close()
                     Exit Sub
@@ -204,12 +204,12 @@ Public NotInheritable Class SalesForm
                 .IsArchived = False
                 ' The next line continues after the loaded rows. For example, 3 recalled lines
                 ' give NextLineNumber 4.
-                AppContext.Current.SalesScreen().LineNumber = AppContext.Current.SalesScreen().ResultsGrid.RowCount + 1
+                AppContext.Current.SalesForm2.LineNumber = AppContext.Current.SalesForm2.ResultsGrid.RowCount + 1
                 .IsVerified = True
                 If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                     .IsVerified = False
                 End If
-                AppContext.Current.SalesScreen().IsRecalled = True
+                AppContext.Current.SalesForm2.IsRecalled = True
             End With
         End If
 
@@ -225,13 +225,13 @@ Public NotInheritable Class SalesForm
         If ExchangeButton.Enabled = False Or ExchangeButton.Visible = False Or resultsGrid.RowCount = 0 Then Exit Sub
 
         AppContext.Current.MainScreen().CurrentState = TransactionKind.Exchange
-        AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
-        With AppContext.Current.SalesScreen().Session
+        AppContext.Current.SalesForm2.Mode2 = OrderMode.Archived
+        With AppContext.Current.SalesForm2.Session
             .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
             .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
         End With
 
-        With AppContext.Current.SalesScreen().Session
+        With AppContext.Current.SalesForm2.Session
             IsConfirmed = False
             If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainScreen().CurrentState, _
                                      .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
@@ -244,9 +244,9 @@ Public NotInheritable Class SalesForm
             IsConfirmed = True
         End With
 
-        If AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived Then
-            With AppContext.Current.SalesScreen().Session
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+        If AppContext.Current.SalesForm2.Mode2 = OrderMode.Archived Then
+            With AppContext.Current.SalesForm2.Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2.Mode2, True, _
                                          .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
@@ -254,17 +254,17 @@ Public NotInheritable Class SalesForm
                     Exit Sub
                 End If
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
-                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
-                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
-                                     AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesForm2.Mode2, _
+                                     AppContext.Current.SalesForm2.ResultsGrid, AppContext.Current.SalesForm2.LocalConnection, AppContext.Current.SalesForm2.ReaderConnection, _
+                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesForm2.TotalAmount, AppContext.Current.SalesForm2.DiscountTotal, _
+                                     AppContext.Current.SalesForm2.TaxTotal, AppContext.Current.SalesForm2.StatusText) Then
                     AppContext.Current.MainScreen().CurrentState = TransactionKind.None
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = False
-                AppContext.Current.SalesScreen().IsRecalled = True
-                AppContext.Current.SalesScreen().LineNumber = AppContext.Current.SalesScreen().ResultsGrid.RowCount + 1
+                AppContext.Current.SalesForm2.IsRecalled = True
+                AppContext.Current.SalesForm2.LineNumber = AppContext.Current.SalesForm2.ResultsGrid.RowCount + 1
                 .IsVerified = True
                 If Format(.BusinessDate, "") > Format(.ApprovedOn, "") Then
                     .IsVerified = False
@@ -294,9 +294,9 @@ Public NotInheritable Class SalesForm
             AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
             ' Unlike payment, exchange and reprint, the looked-up sale is opened in Active mode,
             ' not Archived.
-            AppContext.Current.SalesScreen().Mode2 = OrderMode.Active
+            AppContext.Current.SalesForm2.Mode2 = OrderMode.Active
 
-            With AppContext.Current.SalesScreen().Session
+            With AppContext.Current.SalesForm2.Session
                 IsConfirmed = False
                 If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainScreen().CurrentState, _
                                          .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, _
@@ -311,7 +311,7 @@ Public NotInheritable Class SalesForm
 
             If IsConfirmed = True Then
                 ' Checker is cleared before the recalled sale is handed back.
-                AppContext.Current.SalesScreen().Session.Checker = ""
+                AppContext.Current.SalesForm2.Session.Checker = ""
                 Me.Close()
             End If
         End If
@@ -340,41 +340,41 @@ Public NotInheritable Class SalesForm
 
         Try
             AppContext.Current.MainScreen().CurrentState = TransactionKind.Recall
-            AppContext.Current.SalesScreen().Mode2 = OrderMode.Archived
-            With AppContext.Current.SalesScreen().Session
+            AppContext.Current.SalesForm2.Mode2 = OrderMode.Archived
+            With AppContext.Current.SalesForm2.Session
                 .Grade = CStr(resultsGrid.Item("Field_Description", resultsGrid.CurrentCell.RowIndex).Value)
                 .TerminalId = CStr(resultsGrid.Item("FieldDateBegin", resultsGrid.CurrentCell.RowIndex).Value)
                 .AccountCode = .Grade
             End With
             ' LinesGrid is emptied first, so the receipt holds only the lines of the sale being
             ' reprinted.
-            AppContext.Current.SalesScreen().ResultsGrid.Rows.Clear()
+            AppContext.Current.SalesForm2.ResultsGrid.Rows.Clear()
 
-            With AppContext.Current.SalesScreen().Session
-                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesScreen().Mode2, True, _
+            With AppContext.Current.SalesForm2.Session
+                If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2.Mode2, True, _
                                          .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, _
                                          .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = True
-                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesScreen().Mode2, _
-                                     AppContext.Current.SalesScreen().ResultsGrid, AppContext.Current.SalesScreen().LocalConnection, AppContext.Current.SalesScreen().ReaderConnection, _
-                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesScreen().TotalAmount, AppContext.Current.SalesScreen().DiscountTotal, _
-                                     AppContext.Current.SalesScreen().TaxTotal, AppContext.Current.SalesScreen().StatusText) Then
+                If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainScreen().CurrentState, AppContext.Current.SalesForm2.Mode2, _
+                                     AppContext.Current.SalesForm2.ResultsGrid, AppContext.Current.SalesForm2.LocalConnection, AppContext.Current.SalesForm2.ReaderConnection, _
+                                     AppContext.Current.MainScreen().SessionText074, AppContext.Current.SalesForm2.TotalAmount, AppContext.Current.SalesForm2.DiscountTotal, _
+                                     AppContext.Current.SalesForm2.TaxTotal, AppContext.Current.SalesForm2.StatusText) Then
                     Me.Close()
                     Exit Sub
                 End If
                 .IsArchived = False
                 ' Maximum is worked out from the unadjusted amount. For example, 120.00 total and
                 ' 15.00 discount give Maximum 105.00.
-                ._amount = CDbl(Format(AppContext.Current.SalesScreen().TotalAmount, ""))
-                ._discountAmount = CDbl(Format(AppContext.Current.SalesScreen().DiscountTotal, ""))
+                ._amount = CDbl(Format(AppContext.Current.SalesForm2.TotalAmount, ""))
+                ._discountAmount = CDbl(Format(AppContext.Current.SalesForm2.DiscountTotal, ""))
                 .Maximum = CDbl(Format(._amount - ._discountAmount, ""))
-                .BaseAmount = CDbl(Format(AppContext.Current.SalesScreen().BaseTotal, ""))
-                .Discounts = CDbl(Format(AppContext.Current.SalesScreen().DiscountsTotal, ""))
-                .CardIn = CDbl(Format(AppContext.Current.SalesScreen().CardTotal, ""))
-                .Refunds = CDbl(Format(AppContext.Current.SalesScreen().RefundTotal, ""))
+                .BaseAmount = CDbl(Format(AppContext.Current.SalesForm2.BaseTotal, ""))
+                .Discounts = CDbl(Format(AppContext.Current.SalesForm2.DiscountsTotal, ""))
+                .CardIn = CDbl(Format(AppContext.Current.SalesForm2.CardTotal, ""))
+                .Refunds = CDbl(Format(AppContext.Current.SalesForm2.RefundTotal, ""))
                 ' The remark is cut to its first 60 characters and then trimmed, so the stored
                 ' value may be shorter than 60.
                 ._remarkTwo = Strings.Left(._remarkTwo, 60).Trim()
@@ -407,7 +407,7 @@ Public NotInheritable Class SalesForm
                     End If
                     ' AndAlso means PrintReceipt runs only when the prefix test passes. A failed
                     ' print closes the form.
-                    If Strings.Left(.SessionText177, 4) = "" AndAlso Not moReceiptPrinter.PrintReceipt(.SessionText177, printerName, .CurrentState, AppContext.Current.SalesScreen().Session, AppContext.Current.SalesScreen().ResultsGrid) Then
+                    If Strings.Left(.SessionText177, 4) = "" AndAlso Not moReceiptPrinter.PrintReceipt(.SessionText177, printerName, .CurrentState, AppContext.Current.SalesForm2.Session, AppContext.Current.SalesForm2.ResultsGrid) Then
                         Me.Close()
                         Exit Sub
                     End If

@@ -25,6 +25,7 @@ Public Class TillDialogsTests
         gsmySQLConnectString = Cs : gsmySQLStockConnectString = Cs
         gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1"
         giRecordLimitInd = 100 : gsSystemAccPeriod = "P1" : gdSYSCoExpDate = Today
+        gsSYSCoName = "TEST SHOP" : gsSYSCoAddress1 = "1 MAIN ROAD" : gsSYSCoAddress2 = "" : gsSYSCoAddress3 = ""
         Sql("INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 10 DAY)",
             "INSERT INTO TILLM (CO,TILLNO,TILLVAL,CASHUP,INUSE) VALUES ('01',1,0,0,'Y')")
         With Till.FRMPOS100
@@ -74,7 +75,7 @@ Public Class TillDialogsTests
                                        Boxes.Add(f.Text & ": " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
                                        f.DialogResult = Answer
                                    ElseIf i < steps.Length AndAlso f.Visible AndAlso f.GetType().Assembly Is GetType(FRMPOS101).Assembly AndAlso Not done.Contains(f) AndAlso f IsNot Till.FRMPOS101 Then
-                                       done.Add(f) : i += 1 : steps(i - 1)(f)
+                                       done.Add(f) : i += 1 : f.BeginInvoke(steps(i - 1), f)
                                    End If
                                Next
                            End Sub
@@ -131,6 +132,130 @@ Public Class TillDialogsTests
             Till.FRMPOS140.ShowDialog()
         End Using
         Assert.Equal("12.5000", Scalar("SELECT AMNTINCL FROM DRAWEXPDT WHERE EXPCODE = 'MILK' AND TILLNO = 1"))
-        Assert.Contains("MILK", Printed())
+        Assert.True(Printed().Contains("MILK"), String.Join(" | ", Boxes))
+    End Sub
+    Private Shared Function Grid(f As Form, name As String) As DataGridView
+        Return DirectCast(f.Controls.Find(name, True)(0), DataGridView)
+    End Function
+
+    ''' <summary>Types a value into a grid cell as the cashier does, so the cell's end-of-edit handler runs.</summary>
+    Private Shared Sub EditCell(g As DataGridView, col As String, row As Integer, text As String)
+        g.CurrentCell = g(col, row)
+        g.BeginEdit(True)
+        g.EditingControl.Text = text
+        g.EndEdit()
+    End Sub
+
+    <Fact>
+    Public Sub CashUpWithTheCoinageCalculatorIsSavedAndPrinted()
+        Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')",
+            "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')")
+        With Till.FRMPOS100
+            .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserEndOfDay = "Y" : .sUserCashUpCoinageCalculator = "Y" : .sUserManageFloats = "N"
+            .sUserDailyStockCountCashup = "N" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
+        End With
+        Dim cash As String = Nothing, header As String = Nothing
+        Using Drive(Sub(f)
+                        Click(f, "btnCoinageCalculator")
+                        cash = f.Controls.Find("txtPaymAmnt1User", True)(0).Text
+                        Click(f, "btnContinue")
+                    End Sub,
+                    Sub(f)
+                        EditCell(Grid(f, "grdCoinage"), "COUNT", 0, "1")
+                        EditCell(Grid(f, "grdCoinage"), "COUNT", 1, "6")
+                        Click(f, "btnContinue")
+                    End Sub,
+                    Sub(f)
+                        header = f.Controls.Find("btnContinue", True)(0).Text
+                        Click(f, "btnContinue")
+                    End Sub)
+            Till.FRMPOS150.ShowDialog()
+        End Using
+        Assert.Equal("130.00", cash)
+        Assert.StartsWith("CASH-UP PROCEDURE COMPLETE", header)
+        Assert.Equal("130.0000", Scalar("SELECT PAYMV FROM USERCASHUP WHERE PAYMC = 'CASH' AND TILLNO = 1"))
+        Assert.Equal("6", Scalar("SELECT COUNT FROM TILLCOINAGEAUDIT WHERE COINC = 'C5'"))
+        Assert.Contains("R100 NOTES", Printed())
+    End Sub
+
+    Private Shared Sub SuperUser(Optional expires As String = "CURDATE() + INTERVAL 30 DAY")
+        Sql("INSERT INTO USERM (USERC,UNAME,TILLSUSR,TILLSUSRPWD,STATUS,PWDEXP) VALUES ('SU','SUPER','Y',SHA1('secret'),'A'," & expires & ")")
+    End Sub
+
+    ''' <summary>The supervisor menu as the till opens it, after typing a password; returns the buttons then shown.</summary>
+    Private Function SupervisorOptions(password As String, Optional more As Action(Of Form) = Nothing, Optional nextSteps As Action(Of Form)() = Nothing) As String
+        Dim shown As String = ""
+        Till.FRMPOS164.fFRMCALLING = Till.FRMPOS101
+        Dim logOn As Action(Of Form) = Sub(f)
+                                           Type(f, "txtScan", password)
+                                           f.Controls.Find("txtScan", True)(0).Focus()
+                                           f.Validate()
+                                           shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name).OrderBy(Function(n) n))
+                                           If more IsNot Nothing Then more(f) Else Click(f, "btnExit")
+                                       End Sub
+        Using Drive({logOn}.Concat(If(nextSteps, New Action(Of Form)() {})).ToArray())
+            Till.FRMPOS164.ShowDialog()
+        End Using
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub SupervisorMenuOpensItsOptionsForTheSuperUserPassword()
+        SuperUser()
+        Assert.Equal("Button1,btnCashReturn,btnExit,btnFingerprintLogin,btnLogOut,btnTillDrawings", SupervisorOptions("secret"))
+    End Sub
+
+    <Theory>
+    <InlineData("wrong", "CURDATE() + INTERVAL 30 DAY", "Tills super user not found")>
+    <InlineData("secret", "CURDATE() - INTERVAL 1 DAY", "USER SESSION EXPIRED")>
+    Public Sub SupervisorMenuRefusesAWrongOrExpiredPassword(password As String, expires As String, message As String)
+        SuperUser(expires)
+        Assert.DoesNotContain("btnTillDrawings", SupervisorOptions(password))
+        Assert.Contains(Boxes, Function(b) b.Contains(message))
+    End Sub
+
+    <Fact>
+    Public Sub SupervisorFingerprintLogsOnTheEnrolledSuperUser()
+        Dim finger As Byte() = {1, 2, 3, 4}
+        SuperUser()
+        Sql("UPDATE USERM SET TILLSUSRFMD = '" & DPUruNet.Fmd.SerializeXml(New DPUruNet.Fmd With {.Bytes = finger}) & "'")
+        DPUruNet.ReaderCollection.Attached.Add(New DPUruNet.Reader With {.Finger = New DPUruNet.Fid(finger, 2, 2)})
+        Dim shown As String = ""
+        Try
+            SupervisorOptions("", Sub(f)
+                                      Click(f, "btnFingerprintLogin")
+                                      shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name))
+                                      Click(f, "btnExit")
+                                  End Sub)
+        Finally
+            DPUruNet.ReaderCollection.Attached.Clear()
+        End Try
+        Assert.Contains("btnTillDrawings", shown)
+    End Sub
+
+    <Fact>
+    Public Sub SupervisorFingerprintWithoutAReaderSaysSo()
+        SuperUser()
+        SupervisorOptions("", Sub(f)
+                                  Click(f, "btnFingerprintLogin")
+                                  Click(f, "btnExit")
+                              End Sub)
+        Assert.Contains(Boxes, Function(b) b.Contains("Cannot detect presence of Biometric Reader"))
+    End Sub
+
+    <Fact>
+    Public Sub SupervisorLineDiscountReworksTheLine()
+        SuperUser()
+        With Till.FRMPOS101
+            .iAction = ActionType.Add : .iNewLineNo = 1 : .sStkCode = "A1" : .sStkDescr = "APPLES" : .dAddQty = 2 : .dSellPrice = 10 : .dTaxPerct = 15
+            .dAddTotal = 20 : .dAddVAT = 2.61D
+            .UpdateLine()
+        End With
+        SupervisorOptions("secret", Sub(f) Click(f, "btnLineDisc"), {Sub(f)
+                                                                        Type(f, "txtValue", "10")
+                                                                        Click(f, "btnContinue")
+                                                                    End Sub})
+        Assert.Equal(18D, Till.FRMPOS101.dGrandTotal)
+        Assert.Equal(1.0, CDbl(Till.FRMPOS101.grdSale("DISCAMNT", 0).Value))
     End Sub
 End Class

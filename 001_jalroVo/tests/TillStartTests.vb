@@ -63,7 +63,7 @@ Public Class TillStartTests
     ''' driven by the next step) and every message box is noted in Boxes and closed.
     ''' </summary>
     Private Sub LogIn(password As String, ParamArray steps As Action(Of Form)())
-        Dim login As Form = Frm("FRMPOS100"), done As New HashSet(Of Form), i As Integer
+        Dim login As Form = Frm("FRMPOS100"), done As New HashSet(Of Form), i As Integer, timedOut As Boolean, until As Date = Now.AddSeconds(90)
         login.Show()
         Assert.Equal("server=127.0.0.1;port=3306;database=jalrovo;user id=jalrovo;password=jalrovo", GlbConst.gsmySQLConnectString)
         GlbConst.gsmySQLConnectString = Cs : GlbConst.gsmySQLStockConnectString = Cs
@@ -71,6 +71,8 @@ Public Class TillStartTests
         Ctl(login, "txtPassword").Text = password
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
+                                   ' A form left open by a failing step is closed, so the test ends.
+                                   If Now > until Then timedOut = True : DirectCast(login, FRMPOS100).bTransact = False : Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot login).ToList().ForEach(Sub(x) x.Close())
                                    For Each f In Application.OpenForms.Cast(Of Form).ToList()
                                        If f.GetType().Name.Contains("MessageBox") Then
                                            Boxes.Add(String.Join(" ", f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
@@ -85,6 +87,7 @@ Public Class TillStartTests
             t.Start()
             Click(login, "btnLogin")
         End Using
+        Assert.False(timedOut)
         Assert.True(login.Visible)
     End Sub
 
@@ -159,7 +162,8 @@ Public Class TillStartTests
                   Click(f, "btnScan")
                   qty = DirectCast(Ctl(f, "grdSale"), DataGridView)("QTY", 0).Value
                   Click(f, "btnLogout")
-              End Sub)
+              End Sub,
+              Sub(f) Click(f, "btnLogout"))
         Assert.Contains(Boxes, Function(b) b.Contains("valid quantity"))
         Assert.Equal(3.0, CDbl(qty))
     End Sub

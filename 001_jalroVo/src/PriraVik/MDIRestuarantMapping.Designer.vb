@@ -63,7 +63,7 @@ Partial Class MDIRestuarantMapping
         ' ImageList1
         ' 
         ImageList1.ColorDepth = ColorDepth.Depth32Bit
-        ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), ImageListStreamer)
+        ImageList1.Images.Add(New Bitmap(1, 1)) ' the .resx is not in the tree: a blank placeholder for the missing image
         ImageList1.TransparentColor = Color.Transparent
         ImageList1.Images.SetKeyName(0, "restuarant-icon.png")
         ' 
@@ -75,7 +75,7 @@ Partial Class MDIRestuarantMapping
         ClientSize = New Size(1337, 675)
         Controls.Add(MenuStrip1)
         Font = New Font("Century Gothic", 12F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
-        Icon = CType(resources.GetObject("$this.Icon"), Icon)
+        ' Icon: the .resx is not in the tree, so the form keeps the default icon.
         IsMdiContainer = True
         Margin = New Padding(4, 5, 4, 5)
         Name = "MDIRestuarantMapping"

@@ -189,7 +189,7 @@ Partial Class frmAddOutlet
         ' ImageList1
         ' 
         ImageList1.ColorDepth = ColorDepth.Depth32Bit
-        ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), ImageListStreamer)
+        ImageList1.Images.Add(New Bitmap(1, 1)) ' the .resx is not in the tree: a blank placeholder for the missing image
         ImageList1.TransparentColor = Color.Transparent
         ImageList1.Images.SetKeyName(0, "PngItem_1488929.png")
         ' 
@@ -255,7 +255,7 @@ Partial Class frmAddOutlet
         Controls.Add(LblmSPGDataProvider)
         Controls.Add(Panel1)
         FormBorderStyle = FormBorderStyle.FixedSingle
-        Icon = CType(resources.GetObject("$this.Icon"), Icon)
+        ' Icon: the .resx is not in the tree, so the form keeps the default icon.
         Margin = New Padding(3, 4, 3, 4)
         Name = "frmAddOutlet"
         StartPosition = FormStartPosition.CenterScreen

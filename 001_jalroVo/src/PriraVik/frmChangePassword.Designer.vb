@@ -258,7 +258,7 @@ Partial Class frmChangePassword
         Controls.Add(Panel1)
         Font = New Font("Microsoft Sans Serif", 15F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
         FormBorderStyle = FormBorderStyle.None
-        Icon = CType(resources.GetObject("$this.Icon"), Icon)
+        ' Icon: the .resx is not in the tree, so the form keeps the default icon.
         Margin = New Padding(3, 4, 3, 4)
         Name = "frmChangePassword"
         StartPosition = FormStartPosition.CenterScreen

@@ -1,0 +1,117 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports jalroVo
+
+''' <summary>
+''' The back-office outlet and password forms (PriraVik) and the AppContext forms of issue 10, on a fresh scratch
+''' database t_reports loaded from db/schema.sql. Message boxes are answered OK and their texts kept in Boxes.
+''' </summary>
+Public Class ReportsTests
+    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_reports"
+    Private ReadOnly Boxes As New List(Of String)
+
+    Public Sub New()
+        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
+            c.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS t_reports; CREATE DATABASE t_reports; USE t_reports; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
+        End Using
+        AppConfig.ConnectionString = Cs
+        PriraVik.CloseConnections()
+    End Sub
+
+    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
+    End Function
+
+    Private Shared Function Sql(q As String) As Object
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            Return New MySqlCommand(q, c).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Clicks the named control through its Click event while a timer answers the message boxes it raises.</summary>
+    Private Sub Click(f As Form, name As String)
+        Answering(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Controls.Find(name, True)(0), {EventArgs.Empty}))
+    End Sub
+
+    Private Sub Answering(run As Action)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each b In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
+                                       Boxes.Add(String.Join(" ", b.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(b))))
+                                       b.DialogResult = DialogResult.OK
+                                   Next
+                               End Sub
+            t.Start()
+            run()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddOutletSavesTheOutletOnceAndNeedsAName()
+        PriraVik.AuthenticatedUsername = "clerk1"
+        Dim f As New PriraVik.frmAddOutlet
+        Click(f, "BtnSave")
+        Assert.Equal(Drawing.Color.Red, f.Controls.Find("Label2", True)(0).ForeColor)
+        Assert.Empty(Boxes)
+
+        f.Controls.Find("TxtRestuarantName", True)(0).Text = "Harbour Grill"
+        Click(f, "BtnSave")
+        Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tbl_restuarant WHERE restuarant='Harbour Grill' AND restuarant_status='Active' AND created_by='clerk1' AND created_at IS NOT NULL"))
+        Assert.True(f.IsDisposed)
+
+        Dim again As New PriraVik.frmAddOutlet
+        again.Controls.Find("TxtRestuarantName", True)(0).Text = "Harbour Grill"
+        Click(again, "BtnSave")
+        Assert.Contains(Boxes, Function(b) b.Contains("already existed"))
+        Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tbl_restuarant"))
+    End Sub
+
+    <Fact>
+    Public Sub ChangePasswordNeedsBothFieldsAndTheOldPassword()
+        Sql("INSERT INTO tbl_user (fname, mname, lname, password) VALUES ('Ana','B','Cruz','old1')")
+        PriraVik.AuthenticatedFullName = "Ana B Cruz"
+        Dim f As New PriraVik.frmChangePassword
+        f.Controls.Find("TxtNewPass", True)(0).Text = "new1"
+        Click(f, "BtnSave")
+        Assert.Equal(Drawing.Color.Red, f.Controls.Find("Label7", True)(0).ForeColor)
+        Assert.Empty(Boxes)
+
+        f.Controls.Find("TxtOldPass", True)(0).Text = "wrong"
+        Click(f, "BtnSave")
+        Assert.Contains(Boxes, Function(b) b.Contains("Invalid Username and Password"))
+        Assert.Equal("old1", Sql("SELECT password FROM tbl_user"))
+
+        f.Controls.Find("TxtOldPass", True)(0).Text = "old1"
+        Click(f, "BtnSave")
+        Assert.Equal("new1|true|Ana B Cruz", Sql("SELECT CONCAT_WS('|', password, is_password_change, modified_by) FROM tbl_user"))
+    End Sub
+
+    <Fact>
+    Public Sub TableGridShowsEachEateryWithItsStatusAndActions()
+        Sql("INSERT INTO databaseDefinitionTable VALUES ('E1','Noodle Bar',''), ('E2','Grill',''), ('E3','Closed Bar','off'); INSERT INTO expired VALUES ('E1')")
+        Dim grid As ButtonGridForm = AppContext.Current.ButtonGridForm
+        Answering(Sub()
+                      With AppContext.Current.SalesForm2
+                          .Session._saleNumber = "t_reports"
+                          .Connection = New MySqlConnection(Cs)
+                          .Connection.Open()
+                      End With
+                      grid.Show()
+                      Application.DoEvents()
+                  End Sub)
+        Dim tables = grid.Controls.Find("MainTabs", True)(0).Controls(0).Controls.Cast(Of Button)().ToList()
+        Assert.Equal(30, tables.Count)
+        Assert.Equal("Noodle Bar|True|True|" & Drawing.Color.Crimson.Name, String.Join("|", tables(0).Text, tables(0).Visible, tables(0).Enabled, tables(0).BackColor.Name))
+        Assert.Equal("Grill (Not Active)|True|False", String.Join("|", tables(1).Text, tables(1).Visible, tables(1).Enabled))
+        Assert.False(tables(2).Visible)
+        tables(0).Focus()
+        Application.DoEvents()
+        Assert.Same(tables(0), grid.SelectedButton)
+        Assert.True(grid.Controls.Find("ActionButton32", True)(0).Visible)
+        Assert.False(grid.Controls.Find("ActionButton34", True)(0).Visible)
+        grid.Close()
+    End Sub
+End Class
