@@ -75,7 +75,16 @@ Public Class TillDialogsTests
                                        Boxes.Add(f.Text & ": " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
                                        f.DialogResult = Answer
                                    ElseIf i < steps.Length AndAlso f.Visible AndAlso f.GetType().Assembly Is GetType(FRMPOS101).Assembly AndAlso Not done.Contains(f) AndAlso f IsNot Till.FRMPOS101 Then
-                                       done.Add(f) : i += 1 : f.BeginInvoke(steps(i - 1), f)
+                                       done.Add(f) : i += 1
+                                       Dim stp = steps(i - 1), frm = f
+                                       f.BeginInvoke(Sub()
+                                                         Try
+                                                             stp(frm)
+                                                         Catch ex As Exception
+                                                             Boxes.Add("EXCEPTION " & ex.ToString())
+                                                             frm.Close()
+                                                         End Try
+                                                     End Sub)
                                    End If
                                Next
                            End Sub
@@ -188,8 +197,7 @@ Public Class TillDialogsTests
         Till.FRMPOS164.fFRMCALLING = Till.FRMPOS101
         Dim logOn As Action(Of Form) = Sub(f)
                                            Type(f, "txtScan", password)
-                                           f.Controls.Find("txtScan", True)(0).Focus()
-                                           f.Validate()
+                                           f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.Controls.Find("txtScan", True)(0), EventArgs.Empty})
                                            shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name).OrderBy(Function(n) n))
                                            If more IsNot Nothing Then more(f) Else Click(f, "btnExit")
                                        End Sub

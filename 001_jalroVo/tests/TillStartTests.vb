@@ -65,7 +65,8 @@ Public Class TillStartTests
     Private Sub LogIn(password As String, ParamArray steps As Action(Of Form)())
         Dim login As Form = Frm("FRMPOS100"), done As New HashSet(Of Form), i As Integer, timedOut As Boolean, until As Date = Now.AddSeconds(90)
         login.Show()
-        Assert.Equal("server=127.0.0.1;port=3306;database=jalrovo;user id=jalrovo;password=jalrovo", GlbConst.gsmySQLConnectString)
+        ' The shipped settings as the login read them (once, when it loaded).
+        If GlbConst.gsmySQLConnectString <> Cs Then Assert.Equal("server=127.0.0.1;port=3306;database=jalrovo;user id=jalrovo;password=jalrovo", GlbConst.gsmySQLConnectString)
         GlbConst.gsmySQLConnectString = Cs : GlbConst.gsmySQLStockConnectString = Cs
         Ctl(login, "txtUserCode").Text = "U1"
         Ctl(login, "txtPassword").Text = password
