@@ -398,12 +398,17 @@ Partial Public Class FRMPOS101
         iHKProductsGrouping = 0
         sHKProductsParentLevel = ""
         sHKProductsParentPos = ""
-        Do
+        ' FRMPOS108 is opened only for a level that has products (as it selects them).
+        Dim bLevelHasProducts = Function() Enumerable.Range(0, aHKProducts.GetLength(0)).Any(Function(i) aHKProducts(i, 0) = sHKDeptSelected AndAlso
+            aHKProducts(i, 7) = iTemplateLine AndAlso (aHKProducts(i, 8) = iHKProductsGrouping Or sHKProductsParentLevel & sHKProductsParentPos = "") AndAlso
+            aHKProducts(i, 9) = iHKProductsLevel AndAlso aHKProducts(i, 11) = sHKProductsParentLevel AndAlso aHKProducts(i, 12) = sHKProductsParentPos)
+        bHKProductsNextLevel = True
+        Do While bHKProductsNextLevel AndAlso bLevelHasProducts()
             sStkCode = ""
             FRMPOS108.ShowDialog()
             If bHKProductsNextLevel And sStkCode <> "" Then txtScanValidated(sStkCode)
             iHKProductsLevel += 1
-        Loop While bHKProductsNextLevel
+        Loop
         iAction = ActionType.Add
         sIdentifier = ""
     End Sub

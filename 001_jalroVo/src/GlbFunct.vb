@@ -43,13 +43,14 @@ Public Class GlbFunct
 
     ''' <summary>
     ''' Adds one to the counter in its own connection, so the number is taken even when the
-    ''' caller's transaction later rolls back. A company without a row starts at 1.
+    ''' caller's transaction later rolls back. A company without a row starts at 1. ROW_COUNT guards
+    ''' against a pooled session's LAST_INSERT_ID left from earlier use.
     ''' </summary>
     Private Function NextNo(ByVal Table As String, ByVal Column As String, ByVal Co As String, ByRef No As Object) As Boolean
         Try
             Using conn As New MySqlConnection(gsmySQLConnectString)
                 conn.Open()
-                Dim cmd As New MySqlCommand("UPDATE " & Table & " SET " & Column & " = LAST_INSERT_ID(" & Column & " + 1) WHERE CO = @CO; SELECT LAST_INSERT_ID()", conn)
+                Dim cmd As New MySqlCommand("UPDATE " & Table & " SET " & Column & " = LAST_INSERT_ID(" & Column & " + 1) WHERE CO = @CO; SELECT IF(ROW_COUNT() > 0, LAST_INSERT_ID(), 0)", conn)
                 cmd.Parameters.AddWithValue("@CO", Co)
                 Dim n As Long = CLng(cmd.ExecuteScalar())
                 If n = 0 Then
