@@ -107,8 +107,8 @@ Public NotInheritable Class AppContext
     Public Function FingerprintForm() As jalroVo.FingerprintCaptureForm2
         Return My.Forms.FingerprintCaptureForm2
     End Function
-    Public Function frmDateSel() As jalroVo.frmDateSel
-        Return My.Forms.frmDateSel
+    Public Function frmDateSel() As jalroVo.AnswerBoardForm
+        Return My.Forms.AnswerBoardForm
     End Function
     Public Function frmMy() As jalroVo.BackupProgressForm
         Return My.Forms.BackupProgressForm

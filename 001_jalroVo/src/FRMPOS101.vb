@@ -411,6 +411,7 @@ Partial Public Class FRMPOS101
         Loop
         iAction = ActionType.Add
         sIdentifier = ""
+        txtScan.Focus()
     End Sub
 
     ''' <summary>
@@ -478,6 +479,7 @@ Partial Public Class FRMPOS101
         btnSale.Enabled = Not bTransActivated And FRMPOS100.sUserCashRet = "Y"
         If bFrmLoad And bTransActivated Then grdSale.CurrentCell = grdSale("DESCR1", grdSale.RowCount - 1)
         If iUserDisplayScreen > 0 Then FRMPOS128.lblGrandTotal.Text = Format(dGrandTotal, "Currency")
+        txtScan.Focus()
     End Sub
 
     ''' <summary>

@@ -9,6 +9,11 @@ Public Class FRMPOS130
     End Sub
 
     Private Sub FRMPOS130_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Run once the dialog is up, so that closing it ends the dialog's own loop.
+        BeginInvoke(New MethodInvoker(AddressOf EndOfDay))
+    End Sub
+
+    Private Sub EndOfDay()
         lblProcessTime1.Text = Format(Now, "dd/MM/yyyy HH:mm:ss")
         Application.DoEvents()
         FRMPOS101.bEndOFDayOK = FRMPOS101.POSTrans.UpdateEndOfDayTrans()

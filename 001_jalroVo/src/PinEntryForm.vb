@@ -151,7 +151,7 @@ Public NotInheritable Class PinEntryForm
             Dim posForm As SalesForm2 = AppContext.Current.SalesForm2
             Me.Left = posForm.DetailPanel.Left - 2
             Me.Top = posForm.DetailPanel.Top
-            Me.Height = posForm.Height - posForm.DetailPanel.Top + 2
+            Me.Height = CType(posForm, Form).Height - posForm.DetailPanel.Top + 2
             posForm = Nothing
         End If
     End Sub

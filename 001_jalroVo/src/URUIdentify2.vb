@@ -11,6 +11,11 @@ Public Class URUIdentify2
     End Sub
 
     Private Sub URUIdentify2_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Run once the dialog is up, so that closing it ends the dialog's own loop.
+        BeginInvoke(New MethodInvoker(AddressOf Identify))
+    End Sub
+
+    Private Sub Identify()
         Dim readers As ReaderCollection = ReaderCollection.GetReaders()
         If readers.Count = 0 Then
             clsTopMostMessageBox.Show("Cannot detect presence of Biometric Reader. Try again!", "Biometric Reader", MessageBoxButtons.OK, MessageBoxIcon.Warning, 8000)

@@ -28,6 +28,7 @@ Public Class TillDialogsTests
         gsSYSCoName = "TEST SHOP" : gsSYSCoAddress1 = "1 MAIN ROAD" : gsSYSCoAddress2 = "" : gsSYSCoAddress3 = ""
         Sql("INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 10 DAY)",
             "INSERT INTO TILLM (CO,TILLNO,TILLVAL,CASHUP,INUSE) VALUES ('01',1,0,0,'Y')")
+        Till.FRMPOS100 = Nothing : Till.FRMPOS101 = Nothing ' fresh login and till for each test
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashSale : .sDrawerIntf = "None" : .sUserDeactivateGratuity = "Y"
         End With
@@ -196,9 +197,8 @@ Public Class TillDialogsTests
         Dim shown As String = ""
         Till.FRMPOS164.fFRMCALLING = Till.FRMPOS101
         Dim logOn As Action(Of Form) = Sub(f)
-                                           Type(f, "txtScan", password)
-                                           f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.Controls.Find("txtScan", True)(0), EventArgs.Empty})
-                                           shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name).OrderBy(Function(n) n))
+                                           If password IsNot Nothing Then Type(f, "txtScan", password) : f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.Controls.Find("txtScan", True)(0), EventArgs.Empty})
+                                           shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name).OrderBy(Function(n) n, StringComparer.Ordinal))
                                            If more IsNot Nothing Then more(f) Else Click(f, "btnExit")
                                        End Sub
         Using Drive({logOn}.Concat(If(nextSteps, New Action(Of Form)() {})).ToArray())
@@ -230,7 +230,7 @@ Public Class TillDialogsTests
         DPUruNet.ReaderCollection.Attached.Add(New DPUruNet.Reader With {.Finger = New DPUruNet.Fid(finger, 2, 2)})
         Dim shown As String = ""
         Try
-            SupervisorOptions("", Sub(f)
+            SupervisorOptions(Nothing, Sub(f)
                                       Click(f, "btnFingerprintLogin")
                                       shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name))
                                       Click(f, "btnExit")
@@ -238,13 +238,13 @@ Public Class TillDialogsTests
         Finally
             DPUruNet.ReaderCollection.Attached.Clear()
         End Try
-        Assert.Contains("btnTillDrawings", shown)
+        Assert.True(shown.Contains("btnTillDrawings"), shown & " | " & String.Join(" | ", Boxes))
     End Sub
 
     <Fact>
     Public Sub SupervisorFingerprintWithoutAReaderSaysSo()
         SuperUser()
-        SupervisorOptions("", Sub(f)
+        SupervisorOptions(Nothing, Sub(f)
                                   Click(f, "btnFingerprintLogin")
                                   Click(f, "btnExit")
                               End Sub)
@@ -264,6 +264,90 @@ Public Class TillDialogsTests
                                                                         Click(f, "btnContinue")
                                                                     End Sub})
         Assert.Equal(18D, Till.FRMPOS101.dGrandTotal)
-        Assert.Equal(1.0, CDbl(Till.FRMPOS101.grdSale("DISCAMNT", 0).Value))
+        Assert.Equal(1.0, CDbl(Grid(Till.FRMPOS101, "grdSale")("DISCAMNT", 0).Value))
+    End Sub
+
+    Private Shared Function ButtonStartingWith(f As Form, text As String) As Button
+        Dim all As New List(Of Button)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             For Each x As Control In c.Controls
+                                                 If TypeOf x Is Button Then all.Add(DirectCast(x, Button))
+                                                 walk(x)
+                                             Next
+                                         End Sub
+        walk(f)
+        Return all.First(Function(b) b.Text.StartsWith(text))
+    End Function
+
+    <Fact>
+    Public Sub TablesShowTheOrdersAndStartAnOrderOnAFreeTable()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",
+            "INSERT INTO DBSALESORDHD (CO,TRANSNO,DBACC,DBNAME,REPN,STATUS) VALUES ('01','SO5','T2','TABLE 2','BOB','A')")
+        Dim busy As String = Nothing
+        Using Drive(Sub(f)
+                        busy = ButtonStartingWith(f, "TABLE 2").Text
+                        ButtonStartingWith(f, "TABLE 1").Focus()
+                        Click(f, "btnDebSalesOrderNew")
+                    End Sub)
+            Till.FRMPOS112.ShowDialog()
+        End Using
+        Assert.Equal("TABLE 2" & vbCr & "STAFF: BOB" & vbCr & "ORDER: SO5", busy)
+        Assert.Equal(SalesTrans.DebSalesOrd, Till.FRMPOS100.iSalesTrans)
+        Assert.Equal("T1", Till.FRMPOS101.POSTrans.sDebAccCode)
+    End Sub
+
+    <Fact>
+    Public Sub TelephoneOrdersListTheOpenOrdersAndStartANewOneForTheDebtorPicked()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,ACCCELL) VALUES ('01','C1','JOHN SMITH','O','0821234567'),('01','C2','MARY JONES','O','')",
+            "INSERT INTO DBSALESORDHD (CO,TRANSNO,DBACC,DBNAME,STATUS) VALUES ('01','SO7','C2','MARY JONES','A'),('01','SO8','C2','MARY JONES','C')")
+        Dim orders As Integer
+        Using Drive(Sub(f)
+                        orders = Grid(f, "grdSalesOrders").RowCount
+                        Click(f, "btnDebSalesOrderNew")
+                    End Sub,
+                    Sub(f)
+                        Type(f, "txtSearch", "SMITH")
+                        Click(f, "btnSelect")
+                    End Sub)
+            Till.FRMPOS113.ShowDialog()
+        End Using
+        Assert.Equal(1, orders)
+        Assert.Equal(SalesTrans.DebSalesOrd, Till.FRMPOS100.iSalesTrans)
+        Assert.Equal("C1", Till.FRMPOS101.POSTrans.sDebAccCode)
+        Assert.Equal("TELORDFC", Till.FRMPOS101.POSTrans.sDebRetReason)
+    End Sub
+
+    <Fact>
+    Public Sub EndOfDayRunsAndSaysSo()
+        Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
+        Dim message As String = Nothing
+        Using Drive(Sub(f)
+                        message = f.Controls.Find("btnContinue", True)(0).Text
+                        Click(f, "btnContinue")
+                    End Sub)
+            Till.FRMPOS130.ShowDialog()
+        End Using
+        Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
+        Assert.StartsWith("END OF DAY PROCEDURE COMPLETE", message)
+    End Sub
+
+    <Theory>
+    <InlineData("pw", "S1")>
+    <InlineData("nope", Nothing)>
+    Public Sub StaffWithAPasswordIsTakenOnlyWithTheRightOne(password As String, rep As String)
+        Sql("INSERT INTO EMPMAST (CO,EMPCODE,EMPFNAME,EMPSNAME,SALES,STATUS,USRPWD) VALUES ('01','S1','BOB','SMITH','Y','A',SHA1('pw'))")
+        Till.FRMPOS101.aSalesStaff(0, 0) = "S1" : Till.FRMPOS101.aSalesStaff(0, 1) = "BOB" : Till.FRMPOS101.aSalesStaff(0, 2) = "SMITH" : Till.FRMPOS101.aSalesStaff(0, 3) = "TRUE"
+        Using Drive(Sub(f)
+                        Click(f, "btnStaff1")
+                        Click(f, "btnCancel")
+                    End Sub,
+                    Sub(f)
+                        Type(f, "txtPassword", password)
+                        Click(f, "btnContinue")
+                    End Sub)
+            Till.FRMPOS105.ShowDialog()
+        End Using
+        Assert.Equal(rep, Till.FRMPOS101.POSTrans.sRepCode)
+        If rep Is Nothing Then Assert.Contains(Boxes, Function(b) b.Contains("INVALID PASSWORD"))
     End Sub
 End Class

@@ -1,0 +1,144 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.CompilerServices
+Imports jalroVo
+
+''' <summary>
+''' The sales family's forms whose SQL is readable, each job run by showing its form as its opener
+''' does, on a fresh scratch database t_salesforms loaded from db/schema.sql. Message boxes are
+''' answered OK and their captions kept in Boxes. Forms whose work comes through the hidden strings
+''' (SalesForm2's own loads, MainForm2, PinEntryForm2, OverlayForm, RecordPickerForm2) have no test.
+''' </summary>
+Public Class SalesFormsTests
+    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_salesforms"
+    Private ReadOnly Boxes As New List(Of String)
+
+    Public Sub New()
+        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
+            c.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS t_salesforms; CREATE DATABASE t_salesforms; USE t_salesforms; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
+        End Using
+        AppConfig.ConnectionString = Cs : AppConfig.ConnectionString2 = Cs
+        With AppContext.Current.SalesForm2
+            .Connection = New MySqlConnection(Cs) : .Connection.Open()
+        End With
+    End Sub
+
+    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
+        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
+    End Function
+
+    Private Shared Sub Sql(q As String)
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            Call New MySqlCommand(q, c).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A control or other member of a form, by its name in the code.</summary>
+    Private Shared Function Member(f As Object, name As String) As Object
+        Dim p = f.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(p IsNot Nothing, p.GetValue(f), f.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+    End Function
+
+    ''' <summary>Shows f modally; once its Load and Shown have run and no message box is up, reads it and closes it.</summary>
+    Private Function Shown(Of T)(f As Form, read As Func(Of T)) As T
+        Dim result As T, wasRead As Boolean
+        Dim open = Function() Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name.Contains("MessageBox")).ToList()
+        Using answer As New Timer With {.Interval = 100}, tm As New Timer With {.Interval = 300}
+            AddHandler answer.Tick, Sub()
+                                        For Each b In open() : Boxes.Add(b.Text) : b.DialogResult = DialogResult.OK : Next
+                                    End Sub
+            AddHandler tm.Tick, Sub()
+                                    If open().Count = 0 AndAlso f.Visible AndAlso Not wasRead Then wasRead = True : result = read() : f.Close()
+                                End Sub
+            answer.Start() : tm.Start()
+            f.ShowDialog()
+        End Using
+        Assert.True(wasRead, "form closed by itself: " & String.Join(" | ", Boxes))
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub PreviousSales_ListsThisPapersSalesAboveTheLimit()
+        Sql("INSERT INTO Fields (PAPERID,FieldDorF,Field_Description) VALUES ('P1',5,'A'),('P1',1,'B'),('P2',5,'C')")
+        AppConfig.SettingText03 = "P1" : AppConfig.SettingNumber05 = 2
+        Dim f As New SalesForm
+        Assert.Equal(1, Shown(f, Function() CType(Member(f, "resultsGrid"), DataGridView).RowCount))
+    End Sub
+
+    <Fact>
+    Public Sub SupervisorPin_OfActiveStaff_OpensTheFunctions()
+        Sql("INSERT INTO staff (name,passwd,till,active) VALUES ('SUE','4321',CURDATE(),1),('OLD','9999',CURDATE(),0)")
+        Dim f As New PinEntryForm With {.IsExactMatch = True, .CallerForm = AppContext.Current.SalesForm2}
+        Dim pin = CType(Member(f, "PinTextBox"), TextBox)
+        Dim validate = Sub(text As String)
+                           pin.Text = text
+                           f.GetType().GetMethod("PinTextBox_Validated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {pin, EventArgs.Empty})
+                       End Sub
+        Dim states = Shown(f, Function()
+                                  validate("9999")
+                                  Dim refused = pin.Enabled
+                                  validate("4321")
+                                  Return {refused, pin.Enabled, CType(Member(f, "FourthOptionButton"), Button).Visible}
+                              End Function)
+        Assert.Equal({True, False, True}, states)
+        Assert.Contains("Password Incorrect", Boxes)
+    End Sub
+
+    <Fact>
+    Public Sub ServicesBill_ListsEveryServiceWithQuantityZero()
+        Sql("INSERT INTO items (name,item,itemNET,vattp,vatrt) VALUES ('WASH',10,8.7,'S',15),('IRON',5,4.35,'S',15)")
+        Dim f As New CheckoutForm
+        Dim rows = Shown(f, Function() CType(Member(f, "ItemsGrid"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "x" & r.Cells(4).Value).ToArray())
+        Assert.Equal({"WASHx0", "IRONx0"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerSearch_FindsByNamePrefixAndCardAnywhere()
+        Sql("CREATE TABLE t_cust (pri_id INT, cust_id VARCHAR(20), cust_company VARCHAR(50), cust_iwellmchipno VARCHAR(20), cust_cardpoints INT, cust_phone VARCHAR(20), cust_address VARCHAR(50), cust_code VARCHAR(20));" &
+            "INSERT INTO t_cust VALUES (1,'1','ACME','C77',5,'011','X','K1'),(2,'2','BOLT','77D',9,'012','Y','K2'),(3,'3','ZETA ACME','C1',1,'013','Z','K3')")
+        AppConfig.SettingText03 = "t_cust" : AppConfig.SettingNumber05 = 10
+        Dim f As New RecordSearchForm
+        Dim found = Shown(f, Function()
+                                 Dim box = CType(Member(f, "SearchBox"), TextBox), g = CType(Member(f, "ResultsGrid"), DataGridView)
+                                 box.Text = "ACME" : Dim byName = g.RowCount
+                                 box.Text = "77" : Return {byName, g.RowCount, CInt(g.Rows(0).Cells("StatusColumn").Value)}
+                             End Function)
+        Assert.Equal({1, 2, 9}, found)
+    End Sub
+
+    <Fact>
+    Public Sub ItemLookup_FindsTheItemByItsExactName()
+        Sql("CREATE TABLE t_items (sel INT, dtitmName VARCHAR(50), dtUoM VARCHAR(10), dtCurGen INT, dtUnPx DECIMAL(15,2), dtDateUpdated DATE, dtdtUpdatedTick INT, dtCUID VARCHAR(20));" &
+            "INSERT INTO t_items VALUES (0,'RICE','KG',1,2.5,CURDATE(),0,'R1'),(0,'RICE BAG','KG',1,20,CURDATE(),0,'R2')")
+        AppConfig.SettingText02 = "t_items" : AppConfig.SettingNumber05 = 99
+        Dim f As New RecordPickerForm
+        Dim found = Shown(f, Function()
+                                 CType(Member(f, "SearchBox"), TextBox).Text = "RICE"
+                                 Return CType(Member(f, "ResultsGrid"), DataGridView).RowCount
+                             End Function)
+        Assert.Equal(1, found)
+    End Sub
+
+    <Fact>
+    Public Sub TablePicker_ShowsOnlyTablesWithoutAnOpenOrder()
+        AppContext.Current.SalesForm2.Session._saleNumber = "S1"
+        Sql("CREATE TABLE tblS1TableMap (tblCol1 VARCHAR(20), tblCol2 VARCHAR(50)); CREATE TABLE tblS1Orders (tblCol3 VARCHAR(20));" &
+            "INSERT INTO tblS1TableMap VALUES ('T1','TABLE ONE'),('T2','TABLE TWO'),('T3','TABLE THREE'); INSERT INTO tblS1Orders VALUES ('T2')")
+        Dim f As New ProductSelectionForm
+        Dim shownTables = Shown(f, Function() {1, 2, 3}.Select(Function(i) CType(Member(f, "MenuButton0" & i), Button)).Where(Function(b) b.Visible).Select(Function(b) CStr(b.Tag)).ToArray())
+        Assert.Equal({"T1", "T3"}, shownTables)
+    End Sub
+
+    <Fact>
+    Public Sub TillTables_LoadWithTheLastOrdersAmount()
+        Sql("INSERT INTO Table_Setup (Table_ID,Restaurant_ID,Table_No,Table_OrderNo) VALUES ('A','R1','1',1),('B','R1','2',2),('C','R9','3',3);" &
+            "INSERT INTO `Order` (Restaurant_ID,Order_Tableno,Order_Notprinted,Order_Status,CashAmount,CardAmount) VALUES ('S','1',100,10,12.5,7)")
+        Dim till = AppContext.Current.SalesForm2
+        till.Session.DocumentType = "R1" : till.Session.SiteCode = "S" : till.Session.DiscountMode = "£"
+        Assert.True(CBool(GetType(SalesForm2).GetMethod("LoadOrderRows", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(till, Nothing)))
+        Assert.Equal({"1", "12.50", "2", "-"}, {till.Grid(0, 1), till.Grid(0, 5), till.Grid(1, 1), till.Grid(1, 5)})
+        Assert.Null(till.Grid(2, 1))
+    End Sub
+End Class
