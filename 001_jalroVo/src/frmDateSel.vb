@@ -1,1 +1,0 @@
-Public Class frmDateSel : Inherits Form : End Class
