@@ -318,17 +318,16 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
-    Public Sub EndOfDayRunsAndSaysSo()
+    Public Sub EndOfDayWithADayNotPostedRollsBackAndKeepsTheTill()
+        Sql("INSERT INTO STKMAST (CO,STCODE,DQTYSOLD,7DQTYSOLD) VALUES ('01','A1',5,40)")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
-        Dim message As String = Nothing
-        Using Drive(Sub(f)
-                        message = f.Controls.Find("btnContinue", True)(0).Text
-                        Click(f, "btnContinue")
-                    End Sub)
+        Till.FRMPOS101.bEndOFDayOK = True
+        Using Drive()
             Till.FRMPOS130.ShowDialog()
         End Using
-        Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
-        Assert.StartsWith("END OF DAY PROCEDURE COMPLETE", message)
+        Assert.False(Till.FRMPOS101.bEndOFDayOK)
+        Assert.Contains(Boxes, Function(b) b.Contains("Updating of DTRANS table failed"))
+        Assert.Equal("40", Scalar("SELECT 7DQTYSOLD FROM STKMAST WHERE STCODE = 'A1'").Split("."c)(0))
     End Sub
 
     <Theory>
