@@ -4,15 +4,12 @@ Imports MySql.Data.MySqlClient
 ''' FRMPOS101.POSTrans.sDebAccCode and sets FRMPOS113.bDebtorContinue; cancel leaves both as they were.
 ''' </summary>
 Public Class FRMPOS114
-    Dim dtDebtors As New DataTable
-
     Private Sub FRMPOS114_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 
     Private Sub FRMPOS114_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         grdDebtors.AutoGenerateColumns = False
-        grdDebtors.DataSource = dtDebtors
         txtSearch_TextChanged(txtSearch, Nothing)
     End Sub
 
@@ -21,8 +18,9 @@ Public Class FRMPOS114
             Dim da As New MySqlDataAdapter("SELECT DBACC,DBNAME,ACCTEL,ACCCELL FROM DBMAST WHERE CO = @CO AND (DBNAME LIKE @NAME OR DBACC LIKE @NAME OR ACCCELL LIKE @NAME) ORDER BY DBNAME LIMIT " & giRecordLimitInd.ToString, FRMPOS101.mySQLconn)
             da.SelectCommand.Parameters.AddWithValue("@CO", gsDEBCo)
             da.SelectCommand.Parameters.AddWithValue("@NAME", "%" & txtSearch.Text.Trim & "%")
-            dtDebtors.Clear()
-            da.Fill(dtDebtors)
+            Dim dt As New DataTable
+            da.Fill(dt)
+            grdDebtors.DataSource = dt
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
