@@ -32,7 +32,7 @@ Public Class FRMPOS153
         If mySQLStockconn.State = ConnectionState.Open Then mySQLStockconn.Close()
         If mySQLStockconn2.State = ConnectionState.Open Then mySQLStockconn2.Close()
         If mySQLconn.State = ConnectionState.Open Then mySQLconn.Close()
-        Me.Dispose()
+        ' Not disposed here: FRMPOS150 reads grdTrans when it saves and prints, and disposes this form.
     End Sub
 
     Private Sub FRMPOS153_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

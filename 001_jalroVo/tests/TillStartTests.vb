@@ -17,7 +17,7 @@ Public Class TillStartTests
     Public Sub New()
         Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
             c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tillstart; CREATE DATABASE t_tillstart; USE t_tillstart; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tillstart; CREATE DATABASE t_tillstart; USE t_tillstart; " & File.ReadAllText(SchemaFile()), c) With {.CommandTimeout = 600}.ExecuteNonQuery()
             Call New MySqlCommand("USE t_tillstart; " &
                 "INSERT INTO COMAST (CO,CONAME,EXPDATE,TAXIND,CHARGEVAT,STKSEARCH,ACCPERIOD,RECLIMIT) VALUES ('01','TEST SHOP',CURDATE() + INTERVAL 1 YEAR,'I','Y','N','P1',100);" &
                 "INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 20 DAY);" &
