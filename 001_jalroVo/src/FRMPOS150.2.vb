@@ -266,6 +266,8 @@ Partial Public Class FRMPOS150
                 ' ShowDialog is modal, so the stock short/over figure below is formatted only
                 ' after the stock count window closes.
                 FRMPOS153.ShowDialog()
+                ' Under Mono a dialog shown from this Shown event leaves the form disabled when it closes.
+                Me.Enabled = True
             End If
             lblStockShort2.Text = Format(dStockShortOverValue, "0.00")
 
