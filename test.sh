@@ -6,5 +6,8 @@ export MONO_IOMAP=all
 XUNIT=~/.nuget/packages/xunit.runner.console/2.4.1/tools/net472/xunit.console.exe
 dotnet build 001_jalroVo/tests/jalroVo.Tests.vbproj -v q -nologo
 dotnet build 002_GalledexNativeUpdater/tests/Galledex.NativeUpdater.Tests.csproj -v q -nologo
-xvfb-run -a mono $XUNIT 001_jalroVo/tests/bin/Debug/net48/jalroVo.Tests.dll -noshadow -noappdomain -parallel none
+# One runner a test class: the forms' default instances and the till's globals live as long as the process.
+for c in $(sed -n 's/^Public Class \(\w*Tests\)\r*$/\1/p' 001_jalroVo/tests/*.vb); do
+  xvfb-run -a mono $XUNIT 001_jalroVo/tests/bin/Debug/net48/jalroVo.Tests.dll -noshadow -noappdomain -parallel none -class jalroVo.Tests.$c
+done
 xvfb-run -a mono $XUNIT 002_GalledexNativeUpdater/tests/bin/Debug/net48/Galledex.NativeUpdater.Tests.dll -noshadow -noappdomain -parallel none
