@@ -54,10 +54,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Public Class DataDefinition
         Public ReadOnly FormulaFields As New NamedItems(Of FormulaFieldDefinition)
     End Class
-    Public Class ReportObject
-    End Class
     Public Class TextObject
-        Inherits ReportObject
         Public Text As String
     End Class
     Public Class ReportDefinition

@@ -242,9 +242,6 @@ Public NotInheritable Class AppContext
     Public Function SalesForm2() As jalroVo.SalesForm2
         Return My.Forms.SalesForm2
     End Function
-    Public Function SalesScreen() As jalroVo.SalesForm
-        Return My.Forms.SalesForm
-    End Function
     Public Function SearchScreen() As jalroVo.SearchScreen
         Return My.Forms.SearchScreen
     End Function

@@ -15,24 +15,16 @@ Public Class FRMPOS100
     Public sCshSaleMessg, sCshReturnMessg, sDebAccSaleMessg, sDebPaymentMessg, sItemDuplicate As String
     Public sDrawerIntf, sCashSalePrinterIntf, sCashSalePrint, sCashSaleReprint, sCashSaleFormType, sCashRetPrinterIntf, sCashRetPrint, sCashRetReprint As String
     Public sCashRetFormType, sTillDrawPrinterIntf, sTillDrawPrint, sTillDrawReprint, sTillDrawFormType, sCashUpPrinterIntf, sCashUpPrint, sCashUpReprint As String
-    Public sCashUpFormType, sEODPrinterIntf, sEODPrint, sEODReprint, sEODFormType, sDebSalesOrdPrinterIntf, sDebSalesOrdPrint, sDebSalesOrdReprint As String
-    Public sDebSalesOrdFormType, sUserAmendPrice, sUserAmendQty, sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen, sUserZeroVal, sUserRapidCashSaleRet As String
-    Public sUserDeactivateSalesRepsCashSaleRetLaybye, sUserNewSaleLineMatchStockItem, sUserCashUpHideCashVarPrint, sUserCashUpCoinageCalculator As String
-    Public sUserBlockEditSalesOrders, sUserDisplayDebBalQuoteOrdCash, sUserBlockPromptOrigCurrPricingImport, sUserBlockDiscountType, sUserHideDebAgeDaysSales As String
-    Public sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserViewCostPrice, sUserViewCostCode, sUserCostPriceCodeExclAlways, sUserViewUnitsPack As String
-    Public sUserViewStkMultiplePricing, sUserQtyFunctionF8, sUserSlipLogo, sUserCashSale, sUserCashRet, sUserTillDraw, sUserLaybyeMenu, sUserLaybyeSale As String
-    Public sUserLaybyePaym, sUserLaybyeExpiry, sUserLaybyeView, sUserDebMenu, sUserDebAccSale, sUserDebAccRet, sUserDebCashSale, sUserDebCashRet As String
-    Public sUserDebSaleOrd, sUserDebQuote, sUserDebPaym, sUserDebCashRefund, sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, sUserAmendDescr As String
-    Public sUserLinkRep, sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats, sUserDelQuotes, sUserDelSalesOrders, sActivateDebCashHotKey As String
-    Public sDebCashAccountHotKey, sTillDefaultMenu, sUserStockWareHouse, sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, sVoidPrinterIntf As String
-    Public sVoidPrint, sVoidReprint, sVoidFormType, sUserTillSlipLogoPath, sUserCloseTableOrders, sUserStaffVerifyAlways, sUserCashupTillsBeforeEOD As String
-    Public sKitchenPrinterFormType, sLabellingPrinterIntf, sLabellingPrint, sLabellingReprint, sUserCashRetReasonContactCell, sUserDailyStockCountCashup As String
-    Public sPackagingPrinterFormType As String
-    Public iCashSaleCopies, iCashRetCopies, iTillDrawCopies, iCashUpCopies, iEODCopies, iDebSalesOrdCopies, iUserSlipLinesCutOff, iUserDisplayScreen As Byte
-    Public iVoidCopies, iLabellingCopies As Byte
+    Public sCashUpFormType, sDebSalesOrdPrinterIntf, sDebSalesOrdPrint, sDebSalesOrdReprint, sDebSalesOrdFormType, sUserAmendPrice, sUserAmendQty As String
+    Public sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen, sUserNewSaleLineMatchStockItem, sUserCashUpCoinageCalculator As String
+    Public sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserCostPriceCodeExclAlways, sUserQtyFunctionF8, sUserSlipLogo, sUserCashRet, sUserTillDraw As String
+    Public sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, sUserLinkRep, sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats As String
+    Public sUserStockWareHouse, sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, sUserTillSlipLogoPath, sUserStaffVerifyAlways As String
+    Public sUserCashRetReasonContactCell, sUserDailyStockCountCashup As String
+    Public iCashSaleCopies, iCashRetCopies, iTillDrawCopies, iCashUpCopies, iDebSalesOrdCopies, iUserSlipLinesCutOff, iUserDisplayScreen As Byte
     Public dUserTotSaleMaxDiscPerct As Double
 
-    Private x As String, b As Byte, g As Single, d As Double, n As Integer
+    Private x As String, b As Byte, g As Single, d As Double
 
     Private Sub FRMPOS100_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim c As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
@@ -136,21 +128,21 @@ Public Class FRMPOS100
 
                 If .UserParam(gsSYSCo, gsUserCode, sDrawerIntf, x, sCashSalePrinterIntf, x, sCashSalePrint, iCashSaleCopies, sCashSaleReprint, sCashSaleFormType, sCashRetPrinterIntf, x, sCashRetPrint,
                 iCashRetCopies, sCashRetReprint, sCashRetFormType, sTillDrawPrinterIntf, x, sTillDrawPrint, iTillDrawCopies, sTillDrawReprint, sTillDrawFormType,
-                sCashUpPrinterIntf, x, sCashUpPrint, iCashUpCopies, sCashUpReprint, sCashUpFormType, sEODPrinterIntf, x, sEODPrint, iEODCopies, sEODReprint, sEODFormType,
+                sCashUpPrinterIntf, x, sCashUpPrint, iCashUpCopies, sCashUpReprint, sCashUpFormType, x, x, x, b, x, x,
                 x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x,
                 x, x, x, b, x, x, x, x, x, b, x, x, sDebSalesOrdPrinterIntf, x, sDebSalesOrdPrint, iDebSalesOrdCopies, sDebSalesOrdReprint, sDebSalesOrdFormType,
                 x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, sUserAmendPrice, sUserAmendQty, sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen,
-                sUserZeroVal, sUserRapidCashSaleRet, sUserDeactivateSalesRepsCashSaleRetLaybye, sUserNewSaleLineMatchStockItem, sUserCashUpHideCashVarPrint, sUserCashUpCoinageCalculator,
-                sUserBlockEditSalesOrders, sUserDisplayDebBalQuoteOrdCash, sUserBlockPromptOrigCurrPricingImport, sUserBlockDiscountType, sUserHideDebAgeDaysSales,
-                sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserViewCostPrice, sUserViewCostCode, sUserCostPriceCodeExclAlways, sUserViewUnitsPack, sUserViewStkMultiplePricing,
-                sUserQtyFunctionF8, iUserSlipLinesCutOff, sUserSlipLogo, iUserDisplayScreen, sUserCashSale, sUserCashRet, sUserTillDraw, sUserLaybyeMenu, sUserLaybyeSale,
-                sUserLaybyePaym, sUserLaybyeExpiry, sUserLaybyeView, sUserDebMenu, sUserDebAccSale, sUserDebAccRet, sUserDebCashSale, sUserDebCashRet, sUserDebSaleOrd,
-                sUserDebQuote, sUserDebPaym, sUserDebCashRefund, sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, sUserAmendDescr, sUserLinkRep,
-                sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats, sUserDelQuotes, sUserDelSalesOrders, x, x, x, x, x, x, x, x, x, g, x, dUserTotSaleMaxDiscPerct,
-                x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, sActivateDebCashHotKey, sDebCashAccountHotKey, sTillDefaultMenu, sUserStockWareHouse,
-                sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, sVoidPrinterIntf, x, sVoidPrint, iVoidCopies, sVoidReprint, sVoidFormType, sUserTillSlipLogoPath,
-                sUserCloseTableOrders, sUserStaffVerifyAlways, sUserCashupTillsBeforeEOD, sKitchenPrinterFormType, sLabellingPrinterIntf, x, sLabellingPrint, iLabellingCopies,
-                sLabellingReprint, sUserCashRetReasonContactCell, sUserDailyStockCountCashup, sPackagingPrinterFormType) = False Then Return False
+                x, x, x, sUserNewSaleLineMatchStockItem, x, sUserCashUpCoinageCalculator,
+                x, x, x, x, x,
+                sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, x, x, sUserCostPriceCodeExclAlways, x, x,
+                sUserQtyFunctionF8, iUserSlipLinesCutOff, sUserSlipLogo, iUserDisplayScreen, x, sUserCashRet, sUserTillDraw, x, x,
+                x, x, x, x, x, x, x, x, x,
+                x, x, x, sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, x, sUserLinkRep,
+                sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats, x, x, x, x, x, x, x, x, x, x, x, g, x, dUserTotSaleMaxDiscPerct,
+                x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, sUserStockWareHouse,
+                sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, x, x, x, b, x, x, sUserTillSlipLogoPath,
+                x, sUserStaffVerifyAlways, x, x, x, x, x, b,
+                x, sUserCashRetReasonContactCell, sUserDailyStockCountCashup, x) = False Then Return False
                 If .POSParam(gsPOSCo, .sPOSStockMove, .sPOSResetSaleNo, .iCashSaleRetDaysClear, d, d, g) = False Then Return False
                 gsCashSaleMove = .sPOSStockMove
                 If .StockParam(gsSTKCo, .sAdjStockMovements) = False Then Return False

@@ -513,14 +513,19 @@ Partial Public Class FRMPOS101
                 dDiscPerct = grdSale("DISCVAL", iRow).Value
                 dNettSellExcl = grdSale("NETTSELLEXCL", iRow).Value
                 dNettSellIncl = grdSale("NETTSELLINCL", iRow).Value
-                dAddTotal = CDbl(Format(dAddQty * (dSellPrice - dDiscAmount), "0.00"))
-                dAddVAT = CDec(Format(If(sVATIndicator = "I", dAddTotal / (100 + dTaxPerct) * dTaxPerct, If(sVATIndicator = "E", dAddTotal * dTaxPerct / 100, 0)), "0.00"))
+                LineTotals()
                 UpdateLine()
                 Return True
             End If
         Next
         Return False
     End Function
+
+    ' The line total and VAT of dAddQty at dSellPrice less dDiscAmount, as txtScanValidated works them out.
+    Public Sub LineTotals()
+        dAddTotal = CDbl(Format(dAddQty * (dSellPrice - dDiscAmount), "0.00"))
+        dAddVAT = CDec(Format(If(sVATIndicator = "I", dAddTotal / (100 + dTaxPerct) * dTaxPerct, If(sVATIndicator = "E", dAddTotal * (dTaxPerct / 100), 0)), "0.00"))
+    End Sub
 
     Private Sub btnDelLine_Click(sender As Object, e As EventArgs) Handles btnDelLine.Click
         If grdSale.RowCount = 0 Or btnDelLine.Enabled = False Then Exit Sub

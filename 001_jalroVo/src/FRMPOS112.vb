@@ -28,15 +28,6 @@ Partial Public Class FRMPOS112
     Friend WithEvents btnTable168 As System.Windows.Forms.Button
     Friend WithEvents btnTable169 As System.Windows.Forms.Button
 
-    ''' <summary>
-    ''' This field holds a Button but is not WithEvents. Assigning a button here wires no handlers,
-    ''' and no Handles clause can name this field. It is Nothing until something assigns it.
-    ''' </summary>
-    ''' <summary>
-    ''' This field is typed Object, so any value can be stored and nothing checks at compile time
-    ''' that it holds a colour. Code that uses it as a colour converts it at run time and fails
-    ''' there if the stored value is of another type.
-    ''' </summary>
     Dim bAccountSale As Boolean
 
 End Class

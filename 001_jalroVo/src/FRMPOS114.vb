@@ -15,9 +15,10 @@ Public Class FRMPOS114
 
     Private Sub txtSearch_TextChanged(sender As Object, e As EventArgs) Handles txtSearch.TextChanged
         Try
-            Dim da As New MySqlDataAdapter("SELECT DBACC,DBNAME,ACCTEL,ACCCELL FROM DBMAST WHERE CO = @CO AND (DBNAME LIKE @NAME OR DBACC LIKE @NAME OR ACCCELL LIKE @NAME) ORDER BY DBNAME LIMIT " & giRecordLimitInd.ToString, FRMPOS101.mySQLconn)
+            Dim da As New MySqlDataAdapter("SELECT DBACC,DBNAME,ACCTEL,ACCCELL FROM DBMAST WHERE CO = @CO AND (DBNAME LIKE @NAME OR DBACC LIKE @NAME OR ACCCELL LIKE @NAME) ORDER BY DBNAME LIMIT @LIMIT", FRMPOS101.mySQLconn)
             da.SelectCommand.Parameters.AddWithValue("@CO", gsDEBCo)
             da.SelectCommand.Parameters.AddWithValue("@NAME", "%" & txtSearch.Text.Trim & "%")
+            da.SelectCommand.Parameters.AddWithValue("@LIMIT", giRecordLimitInd)
             Dim dt As New DataTable
             da.Fill(dt)
             grdDebtors.DataSource = dt

@@ -4,12 +4,9 @@
 ''' </summary>
 Public Class PosMainForm : Inherits Form
     Public Printer As New ReceiptPrinter
-    Public Property CurrentTransactionKind As TransactionKind
+    Public ReadOnly Property CurrentTransactionKind As TransactionKind
         Get
             Return AppContext.Current.MainForm3.CurrentState
         End Get
-        Set(value As TransactionKind)
-            AppContext.Current.MainForm3.CurrentState = value
-        End Set
     End Property
 End Class

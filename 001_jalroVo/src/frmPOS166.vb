@@ -38,12 +38,7 @@ Public Class frmPOS166
                 .dDiscPerct = 0
                 .dDiscAmount = 0
             End If
-            .dAddTotal = CDbl(Format(.dAddQty * (.dSellPrice - .dDiscAmount), "0.00"))
-            Select Case .POSTrans.sVATIndicator
-                Case "I" : .dAddVAT = CDec(Format(.dAddTotal / (100 + .dTaxPerct) * .dTaxPerct, "0.00"))
-                Case "E" : .dAddVAT = CDec(Format(.dAddTotal * (.dTaxPerct / 100), "0.00"))
-                Case Else : .dAddVAT = 0
-            End Select
+            .LineTotals()
             If .POSTrans.sVATIndicator = "I" Then
                 .dNettSellIncl = CDbl(Format(.dSellPrice - .dDiscAmount, "0.00"))
                 .dNettSellExcl = CDbl(Format(.dNettSellIncl / (1 + .dTaxPerct / 100), "0.00"))

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
@@ -8,31 +7,10 @@ Imports jalroVo
 ''' loaded from db/schema.sql.
 ''' </summary>
 Public Class JournalTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_journal"
-
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_journal; CREATE DATABASE t_journal; USE t_journal; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
-        End Using
+        FreshDb("t_journal")
         AppConfig.ConnectionString = Cs
     End Sub
-
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    ''' <summary>Closes the message boxes the program shows while the code under test runs.</summary>
-    Private Shared Function CloseBoxes() As Timer
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
-                                   f.DialogResult = DialogResult.OK
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
 
     <Fact>
     Public Sub ErrorLogIsWrittenAndRotatedAt10MB()
@@ -54,10 +32,7 @@ Public Class JournalTests
 
     <Fact>
     Public Sub MailSettingsComeFromTheTerminalRow()
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Call New MySqlCommand("INSERT INTO shift_tm VALUES ('B1','sender@shop.test','YES','mail.shop.test','mailer','secret',587,'SSL','')", c).ExecuteNonQuery()
-        End Using
+        Sql("INSERT INTO shift_tm VALUES ('B1','sender@shop.test','YES','mail.shop.test','mailer','secret',587,'SSL','')")
         AppConfig.SettingText06 = "Closing report"
         Dim sender, client, server, login, password, ssl, content As String
         Dim port As Single
@@ -69,7 +44,7 @@ Public Class JournalTests
     <Fact>
     Public Sub LicenceKeyCheckRefusesWithoutALicenceInTheDatabase()
         Dim devices As Single = 0
-        Using CloseBoxes()
+        Using Drive(New List(Of String), DialogResult.OK, Nothing)
             Assert.False(New PosDatabase().LoadFloatByKey(devices, "B1"))
         End Using
         Assert.Equal(0.0F, devices)

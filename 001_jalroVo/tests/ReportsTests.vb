@@ -1,6 +1,4 @@
-Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
@@ -8,28 +6,13 @@ Imports jalroVo
 ''' database t_reports loaded from db/schema.sql. Message boxes are answered OK and their texts kept in Boxes.
 ''' </summary>
 Public Class ReportsTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_reports"
     Private ReadOnly Boxes As New List(Of String)
 
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_reports; CREATE DATABASE t_reports; USE t_reports; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
-        End Using
+        FreshDb("t_reports")
         AppConfig.ConnectionString = Cs
         PriraVik.CloseConnections()
     End Sub
-
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    Private Shared Function Sql(q As String) As Object
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Return New MySqlCommand(q, c).ExecuteScalar()
-        End Using
-    End Function
 
     ''' <summary>Clicks the named control through its Click event while a timer answers the message boxes it raises.</summary>
     Private Sub Click(f As Form, name As String)
@@ -37,14 +20,7 @@ Public Class ReportsTests
     End Sub
 
     Private Sub Answering(run As Action)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each b In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
-                                       Boxes.Add(String.Join(" ", b.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(b))))
-                                       b.DialogResult = DialogResult.OK
-                                   Next
-                               End Sub
-            t.Start()
+        Using Drive(Boxes, DialogResult.OK, Nothing)
             run()
         End Using
     End Sub
@@ -59,14 +35,14 @@ Public Class ReportsTests
 
         f.Controls.Find("TxtRestuarantName", True)(0).Text = "Harbour Grill"
         Click(f, "BtnSave")
-        Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tbl_restuarant WHERE restuarant='Harbour Grill' AND restuarant_status='Active' AND created_by='clerk1' AND created_at IS NOT NULL"))
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tbl_restuarant WHERE restuarant='Harbour Grill' AND restuarant_status='Active' AND created_by='clerk1' AND created_at IS NOT NULL"))
         Assert.True(f.IsDisposed)
 
         Dim again As New PriraVik.frmAddOutlet
         again.Controls.Find("TxtRestuarantName", True)(0).Text = "Harbour Grill"
         Click(again, "BtnSave")
         Assert.Contains(Boxes, Function(b) b.Contains("already existed"))
-        Assert.Equal(1L, Sql("SELECT COUNT(*) FROM tbl_restuarant"))
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM tbl_restuarant"))
     End Sub
 
     <Fact>
@@ -82,11 +58,11 @@ Public Class ReportsTests
         f.Controls.Find("TxtOldPass", True)(0).Text = "wrong"
         Click(f, "BtnSave")
         Assert.Contains(Boxes, Function(b) b.Contains("Invalid Username and Password"))
-        Assert.Equal("old1", Sql("SELECT password FROM tbl_user"))
+        Assert.Equal("old1", Scalar("SELECT password FROM tbl_user"))
 
         f.Controls.Find("TxtOldPass", True)(0).Text = "old1"
         Click(f, "BtnSave")
-        Assert.Equal("new1|true|Ana B Cruz", Sql("SELECT CONCAT_WS('|', password, is_password_change, modified_by) FROM tbl_user"))
+        Assert.Equal("new1|true|Ana B Cruz", Scalar("SELECT CONCAT_WS('|', password, is_password_change, modified_by) FROM tbl_user"))
     End Sub
 
     <Fact>

@@ -1,38 +1,21 @@
-Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
 ''' The sales family's forms whose SQL is readable, each job run by showing its form as its opener
 ''' does, on a fresh scratch database t_salesforms loaded from db/schema.sql. Message boxes are
-''' answered OK and their captions kept in Boxes. Forms whose work comes through the hidden strings
+''' answered OK and their captions and texts kept in Boxes. Forms whose work comes through the hidden strings
 ''' (SalesForm2's own loads, MainForm2, PinEntryForm2, OverlayForm, RecordPickerForm2) have no test.
 ''' </summary>
 Public Class SalesFormsTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_salesforms"
     Private ReadOnly Boxes As New List(Of String)
 
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_salesforms; CREATE DATABASE t_salesforms; USE t_salesforms; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
-        End Using
+        FreshDb("t_salesforms")
         AppConfig.ConnectionString = Cs : AppConfig.ConnectionString2 = Cs
         With AppContext.Current.SalesForm2
             .Connection = New MySqlConnection(Cs) : .Connection.Open()
         End With
-    End Sub
-
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    Private Shared Sub Sql(q As String)
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Call New MySqlCommand(q, c).ExecuteNonQuery()
-        End Using
     End Sub
 
     ''' <summary>A control or other member of a form, by its name in the code.</summary>
@@ -44,15 +27,11 @@ Public Class SalesFormsTests
     ''' <summary>Shows f modally; once its Load and Shown have run and no message box is up, reads it and closes it.</summary>
     Private Function Shown(Of T)(f As Form, read As Func(Of T)) As T
         Dim result As T, wasRead As Boolean
-        Dim open = Function() Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name.Contains("MessageBox")).ToList()
-        Using answer As New Timer With {.Interval = 100}, tm As New Timer With {.Interval = 300}
-            AddHandler answer.Tick, Sub()
-                                        For Each b In open() : Boxes.Add(b.Text) : b.DialogResult = DialogResult.OK : Next
-                                    End Sub
+        Using answer = Drive(Boxes, DialogResult.OK, Nothing), tm As New Timer With {.Interval = 300}
             AddHandler tm.Tick, Sub()
-                                    If open().Count = 0 AndAlso f.Visible AndAlso Not wasRead Then wasRead = True : result = read() : f.Close()
+                                    If Not Application.OpenForms.Cast(Of Form).Any(Function(o) o.GetType().Name.Contains("MessageBox")) AndAlso f.Visible AndAlso Not wasRead Then wasRead = True : result = read() : f.Close()
                                 End Sub
-            answer.Start() : tm.Start()
+            tm.Start()
             f.ShowDialog()
         End Using
         Assert.True(wasRead, "form closed by itself: " & String.Join(" | ", Boxes))
@@ -83,7 +62,7 @@ Public Class SalesFormsTests
                                   Return {refused, pin.Enabled, CType(Member(f, "FourthOptionButton"), Button).Visible}
                               End Function)
         Assert.Equal({True, False, True}, states)
-        Assert.Contains("Password Incorrect", Boxes)
+        Assert.Contains(Boxes, Function(b) b.StartsWith("Password Incorrect: "))
     End Sub
 
     <Fact>

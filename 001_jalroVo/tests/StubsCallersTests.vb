@@ -2,10 +2,8 @@ Imports DPUruNet
 
 ''' <summary>Jobs that run through the stand-ins in stubs/: the database backup (MySqlBackup), fingerprint log-in (DPUruNet).</summary>
 Public Class StubsCallersTests
-    Private Const Server As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;"
-
     Private Shared Sub Sql(db As String, ParamArray statements As String())
-        Using c As New MySqlConnection(Server & "database=" & db)
+        Using c As New MySqlConnection(Server & ";database=" & db)
             c.Open()
             For Each s In statements
                 Using cmd As New MySqlCommand(s, c)
@@ -17,25 +15,13 @@ Public Class StubsCallersTests
 
     ' The last column of the first row.
     Private Shared Function Scalar(db As String, sql As String) As String
-        Using c As New MySqlConnection(Server & "database=" & db)
+        Using c As New MySqlConnection(Server & ";database=" & db)
             c.Open()
             Using r = New MySqlCommand(sql, c).ExecuteReader()
                 r.Read()
                 Return r(r.FieldCount - 1).ToString()
             End Using
         End Using
-    End Function
-
-    ''' <summary>Answers each message box the program shows with Yes (OK boxes take it as OK), while the timer runs.</summary>
-    Private Shared Function AnswerBoxes() As Timer
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name.Contains("MessageBox")).ToList()
-                                   f.DialogResult = DialogResult.Yes
-                               Next
-                           End Sub
-        t.Start()
-        Return t
     End Function
 
     Private Shared Sub Pump(until As Func(Of Boolean))
@@ -56,9 +42,9 @@ Public Class StubsCallersTests
             "CREATE TABLE item (id INT AUTO_INCREMENT PRIMARY KEY, name VARCHAR(40), price DECIMAL(10,2), pic BLOB, sold DATETIME)",
             "INSERT INTO item (name, price, pic, sold) VALUES ('it''s \\ ""one""', 1.5, X'00FF275C', '2024-02-29 23:59:59'), ('ünï; €', NULL, '', NULL), (NULL, 0, NULL, '0000-00-00')",
             "CREATE TABLE note (t TEXT)", "INSERT INTO note VALUES ('a;b\nc\0d')")
-        AppConfig.ConnectionString = Server & "database=t_stubs_bk"
+        AppConfig.ConnectionString = Server & ";database=t_stubs_bk"
         AppConfig.SettingText01 = "1" : AppConfig.SettingText62 = "" : AppConfig.SettingText63 = dir : AppConfig.SettingText64 = "3306" : AppConfig.SettingText65 = "1"
-        Dim answer = AnswerBoxes()
+        Dim answer = Drive(New List(Of String), DialogResult.Yes, Nothing)
         Dim f As New BackupForm()
         f.Show()
         Pump(Function() f.Controls.Find("DatabaseTextBox", True)(0).Text <> "")
@@ -84,7 +70,7 @@ Public Class StubsCallersTests
     Private Shared Sub Identify(f As Form, table As String)
         Sql("mysql", "DROP DATABASE IF EXISTS t_stubs_fp", "CREATE DATABASE t_stubs_fp")
         Sql("t_stubs_fp", "CREATE TABLE " & table)
-        AppConfig.ConnectionString = Server & "database=t_stubs_fp"
+        AppConfig.ConnectionString = Server & ";database=t_stubs_fp"
         ReaderCollection.Attached.Add(New Reader With {.Finger = New Fid(Finger, 4, 4)})
         Try
             f.Show()
@@ -108,8 +94,8 @@ Public Class StubsCallersTests
     Public Sub MemberFingerprintPutsTheEuroMemberNumberIntoTheVerifyForm()
         Identify(New FingerprintCaptureForm(), "fingerprints (MemberNo VARCHAR(30), FingerData MEDIUMTEXT, FingerEuro MEDIUMTEXT) AS " &
                  "SELECT 'M1' MemberNo, '" & Other & "' FingerData, '" & Template & "' FingerEuro")
-        Dim verify As Form = GetType(AppConfig).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing).KioskForm
-        Assert.Equal("euro-M1", verify.Controls.Find("TbMemberIn", True)(0).Text)
+        Dim verify As Form = MyForms.KioskForm
+        Assert.Equal("euro-M1", Ctl(verify, "TbMemberIn").Text)
         Assert.Equal("no", CObj(verify).Finger)
     End Sub
 End Class

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
@@ -7,19 +6,14 @@ Imports jalroVo
 ''' t_tilldialogs loaded from db/schema.sql. Dialogs are driven while they are shown modally.
 ''' </summary>
 Public Class TillDialogsTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_tilldialogs"
     Private ReadOnly PrinterDir As String = Path.Combine(Path.GetTempPath(), "t_tilldialogs_printer")
     ''' <summary>Captions and texts of the message boxes shown, one entry per box.</summary>
     Private ReadOnly Boxes As New List(Of String)
-    Private Answer As DialogResult = DialogResult.Yes
     ''' <summary>The program's default form instances (My.Forms), late bound.</summary>
-    Private Shared ReadOnly Till As Object = GetType(FRMPOS101).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+    Private Shared ReadOnly Till As Object = MyForms
 
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tilldialogs; CREATE DATABASE t_tilldialogs; USE t_tilldialogs; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
-        End Using
+        FreshDb("t_tilldialogs")
         If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
         Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
         gsmySQLConnectString = Cs : gsmySQLStockConnectString = Cs
@@ -39,66 +33,17 @@ Public Class TillDialogsTests
         If Till.FRMPOS101.mySQLconn.State <> ConnectionState.Open Then Till.FRMPOS101.mySQLconn = New MySqlConnection(Cs) : Till.FRMPOS101.mySQLconn.Open()
     End Sub
 
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    Private Shared Sub Sql(ParamArray statements As String())
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            For Each s In statements
-                Call New MySqlCommand(s, c).ExecuteNonQuery()
-            Next
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(query As String) As String
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar())
-        End Using
-    End Function
-
     Private Function Printed() As String
         Return If(Directory.Exists(PrinterDir), String.Join("", Directory.GetFiles(PrinterDir).Select(AddressOf File.ReadAllText)), "")
     End Function
 
-    ''' <summary>
-    ''' While the code under test runs: acts once on each dialog in steps, in turn, as soon as it is
-    ''' shown; answers every message box with Answer, noting its text in Boxes.
-    ''' </summary>
+    ''' <summary>While the code under test runs: drives each dialog shown with the next of steps; answers every message box Yes.</summary>
     Private Function Drive(ParamArray steps As Action(Of Form)()) As Timer
-        Dim done As New HashSet(Of Form), i As Integer = 0
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       Boxes.Add(f.Text & ": " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
-                                       f.DialogResult = Answer
-                                   ElseIf i < steps.Length AndAlso f.Visible AndAlso f.GetType().Assembly Is GetType(FRMPOS101).Assembly AndAlso Not done.Contains(f) AndAlso f IsNot Till.FRMPOS101 Then
-                                       done.Add(f) : i += 1
-                                       Dim stp = steps(i - 1), frm = f
-                                       f.BeginInvoke(Sub()
-                                                         Try
-                                                             stp(frm)
-                                                         Catch ex As Exception
-                                                             Boxes.Add("EXCEPTION " & ex.ToString())
-                                                             frm.Close()
-                                                         End Try
-                                                     End Sub)
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
+        Return TestDb.Drive(Boxes, DialogResult.Yes, Till.FRMPOS101, steps)
     End Function
 
-    Private Shared Sub Click(f As Form, name As String)
-        DirectCast(f.Controls.Find(name, True)(0), Button).PerformClick()
-    End Sub
-
     Private Shared Sub Type(f As Form, name As String, text As String)
-        f.Controls.Find(name, True)(0).Text = text
+        Ctl(f, name).Text = text
     End Sub
 
     <Fact>
@@ -145,7 +90,7 @@ Public Class TillDialogsTests
         Assert.True(Printed().Contains("MILK"), String.Join(" | ", Boxes))
     End Sub
     Private Shared Function Grid(f As Form, name As String) As DataGridView
-        Return DirectCast(f.Controls.Find(name, True)(0), DataGridView)
+        Return DirectCast(Ctl(f, name), DataGridView)
     End Function
 
     ''' <summary>Types a value into a grid cell as the cashier does, so the cell's end-of-edit handler runs.</summary>
@@ -167,7 +112,7 @@ Public Class TillDialogsTests
         Dim cash As String = Nothing, header As String = Nothing
         Using Drive(Sub(f)
                         Click(f, "btnCoinageCalculator")
-                        cash = f.Controls.Find("txtPaymAmnt1User", True)(0).Text
+                        cash = Ctl(f, "txtPaymAmnt1User").Text
                         Click(f, "btnContinue")
                     End Sub,
                     Sub(f)
@@ -176,7 +121,7 @@ Public Class TillDialogsTests
                         Click(f, "btnContinue")
                     End Sub,
                     Sub(f)
-                        header = f.Controls.Find("btnContinue", True)(0).Text
+                        header = Ctl(f, "btnContinue").Text
                         Click(f, "btnContinue")
                     End Sub)
             Till.FRMPOS150.ShowDialog()
@@ -197,7 +142,7 @@ Public Class TillDialogsTests
         Dim shown As String = ""
         Till.FRMPOS164.fFRMCALLING = Till.FRMPOS101
         Dim logOn As Action(Of Form) = Sub(f)
-                                           If password IsNot Nothing Then Type(f, "txtScan", password) : f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.Controls.Find("txtScan", True)(0), EventArgs.Empty})
+                                           If password IsNot Nothing Then Type(f, "txtScan", password) : f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
                                            shown = String.Join(",", f.Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Name).OrderBy(Function(n) n, StringComparer.Ordinal))
                                            If more IsNot Nothing Then more(f) Else Click(f, "btnExit")
                                        End Sub

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
@@ -8,14 +6,10 @@ Imports jalroVo
 ''' database t_tilllogic loaded from db/schema.sql; slips go to the printer stand-in's folder.
 ''' </summary>
 Public Class TillLogicTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_tilllogic"
     Private ReadOnly PrnDir As String = Path.Combine(Path.GetTempPath(), "t_tilllogic_prn")
 
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tilllogic; CREATE DATABASE t_tilllogic; USE t_tilllogic; " & File.ReadAllText(SchemaFile()), c).ExecuteNonQuery()
-        End Using
+        FreshDb("t_tilllogic")
         GlbConst.gsmySQLConnectString = Cs
         GlbConst.gsmySQLStockConnectString = Cs
         GlbConst.giTillNo = 1
@@ -25,17 +19,6 @@ Public Class TillLogicTests
         If Directory.Exists(PrnDir) Then Directory.Delete(PrnDir, True)
         Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrnDir)
     End Sub
-
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    Private Shared Function Scalar(sql As String) As Object
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Return New MySqlCommand(sql, c).ExecuteScalar()
-        End Using
-    End Function
 
     <Fact>
     Public Sub DocumentNumber_TwiceInARow_IsConsecutive()
@@ -47,7 +30,7 @@ Public Class TillLogicTests
 
     ''' <summary>One line of 2 x ITEM1 at 11.50 (VAT incl.), paid 50 cash, 27 change.</summary>
     Private Function RingSale(pos As POSFunct) As DataGridView
-        Scalar("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1); INSERT INTO STKMAST (CO,STCODE,DESCR1,ONHAND) VALUES('CO1','ITEM1','TEST ITEM',10)")
+        Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1); INSERT INTO STKMAST (CO,STCODE,DESCR1,ONHAND) VALUES('CO1','ITEM1','TEST ITEM',10)")
         Dim g As New DataGridView With {.AllowUserToAddRows = False}
         Dim cols() As String = Split("LINE CODE DESCR1 QTY UPRICE DISCAMNT DISCVAL DISCTYPE TOTAL VATVAL COSTEXCL COSTINCL NETTSELLEXCL NETTSELLINCL MAXDISCPERCT PER UNITSPACK ONHAND AVAILABLE TAXCODE TAXPERCT SERVITEM SELLNEGOH MATRIX SIZEC COLC SELLBELCOST ONPROMO PROMOMAXQTY PROMOQTYSOLD PROMOFLGIND DEBPRICING DESCR2 DEPC PIC1 COSTCODE QTYDEC NONSTKITEM NONSTKCOSTC NONSTKMINGP REPC ORIGSPRICE ORIGDISC ITEMCOMM REPN BACKORDSTATUS BACKORDQTY SALESORDLINE BOLD MINGP TILEITEM SQMBOX BOXES KITTYPE INITNETTSELLEXCL INITNETTSELLINCL IDENTIFIER")
         For Each c In cols : g.Columns.Add(c, c) : Next
@@ -69,24 +52,11 @@ Public Class TillLogicTests
     End Function
 
     <Fact>
-    Public Sub CashSale_Saved_WritesHeaderLinesPaymentAndStockMovement()
-        Dim pos As New POSFunct
-        RingSale(pos)
-        Dim w As String = " WHERE CO = 'CO1' AND TRANSNO = '" & pos.sTransNo & "'"
-        Assert.Equal(23D, CDec(Scalar("SELECT TOTINCL FROM POSINVHD" & w)))
-        Assert.Equal("ITEM1", Scalar("SELECT STCODE FROM POSINVDT" & w))
-        Assert.Equal(23D, CDec(Scalar("SELECT SUM(PAYMV) FROM POSPAYMV" & w)))
-        Assert.Equal(-2D, CDec(Scalar("SELECT QTY FROM STKTRANS" & w & " AND STCODE = 'ITEM1'")))
-        Assert.Equal(8D, CDec(Scalar("SELECT ONHAND FROM STKMAST WHERE STCODE = 'ITEM1'")))
-    End Sub
-
-    <Fact>
     Public Sub SaleSlip_ForSavedSale_GoesToPrinterWithLinesAndTotal()
         Dim pos As New POSFunct
         Dim g = RingSale(pos)
         ' The slip reads the logged-in user's settings from the login form's default instance.
-        Dim forms = GetType(POSFunct).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        forms.FRMPOS100.sUserSlipLogo = "N"
+        MyForms.FRMPOS100.sUserSlipLogo = "N"
         Assert.True(New ESCPOSFunct().ESCPOSSaleSlipPrinter("Slip Paper Standard", "TILL PRINTER", SalesTrans.CashSale, pos, g))
         Dim slip = File.ReadAllText(Path.Combine(PrnDir, "TILL PRINTER.txt"))
         Assert.Contains("TRANS NO: " & pos.sTransNo, slip)

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports System.Runtime.CompilerServices
 Imports jalroVo
 
 ''' <summary>
@@ -9,52 +7,22 @@ Imports jalroVo
 ''' t_tillstart loaded from db/schema.sql. Forms are driven while they are shown modally.
 ''' </summary>
 Public Class TillStartTests
-    Private Const Cs As String = "server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo;database=t_tillstart"
     Private ReadOnly PrinterDir As String = Path.Combine(Path.GetTempPath(), "t_tillstart_printer")
     ''' <summary>Texts of the message boxes shown, one entry per box.</summary>
     Private ReadOnly Boxes As New List(Of String)
 
     Public Sub New()
-        Using c As New MySqlConnection("server=127.0.0.1;port=3306;user id=jalrovo;password=jalrovo")
-            c.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS t_tillstart; CREATE DATABASE t_tillstart; USE t_tillstart; " & File.ReadAllText(SchemaFile()), c) With {.CommandTimeout = 600}.ExecuteNonQuery()
-            Call New MySqlCommand("USE t_tillstart; " &
-                "INSERT INTO COMAST (CO,CONAME,EXPDATE,TAXIND,CHARGEVAT,STKSEARCH,ACCPERIOD,RECLIMIT) VALUES ('01','TEST SHOP',CURDATE() + INTERVAL 1 YEAR,'I','Y','N','P1',100);" &
+        FreshDb("t_tillstart")
+        Sql("INSERT INTO COMAST (CO,CONAME,EXPDATE,TAXIND,CHARGEVAT,STKSEARCH,ACCPERIOD,RECLIMIT) VALUES ('01','TEST SHOP',CURDATE() + INTERVAL 1 YEAR,'I','Y','N','P1',100);" &
                 "INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 20 DAY);" &
                 "INSERT INTO USERM (USERC,UNAME,PWD,PWDEXP,STATUS,DRAWER,POSPRINTER,POSPRNT,POSCOPY,POSFORM,SLIPLOGO) VALUES ('U1','ANNE',SHA1('secret'),CURDATE() + INTERVAL 30 DAY,'A','None','SLIP1','A',1,'Slip Paper Form 1','N');" &
                 "INSERT INTO TILLM (CO,TILLNO,STATUS,INUSE) VALUES ('01',1,'A','N');" &
                 "INSERT INTO POSPARAM (CO,CASHSALEMOVE) VALUES ('01','Y'); INSERT INTO STKPARAM (CO,ADJMOVE) VALUES ('01','Y');" &
                 "INSERT INTO TAXM (CO,TAXC,TAXPCT) VALUES ('01','S',15); INSERT INTO STKCOSTCODE (CO,N0,N1,N2,N3,N4,N5,N6,N7,N8,N9,DOT) VALUES ('01','A','B','C','D','E','F','G','H','I','J','.');" &
                 " INSERT INTO PAYMTM (CO,PAYMC,DRAWER,SEQ) VALUES ('01','CASH','Y',1);" &
-                "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','COLA','600111','COLA 330ML','S',1,1,'A',10,11.5,10,'Y','Y')", c).ExecuteNonQuery()
-        End Using
+                "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','COLA','600111','COLA 330ML','S',1,1,'A',10,11.5,10,'Y','Y')")
         If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
         Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
-    End Sub
-
-    Private Shared Function SchemaFile(<CallerFilePath> Optional src As String = "") As String
-        Return Path.Combine(Path.GetDirectoryName(src), "..", "db", "schema.sql")
-    End Function
-
-    Private Shared Function Scalar(query As String) As String
-        Using c As New MySqlConnection(Cs)
-            c.Open()
-            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar())
-        End Using
-    End Function
-
-    ''' <summary>The program's default instance of a form (My.Forms), as the program's own code reaches it.</summary>
-    Private Shared Function Frm(name As String) As Form
-        Dim myForms = GetType(FRMPOS100).Assembly.GetType("jalroVo.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Return DirectCast(myForms.GetType().GetProperty(name).GetValue(myForms), Form)
-    End Function
-
-    Private Shared Function Ctl(f As Form, name As String) As Control
-        Return f.Controls.Find(name, True)(0)
-    End Function
-
-    Private Shared Sub Click(f As Form, name As String)
-        DirectCast(Ctl(f, name), Button).PerformClick()
     End Sub
 
     ''' <summary>
@@ -63,29 +31,18 @@ Public Class TillStartTests
     ''' driven by the next step) and every message box is noted in Boxes and closed.
     ''' </summary>
     Private Sub LogIn(password As String, ParamArray steps As Action(Of Form)())
-        Dim login As Form = Frm("FRMPOS100"), done As New HashSet(Of Form), i As Integer, timedOut As Boolean, until As Date = Now.AddSeconds(90)
+        Dim login As Form = MyForms.FRMPOS100, timedOut As Boolean, until As Date = Now.AddSeconds(90)
         login.Show()
         ' The shipped settings as the login read them (once, when it loaded).
         If GlbConst.gsmySQLConnectString <> Cs Then Assert.Equal("server=127.0.0.1;port=3306;database=jalrovo;user id=jalrovo;password=jalrovo", GlbConst.gsmySQLConnectString)
         GlbConst.gsmySQLConnectString = Cs : GlbConst.gsmySQLStockConnectString = Cs
         Ctl(login, "txtUserCode").Text = "U1"
         Ctl(login, "txtPassword").Text = password
-        Using t As New Timer With {.Interval = 100}
+        Using t = Drive(Boxes, DialogResult.OK, login, steps)
+            ' A form left open by a failing step is closed, so the test ends.
             AddHandler t.Tick, Sub()
-                                   ' A form left open by a failing step is closed, so the test ends.
                                    If Now > until Then timedOut = True : DirectCast(login, FRMPOS100).bTransact = False : Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot login).ToList().ForEach(Sub(x) x.Close())
-                                   For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.GetType().Name.Contains("MessageBox") Then
-                                           Boxes.Add(String.Join(" ", f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
-                                           f.DialogResult = DialogResult.OK
-                                       ElseIf i < steps.Length AndAlso f.Visible AndAlso f IsNot login AndAlso f.GetType().Assembly Is login.GetType().Assembly AndAlso done.Add(f) Then
-                                           Dim fStep As Action(Of Form) = steps(i)
-                                           i += 1
-                                           f.BeginInvoke(New Action(Sub() fStep(f)))
-                                       End If
-                                   Next
                                End Sub
-            t.Start()
             Click(login, "btnLogin")
         End Using
         Assert.False(timedOut)
@@ -130,6 +87,9 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnLogout"))
         Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
         Assert.Equal("COLA", Scalar("SELECT STCODE FROM POSINVDT WHERE CO = '01'"))
+        Assert.Equal("11.5000", Scalar("SELECT SUM(PAYMV) FROM POSPAYMV WHERE CO = '01'"))
+        Assert.Equal("-1.0000", Scalar("SELECT QTY FROM STKTRANS WHERE CO = '01' AND STCODE = 'COLA'"))
+        Assert.Equal("9.0000", Scalar("SELECT ONHAND FROM STKMAST WHERE CO = '01' AND STCODE = 'COLA'"))
         Assert.Contains("COLA 330ML", String.Join("", Directory.GetFiles(PrinterDir).Select(AddressOf File.ReadAllText)))
     End Sub
 
