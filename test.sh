@@ -6,8 +6,11 @@ export MONO_IOMAP=all
 XUNIT=~/.nuget/packages/xunit.runner.console/2.4.1/tools/net472/xunit.console.exe
 dotnet build 001_jalroVo/tests/jalroVo.Tests.vbproj -v q -nologo
 dotnet build 002_GalledexNativeUpdater/tests/Galledex.NativeUpdater.Tests.csproj -v q -nologo
-# One runner a test class: the forms' default instances and the till's globals live as long as the process.
+# One X server for all runs; one runner a test class: the forms' default instances and the till's globals live as long as the process.
+n=90; while [ -e /tmp/.X$n-lock ]; do n=$((n+1)); done
+Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp & trap "kill $! 2>/dev/null" EXIT
+export DISPLAY=:$n; sleep 2
 for c in $(sed -n 's/^Public Class \(\w*Tests\)\r*$/\1/p' 001_jalroVo/tests/*.vb); do
-  xvfb-run -a mono $XUNIT 001_jalroVo/tests/bin/Debug/net48/jalroVo.Tests.dll -noshadow -noappdomain -parallel none -class jalroVo.Tests.$c
+  mono $XUNIT 001_jalroVo/tests/bin/Debug/net48/jalroVo.Tests.dll -noshadow -noappdomain -parallel none -class jalroVo.Tests.$c
 done
-xvfb-run -a mono $XUNIT 002_GalledexNativeUpdater/tests/bin/Debug/net48/Galledex.NativeUpdater.Tests.dll -noshadow -noappdomain -parallel none
+mono $XUNIT 002_GalledexNativeUpdater/tests/bin/Debug/net48/Galledex.NativeUpdater.Tests.dll -noshadow -noappdomain -parallel none
