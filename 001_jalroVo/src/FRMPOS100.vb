@@ -15,13 +15,14 @@ Public Class FRMPOS100
     Public sCshSaleMessg, sCshReturnMessg, sDebAccSaleMessg, sDebPaymentMessg, sItemDuplicate As String
     Public sDrawerIntf, sCashSalePrinterIntf, sCashSalePrint, sCashSaleReprint, sCashSaleFormType, sCashRetPrinterIntf, sCashRetPrint, sCashRetReprint As String
     Public sCashRetFormType, sTillDrawPrinterIntf, sTillDrawPrint, sTillDrawReprint, sTillDrawFormType, sCashUpPrinterIntf, sCashUpPrint, sCashUpReprint As String
+    Public sDebCashSalePrinterIntf, sDebCashSalePrint, sDebCashSaleReprint, sDebCashSaleFormType, sDebAccSalePrinterIntf, sDebAccSalePrint, sDebAccSaleReprint, sDebAccSaleFormType As String
     Public sCashUpFormType, sDebSalesOrdPrinterIntf, sDebSalesOrdPrint, sDebSalesOrdReprint, sDebSalesOrdFormType, sUserAmendPrice, sUserAmendQty As String
     Public sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen, sUserNewSaleLineMatchStockItem, sUserCashUpCoinageCalculator As String
     Public sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserCostPriceCodeExclAlways, sUserQtyFunctionF8, sUserSlipLogo, sUserCashRet, sUserTillDraw As String
     Public sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, sUserLinkRep, sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats As String
     Public sUserStockWareHouse, sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, sUserTillSlipLogoPath, sUserStaffVerifyAlways As String
     Public sUserCashRetReasonContactCell, sUserDailyStockCountCashup As String
-    Public iCashSaleCopies, iCashRetCopies, iTillDrawCopies, iCashUpCopies, iDebSalesOrdCopies, iUserSlipLinesCutOff, iUserDisplayScreen As Byte
+    Public iCashSaleCopies, iCashRetCopies, iTillDrawCopies, iCashUpCopies, iDebSalesOrdCopies, iDebCashSaleCopies, iDebAccSaleCopies, iUserSlipLinesCutOff, iUserDisplayScreen As Byte
     Public dUserTotSaleMaxDiscPerct As Double
 
     Private x As String, b As Byte, g As Single, d As Double
@@ -129,7 +130,8 @@ Public Class FRMPOS100
                 If .UserParam(gsSYSCo, gsUserCode, sDrawerIntf, x, sCashSalePrinterIntf, x, sCashSalePrint, iCashSaleCopies, sCashSaleReprint, sCashSaleFormType, sCashRetPrinterIntf, x, sCashRetPrint,
                 iCashRetCopies, sCashRetReprint, sCashRetFormType, sTillDrawPrinterIntf, x, sTillDrawPrint, iTillDrawCopies, sTillDrawReprint, sTillDrawFormType,
                 sCashUpPrinterIntf, x, sCashUpPrint, iCashUpCopies, sCashUpReprint, sCashUpFormType, x, x, x, b, x, x,
-                x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x,
+                x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x,
+                sDebCashSalePrinterIntf, x, sDebCashSalePrint, iDebCashSaleCopies, sDebCashSaleReprint, sDebCashSaleFormType, x, x, x, b, x, x, sDebAccSalePrinterIntf, x, sDebAccSalePrint, iDebAccSaleCopies, sDebAccSaleReprint, sDebAccSaleFormType, x, x, x, b, x, x,
                 x, x, x, b, x, x, x, x, x, b, x, x, sDebSalesOrdPrinterIntf, x, sDebSalesOrdPrint, iDebSalesOrdCopies, sDebSalesOrdReprint, sDebSalesOrdFormType,
                 x, x, x, b, x, x, x, x, x, b, x, x, x, x, x, b, x, x, sUserAmendPrice, sUserAmendQty, sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen,
                 x, x, x, sUserNewSaleLineMatchStockItem, x, sUserCashUpCoinageCalculator,

@@ -148,8 +148,8 @@ Partial Public Class FRMPOS101
     Public sColDescr As String
     Public bDisplayMatrix As Boolean
     Public sMatrixCode As String
-    Public sRepCodeLine As String
-    Public sRepNameLine As String
+    Public sRepCodeLine As String = ""
+    Public sRepNameLine As String = ""
     Public sCommItem As String
     Public sPrintBold As String
     Public dMinGPPerct As Double
@@ -631,7 +631,11 @@ Partial Public Class FRMPOS101
                 SetSaleTotals()
                 If POSTrans.UpdateDebtorSalesOrderTrans(grdSale, iQuoteOrdAction) = False Then Exit Sub
                 PrintSlip(.sDebSalesOrdPrint, .sDebSalesOrdPrinterIntf, .sDebSalesOrdFormType, .iDebSalesOrdCopies, .sDebSalesOrdReprint)
-            ElseIf .iSalesTrans = SalesTrans.CashSale Or .iSalesTrans = SalesTrans.CashRet Then
+            ElseIf .iSalesTrans = SalesTrans.DebAccSale Then
+                SetSaleTotals()
+                If POSTrans.UpdateDebtorSaleRetPaymRefundTrans(grdSale, .iSalesTrans) = False Then Exit Sub
+                PrintSlip(.sDebAccSalePrint, .sDebAccSalePrinterIntf, .sDebAccSaleFormType, .iDebAccSaleCopies, .sDebAccSaleReprint)
+            ElseIf .iSalesTrans = SalesTrans.CashSale Or .iSalesTrans = SalesTrans.CashRet Or .iSalesTrans = SalesTrans.DebCashSale Then
                 If .iSalesTrans = SalesTrans.CashRet And .sUserCashRetReasonContactCell = "Y" Then
                     bCashRetReasonContactCell = False
                     FRMPOS169.ShowDialog()
@@ -651,8 +655,12 @@ Partial Public Class FRMPOS101
                     .dGratuity = dGratuity
                     .iHeadCount = iHeadCount
                 End With
-                If POSTrans.UpdateCashSaleRetTrans(grdSale, .iSalesTrans, False) = False Then Exit Sub
-                If .iSalesTrans = SalesTrans.CashSale Then
+                If .iSalesTrans = SalesTrans.DebCashSale Then
+                    If POSTrans.UpdateDebtorSaleRetPaymRefundTrans(grdSale, .iSalesTrans) = False Then Exit Sub
+                    PrintSlip(.sDebCashSalePrint, .sDebCashSalePrinterIntf, .sDebCashSaleFormType, .iDebCashSaleCopies, .sDebCashSaleReprint)
+                ElseIf POSTrans.UpdateCashSaleRetTrans(grdSale, .iSalesTrans, False) = False Then
+                    Exit Sub
+                ElseIf .iSalesTrans = SalesTrans.CashSale Then
                     PrintSlip(.sCashSalePrint, .sCashSalePrinterIntf, .sCashSaleFormType, .iCashSaleCopies, .sCashSaleReprint)
                 Else
                     PrintSlip(.sCashRetPrint, .sCashRetPrinterIntf, .sCashRetFormType, .iCashRetCopies, .sCashRetReprint)
@@ -742,12 +750,16 @@ Partial Public Class FRMPOS101
         AfterOrderScreen()
     End Sub
 
-    ' The tables and telephone screens leave an order on the till (DebSalesOrd) or end with no mode (None).
+    ' The tables and telephone screens leave an order on the till (DebSalesOrd), a billed order (DebCashSale,
+    ' DebAccSale) or no mode (None). An order's lines come in with VAT-exclusive totals, so its VAT is added.
     Private Sub AfterOrderScreen()
         If IsDisposed Then Exit Sub
         Select Case FRMPOS100.iSalesTrans
             Case SalesTrans.None : NextSale()
-            Case SalesTrans.DebSalesOrd
+            Case SalesTrans.DebSalesOrd, SalesTrans.DebCashSale, SalesTrans.DebAccSale
+                ' A billed order is closed when the sale is saved.
+                POSTrans.bDebSalesOrdImport = FRMPOS100.iSalesTrans <> SalesTrans.DebSalesOrd
+                If sVATIndicator = "E" Then dGrandTotal += dVATTotal
                 FRMPOS101_Load(Me, Nothing)
                 DataGridRefresh(True)
         End Select

@@ -94,6 +94,38 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TelephoneOrder_IsSavedThenBilledAndPaid()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')")
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnTelOrders")
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f) Click(f, "btnDebSalesOrderNew"),
+              Sub(f) Click(f, "btnSelect"),
+              Sub(f) f.Close(),
+              Sub(f)
+                  ' The order screen and the message shown again, as new forms to be driven.
+                  MyForms.FRMPOS113 = Nothing : MyForms.FRMPOS118 = Nothing
+                  Click(f, "btnTelOrders")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f) Click(f, "btnDebCashSale"),
+              Sub(f)
+                  Ctl(f, "txtPaymAmnt1").Text = "20"
+                  Click(f, "btnContinue")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("C", Scalar("SELECT STATUS FROM DBSALESORDHD WHERE CO = '01' AND DBACC = 'C1'"))
+        Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM DBINVHD WHERE CO = '01' AND DBACC = 'C1'"))
+        Assert.Equal("11.5000", Scalar("SELECT SUM(PAYMV) FROM DBPAYMV WHERE CO = '01' AND DBACC = 'C1'"))
+        Assert.Equal("9.0000", Scalar("SELECT ONHAND FROM STKMAST WHERE CO = '01' AND STCODE = 'COLA'"))
+    End Sub
+
+    <Fact>
     Public Sub Scan_UnknownBarcodeAddsNoLine()
         Dim notFound As String = "", lines As Integer = -1
         LogIn("secret",
