@@ -1,7 +1,8 @@
 ''' <summary>
 ''' End of day. Shown by FRMPOS101 after the cash-up asked for it (iSalesTrans = EndOfDay): runs
-''' POSFunct.UpdateEndOfDayTrans, whose steps write to lblProcess2/lblProcessTime2, leaves the
-''' result in FRMPOS101.bEndOFDayOK and, on success, shows the FRMPOS118 end-of-day message.
+''' POSFunct.UpdateEndOfDayTrans between the EODLOG start and end records (its steps write to
+''' lblProcess2/lblProcessTime2), leaves the result in FRMPOS101.bEndOFDayOK and, on success, shows
+''' the FRMPOS118 end-of-day message.
 ''' </summary>
 Public Class FRMPOS130
     Private Sub FRMPOS130_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
@@ -16,7 +17,10 @@ Public Class FRMPOS130
     Private Sub EndOfDay()
         lblProcessTime1.Text = Format(Now, "dd/MM/yyyy HH:mm:ss")
         Application.DoEvents()
-        FRMPOS101.bEndOFDayOK = FRMPOS101.POSTrans.UpdateEndOfDayTrans()
+        With FRMPOS101.POSTrans
+            ' EODLOG records the start and the completion; the login reads it to warn of a missed end of day.
+            FRMPOS101.bEndOFDayOK = .EODLOGEndOfDayStart() AndAlso .UpdateEndOfDayTrans() AndAlso .EODLOGEndOfDayEnd()
+        End With
         If FRMPOS101.bEndOFDayOK Then FRMPOS118.ShowDialog()
         Me.Close()
     End Sub

@@ -275,6 +275,20 @@ Public Class TillDialogsTests
         Assert.Equal("40", Scalar("SELECT 7DQTYSOLD FROM STKMAST WHERE STCODE = 'A1'").Split("."c)(0))
     End Sub
 
+    <Fact>
+    Public Sub EndOfDayPostsTheDayAndLogsItsStartAndEnd()
+        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)")
+        Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
+        Using Drive(Sub(f)
+                    End Sub,
+                    Sub(f) f.Close())
+            Till.FRMPOS130.ShowDialog()
+        End Using
+        Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
+        Assert.Equal("STARTED (TILL),COMPLETED (TILL)", Scalar("SELECT GROUP_CONCAT(EODPROCESS ORDER BY FLGIND) FROM EODLOG WHERE CO = '01'"))
+        Assert.Equal("Y", Scalar("SELECT PROCESSED FROM DTRANS"))
+    End Sub
+
     <Theory>
     <InlineData("pw", "S1")>
     <InlineData("nope", Nothing)>
