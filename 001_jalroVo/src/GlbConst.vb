@@ -134,7 +134,9 @@ Public Module GlbConst
     ''' The ANSI entry point is used, so the name is passed in the system code page; False means the
     ''' default printer was not changed.
     ''' </summary>
-    Public Declare Function gSetDefaultPrinter Lib "winspool.drv" Alias "SetDefaultPrinterA" (ByVal pszPrinter As String) As Boolean
+    Public Function gSetDefaultPrinter(ByVal pszPrinter As String) As Boolean
+        Return SetDefaultPrinterA(pszPrinter) ' winspool.drv is not to be had here: AppConfig stands for it.
+    End Function
 
 End Module
 

@@ -133,6 +133,27 @@ Public Class TillDialogsTests
         Assert.Contains("R100 NOTES", Printed())
     End Sub
 
+    <Fact>
+    Public Sub CashUpOnA4PaperPrintsItsReportWithTheValuesSet()
+        Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')")
+        gsCurrentPath = Path.GetDirectoryName(GetType(GlbConst).Assembly.Location) ' REPORTS\CASHUP.RPT beside the program
+        ' The report's data set goes to C:\TOUCHDATASET: under Mono a folder of the working directory.
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(PrinterDir & "-cwd", "C:", "TOUCHDATASET")).Parent.Parent.FullName
+        With Till.FRMPOS100
+            .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserCashUpCoinageCalculator = "N" : .sUserManageFloats = "N" : .sUserDailyStockCountCashup = "N"
+            .sCashUpPrint = "A" : .sCashUpPrinterIntf = "A4PRN" : .sCashUpFormType = "A4 Paper" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
+        End With
+        Using Drive(Sub(f)
+                        Type(f, "txtPaymAmnt1User", "120")
+                        Click(f, "btnContinue")
+                    End Sub,
+                    Sub(f) Click(f, "btnContinue"))
+            Till.FRMPOS150.ShowDialog()
+        End Using
+        Assert.Contains("REPORT CASHUP.RPT" & vbLf & "USER = 'ANNE'" & vbLf & "TILL = '1'", Printed())
+        Assert.Contains("SHORT/OVER" & Space(57) & "-10.00", Printed())
+    End Sub
+
     Private Shared Sub SuperUser(Optional expires As String = "CURDATE() + INTERVAL 30 DAY")
         Sql("INSERT INTO USERM (USERC,UNAME,TILLSUSR,TILLSUSRPWD,STATUS,PWDEXP) VALUES ('SU','SUPER','Y',SHA1('secret'),'A'," & expires & ")")
     End Sub
