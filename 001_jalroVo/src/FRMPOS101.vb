@@ -435,6 +435,13 @@ Partial Public Class FRMPOS101
                     .Cells("TOTAL").Value = dAddTotal : .Cells("VATVAL").Value = dAddVAT : .Cells("NETTSELLEXCL").Value = dNettSellExcl : .Cells("NETTSELLINCL").Value = dNettSellIncl
                 End With
             Case ActionType.Delete
+                ' Splitting a table's order: a line deleted stays on the old table (POSTrans.aSplitOrder).
+                If iQuoteOrdAction = ActionType.Split Then
+                    For iCol = 0 To 8
+                        POSTrans.aSplitOrder(iSplitOrderCounter, iCol) = grdSale(Choose(iCol + 1, "CODE", "SALESORDLINE", "QTY", "DESCR1", "COSTEXCL", "COSTINCL", "DISCAMNT", "VATVAL", "TOTAL"), CInt(iEditLineNo) - 1).Value.ToString
+                    Next
+                    iSplitOrderCounter += 1
+                End If
                 grdSale.Rows.RemoveAt(CInt(iEditLineNo) - 1)
                 For iRow = 0 To grdSale.RowCount - 1
                     grdSale(0, iRow).Value = iRow + 1
@@ -629,6 +636,15 @@ Partial Public Class FRMPOS101
         With FRMPOS100
             If .iSalesTrans = SalesTrans.DebSalesOrd Then
                 SetSaleTotals()
+                ' A split moves the order's lines left on the till to the new table: they leave the old order.
+                If iQuoteOrdAction = ActionType.Split Then
+                    Dim iMoved = 0
+                    For Each oRow As DataGridViewRow In grdSale.Rows
+                        If Val(oRow.Cells("SALESORDLINE").Value) = 0 Then Continue For
+                        POSTrans.aSplitOrder2(iMoved, 0) = oRow.Cells("CODE").Value : POSTrans.aSplitOrder2(iMoved, 1) = oRow.Cells("SALESORDLINE").Value
+                        iMoved += 1
+                    Next
+                End If
                 If POSTrans.UpdateDebtorSalesOrderTrans(grdSale, iQuoteOrdAction) = False Then Exit Sub
                 PrintSlip(.sDebSalesOrdPrint, .sDebSalesOrdPrinterIntf, .sDebSalesOrdFormType, .iDebSalesOrdCopies, .sDebSalesOrdReprint)
             ElseIf .iSalesTrans = SalesTrans.DebAccSale Then

@@ -47,6 +47,19 @@ Friend Module TestDb
         Return f.Controls.Find(name, True)(0)
     End Function
 
+    ''' <summary>The first button of the form, at any depth, whose text starts with text.</summary>
+    Friend Function ButtonStartingWith(f As Form, text As String) As Button
+        Dim all As New List(Of Button)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             For Each x As Control In c.Controls
+                                                 If TypeOf x Is Button Then all.Add(DirectCast(x, Button))
+                                                 walk(x)
+                                             Next
+                                         End Sub
+        walk(f)
+        Return all.First(Function(b) b.Text.StartsWith(text))
+    End Function
+
     Friend Sub Click(f As Form, name As String)
         DirectCast(Ctl(f, name), Button).PerformClick()
     End Sub

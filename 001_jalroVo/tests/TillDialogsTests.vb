@@ -233,18 +233,6 @@ Public Class TillDialogsTests
         Assert.Equal(1.0, CDbl(Grid(Till.FRMPOS101, "grdSale")("DISCAMNT", 0).Value))
     End Sub
 
-    Private Shared Function ButtonStartingWith(f As Form, text As String) As Button
-        Dim all As New List(Of Button)
-        Dim walk As Action(Of Control) = Sub(c)
-                                             For Each x As Control In c.Controls
-                                                 If TypeOf x Is Button Then all.Add(DirectCast(x, Button))
-                                                 walk(x)
-                                             Next
-                                         End Sub
-        walk(f)
-        Return all.First(Function(b) b.Text.StartsWith(text))
-    End Function
-
     <Fact>
     Public Sub TablesShowTheOrdersAndStartAnOrderOnAFreeTable()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",

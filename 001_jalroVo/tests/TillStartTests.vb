@@ -126,6 +126,45 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TableOrder_SplitMovesTheLinesLeftOnTheTillToTheNewTable()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",
+            "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','BUN','600222','BUN','S',1,1,'A',10,2.3,2,'Y','Y')")
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnTables")
+                  For Each sCode In {"600111", "600222"}
+                      Ctl(f, "txtScan").Text = sCode
+                      Click(f, "btnScan")
+                  Next
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f)
+                  ButtonStartingWith(f, "TABLE 1").Focus()
+                  Click(f, "btnDebSalesOrderNew")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f)
+                  MyForms.FRMPOS112 = Nothing : MyForms.FRMPOS118 = Nothing
+                  Click(f, "btnTables")
+                  DirectCast(Ctl(f, "grdSale"), DataGridView).CurrentCell = DirectCast(Ctl(f, "grdSale"), DataGridView)("CODE", 0)
+                  Click(f, "btnDelLine")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f)
+                  ButtonStartingWith(f, "TABLE 1").Focus()
+                  Click(f, "btnDebSalesOrderSplit")
+              End Sub,
+              Sub(f)
+                  ButtonStartingWith(f, "TABLE 2").PerformClick()
+                  Click(f, "btnDebSalesOrderNew")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("T1 COLA,T2 BUN", Scalar("SELECT GROUP_CONCAT(DBACC, ' ', STCODE ORDER BY DBACC) FROM DBSALESORDDT WHERE CO = '01'"))
+        Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM DBSALESORDHD WHERE CO = '01' AND DBACC = 'T1'"))
+    End Sub
+
+    <Fact>
     Public Sub Scan_UnknownBarcodeAddsNoLine()
         Dim notFound As String = "", lines As Integer = -1
         LogIn("secret",
