@@ -326,6 +326,7 @@ Partial Public Class FRMPOS101
                 e.Handled = True
             Case Keys.F1 : btnSuperUser_Click(btnSuperUser, Nothing)
             Case Keys.F4 : If bTransActivated Then btnParkSale_Click(btnParkSale, Nothing) Else btnSale_Click(btnSale, Nothing)
+            Case Keys.F5 : btnCashUp_Click(btnCashUp, Nothing)
             Case Keys.F6 : btnTelOrders_Click(btnTelOrders, Nothing)
             Case Keys.F8 : If FRMPOS100.sUserQtyFunctionF8 = "Y" Then btnQty_Click(btnQty, Nothing)
             Case Keys.F9 : btnProdSearch_Click(btnProdSearch, Nothing)

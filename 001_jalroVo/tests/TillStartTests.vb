@@ -199,4 +199,21 @@ Public Class TillStartTests
         Assert.Contains(Boxes, Function(b) b.Contains("valid quantity"))
         Assert.Equal(3.0, CDbl(qty))
     End Sub
+
+    <Fact>
+    Public Sub Till_F5OpensTheCashUp()
+        Dim cashUp As String = ""
+        Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',122),'N')")
+        LogIn("secret",
+              Sub(f)
+                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F5)})
+                  If f.Visible Then Click(f, "btnLogout")
+              End Sub,
+              Sub(f)
+                  cashUp = f.Name
+                  f.Close()
+              End Sub,
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("FRMPOS150", cashUp)
+    End Sub
 End Class
