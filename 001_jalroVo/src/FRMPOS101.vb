@@ -325,6 +325,7 @@ Partial Public Class FRMPOS101
                 btnNext_Click(If(e.KeyCode = Keys.Up, btnPrevious, btnNext), Nothing)
                 e.Handled = True
             Case Keys.F1 : btnSuperUser_Click(btnSuperUser, Nothing)
+            Case Keys.F2 : btnPettyCash_Click(btnPettyCash, Nothing)
             Case Keys.F4 : If bTransActivated Then btnParkSale_Click(btnParkSale, Nothing) Else btnSale_Click(btnSale, Nothing)
             Case Keys.F5 : btnCashUp_Click(btnCashUp, Nothing)
             Case Keys.F6 : btnTelOrders_Click(btnTelOrders, Nothing)

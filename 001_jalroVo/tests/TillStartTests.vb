@@ -200,20 +200,22 @@ Public Class TillStartTests
         Assert.Equal(3.0, CDbl(qty))
     End Sub
 
-    <Fact>
-    Public Sub Till_F5OpensTheCashUp()
-        Dim cashUp As String = ""
+    <Theory>
+    <InlineData(Keys.F2, "FRMPOS140")>
+    <InlineData(Keys.F5, "FRMPOS150")>
+    Public Sub Till_FunctionKeyOpensTheScreenItsButtonNames(key As Keys, screen As String)
+        Dim opened As String = ""
         Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',122),'N')")
         LogIn("secret",
               Sub(f)
-                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F5)})
+                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
                   If f.Visible Then Click(f, "btnLogout")
               End Sub,
               Sub(f)
-                  cashUp = f.Name
+                  opened = f.Name
                   f.Close()
               End Sub,
               Sub(f) Click(f, "btnLogout"))
-        Assert.Equal("FRMPOS150", cashUp)
+        Assert.Equal(screen, opened)
     End Sub
 End Class
