@@ -509,6 +509,8 @@ Partial Public Class FRMPOS101
     ''' to its line instead of a new line.
     ''' </summary>
     Private Function NewLineMatchStockItem(ByVal StkCode As String, ByVal CodeEntered As String) As Boolean
+        ' A note line keeps its own text, so a note is never added to another.
+        If StkCode >= "NOTES0" And StkCode <= "NOTES99" Then Return False
         For iRow = 0 To grdSale.RowCount - 1
             If grdSale("CODE", iRow).Value = StkCode And grdSale("ONPROMO", iRow).Value <> "Y" Then
                 iAction = ActionType.Edit

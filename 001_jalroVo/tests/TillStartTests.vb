@@ -218,4 +218,24 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnLogout"))
         Assert.Equal(screen, opened)
     End Sub
+
+    <Fact>
+    Public Sub HotKeyNotes_EachGetsItsOwnLine()
+        Sql("INSERT INTO STKMAST (CO,STCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS) VALUES ('01','NOTES1','NOTE','S',1,1,'A')",
+            "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,BUTTONCOL,KTNPRINTER,IDENTIFIER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','','','','')",
+            "INSERT INTO SALESTEMPLPRODHK (CO,DEPC,BTNTYPE,BUTTONCOL,DESCR1,DESCR2,GRP,HKLEVEL,LOADORD,PARENTLEVEL,PARENTPOS,PRICE,STCODE,TEMPLLN) VALUES " &
+            "('01','D1','1','','NO SUGAR','',0,1,1,'','',0,'NOTES1','1'),('01','D1','1','','EXTRA HOT','',0,1,2,'','',0,'NOTES1','1')")
+        Dim notes As String = ""
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnDept1")
+                  Click(f, "btnDept1")
+                  notes = String.Join("|", DirectCast(Ctl(f, "grdSale"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DESCR1").Value.ToString.Trim))
+                  Click(f, "btnLogout")
+              End Sub,
+              Sub(f) Click(f, "btnProd1"),
+              Sub(f) Click(f, "btnProd2"),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("NO SUGAR|EXTRA HOT", notes)
+    End Sub
 End Class
