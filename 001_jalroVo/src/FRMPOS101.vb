@@ -243,6 +243,8 @@ Partial Public Class FRMPOS101
             btnMinForm.Visible = btnMinForm.Enabled
             btnCancelKitchenPrint.Visible = .iSalesTrans = SalesTrans.DebSalesOrd
         End With
+        ' The company's sales reps setting: "S" gives each line the staff member chosen (btnStaff).
+        sActivateSalesRepsType = gsSalesReps
         dQty = 1
     End Sub
 

@@ -238,4 +238,22 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnLogout"))
         Assert.Equal("NO SUGAR|EXTRA HOT", notes)
     End Sub
+
+    <Fact>
+    Public Sub Staff_ChosenForTheSaleIsTheLinesRep()
+        Sql("UPDATE COMAST SET SALESREPS = 'S'", "UPDATE USERM SET LINKREP = 'N'",
+            "INSERT INTO EMPMAST (CO,EMPCODE,EMPFNAME,EMPSNAME,SALES,STATUS,USRPWD) VALUES ('01','E1','SAM','SMITH','Y','A','')")
+        Dim rep As Object = Nothing
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnStaff")
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  rep = DirectCast(Ctl(f, "grdSale"), DataGridView)("REPC", 0).Value
+                  Click(f, "btnLogout")
+              End Sub,
+              Sub(f) Click(f, "btnStaff1"),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("E1", rep)
+    End Sub
 End Class
