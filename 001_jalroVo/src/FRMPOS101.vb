@@ -779,6 +779,12 @@ Partial Public Class FRMPOS101
         Select Case FRMPOS100.iSalesTrans
             Case SalesTrans.None : NextSale()
             Case SalesTrans.DebSalesOrd, SalesTrans.DebCashSale, SalesTrans.DebAccSale
+                ' An order the supervisor deleted there (FRMPOS164) is removed at once.
+                If iQuoteOrdAction = ActionType.Delete Then
+                    If POSTrans.UpdateDebtorSalesOrderTrans(grdSale, ActionType.Delete) Then FRMPOS118.ShowDialog()
+                    NextSale()
+                    Exit Sub
+                End If
                 ' A billed order is closed when the sale is saved.
                 POSTrans.bDebSalesOrdImport = FRMPOS100.iSalesTrans <> SalesTrans.DebSalesOrd
                 If sVATIndicator = "E" Then dGrandTotal += dVATTotal

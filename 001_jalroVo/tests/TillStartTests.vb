@@ -126,6 +126,27 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TelephoneOrder_DeletedFromTheSupervisorMenuIsRemoved()
+        Sql("UPDATE USERM SET TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')", "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')",
+            "INSERT INTO DBSALESORDHD (CO,TRANSNO,TTYPE,DBACC,DBNAME,STATUS) VALUES ('01','SO9','DSO','C1','JOHN SMITH','A')",
+            "INSERT INTO DBSALESORDDT (CO,TRANSNO,TTYPE,DBACC,STCODE,DESCR1,LINENO,ORDQTY,BALQTY,TOTAL,TAXC) VALUES ('01','SO9','DSO','C1','COLA','COLA 330ML',1,1,1,10,'S')")
+        LogIn("secret",
+              Sub(f) Click(f, "btnTelOrders"),
+              Sub(f)
+                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F1)})
+                  If f.Visible Then f.Close()
+              End Sub,
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "boss"
+                  f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+                  Click(f, "btnDelTelOrder")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Equal("0 0", Scalar("SELECT CONCAT((SELECT COUNT(*) FROM DBSALESORDHD), ' ', (SELECT COUNT(*) FROM DBSALESORDDT))"))
+    End Sub
+
+    <Fact>
     Public Sub TableOrder_SplitMovesTheLinesLeftOnTheTillToTheNewTable()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",
             "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','BUN','600222','BUN','S',1,1,'A',10,2.3,2,'Y','Y')")
