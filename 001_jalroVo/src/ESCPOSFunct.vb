@@ -76,6 +76,26 @@ Partial Public Class ESCPOSFunct
     End Function
 
     ''' <summary>Nothing is sent when a builder fails.</summary>
+    ''' <summary>
+    ''' An order's kitchen and packaging slips: one for each printer of the departments (aKtnPrinters,
+    ''' aPkgPrinters of FRMPOS101) that has lines of the order marked to be sent.
+    ''' </summary>
+    Public Function ESCPOSKitchenPackagingPrinter(ByVal KitchenFormType As String, ByVal POSTrans As POSFunct, ByVal grdSale As DataGridView, ByVal KitchenPrinters As String(,), ByVal PackagingPrinters As String(,)) As Boolean
+        For i = 0 To KitchenPrinters.GetUpperBound(0)
+            Dim sPrinter As String = KitchenPrinters(i, 0)
+            If sPrinter = "" Then Exit For
+            bKitchenDeptItems = False
+            SendSlip(sPrinter, Function(w) If(KitchenFormType = "Slip Paper Form 1", PrintKitchenDetailsForm1(w, POSTrans, grdSale, sPrinter), PrintKitchenDetailsStandardForm(w, POSTrans, grdSale, sPrinter)) AndAlso bKitchenDeptItems)
+        Next
+        For i = 0 To PackagingPrinters.GetUpperBound(0)
+            Dim sPrinter As String = PackagingPrinters(i, 0)
+            If sPrinter = "" Then Exit For
+            bPackagingDeptItems = False
+            SendSlip(sPrinter, Function(w) PrintPackagingDetailsStandardForm(w, POSTrans, grdSale, sPrinter) AndAlso bPackagingDeptItems)
+        Next
+        Return True
+    End Function
+
     Private Function SendSlip(ByVal PrinterName As String, ByVal Build As Func(Of StreamWriter, Boolean)) As Boolean
         Dim enc As Text.Encoding = Text.Encoding.GetEncoding(28591)
         Using ms As New MemoryStream(), w As New StreamWriter(ms, enc)

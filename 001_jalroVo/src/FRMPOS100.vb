@@ -15,7 +15,7 @@ Public Class FRMPOS100
     Public sCshSaleMessg, sCshReturnMessg, sDebAccSaleMessg, sDebPaymentMessg, sItemDuplicate As String
     Public sDrawerIntf, sCashSalePrinterIntf, sCashSalePrint, sCashSaleReprint, sCashSaleFormType, sCashRetPrinterIntf, sCashRetPrint, sCashRetReprint As String
     Public sCashRetFormType, sTillDrawPrinterIntf, sTillDrawPrint, sTillDrawReprint, sTillDrawFormType, sCashUpPrinterIntf, sCashUpPrint, sCashUpReprint As String
-    Public sDebCashSalePrinterIntf, sDebCashSalePrint, sDebCashSaleReprint, sDebCashSaleFormType, sDebAccSalePrinterIntf, sDebAccSalePrint, sDebAccSaleReprint, sDebAccSaleFormType As String
+    Public sKitchenFormType, sDebCashSalePrinterIntf, sDebCashSalePrint, sDebCashSaleReprint, sDebCashSaleFormType, sDebAccSalePrinterIntf, sDebAccSalePrint, sDebAccSaleReprint, sDebAccSaleFormType As String
     Public sCashUpFormType, sDebSalesOrdPrinterIntf, sDebSalesOrdPrint, sDebSalesOrdReprint, sDebSalesOrdFormType, sUserAmendPrice, sUserAmendQty As String
     Public sUserAmendLineDiscount, sUserDocDiscount, sUserMinimizeScreen, sUserNewSaleLineMatchStockItem, sUserCashUpCoinageCalculator As String
     Public sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserCostPriceCodeExclAlways, sUserQtyFunctionF8, sUserSlipLogo, sUserCashRet, sUserTillDraw As String
@@ -143,7 +143,7 @@ Public Class FRMPOS100
                 sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats, x, x, x, x, x, x, x, x, x, x, x, g, x, dUserTotSaleMaxDiscPerct,
                 x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, sUserStockWareHouse,
                 sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, x, x, x, b, x, x, sUserTillSlipLogoPath,
-                x, sUserStaffVerifyAlways, x, x, x, x, x, b,
+                x, sUserStaffVerifyAlways, x, sKitchenFormType, x, x, x, b,
                 x, sUserCashRetReasonContactCell, sUserDailyStockCountCashup, x) = False Then Return False
                 If .POSParam(gsPOSCo, .sPOSStockMove, .sPOSResetSaleNo, .iCashSaleRetDaysClear, d, d, g) = False Then Return False
                 gsCashSaleMove = .sPOSStockMove

@@ -653,6 +653,7 @@ Partial Public Class FRMPOS101
                 End If
                 If POSTrans.UpdateDebtorSalesOrderTrans(grdSale, iQuoteOrdAction) = False Then Exit Sub
                 PrintSlip(.sDebSalesOrdPrint, .sDebSalesOrdPrinterIntf, .sDebSalesOrdFormType, .iDebSalesOrdCopies, .sDebSalesOrdReprint)
+                ESCPOSTrans.ESCPOSKitchenPackagingPrinter(.sKitchenFormType, POSTrans, grdSale, aKtnPrinters, aPkgPrinters)
             ElseIf .iSalesTrans = SalesTrans.DebAccSale Then
                 SetSaleTotals()
                 If POSTrans.UpdateDebtorSaleRetPaymRefundTrans(grdSale, .iSalesTrans) = False Then Exit Sub

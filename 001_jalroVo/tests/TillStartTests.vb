@@ -95,7 +95,8 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub TelephoneOrder_IsSavedThenBilledAndPaid()
-        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')")
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')", "UPDATE STKMAST SET DEPC = 'D1'",
+            "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','KITCHEN','BAR')")
         LogIn("secret",
               Sub(f)
                   Click(f, "btnTelOrders")
@@ -123,6 +124,9 @@ Public Class TillStartTests
         Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM DBINVHD WHERE CO = '01' AND DBACC = 'C1'"))
         Assert.Equal("11.5000", Scalar("SELECT SUM(PAYMV) FROM DBPAYMV WHERE CO = '01' AND DBACC = 'C1'"))
         Assert.Equal("9.0000", Scalar("SELECT ONHAND FROM STKMAST WHERE CO = '01' AND STCODE = 'COLA'"))
+        ' The order's new line went to its department's kitchen and packaging printers.
+        Assert.All({"KITCHEN", "BAR"}, Sub(p) Assert.Contains("TEL ORDER : JOHN SMITH", File.ReadAllText(Path.Combine(PrinterDir, p & ".txt"))))
+        Assert.Contains("COLA 330ML", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
     End Sub
 
     <Fact>
