@@ -629,7 +629,7 @@ Partial Public Class FRMPOS101
             .dDocDiscVAT = Format(dDocDiscVAT, "0.00")
             .dDocRoundingDownTotal = Format(dDocRoundingDownAmount, "0.00")
             .dDocRoundingDownVAT = Format(dDocRoundingDownVAT, "0.00")
-            .sTakeAwayEatIn = If(bTakeAway, "*** TAKE AWAY ***", "")
+            If bTakeAway Then .sTakeAwayEatIn = "*** TAKE AWAY ***" ' else as the tables screen set it (EAT IN)
         End With
     End Sub
 

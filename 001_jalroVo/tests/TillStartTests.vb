@@ -187,6 +187,7 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnLogout"))
         Assert.Equal("T1 COLA,T2 BUN", Scalar("SELECT GROUP_CONCAT(DBACC, ' ', STCODE ORDER BY DBACC) FROM DBSALESORDDT WHERE CO = '01'"))
         Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM DBSALESORDHD WHERE CO = '01' AND DBACC = 'T1'"))
+        Assert.Contains("*** EAT IN ***", File.ReadAllText(Path.Combine(PrinterDir, "SLIP1.txt")))
     End Sub
 
     <Fact>
