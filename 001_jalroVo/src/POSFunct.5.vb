@@ -221,7 +221,7 @@ Partial Public Class POSFunct
                             mySQLdtRead.Close()
                             Exit Function
                         End If
-                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dSDM, SellExcl, SellIncl, SellBelowCost, TaxPerct, SalesType) Then
+                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dSDM, .Item("DSELLEXCL"), .Item("DSELLINCL"), SellBelowCost, TaxPerct, SalesType) Then
                             mySQLdtRead.Close()
                             Exit Function
                         End If

@@ -94,6 +94,26 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub MultiplePricing_PromotionDiscountIsTakenOnce()
+        Sql("INSERT INTO STKMSPRICE (CO,STCODE,SPRICEC,STATUS,TYPE,DISCPERCT,SDATE,EDATE,STIME,ETIME) VALUES ('01','COLA','PROMOTION','A','D',20,CURDATE(),CURDATE(),'00:00','23:59')")
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f)
+                  Ctl(f, "txtPaymAmnt1").Text = "20"
+                  Click(f, "btnContinue")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        ' 20 % off 11.50.
+        Assert.Equal("9.2000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
+        Assert.Equal("1.0000", Scalar("SELECT QTYSOLD FROM STKMSPRICE WHERE CO = '01'"))
+    End Sub
+
+    <Fact>
     Public Sub TelephoneOrder_IsSavedThenBilledAndPaid()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')", "UPDATE STKMAST SET DEPC = 'D1'",
             "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','KITCHEN','BAR')")
