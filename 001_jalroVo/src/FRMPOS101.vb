@@ -281,6 +281,7 @@ Partial Public Class FRMPOS101
             If GetHotKeyDepartments() = False Then Exit Sub
             FillArray(POSTrans.aTaxRate, "SELECT TAXC,TAXPCT FROM TAXM WHERE CO = @CO")
             FillArray(POSTrans.aPaymType, "SELECT PAYMC,'','',DRAWER FROM PAYMTM WHERE CO = @CO ORDER BY SEQ")
+            POSTrans.aPaymType(15, 0) = "GRATUITY" ' FRMPOS104 keeps the gratuity in the last row
             FillArray(aSalesStaff, "SELECT EMPCODE,EMPFNAME,EMPSNAME,IF(USRPWD = '','FALSE','TRUE') FROM EMPMAST WHERE CO = @CO AND SALES = 'Y' AND STATUS = 'A'")
             FillArray(aReturnReasons, "SELECT RETC,DESCR FROM RETREASONM WHERE CO = @CO")
             FillArray(aHKProducts, "SELECT DEPC,STCODE,LOADORD,DESCR1,DESCR2,PRICE,BUTTONCOL,TEMPLLN,GRP,HKLEVEL,BTNTYPE,PARENTLEVEL,PARENTPOS FROM SALESTEMPLPRODHK WHERE CO = @CO ORDER BY DEPC,LOADORD")

@@ -114,6 +114,28 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub Tender_GratuityIsSavedWithTheSplitPayments()
+        Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',63),'N',REPEAT('Y',58))", "INSERT INTO PAYMTM (CO,PAYMC,DRAWER,SEQ) VALUES ('01','CRCARD','N',2)")
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnTender")
+              End Sub,
+              Sub(f)
+                  ' On the keypad: gratuity 2, cash 5, card 10.
+                  For Each k In {"btnGratuity", "btn2", "btnPaymT1", "btn5", "btnPaymT2", "btn1", "btn0"}
+                      Click(f, k)
+                  Next
+                  Click(f, "btnContinue")
+              End Sub,
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        Assert.Empty(Boxes)
+        Assert.Equal("CASH 3.5000,CRCARD 10.0000,GRATUITY -2.0000", Scalar("SELECT GROUP_CONCAT(PAYMC,' ',PAYMV ORDER BY PAYMC) FROM POSPAYMV WHERE CO = '01'"))
+    End Sub
+
+    <Fact>
     Public Sub TelephoneOrder_IsSavedThenBilledAndPaid()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')", "UPDATE STKMAST SET DEPC = 'D1'",
             "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','KITCHEN','BAR')")
