@@ -73,6 +73,7 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub Tender_SavesAndPrintsTheSale()
+        Sql("INSERT INTO MESSGM (CO,TTYPE,SDATE,EDATE,MDESCR,STATUS) VALUES ('01','CS',CURDATE(),CURDATE(),'THANK YOU FOR SHOPPING','A')")
         LogIn("secret",
               Sub(f)
                   Ctl(f, "txtScan").Text = "600111"
@@ -91,6 +92,7 @@ Public Class TillStartTests
         Assert.Equal("-1.0000", Scalar("SELECT QTY FROM STKTRANS WHERE CO = '01' AND STCODE = 'COLA'"))
         Assert.Equal("9.0000", Scalar("SELECT ONHAND FROM STKMAST WHERE CO = '01' AND STCODE = 'COLA'"))
         Assert.Contains("COLA 330ML", String.Join("", Directory.GetFiles(PrinterDir).Select(AddressOf File.ReadAllText)))
+        Assert.Contains("THANK YOU FOR SHOPPING", File.ReadAllText(Path.Combine(PrinterDir, "SLIP1.txt")))
     End Sub
 
     <Fact>
