@@ -75,7 +75,6 @@ Partial Public Class ESCPOSFunct
         Return SendSlip(PrinterName, Function(w) PrintItemsSoldClassificationStandardForm(w, POSTrans))
     End Function
 
-    ''' <summary>Nothing is sent when a builder fails.</summary>
     ''' <summary>
     ''' An order's kitchen and packaging slips: one for each printer of the departments (aKtnPrinters,
     ''' aPkgPrinters of FRMPOS101) that has lines of the order marked to be sent.
@@ -96,6 +95,7 @@ Partial Public Class ESCPOSFunct
         Return True
     End Function
 
+    ''' <summary>Nothing is sent when a builder fails.</summary>
     Private Function SendSlip(ByVal PrinterName As String, ByVal Build As Func(Of StreamWriter, Boolean)) As Boolean
         Dim enc As Text.Encoding = Text.Encoding.GetEncoding(28591)
         Using ms As New MemoryStream(), w As New StreamWriter(ms, enc)
