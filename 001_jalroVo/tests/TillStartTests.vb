@@ -71,9 +71,8 @@ Public Class TillStartTests
         Assert.Equal("N", Scalar("SELECT INUSE FROM TILLM WHERE CO = '01' AND TILLNO = 1"))
     End Sub
 
-    <Fact>
-    Public Sub Tender_SavesAndPrintsTheSale()
-        Sql("INSERT INTO MESSGM (CO,TTYPE,SDATE,EDATE,MDESCR,STATUS) VALUES ('01','CS',CURDATE(),CURDATE(),'THANK YOU FOR SHOPPING','A')")
+    ''' <summary>Logs in, scans COLA (600111), tenders 20 in cash, closes the change message and logs out.</summary>
+    Private Sub SellColaForCash()
         LogIn("secret",
               Sub(f)
                   Ctl(f, "txtScan").Text = "600111"
@@ -86,6 +85,12 @@ Public Class TillStartTests
               End Sub,
               Sub(f) f.Close(),
               Sub(f) Click(f, "btnLogout"))
+    End Sub
+
+    <Fact>
+    Public Sub Tender_SavesAndPrintsTheSale()
+        Sql("INSERT INTO MESSGM (CO,TTYPE,SDATE,EDATE,MDESCR,STATUS) VALUES ('01','CS',CURDATE(),CURDATE(),'THANK YOU FOR SHOPPING','A')")
+        SellColaForCash()
         Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
         Assert.Equal("COLA", Scalar("SELECT STCODE FROM POSINVDT WHERE CO = '01'"))
         Assert.Equal("11.5000", Scalar("SELECT SUM(PAYMV) FROM POSPAYMV WHERE CO = '01'"))
@@ -98,18 +103,7 @@ Public Class TillStartTests
     <Fact>
     Public Sub MultiplePricing_PromotionDiscountIsTakenOnce()
         Sql("INSERT INTO STKMSPRICE (CO,STCODE,SPRICEC,STATUS,TYPE,DISCPERCT,SDATE,EDATE,STIME,ETIME) VALUES ('01','COLA','PROMOTION','A','D',20,CURDATE(),CURDATE(),'00:00','23:59')")
-        LogIn("secret",
-              Sub(f)
-                  Ctl(f, "txtScan").Text = "600111"
-                  Click(f, "btnScan")
-                  Click(f, "btnTender")
-              End Sub,
-              Sub(f)
-                  Ctl(f, "txtPaymAmnt1").Text = "20"
-                  Click(f, "btnContinue")
-              End Sub,
-              Sub(f) f.Close(),
-              Sub(f) Click(f, "btnLogout"))
+        SellColaForCash()
         ' 20 % off 11.50.
         Assert.Equal("9.2000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
         Assert.Equal("1.0000", Scalar("SELECT QTYSOLD FROM STKMSPRICE WHERE CO = '01'"))
