@@ -451,17 +451,18 @@ Partial Public NotInheritable Class SalesJournal
         Return Execute
     End Function
 
-    ' No body for these three posting steps is in the tree, so they post nothing and report success.
+    ' No body for these three posting steps is in the tree, so they post nothing and return False,
+    ' and Execute rolls back.
     Private Function SaveDiscountTotals(ByVal transaction As MySqlTransaction) As Boolean
-        Return True
+        Return False
     End Function
 
     Private Function ValidateWeekday(ByVal transaction As MySqlTransaction) As Boolean
-        Return True
+        Return False
     End Function
 
     Private Function ApplyLocalChanges(ByVal transaction As MySqlTransaction) As Boolean
-        Return True
+        Return False
     End Function
 
 End Class
