@@ -566,7 +566,7 @@ Partial Public Class FRMPOS101
     Public Sub btnDocDisc_Click(sender As Object, e As EventArgs) Handles btnDocDisc.Click
         If grdSale.RowCount = 0 Then Exit Sub
         Dim sPerct As String = InputBox("", "Enter Document Discount %")
-        If Not IsNumeric(sPerct) OrElse CDbl(sPerct) < 0 Or CDbl(sPerct) > 100 Then
+        If Not IsNumeric(sPerct) OrElse CDbl(sPerct) < 0 OrElse CDbl(sPerct) > 100 Then
             clsTopMostMessageBox.Show("Discount % entered not a valid number !!!", "DOCUMENT DISCOUNT", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Exit Sub
         End If

@@ -234,6 +234,28 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
+    Public Sub SupervisorDocumentDiscountCancelledOrNotANumberLeavesTheSale()
+        SuperUser()
+        With Till.FRMPOS101
+            .iAction = ActionType.Add : .iNewLineNo = 1 : .sStkCode = "A1" : .sStkDescr = "APPLES" : .dAddQty = 2 : .dSellPrice = 10 : .dAddTotal = 20
+            .UpdateLine()
+        End With
+        For Each answer In {"", "abc"}
+            ' The discount box (InputBox) is cancelled, or given the text.
+            SupervisorOptions("secret", Sub(f)
+                                            f.BeginInvoke(Sub()
+                                                              Dim box = Application.OpenForms.Cast(Of Form).Last()
+                                                              box.Controls.OfType(Of TextBox).First().Text = answer
+                                                              box.DialogResult = If(answer = "", DialogResult.Cancel, DialogResult.OK)
+                                                          End Sub)
+                                            Click(f, "btnDocDisc")
+                                        End Sub)
+        Next
+        Assert.Equal(2, Boxes.Where(Function(b) b.Contains("not a valid number")).Count)
+        Assert.Equal(20D, Till.FRMPOS101.dGrandTotal)
+    End Sub
+
+    <Fact>
     Public Sub TablesShowTheOrdersAndStartAnOrderOnAFreeTable()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",
             "INSERT INTO DBSALESORDHD (CO,TRANSNO,DBACC,DBNAME,REPN,STATUS) VALUES ('01','SO5','T2','TABLE 2','BOB','A')")
