@@ -36,7 +36,7 @@ Partial Public Class FRMPOS112
             bDebtorContinue = False
             If .DebtorDetails(.sDebCo, .sDebAccCode, FRMPOS100.iSalesTrans, .sDebAccName, .sDebStAddr1, .sDebStAddr2, .sDebStAddr3,
                           .sDebStAddr4, .sDebContactPerson, .sDebTel, .sDebFax, .sDebCell, .sDebEmail, .sDebVATRegistered, .sDebVATNumber,
-                          .sRepCode, .sDebVATNumber, .dDebCreditLimit, .iDebCreditTerms, .sDebCreditLimitCheck, .sDebPricingStruct,
+                          .sRepCode, .sVATIndicator, .dDebCreditLimit, .iDebCreditTerms, .sDebCreditLimitCheck, .sDebPricingStruct,
                           .dDebPricingPerct, .sDebPriceCode, .dDebCurrentOwe, .dDebDaysOwe30, .dDebDaysOwe60, .dDebDaysOwe90, .dDebDaysOwe120,
                           .dDebDaysOwe150, .dDebDaysOwe180, .dDebDaysOwe180Over, .dDebTotalOwe,
                           .sEditDebDetails, .sDebCrBalAlloc, .sDebBackOrderStatus, .sPrintDebBal, .sDebDefaultToPricingCode, bError, False) = False Then
