@@ -391,6 +391,7 @@ Partial Public Class FRMPOS101
 				sSizeCode = ""
 				sColCode = ""
 				dQty = 0
+				dAddQty = 0
 				dSellPrice = 0
 				dSellExcl = 0
 				dSellIncl = 0

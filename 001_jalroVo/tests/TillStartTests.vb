@@ -294,13 +294,14 @@ Public Class TillStartTests
               Sub(f)
                   Click(f, "btnDept1")
                   Click(f, "btnDept1")
-                  notes = String.Join("|", DirectCast(Ctl(f, "grdSale"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DESCR1").Value.ToString.Trim))
+                  ' A note line carries no quantity: none on the line, none in the till's item count.
+                  notes = String.Join("|", DirectCast(Ctl(f, "grdSale"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DESCR1").Value.ToString.Trim & " " & r.Cells("QTY").Value.ToString)) & " items " & Ctl(f, "lblQty").Text
                   Click(f, "btnLogout")
               End Sub,
               Sub(f) Click(f, "btnProd1"),
               Sub(f) Click(f, "btnProd2"),
               Sub(f) Click(f, "btnLogout"))
-        Assert.Equal("NO SUGAR|EXTRA HOT", notes)
+        Assert.Equal("NO SUGAR 0|EXTRA HOT 0 items 0", notes)
     End Sub
 
     <Fact>
