@@ -792,6 +792,7 @@ Partial Public Class FRMPOS101
                 If sVATIndicator = "E" Then dGrandTotal += dVATTotal
                 FRMPOS101_Load(Me, Nothing)
                 DataGridRefresh(True)
+            Case Else : POSTrans.sTakeAwayEatIn = "" ' left without an order: the EAT IN the tables screen set is not this sale's
         End Select
     End Sub
 

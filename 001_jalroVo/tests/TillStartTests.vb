@@ -133,15 +133,17 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub TelephoneOrder_IsSavedThenBilledAndPaid()
-        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')", "UPDATE STKMAST SET DEPC = 'D1'",
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','C1','JOHN SMITH','O',''),('01','T1','TABLE 1','O','TABLES')", "UPDATE STKMAST SET DEPC = 'D1'",
             "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','KITCHEN','BAR')")
         LogIn("secret",
               Sub(f)
+                  Click(f, "btnTables")
                   Click(f, "btnTelOrders")
                   Ctl(f, "txtScan").Text = "600111"
                   Click(f, "btnScan")
                   Click(f, "btnTender")
               End Sub,
+              Sub(f) Click(f, "btnCancel"),
               Sub(f) Click(f, "btnDebSalesOrderNew"),
               Sub(f) Click(f, "btnSelect"),
               Sub(f) f.Close(),
@@ -165,6 +167,8 @@ Public Class TillStartTests
         ' The order's new line went to its department's kitchen and packaging printers.
         Assert.All({"KITCHEN", "BAR"}, Sub(p) Assert.Contains("TEL ORDER : JOHN SMITH", File.ReadAllText(Path.Combine(PrinterDir, p & ".txt"))))
         Assert.Contains("COLA 330ML", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
+        ' The tables screen, opened and left first, gives the telephone order no EAT IN.
+        Assert.DoesNotContain("EAT IN", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
     End Sub
 
     <Fact>
