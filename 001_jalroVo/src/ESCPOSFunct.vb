@@ -96,7 +96,7 @@ Partial Public Class ESCPOSFunct
     End Function
 
     ''' <summary>Nothing is sent when a builder fails.</summary>
-    Private Function SendSlip(ByVal PrinterName As String, ByVal Build As Func(Of StreamWriter, Boolean)) As Boolean
+    Friend Shared Function SendSlip(ByVal PrinterName As String, ByVal Build As Func(Of StreamWriter, Boolean)) As Boolean
         Dim enc As Text.Encoding = Text.Encoding.GetEncoding(28591)
         Using ms As New MemoryStream(), w As New StreamWriter(ms, enc)
             If Not Build(w) Then Return False

@@ -21,7 +21,7 @@ Public Class FRMPOS100
     Public sUserNotifyEODPeriodMessg, sUserViewAvailableOnhand, sUserCostPriceCodeExclAlways, sUserQtyFunctionF8, sUserSlipLogo, sUserCashRet, sUserTillDraw As String
     Public sUserCashUp, sUserEndOfDay, sUserVoid, sUserLogOut, sUserDelLine, sUserLinkRep, sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats As String
     Public sUserStockWareHouse, sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, sUserTillSlipLogoPath, sUserStaffVerifyAlways As String
-    Public sUserCashRetReasonContactCell, sUserDailyStockCountCashup As String
+    Public sUserCashRetReasonContactCell, sUserDailyStockCountCashup, sLabellingPrint As String
     Public iCashSaleCopies, iCashRetCopies, iTillDrawCopies, iCashUpCopies, iDebSalesOrdCopies, iDebCashSaleCopies, iDebAccSaleCopies, iUserSlipLinesCutOff, iUserDisplayScreen As Byte
     Public dUserTotSaleMaxDiscPerct As Double
 
@@ -143,7 +143,7 @@ Public Class FRMPOS100
                 sUserRepCode, sUserRepName, sUserDisplayTillValue, sUserManageFloats, x, x, x, x, x, x, x, x, x, x, x, g, x, dUserTotSaleMaxDiscPerct,
                 x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, x, sUserStockWareHouse,
                 sUserDeactivateGratuity, sUserCashUpAutoPaymentSysValues, x, x, x, b, x, x, sUserTillSlipLogoPath,
-                x, sUserStaffVerifyAlways, x, sKitchenFormType, x, x, x, b,
+                x, sUserStaffVerifyAlways, x, sKitchenFormType, x, x, sLabellingPrint, b,
                 x, sUserCashRetReasonContactCell, sUserDailyStockCountCashup, x) = False Then Return False
                 If .POSParam(gsPOSCo, .sPOSStockMove, .sPOSResetSaleNo, .iCashSaleRetDaysClear, d, d, g) = False Then Return False
                 gsCashSaleMove = .sPOSStockMove

@@ -655,6 +655,7 @@ Partial Public Class FRMPOS101
                 If POSTrans.UpdateDebtorSalesOrderTrans(grdSale, iQuoteOrdAction) = False Then Exit Sub
                 PrintSlip(.sDebSalesOrdPrint, .sDebSalesOrdPrinterIntf, .sDebSalesOrdFormType, .iDebSalesOrdCopies, .sDebSalesOrdReprint)
                 ESCPOSTrans.ESCPOSKitchenPackagingPrinter(.sKitchenFormType, POSTrans, grdSale, aKtnPrinters, aPkgPrinters)
+                If .sLabellingPrint = "A" Then Label.LabelPrinter(POSTrans, grdSale)
             ElseIf .iSalesTrans = SalesTrans.DebAccSale Then
                 SetSaleTotals()
                 If POSTrans.UpdateDebtorSaleRetPaymRefundTrans(grdSale, .iSalesTrans) = False Then Exit Sub

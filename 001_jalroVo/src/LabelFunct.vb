@@ -59,6 +59,15 @@ Public Class LabelFunct
     End Function
 
     ''' <summary>
+    ''' An order's labels: loads the user's label printer, format and darkness and the user's X/Y
+    ''' adjustments of that format, and sends the labels of the sale's grid to the label printer.
+    ''' </summary>
+    Public Function LabelPrinter(ByVal POSTrans As POSFunct, ByVal grdTrans As DataGridView) As Boolean
+        If UserLabelParam(gsSYSCo, gsUserCode, sLabelPrinter, sLabelFormat, sLabelDarkness) = False OrElse UserLabellingExceptions(gsUserCode, sLabelFormat, iXAdj, iYAdj) = False Then Return False
+        Return ESCPOSFunct.SendSlip(sLabelPrinter, Function(w) Label40x30OneToViewLabel(w, grdTrans, POSTrans))
+    End Function
+
+    ''' <summary>
     ''' Repeats each main item's label once per unit of its quantity. Its modifier rows follow it in
     ''' the grid until the next "M" row.
     ''' </summary>

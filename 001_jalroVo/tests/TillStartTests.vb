@@ -188,6 +188,12 @@ Public Class TillStartTests
         Assert.Equal("0 0", Scalar("SELECT CONCAT((SELECT COUNT(*) FROM DBSALESORDHD), ' ', (SELECT COUNT(*) FROM DBSALESORDDT))"))
     End Sub
 
+    ''' <summary>On the tables screen: a new order for table 1.</summary>
+    Private ReadOnly NewOrderForTable1 As Action(Of Form) = Sub(f)
+                                                                ButtonStartingWith(f, "TABLE 1").Focus()
+                                                                Click(f, "btnDebSalesOrderNew")
+                                                            End Sub
+
     <Fact>
     Public Sub TableOrder_SplitMovesTheLinesLeftOnTheTillToTheNewTable()
         Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES'),('01','T2','TABLE 2','O','TABLES')",
@@ -201,10 +207,7 @@ Public Class TillStartTests
                   Next
                   Click(f, "btnTender")
               End Sub,
-              Sub(f)
-                  ButtonStartingWith(f, "TABLE 1").Focus()
-                  Click(f, "btnDebSalesOrderNew")
-              End Sub,
+              NewOrderForTable1,
               Sub(f) f.Close(),
               Sub(f)
                   MyForms.FRMPOS112 = Nothing : MyForms.FRMPOS118 = Nothing
@@ -226,6 +229,39 @@ Public Class TillStartTests
         Assert.Equal("T1 COLA,T2 BUN", Scalar("SELECT GROUP_CONCAT(DBACC, ' ', STCODE ORDER BY DBACC) FROM DBSALESORDDT WHERE CO = '01'"))
         Assert.Equal("11.5000", Scalar("SELECT TOTINCL FROM DBSALESORDHD WHERE CO = '01' AND DBACC = 'T1'"))
         Assert.Contains("*** EAT IN ***", File.ReadAllText(Path.Combine(PrinterDir, "SLIP1.txt")))
+    End Sub
+
+    <Theory>
+    <InlineData("A", True)>
+    <InlineData("N", False)>
+    Public Sub TableOrder_PrintsALabelPerUnitOfEachMainItem_AsTheUsersLabellingPrintSays(print As String, printed As Boolean)
+        Sql("UPDATE USERM SET LABELPRINTER = 'LABEL1', DEFLBLFORM = '40X30', LBLDARKNESS = 'D10'", "INSERT INTO USERPRINTM (USERC,TTYPE,PRINT) VALUES ('U1','FDCLBL','" & print & "')",
+            "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES')",
+            "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES " &
+            "('01','BUN','600222','BUN','S',1,1,'A',10,2.3,2,'Y','Y'),('01','CHEESE','600333','EXTRA CHEESE','S',1,1,'A',10,1.15,1,'Y','Y')",
+            "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,IDENTIFIER) VALUES ('01','1','D1','MAINS','M')",
+            "INSERT INTO SALESTEMPLPRODHK (CO,DEPC,DESCR1,LOADORD,STCODE,TEMPLLN) VALUES ('01','D1','COLA',1,'COLA','1'),('01','D1','BUN',2,'BUN','1')")
+        ' A new order for table 1: two colas and a bun from the hot keys, then extra cheese on the bun.
+        LogIn("secret",
+              Sub(f)
+                  Click(f, "btnTables")
+                  Ctl(f, "txtScan").Text = "2"
+                  Click(f, "btnQty")
+                  Click(f, "btnDept1")
+                  Click(f, "btnDept1")
+                  Ctl(f, "txtScan").Text = "600333"
+                  Click(f, "btnScan")
+                  Click(f, "btnTender")
+              End Sub,
+              NewOrderForTable1,
+              Sub(f) Click(f, "btnProd1"),
+              Sub(f) Click(f, "btnProd2"),
+              Sub(f) f.Close(),
+              Sub(f) Click(f, "btnLogout"))
+        ' The texts of the labels: a label for each cola and one for the bun with its cheese, each at its price.
+        Dim sFile = Path.Combine(PrinterDir, "LABEL1.txt"), sNo = "#: " & Scalar("SELECT TRANSNO FROM DBSALESORDHD WHERE CO = '01'") & Space(5)
+        Assert.Equal(If(printed, sNo & "1 Of 3|COLA 330ML|11.50|" & sNo & "2 Of 3|COLA 330ML|11.50|" & sNo & "3 Of 3|BUN|EXTRA CHEESE          x1|3.45", ""),
+                     If(File.Exists(sFile), String.Join("|", File.ReadAllLines(sFile).Where(Function(l) l.StartsWith("A185")).Select(Function(l) l.Split(""""c)(1))), ""))
     End Sub
 
     <Fact>
