@@ -252,9 +252,9 @@ Partial Public Class ESCPOSFunct
                         StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "*CREDIT BAL PAYMENT ALLOC " & Space(15 - Len(Format(POSTrans.dDebAmntCrAlloc, "Standard"))) & Format(POSTrans.dDebAmntCrAlloc, "Standard"))
                     End If
 
-                    ' Space(19) plus CHANGE is 25 characters. dChange is printed with its sign
-                    ' flipped, and ESC ! 0 ends the emphasis started above.
-                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * -1, "Standard"))) & Format(POSTrans.dChange * -1, "Standard") & EscCmd & "!" & Chr(0))
+                    ' Space(19) plus CHANGE is 25 characters, and ESC ! 0 ends the emphasis started
+                    ' above.
+                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & EscCmd & "!" & Chr(0))
 
                 End If
 

@@ -40,7 +40,7 @@ Partial Public Class ESCPOSFunct
                         End If
                         dECount = dECount + 1
                     End While
-                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * -1, "Standard"))) & Format(POSTrans.dChange * -1, "Standard"))
+                    StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard"))
                 End If
 
                 StrmWrter.WriteLine("")
@@ -256,7 +256,7 @@ Partial Public Class ESCPOSFunct
                 dECount = dECount + 1
             End While
 
-            StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * -1, "Standard"))) & Format(POSTrans.dChange * -1, "Standard"))
+            StrmWrter.WriteLine(Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard"))
             StrmWrter.WriteLine("")
 
             If (POSTrans.sPrintDebBal = "Y") Then

@@ -264,8 +264,7 @@ Partial Public Class ESCPOSFunct
                 End If
                 If POSTrans.dTendered > 0 Then
                     StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & " # NON VAT       TENDERED" & Space(16 - Len(Format(POSTrans.dTendered, "Standard"))) & Format(POSTrans.dTendered, "Standard") & Chr(27) & "!" & Chr(0))
-                    ' dChange is negated, so change held as a negative value prints as positive.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange * (-1), "Standard"))) & Format(POSTrans.dChange * (-1), "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & Chr(27) & "!" & Chr(0))
                     StrmWrter.WriteLine("")
                     StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
                 Else

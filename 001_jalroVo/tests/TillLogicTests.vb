@@ -52,7 +52,7 @@ Public Class TillLogicTests
     End Function
 
     <Fact>
-    Public Sub SaleSlip_ForSavedSale_GoesToPrinterWithLinesAndTotal()
+    Public Sub SaleSlip_ForSavedSale_GoesToPrinterWithLinesTotalAndChange()
         Dim pos As New POSFunct
         Dim g = RingSale(pos)
         ' The slip reads the logged-in user's settings from the login form's default instance.
@@ -62,5 +62,11 @@ Public Class TillLogicTests
         Assert.Contains("TRANS NO: " & pos.sTransNo, slip)
         Assert.Matches("TEST ITEM +2 +23\.00", slip)
         Assert.Matches("TOTAL +23\.00", slip)
+        ' The change given, 27, on the standard slip and on forms 1 and 6.
+        Assert.Matches("CHANGE +27\.00", slip)
+        For Each form In {"Slip Paper Form 1", "Slip Paper Form 6"}
+            Assert.True(New ESCPOSFunct().ESCPOSSaleSlipPrinter(form, form, SalesTrans.CashSale, pos, g))
+            Assert.Matches("CHANGE +27\.00", File.ReadAllText(Path.Combine(PrnDir, form & ".txt")))
+        Next
     End Sub
 End Class
