@@ -328,7 +328,7 @@ Partial Public Class ESCPOSFunct
                                 sDescr1 = sDescr1 & Space(25 - iItemLen)
                                 sItemQty = Space(7 - iItemQtyLen) & sItemQty
                                 sTotal = Space(10 - iTotalLen) & sTotal
-
+                                StrmWrter.WriteLine(sDescr1 & sItemQty & sTotal)
                             End With
                         Loop
                         ' The sub-total row has a blank description padded to 25 so its figures

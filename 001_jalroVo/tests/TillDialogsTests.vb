@@ -104,13 +104,15 @@ Public Class TillDialogsTests
     <Fact>
     Public Sub CashUpWithTheCoinageCalculatorIsSavedAndPrinted()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')",
-            "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')")
+            "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')",
+            "INSERT INTO STKMAST (CO,STCODE,CLASSC2) VALUES ('01','A1','DRINKS')", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5)")
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserEndOfDay = "Y" : .sUserCashUpCoinageCalculator = "Y" : .sUserManageFloats = "N"
             .sUserDailyStockCountCashup = "N" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
         End With
         Dim cash As String = Nothing, header As String = Nothing
         Using Drive(Sub(f)
+                        Click(f, "btnItemsSoldClass")
                         Click(f, "btnCoinageCalculator")
                         cash = Ctl(f, "txtPaymAmnt1User").Text
                         Click(f, "btnContinue")
@@ -131,6 +133,7 @@ Public Class TillDialogsTests
         Assert.Equal("130.0000", Scalar("SELECT PAYMV FROM USERCASHUP WHERE PAYMC = 'CASH' AND TILLNO = 1"))
         Assert.Equal("6", Scalar("SELECT COUNT FROM TILLCOINAGEAUDIT WHERE COINC = 'C5'"))
         Assert.Contains("R100 NOTES", Printed())
+        Assert.Contains("COLA 330ML" & Space(18) & "3.00     34.50", Printed())
     End Sub
 
     <Fact>
