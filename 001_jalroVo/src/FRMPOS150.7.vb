@@ -239,8 +239,9 @@ Partial Public Class FRMPOS150
 
                                 sMyBackUp.Open()
 
-                                ' WriteXml fails if the folder is missing, so it is created first.
-                                sBackupdirectory = New DirectoryInfo("C:\TOUCHDATASET")
+                                ' WriteXml fails if the folder is missing, so it is created first. The
+                                ' forward slash names the same folder as WriteXml's path under Mono too.
+                                sBackupdirectory = New DirectoryInfo("C:/TOUCHDATASET")
                                 If sBackupdirectory.Exists = False Then
                                     sBackupdirectory.Create()
                                 End If

@@ -140,8 +140,8 @@ Public Class TillDialogsTests
     Public Sub CashUpOnA4PaperPrintsItsReportWithTheValuesSet()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')")
         gsCurrentPath = Path.GetDirectoryName(GetType(GlbConst).Assembly.Location) ' REPORTS\CASHUP.RPT beside the program
-        ' The report's data set goes to C:\TOUCHDATASET: under Mono a folder of the working directory.
-        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(PrinterDir & "-cwd", "C:", "TOUCHDATASET")).Parent.Parent.FullName
+        ' The report's data set goes to C:\TOUCHDATASET: under Mono a folder of the working directory, which the cash-up makes.
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserCashUpCoinageCalculator = "N" : .sUserManageFloats = "N" : .sUserDailyStockCountCashup = "N"
             .sCashUpPrint = "A" : .sCashUpPrinterIntf = "A4PRN" : .sCashUpFormType = "A4 Paper" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
