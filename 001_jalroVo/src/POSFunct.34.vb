@@ -61,7 +61,7 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@SOLD", mySQLdtRead.Item("SOLD").ToString)
                 mySQLCmd.Parameters.AddWithValue("@RET", mySQLdtRead.Item("RET").ToString)
                 mySQLCmd.Parameters.AddWithValue("@CBAL", mySQLdtRead.Item("CBAL").ToString)
-                mySQLCmd.Parameters.AddWithValue("@LASTSOLD", mySQLdtRead.Item("LASTSOLD").ToString)
+                mySQLCmd.Parameters.AddWithValue("@LASTSOLD", Format(mySQLdtRead.Item("LASTSOLD"), "yyyy-MM-dd"))
                 mySQLCmd.Parameters.AddWithValue("@CASHUPNO", mySQLdtRead.Item("CASHUPNO").ToString)
                 ' ExecuteNonQuery returns the affected row count, which converts to Boolean. Zero
                 ' inserted rows counts as failure.

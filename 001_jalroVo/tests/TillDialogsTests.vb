@@ -17,7 +17,7 @@ Public Class TillDialogsTests
         If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
         Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
         gsmySQLConnectString = Cs : gsmySQLStockConnectString = Cs
-        gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1"
+        gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1" : gsSYSCoBranch = "N"
         giRecordLimitInd = 100 : gsSystemAccPeriod = "P1" : gdSYSCoExpDate = Today
         gsSYSCoName = "TEST SHOP" : gsSYSCoAddress1 = "1 MAIN ROAD" : gsSYSCoAddress2 = "" : gsSYSCoAddress3 = ""
         Sql("INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 10 DAY)",
@@ -288,17 +288,26 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
-    Public Sub EndOfDayPostsTheDayAndLogsItsStartAndEnd()
-        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)")
+    Public Sub EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice()
+        Dim branch = Cs
+        FreshDb("t_tilldialogs_ho")
+        Sql("INSERT INTO COMAST (CO,BRANCH) VALUES ('01','N')")
+        gsSYSCoBranch = "Y" : gsSYSCoBranchHOSync = "1" : gsSYSCoBranchCode = "BR1" : gsSYSCoBranchHODBPath = Cs : Cs = branch
+        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)",
+            "INSERT INTO STKMOVE (CO,STCODE,DATE,SOLD,LASTSOLD) VALUES ('01','A1',CURDATE(),5,'2001-01-01')")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
         Using Drive(Sub(f)
                     End Sub,
                     Sub(f) f.Close())
             Till.FRMPOS130.ShowDialog()
         End Using
+        ' The sync's steps with nothing to send leave their connections open, holding the tables the next test drops.
+        GC.Collect() : GC.WaitForPendingFinalizers()
         Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
         Assert.Equal("STARTED (TILL),COMPLETED (TILL)", Scalar("SELECT GROUP_CONCAT(EODPROCESS ORDER BY FLGIND) FROM EODLOG WHERE CO = '01'"))
         Assert.Equal("Y", Scalar("SELECT PROCESSED FROM DTRANS"))
+        Assert.Equal("BR1 A1 5.0000 2001-01-01", Scalar("SELECT CONCAT_WS(' ',SYNCBRACC,STCODE,SOLD,LASTSOLD) FROM t_tilldialogs_ho.STKMOVE"))
+        Assert.Equal("BREOD", Scalar("SELECT GROUP_CONCAT(IND) FROM t_tilldialogs_ho.HOBRSYNCLOG WHERE BRACC = 'BR1'"))
     End Sub
 
     <Theory>
