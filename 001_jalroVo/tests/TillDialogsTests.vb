@@ -17,7 +17,7 @@ Public Class TillDialogsTests
         If Directory.Exists(PrinterDir) Then Directory.Delete(PrinterDir, True)
         Environment.SetEnvironmentVariable("JALROVO_PRINTER_DIR", PrinterDir)
         gsmySQLConnectString = Cs : gsmySQLStockConnectString = Cs
-        gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1"
+        gsPOSCo = "01" : gsSYSCo = "01" : gsDEBCo = "01" : gsSTKCo = "01" : giTillNo = 1 : gsUserName = "ANNE" : gsUserCode = "U1" : gsSYSCoBranch = "N"
         giRecordLimitInd = 100 : gsSystemAccPeriod = "P1" : gdSYSCoExpDate = Today
         gsSYSCoName = "TEST SHOP" : gsSYSCoAddress1 = "1 MAIN ROAD" : gsSYSCoAddress2 = "" : gsSYSCoAddress3 = ""
         Sql("INSERT INTO ACCPERIODM (CO,ACCPERIOD,FROMDATE,TODATE) VALUES ('01','P1',CURDATE() - INTERVAL 10 DAY,CURDATE() + INTERVAL 10 DAY)",
@@ -104,13 +104,15 @@ Public Class TillDialogsTests
     <Fact>
     Public Sub CashUpWithTheCoinageCalculatorIsSavedAndPrinted()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')",
-            "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')")
+            "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')",
+            "INSERT INTO STKMAST (CO,STCODE,CLASSC2) VALUES ('01','A1','DRINKS')", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5)")
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserEndOfDay = "Y" : .sUserCashUpCoinageCalculator = "Y" : .sUserManageFloats = "N"
             .sUserDailyStockCountCashup = "N" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
         End With
         Dim cash As String = Nothing, header As String = Nothing
         Using Drive(Sub(f)
+                        Click(f, "btnItemsSoldClass")
                         Click(f, "btnCoinageCalculator")
                         cash = Ctl(f, "txtPaymAmnt1User").Text
                         Click(f, "btnContinue")
@@ -131,14 +133,15 @@ Public Class TillDialogsTests
         Assert.Equal("130.0000", Scalar("SELECT PAYMV FROM USERCASHUP WHERE PAYMC = 'CASH' AND TILLNO = 1"))
         Assert.Equal("6", Scalar("SELECT COUNT FROM TILLCOINAGEAUDIT WHERE COINC = 'C5'"))
         Assert.Contains("R100 NOTES", Printed())
+        Assert.Contains("COLA 330ML" & Space(18) & "3.00     34.50", Printed())
     End Sub
 
     <Fact>
     Public Sub CashUpOnA4PaperPrintsItsReportWithTheValuesSet()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')")
         gsCurrentPath = Path.GetDirectoryName(GetType(GlbConst).Assembly.Location) ' REPORTS\CASHUP.RPT beside the program
-        ' The report's data set goes to C:\TOUCHDATASET: under Mono a folder of the working directory.
-        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(PrinterDir & "-cwd", "C:", "TOUCHDATASET")).Parent.Parent.FullName
+        ' The report's data set goes to C:\TOUCHDATASET: under Mono a folder of the working directory, which the cash-up makes.
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserCashUpCoinageCalculator = "N" : .sUserManageFloats = "N" : .sUserDailyStockCountCashup = "N"
             .sCashUpPrint = "A" : .sCashUpPrinterIntf = "A4PRN" : .sCashUpFormType = "A4 Paper" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
@@ -307,17 +310,26 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
-    Public Sub EndOfDayPostsTheDayAndLogsItsStartAndEnd()
-        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)")
+    Public Sub EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice()
+        Dim branch = Cs
+        FreshDb("t_tilldialogs_ho")
+        Sql("INSERT INTO COMAST (CO,BRANCH) VALUES ('01','N')")
+        gsSYSCoBranch = "Y" : gsSYSCoBranchHOSync = "1" : gsSYSCoBranchCode = "BR1" : gsSYSCoBranchHODBPath = Cs : Cs = branch
+        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)",
+            "INSERT INTO STKMOVE (CO,STCODE,DATE,SOLD,LASTSOLD) VALUES ('01','A1',CURDATE(),5,'2001-01-01')")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
         Using Drive(Sub(f)
                     End Sub,
                     Sub(f) f.Close())
             Till.FRMPOS130.ShowDialog()
         End Using
+        ' The sync's steps with nothing to send leave their connections open, holding the tables the next test drops.
+        GC.Collect() : GC.WaitForPendingFinalizers()
         Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
         Assert.Equal("STARTED (TILL),COMPLETED (TILL)", Scalar("SELECT GROUP_CONCAT(EODPROCESS ORDER BY FLGIND) FROM EODLOG WHERE CO = '01'"))
         Assert.Equal("Y", Scalar("SELECT PROCESSED FROM DTRANS"))
+        Assert.Equal("BR1 A1 5.0000 2001-01-01", Scalar("SELECT CONCAT_WS(' ',SYNCBRACC,STCODE,SOLD,LASTSOLD) FROM t_tilldialogs_ho.STKMOVE"))
+        Assert.Equal("BREOD", Scalar("SELECT GROUP_CONCAT(IND) FROM t_tilldialogs_ho.HOBRSYNCLOG WHERE BRACC = 'BR1'"))
     End Sub
 
     <Theory>
