@@ -4,6 +4,7 @@ Public Class FRMPOS164
     Dim mySQLconn As New MySql.Data.MySqlClient.MySqlConnection
     Public fFRMCALLING As Form
     Public bAutoLogOn As Boolean
+    Dim bCallerClose As Boolean
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Me.Close()
@@ -14,6 +15,7 @@ Public Class FRMPOS164
         If oSender.Enabled = False Or oSender.Visible = False Then
             Exit Sub
         End If
+        ActOnCaller()
         With frmPOS101
             Select Case sender.name
                 Case btnDelLine.Name
@@ -128,11 +130,29 @@ Public Class FRMPOS164
         End With
     End Sub
 
+    ''' <summary>
+    ''' The menu acts on the form that opened it, which Windows leaves enabled and closes once the menu has closed.
+    ''' Mono's modal menu disables it (its controls read disabled, its Close is ignored), and that form, closed
+    ''' inside the menu's modal loop, would leave its own loop running: so it is enabled, and its close waits.
+    ''' </summary>
+    Private Sub ActOnCaller()
+        fFRMCALLING.Enabled = True
+        RemoveHandler fFRMCALLING.FormClosing, AddressOf CallerClosing
+        AddHandler fFRMCALLING.FormClosing, AddressOf CallerClosing
+    End Sub
+
+    Private Sub CallerClosing(sender As Object, e As FormClosingEventArgs)
+        e.Cancel = True
+        bCallerClose = True
+    End Sub
+
     Private Sub FRMPOS164_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler fFRMCALLING.FormClosing, AddressOf CallerClosing
         If mySQLconn.State = ConnectionState.Open Then
             mySQLconn.Close()
         End If
         Me.Dispose()
+        If bCallerClose Then fFRMCALLING.BeginInvoke(New MethodInvoker(AddressOf fFRMCALLING.Close))
     End Sub
 
     Private Sub FRMPOS164_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -286,6 +306,7 @@ Public Class FRMPOS164
         If oSender.Enabled = False Or oSender.Visible = False Then
             Exit Sub
         End If
+        ActOnCaller()
         Try
             With frmPOS112
                 Select Case sender.name
@@ -348,6 +369,7 @@ Public Class FRMPOS164
         If oSender.Enabled = False Or oSender.Visible = False Then
             Exit Sub
         End If
+        ActOnCaller()
         If frmPOS113.grdSalesOrders.RowCount = 0 Then
             Exit Sub
         End If

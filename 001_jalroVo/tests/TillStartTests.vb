@@ -167,6 +167,35 @@ Public Class TillStartTests
         Assert.Contains("COLA 330ML", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
     End Sub
 
+    ''' <summary>The tills super user (password boss) logs on in the supervisor menu f (FRMPOS164).</summary>
+    Private Shared Sub SupervisorLogsOn(f As Form)
+        Ctl(f, "txtScan").Text = "boss"
+        f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub Void_FromTheSupervisorMenuClearsTheTillAtOnce()
+        ' Without the void right (TILLACCSS position 27) VOID opens the supervisor menu.
+        Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',26),'N'), TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')")
+        Dim lines As Integer = -1
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnLogout")
+              End Sub,
+              Sub(f)
+                  SupervisorLogsOn(f)
+                  Click(f, "btnVoid")
+              End Sub,
+              Sub(f)
+                  lines = DirectCast(Ctl(f, "grdSale"), DataGridView).RowCount
+                  Click(f, "btnLogout")
+              End Sub)
+        Assert.Equal(0, lines)
+        Assert.Equal("1", Scalar("SELECT VOIDS FROM TILLM WHERE CO = '01' AND TILLNO = 1"))
+    End Sub
+
     <Fact>
     Public Sub TelephoneOrder_DeletedFromTheSupervisorMenuIsRemoved()
         Sql("UPDATE USERM SET TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')", "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')",
@@ -176,11 +205,9 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnTelOrders"),
               Sub(f)
                   f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F1)})
-                  If f.Visible Then f.Close()
               End Sub,
               Sub(f)
-                  Ctl(f, "txtScan").Text = "boss"
-                  f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+                  SupervisorLogsOn(f)
                   Click(f, "btnDelTelOrder")
               End Sub,
               Sub(f) f.Close(),
