@@ -202,6 +202,7 @@ Partial Class FRMPOS101
         Me.grdSale.RowsDefaultCellStyle = DataGridViewCellStyle3
         Me.grdSale.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Calibri", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.grdSale.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.Color.LightGreen
+        AddHandler Me.grdSale.RowsAdded, AddressOf OwnRowStyle
         Me.grdSale.RowTemplate.Height = 29
         Me.grdSale.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.grdSale.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect

@@ -138,6 +138,19 @@ Public Module GlbConst
         Return SetDefaultPrinterA(pszPrinter) ' winspool.drv is not to be had here: AppConfig stands for it.
     End Function
 
+    ''' <summary>
+    ''' RowsAdded of a grid whose rows carry marks in their own style: each new row gets a copy of the style it
+    ''' was made with. Windows copies the row template's style into each new row; Mono shares the template's
+    ''' one style among all rows, so a mark set on one row showed on every row.
+    ''' </summary>
+    Public Sub OwnRowStyle(sender As Object, e As DataGridViewRowsAddedEventArgs)
+        With CType(sender, DataGridView).Rows
+            For i = e.RowIndex To e.RowIndex + e.RowCount - 1
+                .Item(i).DefaultCellStyle = New DataGridViewCellStyle(.Item(i).DefaultCellStyle)
+            Next
+        End With
+    End Sub
+
 End Module
 
 ''' <summary>

@@ -105,6 +105,7 @@ Partial Class FRMPOS153
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.Color.Black
         Me.grdTrans.RowsDefaultCellStyle = DataGridViewCellStyle3
         Me.grdTrans.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        AddHandler Me.grdTrans.RowsAdded, AddressOf OwnRowStyle
         Me.grdTrans.RowTemplate.Height = 40
         Me.grdTrans.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.grdTrans.Size = New System.Drawing.Size(1001, 605)

@@ -256,6 +256,28 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TableOrder_AmendSendsOnlyItsNewLineToTheKitchen()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES')",
+            "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','BUN','600222','BUN','S',1,1,'A',10,2.3,2,'Y','Y')",
+            "UPDATE STKMAST SET DEPC = 'D1'", "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER) VALUES ('01','1','D1','FOOD','KITCHEN')")
+        ' Table 1 orders COLA (a new order), then BUN on the same order (edited).
+        Dim order As Func(Of String, Action(Of Form)) = Function(sCode) Sub(f)
+                                                                        MyForms.FRMPOS112 = Nothing : MyForms.FRMPOS118 = Nothing
+                                                                        Click(f, "btnTables")
+                                                                        Ctl(f, "txtScan").Text = sCode
+                                                                        Click(f, "btnScan")
+                                                                        Click(f, "btnTender")
+                                                                    End Sub
+        Dim table1 As Func(Of String, Action(Of Form)) = Function(sButton) Sub(f)
+                                                                           ButtonStartingWith(f, "TABLE 1").Focus()
+                                                                           Click(f, sButton)
+                                                                       End Sub
+        LogIn("secret", order("600111"), table1("btnDebSalesOrderNew"), Sub(f) f.Close(), order("600222"), table1("btnDebSalesOrderEdit"), Sub(f) f.Close(), Sub(f) Click(f, "btnLogout"))
+        Dim kitchen = File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt"))
+        Assert.Equal({1, 1}, {"COLA 330ML", "BUN"}.Select(Function(s) kitchen.Split({s}, StringSplitOptions.None).Length - 1))
+    End Sub
+
+    <Fact>
     Public Sub Scan_UnknownBarcodeAddsNoLine()
         Dim notFound As String = "", lines As Integer = -1
         LogIn("secret",
