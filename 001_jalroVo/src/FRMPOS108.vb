@@ -140,11 +140,10 @@ Public Class FRMPOS108
                                 ' FRMPOS101 unchanged.
                                 btnProd1.AccessibleDescription = iGroupCriteria     '...hidden hotkey grouping
                                 btnProd1.AccessibleName = sBarcode                  '...hidden barcode or alternate description
-                                ' No ImageList is attached, so ImageIndex simply keeps the load
-                                ' order for the click handler. The setter refuses values below -1
-                                ' with an ArgumentOutOfRangeException, so load orders must be -1
-                                ' or more.
-                                btnProd1.ImageIndex = iOrder        '...hidden load order
+                                ' No ImageList is attached, so ImageKey simply keeps the load order
+                                ' for the click handler (ImageIndex would not: Mono reads it back as
+                                ' -1 without an ImageList).
+                                btnProd1.ImageKey = iOrder        '...hidden load order
                                 btnProd1.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     ' The colour column holds a packed ARGB integer, converted
@@ -163,7 +162,7 @@ Public Class FRMPOS108
                                 btnProd2.Tag = sStkCode
                                 btnProd2.AccessibleDescription = iGroupCriteria
                                 btnProd2.AccessibleName = sBarcode
-                                btnProd2.ImageIndex = iOrder
+                                btnProd2.ImageKey = iOrder
                                 btnProd2.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd2.BackColor = Color.FromArgb(sColour)
@@ -178,7 +177,7 @@ Public Class FRMPOS108
                                 btnProd3.Tag = sStkCode
                                 btnProd3.AccessibleDescription = iGroupCriteria
                                 btnProd3.AccessibleName = sBarcode
-                                btnProd3.ImageIndex = iOrder
+                                btnProd3.ImageKey = iOrder
                                 btnProd3.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd3.BackColor = Color.FromArgb(sColour)
@@ -196,7 +195,7 @@ Public Class FRMPOS108
                                 btnProd4.Tag = sStkCode
                                 btnProd4.AccessibleDescription = iGroupCriteria
                                 btnProd4.AccessibleName = sBarcode
-                                btnProd4.ImageIndex = iOrder
+                                btnProd4.ImageKey = iOrder
                                 btnProd4.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd4.BackColor = Color.FromArgb(sColour)
@@ -211,7 +210,7 @@ Public Class FRMPOS108
                                 btnProd5.Tag = sStkCode
                                 btnProd5.AccessibleDescription = iGroupCriteria
                                 btnProd5.AccessibleName = sBarcode
-                                btnProd5.ImageIndex = iOrder
+                                btnProd5.ImageKey = iOrder
                                 btnProd5.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd5.BackColor = Color.FromArgb(sColour)
@@ -226,7 +225,7 @@ Public Class FRMPOS108
                                 btnProd6.Tag = sStkCode
                                 btnProd6.AccessibleDescription = iGroupCriteria
                                 btnProd6.AccessibleName = sBarcode
-                                btnProd6.ImageIndex = iOrder
+                                btnProd6.ImageKey = iOrder
                                 btnProd6.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd6.BackColor = Color.FromArgb(sColour)
@@ -241,7 +240,7 @@ Public Class FRMPOS108
                                 btnProd7.Tag = sStkCode
                                 btnProd7.AccessibleDescription = iGroupCriteria
                                 btnProd7.AccessibleName = sBarcode
-                                btnProd7.ImageIndex = iOrder
+                                btnProd7.ImageKey = iOrder
                                 btnProd7.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd7.BackColor = Color.FromArgb(sColour)
@@ -256,7 +255,7 @@ Public Class FRMPOS108
                                 btnProd8.Tag = sStkCode
                                 btnProd8.AccessibleDescription = iGroupCriteria
                                 btnProd8.AccessibleName = sBarcode
-                                btnProd8.ImageIndex = iOrder
+                                btnProd8.ImageKey = iOrder
                                 btnProd8.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd8.BackColor = Color.FromArgb(sColour)
@@ -271,7 +270,7 @@ Public Class FRMPOS108
                                 btnProd9.Tag = sStkCode
                                 btnProd9.AccessibleDescription = iGroupCriteria
                                 btnProd9.AccessibleName = sBarcode
-                                btnProd9.ImageIndex = iOrder
+                                btnProd9.ImageKey = iOrder
                                 btnProd9.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd9.BackColor = Color.FromArgb(sColour)
@@ -286,7 +285,7 @@ Public Class FRMPOS108
                                 btnProd10.Tag = sStkCode
                                 btnProd10.AccessibleDescription = iGroupCriteria
                                 btnProd10.AccessibleName = sBarcode
-                                btnProd10.ImageIndex = iOrder
+                                btnProd10.ImageKey = iOrder
                                 btnProd10.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd10.BackColor = Color.FromArgb(sColour)
@@ -301,7 +300,7 @@ Public Class FRMPOS108
                                 btnProd11.Tag = sStkCode
                                 btnProd11.AccessibleDescription = iGroupCriteria
                                 btnProd11.AccessibleName = sBarcode
-                                btnProd11.ImageIndex = iOrder
+                                btnProd11.ImageKey = iOrder
                                 btnProd11.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd11.BackColor = Color.FromArgb(sColour)
@@ -316,7 +315,7 @@ Public Class FRMPOS108
                                 btnProd12.Tag = sStkCode
                                 btnProd12.AccessibleDescription = iGroupCriteria
                                 btnProd12.AccessibleName = sBarcode
-                                btnProd12.ImageIndex = iOrder
+                                btnProd12.ImageKey = iOrder
                                 btnProd12.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd12.BackColor = Color.FromArgb(sColour)
@@ -331,7 +330,7 @@ Public Class FRMPOS108
                                 btnProd13.Tag = sStkCode
                                 btnProd13.AccessibleDescription = iGroupCriteria
                                 btnProd13.AccessibleName = sBarcode
-                                btnProd13.ImageIndex = iOrder
+                                btnProd13.ImageKey = iOrder
                                 btnProd13.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd13.BackColor = Color.FromArgb(sColour)
@@ -346,7 +345,7 @@ Public Class FRMPOS108
                                 btnProd14.Tag = sStkCode
                                 btnProd14.AccessibleDescription = iGroupCriteria
                                 btnProd14.AccessibleName = sBarcode
-                                btnProd14.ImageIndex = iOrder
+                                btnProd14.ImageKey = iOrder
                                 btnProd14.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd14.BackColor = Color.FromArgb(sColour)
@@ -361,7 +360,7 @@ Public Class FRMPOS108
                                 btnProd15.Tag = sStkCode
                                 btnProd15.AccessibleDescription = iGroupCriteria
                                 btnProd15.AccessibleName = sBarcode
-                                btnProd15.ImageIndex = iOrder
+                                btnProd15.ImageKey = iOrder
                                 btnProd15.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd15.BackColor = Color.FromArgb(sColour)
@@ -376,7 +375,7 @@ Public Class FRMPOS108
                                 btnProd16.Tag = sStkCode
                                 btnProd16.AccessibleDescription = iGroupCriteria
                                 btnProd16.AccessibleName = sBarcode
-                                btnProd16.ImageIndex = iOrder
+                                btnProd16.ImageKey = iOrder
                                 btnProd16.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd16.BackColor = Color.FromArgb(sColour)
@@ -391,7 +390,7 @@ Public Class FRMPOS108
                                 btnProd17.Tag = sStkCode
                                 btnProd17.AccessibleDescription = iGroupCriteria
                                 btnProd17.AccessibleName = sBarcode
-                                btnProd17.ImageIndex = iOrder
+                                btnProd17.ImageKey = iOrder
                                 btnProd17.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd17.BackColor = Color.FromArgb(sColour)
@@ -406,7 +405,7 @@ Public Class FRMPOS108
                                 btnProd18.Tag = sStkCode
                                 btnProd18.AccessibleDescription = iGroupCriteria
                                 btnProd18.AccessibleName = sBarcode
-                                btnProd18.ImageIndex = iOrder
+                                btnProd18.ImageKey = iOrder
                                 btnProd18.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd18.BackColor = Color.FromArgb(sColour)
@@ -421,7 +420,7 @@ Public Class FRMPOS108
                                 btnProd19.Tag = sStkCode
                                 btnProd19.AccessibleDescription = iGroupCriteria
                                 btnProd19.AccessibleName = sBarcode
-                                btnProd19.ImageIndex = iOrder
+                                btnProd19.ImageKey = iOrder
                                 btnProd19.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd19.BackColor = Color.FromArgb(sColour)
@@ -436,7 +435,7 @@ Public Class FRMPOS108
                                 btnProd20.Tag = sStkCode
                                 btnProd20.AccessibleDescription = iGroupCriteria
                                 btnProd20.AccessibleName = sBarcode
-                                btnProd20.ImageIndex = iOrder
+                                btnProd20.ImageKey = iOrder
                                 btnProd20.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd20.BackColor = Color.FromArgb(sColour)
@@ -451,7 +450,7 @@ Public Class FRMPOS108
                                 btnProd21.Tag = sStkCode
                                 btnProd21.AccessibleDescription = iGroupCriteria
                                 btnProd21.AccessibleName = sBarcode
-                                btnProd21.ImageIndex = iOrder
+                                btnProd21.ImageKey = iOrder
                                 btnProd21.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd21.BackColor = Color.FromArgb(sColour)
@@ -466,7 +465,7 @@ Public Class FRMPOS108
                                 btnProd22.Tag = sStkCode
                                 btnProd22.AccessibleDescription = iGroupCriteria
                                 btnProd22.AccessibleName = sBarcode
-                                btnProd22.ImageIndex = iOrder
+                                btnProd22.ImageKey = iOrder
                                 btnProd22.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd22.BackColor = Color.FromArgb(sColour)
@@ -481,7 +480,7 @@ Public Class FRMPOS108
                                 btnProd23.Tag = sStkCode
                                 btnProd23.AccessibleDescription = iGroupCriteria
                                 btnProd23.AccessibleName = sBarcode
-                                btnProd23.ImageIndex = iOrder
+                                btnProd23.ImageKey = iOrder
                                 btnProd23.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd23.BackColor = Color.FromArgb(sColour)
@@ -496,7 +495,7 @@ Public Class FRMPOS108
                                 btnProd24.Tag = sStkCode
                                 btnProd24.AccessibleDescription = iGroupCriteria
                                 btnProd24.AccessibleName = sBarcode
-                                btnProd24.ImageIndex = iOrder
+                                btnProd24.ImageKey = iOrder
                                 btnProd24.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd24.BackColor = Color.FromArgb(sColour)
@@ -511,7 +510,7 @@ Public Class FRMPOS108
                                 btnProd25.Tag = sStkCode
                                 btnProd25.AccessibleDescription = iGroupCriteria
                                 btnProd25.AccessibleName = sBarcode
-                                btnProd25.ImageIndex = iOrder
+                                btnProd25.ImageKey = iOrder
                                 btnProd25.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd25.BackColor = Color.FromArgb(sColour)
@@ -526,7 +525,7 @@ Public Class FRMPOS108
                                 btnProd26.Tag = sStkCode
                                 btnProd26.AccessibleDescription = iGroupCriteria
                                 btnProd26.AccessibleName = sBarcode
-                                btnProd26.ImageIndex = iOrder
+                                btnProd26.ImageKey = iOrder
                                 btnProd26.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd26.BackColor = Color.FromArgb(sColour)
@@ -539,7 +538,7 @@ Public Class FRMPOS108
                             If sStkCode <> "" Then
                                 btnProd27.Visible = True
                                 btnProd27.Tag = sStkCode
-                                btnProd27.ImageIndex = iOrder
+                                btnProd27.ImageKey = iOrder
                                 btnProd27.AccessibleDescription = iGroupCriteria
                                 btnProd27.AccessibleName = sBarcode
                                 btnProd27.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
@@ -556,7 +555,7 @@ Public Class FRMPOS108
                                 btnProd28.Tag = sStkCode
                                 btnProd28.AccessibleDescription = iGroupCriteria
                                 btnProd28.AccessibleName = sBarcode
-                                btnProd28.ImageIndex = iOrder
+                                btnProd28.ImageKey = iOrder
                                 btnProd28.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd28.BackColor = Color.FromArgb(sColour)
@@ -571,7 +570,7 @@ Public Class FRMPOS108
                                 btnProd29.Tag = sStkCode
                                 btnProd29.AccessibleDescription = iGroupCriteria
                                 btnProd29.AccessibleName = sBarcode
-                                btnProd29.ImageIndex = iOrder
+                                btnProd29.ImageKey = iOrder
                                 btnProd29.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd29.BackColor = Color.FromArgb(sColour)
@@ -586,7 +585,7 @@ Public Class FRMPOS108
                                 btnProd30.Tag = sStkCode
                                 btnProd30.AccessibleDescription = iGroupCriteria
                                 btnProd30.AccessibleName = sBarcode
-                                btnProd30.ImageIndex = iOrder
+                                btnProd30.ImageKey = iOrder
                                 btnProd30.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd30.BackColor = Color.FromArgb(sColour)
@@ -601,7 +600,7 @@ Public Class FRMPOS108
                                 btnProd31.Tag = sStkCode
                                 btnProd31.AccessibleDescription = iGroupCriteria
                                 btnProd31.AccessibleName = sBarcode
-                                btnProd31.ImageIndex = iOrder
+                                btnProd31.ImageKey = iOrder
                                 btnProd31.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd31.BackColor = Color.FromArgb(sColour)
@@ -616,7 +615,7 @@ Public Class FRMPOS108
                                 btnProd32.Tag = sStkCode
                                 btnProd32.AccessibleDescription = iGroupCriteria
                                 btnProd32.AccessibleName = sBarcode
-                                btnProd32.ImageIndex = iOrder
+                                btnProd32.ImageKey = iOrder
                                 btnProd32.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd32.BackColor = Color.FromArgb(sColour)
@@ -631,7 +630,7 @@ Public Class FRMPOS108
                                 btnProd33.Tag = sStkCode
                                 btnProd33.AccessibleDescription = iGroupCriteria
                                 btnProd33.AccessibleName = sBarcode
-                                btnProd33.ImageIndex = iOrder
+                                btnProd33.ImageKey = iOrder
                                 btnProd33.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd33.BackColor = Color.FromArgb(sColour)
@@ -646,7 +645,7 @@ Public Class FRMPOS108
                                 btnProd34.Tag = sStkCode
                                 btnProd34.AccessibleDescription = iGroupCriteria
                                 btnProd34.AccessibleName = sBarcode
-                                btnProd34.ImageIndex = iOrder
+                                btnProd34.ImageKey = iOrder
                                 btnProd34.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd34.BackColor = Color.FromArgb(sColour)
@@ -661,7 +660,7 @@ Public Class FRMPOS108
                                 btnProd35.Tag = sStkCode
                                 btnProd35.AccessibleDescription = iGroupCriteria
                                 btnProd35.AccessibleName = sBarcode
-                                btnProd35.ImageIndex = iOrder
+                                btnProd35.ImageKey = iOrder
                                 btnProd35.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd35.BackColor = Color.FromArgb(sColour)
@@ -676,7 +675,7 @@ Public Class FRMPOS108
                                 btnProd36.Tag = sStkCode
                                 btnProd36.AccessibleDescription = iGroupCriteria
                                 btnProd36.AccessibleName = sBarcode
-                                btnProd36.ImageIndex = iOrder
+                                btnProd36.ImageKey = iOrder
                                 btnProd36.Text = s1strow & vbCr & s2ndrow & vbCr & vbCr & Format(CDbl(s3rdrow), "Currency")
                                 If sColour <> "" Then
                                     btnProd36.BackColor = Color.FromArgb(sColour)
@@ -703,7 +702,7 @@ Public Class FRMPOS108
     ''' <summary>
     ''' One handler serves all 36 buttons. sender is used late-bound, which needs Option Strict off.
     ''' Only visible buttons can be clicked, and a button is made visible only in the block that
-    ''' also sets its Tag, AccessibleDescription, AccessibleName and ImageIndex.
+    ''' also sets its Tag, AccessibleDescription, AccessibleName and ImageKey.
     ''' </summary>
     Private Sub btnProd1_Click(sender As Object, e As EventArgs) Handles btnProd27.Click, btnProd36.Click, btnProd35.Click, btnProd34.Click, btnProd33.Click, btnProd32.Click, btnProd31.Click, btnProd30.Click, btnProd3.Click, btnProd29.Click, btnProd28.Click, btnProd26.Click, btnProd25.Click, btnProd24.Click, btnProd23.Click, btnProd22.Click, btnProd21.Click, btnProd20.Click, btnProd2.Click, btnProd19.Click, btnProd18.Click, btnProd17.Click, btnProd16.Click, btnProd15.Click, btnProd14.Click, btnProd13.Click, btnProd12.Click, btnProd11.Click, btnProd10.Click, btnProd9.Click, btnProd8.Click, btnProd7.Click, btnProd6.Click, btnProd5.Click, btnProd4.Click, btnProd1.Click
         With FRMPOS101
@@ -711,12 +710,12 @@ Public Class FRMPOS108
             .iHKProductsButtonType = sender.AccessibleName
             ' The pressed button becomes the parent for the next pass. The parent level is the
             ' current level, which every shown row matched in column 9, and the parent position is
-            ' the row's load order (column 2) kept in ImageIndex. A button from a row with level 1
+            ' the row's load order (column 2) kept in ImageKey. A button from a row with level 1
             ' and load order 4 sets parent level 1 and parent position 4. The next pass then shows
             ' only rows with column 11 = 1 and column 12 = 4, further filtered by the grouping set
             ' above and by whatever iHKProductsLevel then holds.
             .sHKProductsParentLevel = .iHKProductsLevel
-            .sHKProductsParentPos = sender.ImageIndex
+            .sHKProductsParentPos = sender.ImageKey
             ' Copies the whole button text, including the CR separators and the formatted price
             ' unless the button type was "1" or "2".
             .sHKProductsDescr = sender.Text

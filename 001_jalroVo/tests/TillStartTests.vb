@@ -333,11 +333,11 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
-    Public Sub HotKeyNotes_EachGetsItsOwnLine()
+    Public Sub HotKeyNotes_EachGetsItsOwnLine_ASecondLevelOpensUnderItsParent()
         Sql("INSERT INTO STKMAST (CO,STCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS) VALUES ('01','NOTES1','NOTE','S',1,1,'A')",
             "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,BUTTONCOL,KTNPRINTER,IDENTIFIER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','','','','')",
             "INSERT INTO SALESTEMPLPRODHK (CO,DEPC,BTNTYPE,BUTTONCOL,DESCR1,DESCR2,GRP,HKLEVEL,LOADORD,PARENTLEVEL,PARENTPOS,PRICE,STCODE,TEMPLLN) VALUES " &
-            "('01','D1','1','','NO SUGAR','',0,1,1,'','',0,'NOTES1','1'),('01','D1','1','','EXTRA HOT','',0,1,2,'','',0,'NOTES1','1')")
+            "('01','D1','1','','NO SUGAR','',0,1,1,'','',0,'NOTES1','1'),('01','D1','1','','EXTRA HOT','',0,1,2,'','',0,'NOTES1','1'),('01','D1','0','','COLA','',0,2,1,'1','2',0,'COLA','1')")
         Dim notes As String = ""
         LogIn("secret",
               Sub(f)
@@ -348,8 +348,10 @@ Public Class TillStartTests
               End Sub,
               Sub(f) Click(f, "btnProd1"),
               Sub(f) Click(f, "btnProd2"),
+              Sub(f) Click(f, "btnProd1"),
               Sub(f) Click(f, "btnLogout"))
-        Assert.Equal("NO SUGAR|EXTRA HOT", notes)
+        ' COLA is the second level under EXTRA HOT (its load order 2).
+        Assert.Equal("NO SUGAR|EXTRA HOT|COLA 330ML", notes)
     End Sub
 
     <Fact>
