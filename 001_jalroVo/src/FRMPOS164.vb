@@ -152,7 +152,8 @@ Public Class FRMPOS164
             mySQLconn.Close()
         End If
         Me.Dispose()
-        If bCallerClose Then fFRMCALLING.BeginInvoke(New MethodInvoker(AddressOf fFRMCALLING.Close))
+        ' A caller hidden meanwhile (till drawings) ends its modal loop by itself.
+        If bCallerClose And fFRMCALLING.Visible Then fFRMCALLING.BeginInvoke(New MethodInvoker(AddressOf fFRMCALLING.Close))
     End Sub
 
     Private Sub FRMPOS164_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
