@@ -171,6 +171,35 @@ Public Class TillStartTests
         Assert.DoesNotContain("EAT IN", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
     End Sub
 
+    ''' <summary>The tills super user (password boss) logs on in the supervisor menu f (FRMPOS164).</summary>
+    Private Shared Sub SupervisorLogsOn(f As Form)
+        Ctl(f, "txtScan").Text = "boss"
+        f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub Void_FromTheSupervisorMenuClearsTheTillAtOnce()
+        ' Without the void right (TILLACCSS position 27) VOID opens the supervisor menu.
+        Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',26),'N'), TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')")
+        Dim lines As Integer = -1
+        LogIn("secret",
+              Sub(f)
+                  Ctl(f, "txtScan").Text = "600111"
+                  Click(f, "btnScan")
+                  Click(f, "btnLogout")
+              End Sub,
+              Sub(f)
+                  SupervisorLogsOn(f)
+                  Click(f, "btnVoid")
+              End Sub,
+              Sub(f)
+                  lines = DirectCast(Ctl(f, "grdSale"), DataGridView).RowCount
+                  Click(f, "btnLogout")
+              End Sub)
+        Assert.Equal(0, lines)
+        Assert.Equal("1", Scalar("SELECT VOIDS FROM TILLM WHERE CO = '01' AND TILLNO = 1"))
+    End Sub
+
     <Fact>
     Public Sub TelephoneOrder_DeletedFromTheSupervisorMenuIsRemoved()
         Sql("UPDATE USERM SET TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')", "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')",
@@ -180,11 +209,9 @@ Public Class TillStartTests
               Sub(f) Click(f, "btnTelOrders"),
               Sub(f)
                   f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F1)})
-                  If f.Visible Then f.Close()
               End Sub,
               Sub(f)
-                  Ctl(f, "txtScan").Text = "boss"
-                  f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+                  SupervisorLogsOn(f)
                   Click(f, "btnDelTelOrder")
               End Sub,
               Sub(f) f.Close(),
@@ -269,6 +296,28 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TableOrder_AmendSendsOnlyItsNewLineToTheKitchen()
+        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS,CATC) VALUES ('01','T1','TABLE 1','O','TABLES')",
+            "INSERT INTO STKMAST (CO,STCODE,BARCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS,ONHAND,DSELLINCL,DSELLEXCL,SELLBELOWCST,SELLNEGONHAND) VALUES ('01','BUN','600222','BUN','S',1,1,'A',10,2.3,2,'Y','Y')",
+            "UPDATE STKMAST SET DEPC = 'D1'", "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,KTNPRINTER) VALUES ('01','1','D1','FOOD','KITCHEN')")
+        ' Table 1 orders COLA (a new order), then BUN on the same order (edited).
+        Dim order As Func(Of String, Action(Of Form)) = Function(sCode) Sub(f)
+                                                                        MyForms.FRMPOS112 = Nothing : MyForms.FRMPOS118 = Nothing
+                                                                        Click(f, "btnTables")
+                                                                        Ctl(f, "txtScan").Text = sCode
+                                                                        Click(f, "btnScan")
+                                                                        Click(f, "btnTender")
+                                                                    End Sub
+        Dim table1 As Func(Of String, Action(Of Form)) = Function(sButton) Sub(f)
+                                                                           ButtonStartingWith(f, "TABLE 1").Focus()
+                                                                           Click(f, sButton)
+                                                                       End Sub
+        LogIn("secret", order("600111"), table1("btnDebSalesOrderNew"), Sub(f) f.Close(), order("600222"), table1("btnDebSalesOrderEdit"), Sub(f) f.Close(), Sub(f) Click(f, "btnLogout"))
+        Dim kitchen = File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt"))
+        Assert.Equal({1, 1}, {"COLA 330ML", "BUN"}.Select(Function(s) kitchen.Split({s}, StringSplitOptions.None).Length - 1))
+    End Sub
+
+    <Fact>
     Public Sub Scan_UnknownBarcodeAddsNoLine()
         Dim notFound As String = "", lines As Integer = -1
         LogIn("secret",
@@ -324,11 +373,11 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
-    Public Sub HotKeyNotes_EachGetsItsOwnLine()
+    Public Sub HotKeyNotes_EachGetsItsOwnLine_ASecondLevelOpensUnderItsParent()
         Sql("INSERT INTO STKMAST (CO,STCODE,DESCR1,TAXC,PER,UNITSPACK,STATUS) VALUES ('01','NOTES1','NOTE','S',1,1,'A')",
             "INSERT INTO SALESTEMPLDEPTHK (CO,TEMPLLN,DEPC,DNAME,BUTTONCOL,KTNPRINTER,IDENTIFIER,PACKPRINTER) VALUES ('01','1','D1','DRINKS','','','','')",
             "INSERT INTO SALESTEMPLPRODHK (CO,DEPC,BTNTYPE,BUTTONCOL,DESCR1,DESCR2,GRP,HKLEVEL,LOADORD,PARENTLEVEL,PARENTPOS,PRICE,STCODE,TEMPLLN) VALUES " &
-            "('01','D1','1','','NO SUGAR','',0,1,1,'','',0,'NOTES1','1'),('01','D1','1','','EXTRA HOT','',0,1,2,'','',0,'NOTES1','1')")
+            "('01','D1','1','','NO SUGAR','',0,1,1,'','',0,'NOTES1','1'),('01','D1','1','','EXTRA HOT','',0,1,2,'','',0,'NOTES1','1'),('01','D1','0','','COLA','',0,2,1,'1','2',0,'COLA','1')")
         Dim notes As String = ""
         LogIn("secret",
               Sub(f)
@@ -340,8 +389,10 @@ Public Class TillStartTests
               End Sub,
               Sub(f) Click(f, "btnProd1"),
               Sub(f) Click(f, "btnProd2"),
+              Sub(f) Click(f, "btnProd1"),
               Sub(f) Click(f, "btnLogout"))
-        Assert.Equal("NO SUGAR 0|EXTRA HOT 0 items 0", notes)
+        ' COLA is the second level under EXTRA HOT (its load order 2).
+        Assert.Equal("NO SUGAR 0|EXTRA HOT 0|COLA 330ML 1 items 1", notes)
     End Sub
 
     <Fact>
