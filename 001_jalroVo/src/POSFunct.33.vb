@@ -377,7 +377,7 @@ Partial Public Class POSFunct
                     ' The closing balance is the live ONHAND read just above, not a figure from
                     ' the grid.
                     mySQLCmd.Parameters.AddWithValue("@CBAL", iOnHand)
-                    mySQLCmd.Parameters.AddWithValue("@LASTSOLD", .Item("LASTSOLD", i).Value.ToString)
+                    mySQLCmd.Parameters.AddWithValue("@LASTSOLD", Format(.Item("LASTSOLD", i).Value, "yyyy-MM-dd"))
                     mySQLCmd.Parameters.AddWithValue("@CASHUPNO", iCashUpNo2)
                     If mySQLCmd.ExecuteNonQuery = 0 Then
                         clsTopMostMessageBox.Show("Updating of STKMOVE table failed !!!", "UPDATING STOCK MOVEMENTS DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)

@@ -71,18 +71,19 @@ Friend Module TestDb
 
     ''' <summary>
     ''' While the timer runs: answers every message box with answer, noting its caption and text in noted, and acts once
-    ''' on each form of the program shown (but skip) with the next of steps, after the current event, so a dialog a step
-    ''' opens is driven by the next step; a step that throws is noted and its form closed.
+    ''' on each form of the program shown (but skip) with the next of steps once it has been seen enabled on two ticks (so
+    ''' not while a dialog its Shown opened is up), after the current event, so a dialog a step opens is driven by the next
+    ''' step; a step that throws is noted and its form closed.
     ''' </summary>
     Friend Function Drive(noted As List(Of String), answer As DialogResult, skip As Form, ParamArray steps As Action(Of Form)()) As Timer
-        Dim done As New HashSet(Of Form), i As Integer
+        Dim done As New HashSet(Of Form), seen As New HashSet(Of Form), i As Integer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.GetType().Name.Contains("MessageBox") Then
                                        noted.Add(f.Text & ": " & BoxText(f))
                                        f.DialogResult = answer
-                                   ElseIf i < steps.Length AndAlso f.Visible AndAlso f IsNot skip AndAlso f.GetType().Assembly Is GetType(jalroVo.GlbConst).Assembly AndAlso done.Add(f) Then
+                                   ElseIf i < steps.Length AndAlso f.Visible AndAlso f.Enabled AndAlso f IsNot skip AndAlso f.GetType().Assembly Is GetType(jalroVo.GlbConst).Assembly AndAlso Not seen.Add(f) AndAlso done.Add(f) Then
                                        Dim stp = steps(i), frm = f
                                        i += 1
                                        f.BeginInvoke(Sub()

@@ -102,16 +102,21 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
-    Public Sub CashUpWithTheCoinageCalculatorIsSavedAndPrinted()
+    Public Sub CashUpWithTheStockCountAndCoinageCalculatorIsSavedAndPrinted()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')",
             "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')",
-            "INSERT INTO STKMAST (CO,STCODE,CLASSC2) VALUES ('01','A1','DRINKS')", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5)")
+            "INSERT INTO STKMAST (CO,STCODE,CLASSC2,CATC,MATRIXITEM,ONHAND) VALUES ('01','A1','DRINKS','DRINKS','N',10)", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5)",
+            "INSERT INTO USERSTKCATSTKCOUNT (USERC,CATC) VALUES ('U1','DRINKS')")
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserEndOfDay = "Y" : .sUserCashUpCoinageCalculator = "Y" : .sUserManageFloats = "N"
-            .sUserDailyStockCountCashup = "N" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
+            .sUserDailyStockCountCashup = "Y" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
         End With
         Dim cash As String = Nothing, header As String = Nothing
         Using Drive(Sub(f)
+                        EditCell(Grid(f, "grdTrans"), "COUNTED", 0, "10")
+                        Click(f, "btnClose")
+                    End Sub,
+                    Sub(f)
                         Click(f, "btnItemsSoldClass")
                         Click(f, "btnCoinageCalculator")
                         cash = Ctl(f, "txtPaymAmnt1User").Text
@@ -132,6 +137,7 @@ Public Class TillDialogsTests
         Assert.StartsWith("CASH-UP PROCEDURE COMPLETE", header)
         Assert.Equal("130.0000", Scalar("SELECT PAYMV FROM USERCASHUP WHERE PAYMC = 'CASH' AND TILLNO = 1"))
         Assert.Equal("6", Scalar("SELECT COUNT FROM TILLCOINAGEAUDIT WHERE COINC = 'C5'"))
+        Assert.Equal("A1 3.0000 0.0000 0001-01-01", Scalar("SELECT CONCAT_WS(' ',STCODE,SOLD,SHORT,LASTSOLD) FROM STKMOVE"))
         Assert.Contains("R100 NOTES", Printed())
         Assert.Contains("COLA 330ML" & Space(18) & "3.00     34.50", Printed())
     End Sub
