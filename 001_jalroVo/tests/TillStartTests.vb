@@ -171,10 +171,16 @@ Public Class TillStartTests
         Assert.DoesNotContain("EAT IN", File.ReadAllText(Path.Combine(PrinterDir, "KITCHEN.txt")))
     End Sub
 
-    ''' <summary>The tills super user (password boss) logs on in the supervisor menu f (FRMPOS164).</summary>
+    ''' <summary>The tills super user logs on in the supervisor menu f (FRMPOS164): password boss and Enter, as a card scans.</summary>
     Private Shared Sub SupervisorLogsOn(f As Form)
         Ctl(f, "txtScan").Text = "boss"
-        f.GetType().GetMethod("txtScan_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Ctl(f, "txtScan"), EventArgs.Empty})
+        PressKey(f, Keys.Enter)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Key pressed on form f, which sees it first (KeyPreview).</summary>
+    Private Shared Sub PressKey(f As Form, key As Keys)
+        f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
     End Sub
 
     <Fact>
@@ -201,14 +207,19 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
-    Public Sub TelephoneOrder_DeletedFromTheSupervisorMenuIsRemoved()
+    Public Sub TelephoneOrder_NextOneDeletedFromTheSupervisorMenuIsRemoved()
         Sql("UPDATE USERM SET TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')", "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')",
-            "INSERT INTO DBSALESORDHD (CO,TRANSNO,TTYPE,DBACC,DBNAME,STATUS) VALUES ('01','SO9','DSO','C1','JOHN SMITH','A')",
+            "INSERT INTO DBSALESORDHD (CO,TRANSNO,TTYPE,DBACC,DBNAME,STATUS) VALUES ('01','SO8','DSO','C1','ANN SMITH','A'),('01','SO9','DSO','C1','JOHN SMITH','A')",
             "INSERT INTO DBSALESORDDT (CO,TRANSNO,TTYPE,DBACC,STCODE,DESCR1,LINENO,ORDQTY,BALQTY,TOTAL,TAXC) VALUES ('01','SO9','DSO','C1','COLA','COLA 330ML',1,1,1,10,'S')")
         LogIn("secret",
               Sub(f) Click(f, "btnTelOrders"),
               Sub(f)
-                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.F1)})
+                  ' Next, Previous, Next: the second order (JOHN SMITH) is selected.
+                  For Each b In {"btnNext", "btnPrevious", "btnNext"}
+                      Click(f, b)
+                      Application.DoEvents()
+                  Next
+                  PressKey(f, Keys.F1)
               End Sub,
               Sub(f)
                   SupervisorLogsOn(f)
@@ -216,7 +227,7 @@ Public Class TillStartTests
               End Sub,
               Sub(f) f.Close(),
               Sub(f) Click(f, "btnLogout"))
-        Assert.Equal("0 0", Scalar("SELECT CONCAT((SELECT COUNT(*) FROM DBSALESORDHD), ' ', (SELECT COUNT(*) FROM DBSALESORDDT))"))
+        Assert.Equal("SO8 0", Scalar("SELECT CONCAT((SELECT GROUP_CONCAT(TRANSNO) FROM DBSALESORDHD), ' ', (SELECT COUNT(*) FROM DBSALESORDDT))"))
     End Sub
 
     ''' <summary>On the tables screen: a new order for table 1.</summary>
