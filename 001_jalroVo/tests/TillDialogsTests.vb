@@ -324,9 +324,9 @@ Public Class TillDialogsTests
         Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)",
             "INSERT INTO STKMOVE (CO,STCODE,DATE,SOLD,LASTSOLD) VALUES ('01','A1',CURDATE(),5,'2001-01-01')")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
-        Using Drive(Sub(f)
-                    End Sub,
-                    Sub(f) f.Close())
+        ' The end-of-day message closes; FRMPOS130 may or may not be driven first, as its run may disable it at once.
+        Dim closeMessage As Action(Of Form) = Sub(f) If TypeOf f Is FRMPOS118 Then f.Close()
+        Using Drive(closeMessage, closeMessage)
             Till.FRMPOS130.ShowDialog()
         End Using
         ' The sync's steps with nothing to send leave their connections open, holding the tables the next test drops.
