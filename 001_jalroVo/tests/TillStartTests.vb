@@ -372,7 +372,7 @@ Public Class TillStartTests
         Sql("UPDATE USERM SET TILLACCSS = CONCAT(REPEAT('Y',122),'N')")
         LogIn("secret",
               Sub(f)
-                  f.GetType().GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
+                  PressKey(f, key)
                   If f.Visible Then Click(f, "btnLogout")
               End Sub,
               Sub(f)
