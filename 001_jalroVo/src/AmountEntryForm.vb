@@ -31,7 +31,7 @@ Public NotInheritable Class AmountEntryForm
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         If Not IsNumeric(Me.AmountBox.Text) Then
-            Me.AmountBox.Text = "C"
+            Me.AmountBox.Text = "0"
         End If
         AppContext.Current.GetSession().EnteredAmount = CDbl(Me.AmountBox.Text)
         Me.Close()
