@@ -69,6 +69,7 @@ Public NotInheritable Class AmountInputForm
     End Sub
 
     Private Sub ConfirmButton_Click(sender As Object, e As EventArgs) Handles ConfirmButton.Click
+        If UnitSelector.Text = String.Empty Then UnitSelector.Focus() : Exit Sub
         ' A percentage must stay below 100, and above MaxDiscountPercent needs SuperManager,
         ' DefaultAdmin or BackOffice.
         If UnitSelector.Text = "%" Then
