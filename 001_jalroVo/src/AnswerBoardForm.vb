@@ -38,6 +38,7 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
         ' When this is set before showing, the form closes as soon as it first appears.
         If ExitAfterShow = True Then
             Me.Close()
+            Exit Sub
         End If
 
         ' The buttons are filled here, after the form is on screen, rather than at load.
