@@ -93,7 +93,7 @@ Public NotInheritable Class AppTransactionResources
 
         Try
             transaction.Rollback()
-            If Not record.Outcome.StartsWith("commit attempted", StringComparison.Ordinal) Then
+            If Not record.Outcome.StartsWith("commit-attempted", StringComparison.Ordinal) Then
                 record.Outcome = "rollback-attempted"
             End If
         Catch ex As Exception
@@ -143,7 +143,7 @@ Public NotInheritable Class AppTransactionResources
                 SyncLock owner.Transactions
                     For index = owner.Transactions.Count - 1 To 0 Step -1
                         Dim record = owner.Transactions(index)
-                        If record.Outcome = "committed" OrElse record.Outcome.StartsWith("commit attempted", StringComparison.Ordinal) Then
+                        If record.Outcome.StartsWith("commit-attempted", StringComparison.Ordinal) Then
                             hasFailure = True
                         End If
                         If record.Outcome = "open" Then Continue For
@@ -195,7 +195,7 @@ Public NotInheritable Class AppTransactionResources
                         Attempt(Sub()
                                     If record.Resource.Connection IsNot Nothing Then
                                         record.Resource.Rollback()
-                                        If Not record.Outcome.StartsWith("commit attempted", StringComparison.Ordinal) Then
+                                        If Not record.Outcome.StartsWith("commit-attempted", StringComparison.Ordinal) Then
                                             record.Outcome = "rollback-attempted"
                                         End If
                                     End If
