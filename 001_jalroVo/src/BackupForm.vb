@@ -134,6 +134,8 @@ Public NotInheritable Class BackupForm
                     DRCat.Close()
                     ConnCat.Close()
                 Catch exSQL As Exception
+                    If DRCat IsNot Nothing AndAlso Not DRCat.IsClosed Then DRCat.Close()
+                    ConnCat.Close()
                     Try
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(exSQL).Message, My.Resources.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                         ' Close does not leave this method, so the following queries still run.
@@ -166,6 +168,8 @@ Public NotInheritable Class BackupForm
                     DRCat.Close()
                     ConnCat.Close()
                 Catch exSQL As Exception
+                    If DRCat IsNot Nothing AndAlso Not DRCat.IsClosed Then DRCat.Close()
+                    ConnCat.Close()
                     Try
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(exSQL).Message, My.Resources.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                         Me.Close()
@@ -197,6 +201,8 @@ Public NotInheritable Class BackupForm
                     DRCat.Close()
                     ConnCat.Close()
                 Catch exSQL As Exception
+                    If DRCat IsNot Nothing AndAlso Not DRCat.IsClosed Then DRCat.Close()
+                    ConnCat.Close()
                     Try
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(exSQL).Message, My.Resources.AppTitle & " Error - " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                         Me.Close()
@@ -282,15 +288,19 @@ Public NotInheritable Class BackupForm
                     Dim connectionString As String = AppConfig.ConnectionString & ";Connection Timeout=2000;Allow User Variables=TRUE;"
 
                     conn = New MySqlConnection(connectionString)
-                    conn.Open()
+                    Try
+                        conn.Open()
 
-                    ' MySqlBackup works through this command, so the connection must be open
-                    ' before ExportToFile is called.
-                    cmd.Connection = conn
-                    Dim mb As New MySqlBackup(cmd)
-                    mb.ExportToFile(FolderTextBox.Text.Trim & myMessage)
+                        ' MySqlBackup works through this command, so the connection must be open
+                        ' before ExportToFile is called.
+                        cmd.Connection = conn
+                        Dim mb As New MySqlBackup(cmd)
+                        mb.ExportToFile(FolderTextBox.Text.Trim & myMessage)
 
-                    conn.Close()
+                    Finally
+                        conn.Close()
+                        cmd.Dispose()
+                    End Try
 
                 Case 2
 
@@ -318,7 +328,7 @@ Public NotInheritable Class BackupForm
 
                     ' The password must follow -p with no space between them. WaitForExit blocks
                     ' the UI thread until the tool ends.
-                    Diagnostics.Process.Start(AppConfig.SettingText57 & "mysqldump.exe", "-h" & strServer & " -u" & AppConfig.SettingText26 & " -p" & AppConfig.SettingText25 & " -P" & intPort.ToString & " " & DatabaseTextBox.Text.Trim & " > """ & FolderTextBox.Text.Trim & myMessage & """").WaitForExit()
+                    Diagnostics.Process.Start(AppConfig.SettingText57 & "mysqldump.exe", "-h" & strServer & " -u" & AppConfig.SettingText26 & " -p" & AppConfig.SettingText25 & " -P" & intPort.ToString & " " & DatabaseTextBox.Text.Trim & " --result-file=""" & FolderTextBox.Text.Trim & myMessage & """").WaitForExit()
 
                     oProcessP.Close()
 
