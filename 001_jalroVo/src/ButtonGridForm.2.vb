@@ -30,6 +30,7 @@ Partial Public NotInheritable Class ButtonGridForm
     Private Sub OnFormShown(sender As Object, e As EventArgs) Handles Me.Shown
         If Flag01 Then
             Close()
+            Return
         End If
         ' If LoadTables returns False, ActionButton36 stays enabled even for admin.
         If LoadTables() Then
