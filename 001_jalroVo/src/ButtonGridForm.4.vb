@@ -93,6 +93,10 @@ Partial Public Class ButtonGridForm
                         _command.Parameters.AddWithValue("@CreditID", _selectedCode)
                         _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
                         _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                        Dim updateCommand As MySqlCommand = _command
+                        _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                        _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                         _dataReader = _command.ExecuteReader
                         If Not _dataReader.HasRows Then
                             TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -105,6 +109,7 @@ Partial Public Class ButtonGridForm
                             End If
                         End While
                         _dataReader.Close()
+                        updateCommand.ExecuteNonQuery()
                     Catch ex As Exception
                         Try
                             TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Button34_Click", "ButtonGridForm", 2796, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -262,6 +267,10 @@ Partial Public Class ButtonGridForm
                             _command.Parameters.AddWithValue("@CreditID", _selectedCode)
                             _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
                             _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                            Dim updateCommand As MySqlCommand = _command
+                            _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
+                            _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                             _dataReader = _command.ExecuteReader
                             If Not _dataReader.HasRows Then
                                 TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -280,6 +289,7 @@ Partial Public Class ButtonGridForm
                                 End If
                             End While
                             _dataReader.Close()
+                            updateCommand.ExecuteNonQuery()
                         Catch ex As Exception
                             Try
                                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Button20_Click", "ButtonGridForm", 3057, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
