@@ -295,6 +295,7 @@ Public Class ChallengeForm
             End Select
         Next
         Kvar = Nothing
+        Return True
 
     End Function
 
