@@ -181,7 +181,7 @@ Partial Class CheckoutForm
         Me.SubtotalColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
         DataGridViewCellStyle5.Format = "N2"
-        DataGridViewCellStyle5.NullValue = "N2"
+        DataGridViewCellStyle5.NullValue = "0.00"
         Me.SubtotalColumn.DefaultCellStyle = DataGridViewCellStyle5
         Me.SubtotalColumn.HeaderText = "Sub Total"
         Me.SubtotalColumn.MinimumWidth = 300
