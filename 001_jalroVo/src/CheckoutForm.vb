@@ -106,8 +106,8 @@ Public NotInheritable Class CheckoutForm
             End Try
             Me.PanelPrefixLabel.Text = AppContext.Current.ActiveReportForm().Amount.ToString
             ' Column 5 is the subtotal column. It becomes editable only on id "1122" rows,
-            ' starting from the second row.
-            For iRows As Integer = 1 To ItemsGrid.RowCount - 1
+            ' starting from the first row.
+            For iRows As Integer = 0 To ItemsGrid.RowCount - 1
                 Dim intColumn As Integer = 5
                 If ItemsGrid.Item("id", iRows).Value = "1122" Then
                     ItemsGrid.Item(intColumn, iRows).Style.BackColor = Color.Thistle
