@@ -141,7 +141,7 @@ Public NotInheritable Class SqlHelper
 
             Using rd = grnIDReader.ExecuteReader
                 If Not rd.Read Then
-                    Throw New InvalidOperationException("The goods received note for {0:yyyy-MM-dd} with number '{1}' could not be found - please contact technical support!")
+                    Throw New InvalidOperationException(String.Format("The goods received note for {0:yyyy-MM-dd} with number '{1}' could not be found - please contact technical support!", grnRecordedDate, goodsReceivedNoteID))
                 End If
                 ' A malformed stored ID throws here, as does a DBNull ID column.
                 result = NormaliseGoodsReceivedNoteID(Convert.ToString(rd("GoodsReceivedNoteID")))
