@@ -14,8 +14,9 @@ Partial Public Class ESCPOSFunct
         '------------------------------ 
         ' PRINT DOCKET 
         '------------------------------ 
+        Dim tmpConn As New MySqlConnection
+        Dim tmpConnD As New MySqlConnection
         Try
-            Dim tmpConn As New MySqlConnection
             Dim tmpCmd As New MySqlCommand
             Dim tmpRdr As MySqlDataReader
             Dim sStaffCode As String
@@ -39,8 +40,6 @@ Partial Public Class ESCPOSFunct
 
             Dim sTotal As Double
             Dim dGrandTotal As Double
-
-            Dim tmpConnD As New MySqlConnection
 
             Dim tmpCmdD As New MySqlCommand
             Dim tmpRdrD As MySqlDataReader
@@ -434,6 +433,9 @@ Partial Public Class ESCPOSFunct
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " + ex.Message, "Error Number: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            tmpConn.Close()
+            tmpConnD.Close()
         End Try
 
     End Function
