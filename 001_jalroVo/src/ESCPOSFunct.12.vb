@@ -259,6 +259,8 @@ Partial Public Class ESCPOSFunct
             Exit Function
 
         Catch ex As Exception
+            ConSold.Close()
+            Cmd2Sold.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
         Return False
