@@ -55,7 +55,7 @@ Partial Public Class ESCPOSFunct
 
                 ' Quantities above 999.99 lose their decimals so they fit the 6-character column.
                 ' For example, 1234.75 prints as 1235.
-                If CDbl(Qty) > 999.99 Then Qty = Format(CDbl(Qty), "0")
+                If CDbl(Qty) > 999.99 Or Len(Qty) > 6 Then Qty = Format(CDbl(Qty), "0")
                 TotalPrice = Format(grdSale.Item("TOTAL", I).Value, "Standard")
                 ' The "Standard" format adds thousands separators. Above 99999.99 the decimals are
                 ' dropped, so 123456.78 prints as 123457.
@@ -136,7 +136,7 @@ Partial Public Class ESCPOSFunct
                         Qty = Format(grdSale.Item("QTY", I).Value, "Standard")
                 End Select
 
-                If CDbl(Qty) > 999.99 Then Qty = Format(CDbl(Qty), "0")
+                If CDbl(Qty) > 999.99 Or Len(Qty) > 6 Then Qty = Format(CDbl(Qty), "0")
                 TotalPrice = Format(grdSale.Item("TOTAL", I).Value, "Standard")
                 If CDbl(TotalPrice) > 99999.99 Then TotalPrice = Format(CDbl(TotalPrice), "0")
 
