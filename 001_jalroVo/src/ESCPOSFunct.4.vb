@@ -74,7 +74,7 @@ Partial Public Class ESCPOSFunct
             cmd2.Parameters.AddWithValue("@CO", gsSYSCo)
             rs2 = cmd2.ExecuteReader
             Do While rs2.Read
-                dStockSold = rs2.Item("TOTAL")
+                If Not IsDBNull(rs2.Item("TOTAL")) Then dStockSold = rs2.Item("TOTAL")
             Loop
             rs2.Close()
             con2.Close()
@@ -413,6 +413,9 @@ Partial Public Class ESCPOSFunct
         Catch Excpt As Exception
             clsTopMostMessageBox.Show("Error: " & Excpt.Message, "Error Number: " & Err.Number.ToString,
                                       MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            con1.Close()
+            con2.Close()
         End Try
         Return bErrFlag
     End Function
