@@ -79,6 +79,11 @@ Partial Public Class ESCPOSFunct
                     gTILLNAME = ""
                     ' A till with no TILLM row prints a blank name and a counter of 0.
                     gTILLVOIDS = CType(0, String)
+                    gTILLCASHUPS = CType(0, String)
+                    dDefaultFloat = 0
+                    dOpenFloat = 0
+                    dCloseFloat = 0
+                    dFloatVariance = 0
                     ' This is checked before storing, so at most 50 tills are kept, in slots 0 to
                     ' 49. Later tills are left off the report and out of the grand totals.
                     If iTillCnt = 50 Then
@@ -166,7 +171,7 @@ ExitWhile:
                     Do While MyRdr.Read
 
                         MyCashupNo = CType(MyRdr("CASHUPNO"), Integer)
-                        If MyCashupNo <> MyCashupNoLast Then
+                        If MyCashupNo <> MyCashupNoLast OrElse Not bFirstPrint Then
                             ' bFirstPrint is True once any payment row has been printed, so the
                             ' finished cash-up's totals are written before the next header. It is
                             ' False for the first cash-up of a till.
@@ -350,6 +355,8 @@ ExitWhile:
 
         Catch ex As Exception
             ' The Function then ends with no Return, so it gives False.
+            DBTrans.Close()
+            DBTrans2.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
         End Try
