@@ -505,6 +505,11 @@ SkipGettingUser:
             Do While drTrans.Read()
                 sRepName = drTrans.Item("EMPFNAME") + " " + drTrans.Item("EMPSNAME")
                 sRepCode = drTrans.Item("EMPCODE")
+                If fArrayElement > arUserArray.GetUpperBound(0) Then
+                    Dim arBigger(arUserArray.GetUpperBound(0) * 2 + 1, 1) As String
+                    Array.Copy(arUserArray, arBigger, arUserArray.Length)
+                    arUserArray = arBigger
+                End If
                 arUserArray(fArrayElement, 0) = sRepCode
                 arUserArray(fArrayElement, 1) = sRepName
                 fArrayElement = fArrayElement + 1
@@ -631,6 +636,11 @@ SkipGettingUser:
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
+        Finally
+            If drHistRep IsNot Nothing AndAlso Not drHistRep.IsClosed Then drHistRep.Close()
+            If drTrans IsNot Nothing AndAlso Not drTrans.IsClosed Then drTrans.Close()
+            cnHistRep.Close()
+            cnTrans.Close()
         End Try
     End Function
 
