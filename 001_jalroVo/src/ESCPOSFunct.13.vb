@@ -17,7 +17,7 @@ Partial Public Class ESCPOSFunct
 
         Try
             'Check if the user has selected a slip format
-            Select Case FRMPOS100.sUserSlipLogo.Substring(0, 1)
+            Select Case Strings.Left(FRMPOS100.sUserSlipLogo, 1)
                 Case "F"
                     'If the user has selected a text header - print it in the header on the slip
                     StrmWrter.WriteLine(EscCmd & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & EscCmd & "a0")

@@ -169,7 +169,7 @@ Partial Public Class ESCPOSFunct
 
         Try
 
-            Select Case FRMPOS100.sUserSlipLogo.Substring(0, 1)
+            Select Case Strings.Left(FRMPOS100.sUserSlipLogo, 1)
                 Case "F"
                     StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintLogo(FRMPOS100.sUserSlipLogo) + Chr(27) + "a" + "0")
                 Case "B"

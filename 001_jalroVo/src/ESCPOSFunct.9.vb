@@ -168,7 +168,7 @@ Partial Public Class ESCPOSFunct
         Try
 
             ' Print logo if any
-            Dim sStartOfCmd As String = FRMPOS100.sUserSlipLogo.Substring(0, 1)
+            Dim sStartOfCmd As String = Strings.Left(FRMPOS100.sUserSlipLogo, 1)
             Select Case sStartOfCmd
                 Case ("F")
                     StrmWrter.WriteLine(Chr(27) & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & Chr(27) & "a0")

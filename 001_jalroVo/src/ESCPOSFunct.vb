@@ -125,10 +125,10 @@ Partial Public Class ESCPOSFunct
 
         Try
 
-            ' An empty sUserSlipLogo makes Substring throw, and the header returns False. "F"
+            ' An empty sUserSlipLogo prints no logo. "F"
             ' prints a stored logo centred, then returns to left alignment. "B" sends the bitmap
             ' as its own print job, not through StrmWrter, and skips it when the file is missing.
-            Select Case FRMPOS100.sUserSlipLogo.Substring(0, 1)
+            Select Case Strings.Left(FRMPOS100.sUserSlipLogo, 1)
                 Case "F"
                     StrmWrter.WriteLine(Chr(27) & "a" & "1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & Chr(27) & "a" & "0")
                 Case "B"
