@@ -15,7 +15,7 @@ Partial Public Class FRMPOS101
         Dim sHKDepsSql As String
         Dim iHKDeptCount As Single
         Dim myPOSComm As New MySqlCommand
-        Dim myReader As MySqlDataReader
+        Dim myReader As MySqlDataReader = Nothing
 
         Dim sPrevKtnPrinter As String
         Dim sKtnPrinter As String
@@ -39,7 +39,7 @@ Partial Public Class FRMPOS101
             Do While myReader.Read
 
                 iHKDeptCount += 1
-                If iHKDeptCount = 24 Then Exit Do
+                If iHKDeptCount > 24 Then Exit Do
 
                 ' The row index is the button number minus one. Column 0 holds the department
                 ' code, column 1 the printer and column 2 the template line. These entries are
@@ -479,6 +479,8 @@ Partial Public Class FRMPOS101
             Return True
 
         Catch ex As Exception
+
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
 
             Dim msg As DialogResult
             ' The message shows only the exception text, so a bad colour value, a failed query and
