@@ -158,6 +158,7 @@ Partial Public Class FRMPOS101
             ' promotion, the sale is left at its initial prices with no deal lines.
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                DataGridRefresh(True)
                 Me.Enabled = True
                 Exit Sub
             End If
@@ -778,20 +779,21 @@ Partial Public Class FRMPOS101
                                                                                     iCheapest = counterB1
                                                                                     dAddTotal = Format(CDbl(sPromoFreeItems(counterB1, 1)), "0.00")
                                                                                     sMainFreeCode = sPromoFreeItems(counterB1, 6)
-                                                                                    iFreeCnt = iFreeCnt + 1
                                                                                 End If
                                                                             End If
                                                                         End If
                                                                     Next
                                                                     sPromoFreeItems(iCheapest, 2) = sPromoFreeItems(iCheapest, 2) + 1
                                                                     dAddTotal = Format((dAddTotal * -1), "0.00")
-                                                                    dAddVAT = Format((dAddVAT * -1), "0.00")
                                                                     Select Case sVATIndicator
                                                                         Case "E"
-                                                                            dAddTotal = dAddTotal - dAddVAT
+                                                                            dAddVAT = ((dAddTotal / (dGrandTotal - dVATTotal)) * dVATTotal)
+                                                                            dAddVAT = Format((dAddVAT), "0.00")
                                                                             dNettSellExcl = dAddTotal
                                                                             dNettSellIncl = dAddTotal + (dAddVAT)
                                                                         Case Else
+                                                                            dAddVAT = ((dAddTotal / (dGrandTotal)) * dVATTotal)
+                                                                            dAddVAT = Format((dAddVAT), "0.00")
                                                                             dNettSellIncl = dAddTotal
                                                                             dNettSellExcl = dAddTotal - (dAddVAT)
                                                                     End Select
@@ -799,6 +801,7 @@ Partial Public Class FRMPOS101
                                                                     ' code is set and no discount line is added for this
                                                                     ' deal.
                                                                     If Not sMainFreeCode = "" Then
+                                                                        iFreeCnt = iFreeCnt + 1
                                                                         grdSale.Rows.Insert(iNewLineNo - 1, iNewLineNo, "PROMDEAL", sDesc1, dQty, dAddTotal, 0, 0, "P", dAddTotal, dAddVAT, 0, 0, dNettSellExcl, dNettSellIncl, 0, 1, 1, 0, 0, "", 0, "N", "N", False, "", "", "N", "Y", 0, 0, 0, "", "", "PROMDEAL", "", "", 0, "", "", 0, "", dAddTotal, 0, "Y", "", "N", 0, 0, sPrintBold, 0, "N", 0, 0, "", dNettSellExcl, dNettSellIncl)
                                                                         iNewLineNo += 1
                                                                         bUpdated = True
