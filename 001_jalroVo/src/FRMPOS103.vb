@@ -120,7 +120,7 @@ Public Class FRMPOS103
 
     Private Sub FRMPOS103_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
-        If bError = True Then Close()
+        If bError = True Then Close() : Exit Sub
 
         'IF A STOCK ITEM WAS SCANNED, SHOW NEXT ITEM IN LIST AFTER LAST ITEM SEARCHED FOR
         If FRMPOS101.sLastStkItemEntered <> "" Then
