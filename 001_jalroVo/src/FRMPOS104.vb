@@ -76,6 +76,7 @@ Public Class FRMPOS104
     Private Sub FRMPOS104_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         If bError = True Then
             Me.Close()
+            Exit Sub
         End If
 
         Dim frmm As FRMPOS100
@@ -1034,10 +1035,16 @@ Public Class FRMPOS104
 
     Private Sub btnExactAmount_Click(sender As Object, e As EventArgs) Handles btnExactAmount.Click
         ' F7 calls this handler directly, which is why the button state is tested here. It writes
-        ' POSTrans.dGrandTotal to two decimals into whichever box is selected; the gratuity is not
-        ' added.
+        ' POSTrans.dGrandTotal to two decimals into the selected payment box, or into the first
+        ' payment box when no payment box is selected; the gratuity is not added.
         If btnExactAmount.Visible = True And btnExactAmount.Enabled = True Then
-            txtPaymBox.Text = Format(My.Forms.FRMPOS101.POSTrans.dGrandTotal, "0.00")
+            If (txtPaymBox Is Nothing Or txtPaymBox Is txtGratuity Or txtPaymBox Is txtHeadCount) And txtPaymAmnt1.Visible = True Then
+                btnPaymT1_Click(btnPaymT1, Nothing)
+            End If
+            If txtPaymBox IsNot Nothing AndAlso txtPaymBox IsNot txtGratuity AndAlso txtPaymBox IsNot txtHeadCount Then
+                txtPaymBox.Text = Format(My.Forms.FRMPOS101.POSTrans.dGrandTotal, "0.00")
+                txtPaymAmnt1_KeyUp(txtPaymBox, Nothing)
+            End If
         End If
     End Sub
 End Class
