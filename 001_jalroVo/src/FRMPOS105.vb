@@ -19,7 +19,10 @@ Public Class FRMPOS105
     End Sub
 
     Private Sub FRMPOS105_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        If bError Then Me.Close()
+        If bError Then
+            Me.Close()
+            Exit Sub
+        End If
         GetHotKeyStaff()
     End Sub
 
@@ -46,7 +49,7 @@ Public Class FRMPOS105
                 sTillName = .aSalesStaff(fTillRows, 1)
                 sTillSurName = .aSalesStaff(fTillRows, 2)
                 sAccessName = .aSalesStaff(fTillRows, 3)
-                If iBtn = 35 Then Exit For
+                If iBtn = 36 Then Exit For
                 iBtn += 1
                 Select Case iBtn
                     Case 1
@@ -311,6 +314,7 @@ Public Class FRMPOS105
                     reader.Close()
 
                 Catch ex As Exception
+                    If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
                     clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop, 8000)
                     Exit Sub
                 End Try
