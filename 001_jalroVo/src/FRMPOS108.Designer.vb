@@ -637,7 +637,7 @@ Partial Class FRMPOS108
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Lavender
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(1015, 724)
+        Me.ClientSize = New System.Drawing.Size(1015, 772)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnProd36)
         Me.Controls.Add(Me.btnProd35)
