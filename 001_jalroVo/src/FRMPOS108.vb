@@ -35,7 +35,7 @@ Public Class FRMPOS108
     Private Sub FRMPOS108_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' bError is public so the opener can set it. When it is True the form is closed on first
         ' showing.
-        If bError = True Then Close()
+        If bError = True Then Close() : Exit Sub
         '...acquire hotkey selection criteria from FRMPOS101
         sHKDept = FRMPOS101.sHKDeptSelected
         iTemplateLine = FRMPOS101.iTemplateLine
