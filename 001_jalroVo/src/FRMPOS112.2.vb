@@ -31,7 +31,7 @@ Partial Public Class FRMPOS112
     Private Sub FRMPOS112_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         ' bError is set by the caller before showing the form, and true closes it straight away.
-        If bError Then Me.Close()
+        If bError Then Me.Close() : Exit Sub
 
         ' A False result means the form is already closing, so the print check is skipped.
         If GetHotKeyTables() = True Then
@@ -60,7 +60,7 @@ Partial Public Class FRMPOS112
     Private Function GetHotKeyTables() As Boolean
 
         Dim mysqlcmd1 As New MySqlCommand
-        Dim myDataReader As MySqlDataReader
+        Dim myDataReader As MySqlDataReader = Nothing
 
         Dim sTAccount As String
         Dim sTDesc As String
@@ -196,7 +196,7 @@ Partial Public Class FRMPOS112
                         btnTable.AccessibleDescription = sTDesc
                         ' A False from TableStatus stops the whole load and closes the form,
                         ' leaving GetHotKeyTables False.
-                        If Not TableStatus(sTAccount, btnTable, sTDesc) Then Me.Close() : Exit Function
+                        If Not TableStatus(sTAccount, btnTable, sTDesc) Then myDataReader.Close() : Me.Close() : Exit Function
                     End If
 
                 End With
@@ -207,6 +207,7 @@ Partial Public Class FRMPOS112
             GetHotKeyTables = True
 
         Catch ex As Exception
+            If myDataReader IsNot Nothing AndAlso Not myDataReader.IsClosed Then myDataReader.Close()
             MessageBox.Show("Error: " & ex.Message).ToString()
             Me.Close()
         End Try
