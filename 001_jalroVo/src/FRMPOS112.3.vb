@@ -107,6 +107,8 @@ Partial Public Class FRMPOS112
             TableStatus = True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            TableConn.Close()
             MessageBox.Show("Error: " & ex.Message).ToString()
             Me.Close()
             Exit Function
