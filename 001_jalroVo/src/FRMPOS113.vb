@@ -361,6 +361,7 @@ Public Class FRMPOS113
                                                       .sDebAccName, .sDebStAddr1, .sDebStAddr2, .sDebStAddr3, .sDebStAddr4, .sDebContactPerson,
                                                       .sDebTel, .sDebFax, .sDebCell, .sDebEmail, .sDebRef, .sDebRef2, .sDebVATNumber,
                                                       .sRepCode, .sRepName, .dDebQteOrdValidDate, .dDelDate, .dDelTime, .sDebDelMethod) = False Then
+                        FRMPOS100.iSalesTrans = SalesTrans.None
                         Me.Close()
                         Exit Sub
                     End If
@@ -371,6 +372,8 @@ Public Class FRMPOS113
                     If .DebtorSalesOrderLineDetails(.sDebCo, .sDebAccCode, .sSalesOrdTransNo, FRMPOS100.iSalesTrans, FRMPOS101.iQuoteOrdAction, FRMPOS101.grdSale,
                                                     FRMPOS101.mySQLStockconn, FRMPOS101.mySQLStockconn2, FRMPOS100.sUserCostPriceCodeExclAlways,
                                                     FRMPOS101.dGrandTotal, FRMPOS101.dVATTotal, FRMPOS101.dQtyTotal, FRMPOS101.sPic1) = False Then
+                        .bDebQteSalesOrdLoadLines = False
+                        FRMPOS100.iSalesTrans = SalesTrans.None
                         Me.Close()
                         Exit Sub
                     End If
