@@ -204,6 +204,7 @@ Public Class FRMPOS140
             ' The drawing is saved before the drawer opens or a slip prints. If the save fails,
             ' the form closes with neither done.
             If Not POSTrans.UpdateTillDrawingsTrans(FRMPOS100.iSalesTrans) Then Me.Close() : Exit Sub
+            btnContinue.Enabled = False
 
             ' With no drawer interface, this goes straight to printing. If opening the drawer
             ' returns False, the form stays open and nothing prints.
@@ -288,7 +289,7 @@ Public Class FRMPOS140
 
         Dim myCmd As New MySqlCommand
         Dim sSQLCmd As String
-        Dim myReader As MySqlDataReader
+        Dim myReader As MySqlDataReader = Nothing
         Dim iCount As Single
 
         Try
@@ -320,6 +321,8 @@ Public Class FRMPOS140
             Return True
 
         Catch ex As Exception
+            If myReader IsNot Nothing Then myReader.Close()
+            mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString,
                 MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             ' RESET
