@@ -164,6 +164,7 @@ Partial Public Class FRMPOS150
         ' A form flagged with an error before showing closes at once.
         If bError = True Then
             Me.Close()
+            Exit Sub
         End If
 
         ' ONLY ACTIVATE FORM ONCE - AT OPEN
