@@ -195,6 +195,7 @@ Partial Public Class FRMPOS150
                 End If
             End With
 
+            If txtFloatUser.Text.Trim = "" Then txtFloatUser.Text = "0.00"
             ' If the save reports failure, the form closes without printing or going on.
             If Not POSTrans.UpdateTillCashUpTrans(CDbl(txtFloatUser.Text), CDbl(txtFloatSys.Text), bStockCounted, bStockDamaged, bStockShort, FRMPOS153.grdTrans) Then
                 Me.Close()
