@@ -8,7 +8,7 @@ Partial Public Class FRMPOS150
     ''' </summary>
     Private Function GetPaymentTypes() As Boolean
         Dim cmdMySQLQUERY As New MySql.Data.MySqlClient.MySqlCommand
-        Dim drMySQLQUERY As MySql.Data.MySqlClient.MySqlDataReader
+        Dim drMySQLQUERY As MySql.Data.MySqlClient.MySqlDataReader = Nothing
         Dim cnMySQLConn As New MySql.Data.MySqlClient.MySqlConnection
 
         Try
@@ -321,6 +321,8 @@ Partial Public Class FRMPOS150
 
         Catch ex As Exception
             ' After closing the form, the function ends without a Return, so it yields False.
+            If drMySQLQUERY IsNot Nothing Then drMySQLQUERY.Close()
+            cnMySQLConn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Me.Close()
         End Try
