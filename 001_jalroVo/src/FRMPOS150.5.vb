@@ -61,7 +61,7 @@ Partial Public Class FRMPOS150
     Private Sub btnBackSpace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackSpace.Click
         ' The length check stops Substring from being called with -1 on an empty box. After
         ' removing the last character, the whole recompute runs again, the same as in Clear.
-        If txtPaymBox.Text.Length > 0 Then txtPaymBox.Text = txtPaymBox.Text.Substring(0, txtPaymBox.Text.Length - 1)
+        If txtPaymBox Is Nothing = False AndAlso txtPaymBox.Text.Length > 0 Then txtPaymBox.Text = txtPaymBox.Text.Substring(0, txtPaymBox.Text.Length - 1)
         lblTotalUser.Text = 0
         dCounting = 0
         If txtPaymAmnt1User.Text = "" And txtPaymAmnt1User.Visible = True Then txtPaymAmnt1Var.Text = CDbl(txtPaymAmnt1Sys.Text) * -1
