@@ -304,6 +304,8 @@ Partial Public Class FRMPOS150
 
         Catch excpn As Exception
 
+            sMyBackUp.Close()
+
             ' This error number is treated as printer not found. In that case the default printer
             ' is restored before the form closes, because the failure can occur after it was
             ' switched.
@@ -315,6 +317,7 @@ Partial Public Class FRMPOS150
                 ' Any other failure, including a float box that CDbl cannot convert, closes the
                 ' form and the function returns False.
                 clsTopMostMessageBox.Show("Error: " & excpn.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                gbDefPrinterResult = gSetDefaultPrinter(gsDefaultPrinter)
                 Me.Close()
             End If
 
