@@ -30,7 +30,7 @@ Public Class FRMPOS152
 
     Private Sub FRMPOS152_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' When bError is True, the form closes as soon as it is first shown.
-        If bError = True Then Me.Close()
+        If bError = True Then Me.Close() : Exit Sub
         GetHotKeyStaff()
     End Sub
 #End Region
