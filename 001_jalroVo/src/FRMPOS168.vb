@@ -55,6 +55,7 @@ Public Class FRMPOS168
     ''' </summary>
     Private Function GetHotKeyTables() As Boolean
         Dim myCommand As New MySqlCommand
+        Dim mySQLdtRead As MySqlDataReader = Nothing
         Try
             Dim sTableCode As String = ""
             Dim sTableName As String = ""
@@ -71,7 +72,7 @@ Public Class FRMPOS168
             myCommand.Parameters.AddWithValue("@Co", If(FRMPOS101.POSTrans.sDebCo, ""))
             ' This reader holds FRMPOS101.mySQLconn until it is closed. That is why TableStatus
             ' opens its own connection: Connector/NET allows only one open reader per connection.
-            Dim mySQLdtRead As MySqlDataReader = myCommand.ExecuteReader
+            mySQLdtRead = myCommand.ExecuteReader
 
             ' With no rows every button keeps its designer state of Visible = False, and only
             ' Cancel and Allocate show.
@@ -312,6 +313,7 @@ Public Class FRMPOS168
                         ' the first check, the whole screen closes instead of showing a partial
                         ' list.
                         If TableStatus(sTableCode) = False Then
+                            mySQLdtRead.Close()
                             Me.Close()
                             Return False
                         End If
@@ -327,6 +329,7 @@ Public Class FRMPOS168
         Catch ex As Exception
             ' On any error the function returns its default of False after the form has been asked
             ' to close.
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
             MessageBox.Show("Error: " + ex.Message).ToString()
             Me.Close()
         End Try
@@ -426,6 +429,7 @@ Public Class FRMPOS168
             mySQLconn.Close()
 
         Catch ex As Exception
+            mySQLconn.Close()
             MessageBox.Show("Error: " + ex.Message).ToString()
             Me.Close()
         End Try
