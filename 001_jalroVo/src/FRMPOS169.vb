@@ -94,7 +94,7 @@ Public Class FRMPOS169
                 ' Counting starts before the empty check, so row i always maps to button i+1. If
                 ' the second row has an empty code, button 2 stays hidden and the third row goes
                 ' on button 3.
-                If iBtnC = 29 Then Exit For
+                If iBtnC = 30 Then Exit For
                 iBtnC += 1
 
                 Select Case iBtnC
@@ -280,6 +280,7 @@ Public Class FRMPOS169
                 End Select
             Next
         End With
+        Return True
     End Function
 
     Private Sub btnRetReason1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
