@@ -32,6 +32,7 @@ Public NotInheritable Class FingerprintCaptureForm
     Dim _MemberNumber As List(Of String) = New List(Of String)
     Dim _farList As List(Of String) = New List(Of String)
     Dim _Reader As Reader = Nothing
+    Dim _readerLock As New Object
     Dim _CaptureThread As Thread
     Dim _doCapture As Boolean
     Dim _captureMessage As String
@@ -125,7 +126,13 @@ Public NotInheritable Class FingerprintCaptureForm
                         ' The converted bitmap is disposed here. The PictureBox keeps a separate
                         ' copy scaled to its own size.
                         Using bmp = ConvertRawToBitmap(captureResult.Data.Views(0).RawImage, captureResult.Data.Views(0).Width, captureResult.Data.Views(0).Height)
-                            FingerprintPictureBox.Image = DirectCast(New Bitmap(bmp, FingerprintPictureBox.Width, FingerprintPictureBox.Height), Image)
+                            Dim scaled As Image = DirectCast(New Bitmap(bmp, FingerprintPictureBox.Width, FingerprintPictureBox.Height), Image)
+                            BeginInvoke(Function()
+                                            Dim oldImage = FingerprintPictureBox.Image
+                                            FingerprintPictureBox.Image = scaled
+                                            If oldImage IsNot Nothing Then oldImage.Dispose()
+                                            Return True
+                                        End Function)
                         End Using
                         Dim resultConversion = FeatureExtraction.CreateFmdFromFid(captureResult.Data, Constants.Formats.Fmd.ISO)
                         If (resultConversion.ResultCode <> Constants.ResultCode.DP_SUCCESS) Then
@@ -218,8 +225,10 @@ Public NotInheritable Class FingerprintCaptureForm
                 End If
             End While
             ' The reader is released once the loop ends, on every exit path that does not throw.
-            _Reader.Dispose()
-            _Reader = Nothing
+            SyncLock _readerLock
+                _Reader.Dispose()
+                _Reader = Nothing
+            End SyncLock
         Catch ex As Exception
             Try
                 ' Handle the error.
@@ -233,14 +242,20 @@ Public NotInheritable Class FingerprintCaptureForm
                             ClsSecurityManager.EngStr1("55a7abf1bdd0be93af592f3de07890d5"),
                             245), ClsSecurityManager.EngStr1("a12276f5d8e877108c16b34d56cd57b6"),
                                     MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                        Me.Close()
+                        BeginInvoke(Function()
+                                        Me.Close()
+                                        Return True
+                                    End Function)
                     Case Else
                         ' Handle other situations here...
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex,
                                ClsSecurityManager.EngStr1("48cf121d898d487a848538260885f173"),
                                ClsSecurityManager.EngStr1("55a7abf1bdd0be93af592f3de07890d5"),
                                249, String.Empty, String.Empty, String.Empty, -1L, False).Message, "ERROR #" & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                        Me.Close()
+                        BeginInvoke(Function()
+                                        Me.Close()
+                                        Return True
+                                    End Function)
                 End Select
             Finally
                 ' This runs even when showing the box fails, so the exception is always passed to
@@ -337,13 +352,20 @@ Public NotInheritable Class FingerprintCaptureForm
     ''' </summary>
     Private Sub FingerprintCaptureForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         _doCapture = False
-        If Not IsNothing(_Reader) Then
-            _Reader.CancelCapture()
-            _Reader.Dispose()
-        End If
+        SyncLock _readerLock
+            If Not IsNothing(_Reader) Then
+                _Reader.CancelCapture()
+            End If
+        End SyncLock
         If _CaptureThread IsNot Nothing Then
             _CaptureThread.Join(3000)
         End If
+        SyncLock _readerLock
+            If Not IsNothing(_Reader) AndAlso (_CaptureThread Is Nothing OrElse Not _CaptureThread.IsAlive) Then
+                _Reader.Dispose()
+                _Reader = Nothing
+            End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -353,7 +375,9 @@ Public NotInheritable Class FingerprintCaptureForm
     Private Sub CaptureTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CaptureTimer.Tick
         StatusLabel.BackColor = Color.FromKnownColor(KnownColor.Control)
         StatusLabel.Text = CStr(CaptureTimer.Tag)
+        Dim oldImage = FingerprintPictureBox.Image
         FingerprintPictureBox.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         CaptureTimer.Enabled = False
     End Sub
     ''' <summary>

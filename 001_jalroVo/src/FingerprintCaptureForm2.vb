@@ -316,7 +316,7 @@ Public NotInheritable Class FingerprintCaptureForm2
         'user help status timout
         Me.lblStatus.BackColor = Color.FromKnownColor(KnownColor.Control)
         Me.lblStatus.Text = m_timer.Tag
-        Me.pictureBox.Image = Nothing
+        FontFactory.ReplaceImege(Me.pictureBox, Nothing)
         Me.m_timer.Enabled = False
 
     End Sub
