@@ -291,10 +291,10 @@ Public NotInheritable Class FingerprintCaptureForm2
                     ' reader software being missing.
                     Case 53
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Describe(ex, "The fingerprint reader software could not be found.", "StartToListenForFingerPrint", "FingerPrintVerify", 245), "File Not Found", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                        Close()
+                        Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                     Case Else
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "StartToListenForFingerPrint", "FingerPrintVerify", 249, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                        Close()
+                        Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 End Select
 
             Finally
@@ -473,7 +473,6 @@ Public NotInheritable Class FingerprintCaptureForm2
             ' Cancel before Join, otherwise the capture thread stays blocked in Capture and Join
             ' waits the full 3000 ms.
             Me.currentReader.CancelCapture()  'this should make the Get call in the other thread throw an exception, 
-            Me.currentReader.Dispose()
 
         End If
 
@@ -481,6 +480,11 @@ Public NotInheritable Class FingerprintCaptureForm2
             ' Bounded wait, so a capture thread that does not finish holds up closing for at most
             ' 3 seconds.
             captureThread.Join(3000)
+        End If
+
+        If IsNothing(Me.currentReader) = False AndAlso (captureThread Is Nothing OrElse Not captureThread.IsAlive) Then
+            Me.currentReader.Dispose()
+            Me.currentReader = Nothing
         End If
 
 
