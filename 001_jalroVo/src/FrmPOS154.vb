@@ -200,6 +200,7 @@ Public Class FRMPOS154
             If grdTrans.RowCount = 0 Then
                 btnPrevious.Enabled = False
                 btnNext.Enabled = False
+                btnUpdate.Enabled = False
             Else
                 btnPrevious.Enabled = True
                 btnNext.Enabled = True
