@@ -219,6 +219,7 @@ Public NotInheritable Class ItemEditForm
                 Call TimedMessageBox.ShowTimedMessageBox("No records found in the [" & AppContext.Current.Config.OrderSettings.TableName & "] table. Please add a record first before editing", "Prompt", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
                 myDataReader.Close()
                 mySqlConn.Close()
+                HasFatalError = True
                 Me.Close()
                 Exit Sub
             End If
@@ -243,13 +244,16 @@ Public NotInheritable Class ItemEditForm
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "[Program Generated Error] - Error encountered in [frmEditMerchant.vb]", "Error Information", 158, String.Empty, String.Empty, String.Empty, -1L, False).Message, "System Error Message", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
-                Me.Close()
                 HasFatalError = True
+                Me.Close()
                 Return
             Finally
                 jalroVo.AppErrorDiagnostics.Capture(ex, "[Program Generated Error] - Error encountered in [frmEditMerchant.vb]", "Error Information", 163, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
 
+        Finally
+            If myDataReader IsNot Nothing AndAlso Not myDataReader.IsClosed Then myDataReader.Close()
+            mySqlConn.Close()
         End Try
 
         If (GroupType = "Add") Then
@@ -290,12 +294,15 @@ Public NotInheritable Class ItemEditForm
 
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "[Program Generated Error] - Error encountered in [frmEditMerchant.vb]", "Error Information", 204, String.Empty, String.Empty, String.Empty, -1L, False).Message, "System Error Message [" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                isDuplicate = True
 
                 HasFatalError = True
                 Me.Close()
             Finally
                 jalroVo.AppErrorDiagnostics.Capture(ex, "[Program Generated Error] - Error encountered in [frmEditMerchant.vb]", "Error Information", 208, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+        Finally
+            mySqlConn.Close()
         End Try
 
         Return isDuplicate
@@ -310,7 +317,7 @@ Public NotInheritable Class ItemEditForm
             mySqlConn = New MySqlConnection(AppConfig.ConnectionString)
             mySqlConn.Open()
 
-            If (New MySqlCommand("INSERT INTO " & AppContext.Current.Config.OrderSettings.TableName & "', '" _
+            If (New MySqlCommand("INSERT INTO " & AppContext.Current.Config.OrderSettings.TableName & " VALUES ('" _
             & MySqlHelper.EscapeString(CodeInput.Text.Trim.ToUpper) & "', '" _
             & MySqlHelper.EscapeString(NameInput.Text.Trim.ToUpper) & "', '" _
             & MySqlHelper.EscapeString(Field6Input.Text.Trim) & "', '" _
@@ -356,6 +363,8 @@ Public NotInheritable Class ItemEditForm
                 jalroVo.AppErrorDiagnostics.Capture(ex, "[Program Generated Error] - Error encountered in [frmEditMerchant.vb]", "Error Information", 257, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
 
+        Finally
+            mySqlConn.Close()
         End Try
 
     End Sub
