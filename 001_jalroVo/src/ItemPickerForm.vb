@@ -7,6 +7,7 @@ Partial Public NotInheritable Class ItemPickerForm
     Private _searchMode As Byte
     Private _findColumn As String
     Private _selectionText As String
+    Private _quoteSent As Boolean
 
     Public _hasError As Boolean
     Public _selectedId As Integer
@@ -24,9 +25,12 @@ Partial Public NotInheritable Class ItemPickerForm
 
     Private Sub ItemPickerForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
-        If e.KeyCode = Keys.OemQuotes And Not e.Shift Then
+        If e.KeyCode = Keys.OemQuotes And Not e.Shift And Not _quoteSent Then
             e.SuppressKeyPress = True
+            _quoteSent = True
             SendKeys.Send("'")
+        ElseIf _quoteSent Then
+            _quoteSent = False
         End If
 
         ' Enter picks the row only while the grid has focus. Elsewhere it is turned into Tab, so
@@ -159,7 +163,7 @@ Partial Public NotInheritable Class ItemPickerForm
             Return
         End If
 
-        ' With a name already held, run one query in mode 3: prefix-match on _selectionText and
+        ' With a name already held, run one query in mode 3: prefix-match _findColumn on UserName and
         ' place the cursor on the row whose _findColumn equals UserName. The search box text is
         ' not used.
         If AppContext.Current.InvPOSSettingObject().UserName <> String.Empty Then
@@ -268,7 +272,7 @@ Partial Public NotInheritable Class ItemPickerForm
     End Sub
 
     Private Sub SearchBox_GotFocus(sender As Object, e As EventArgs) Handles SearchBox.GotFocus
-        sender.selectionstart()
+        SearchBox.SelectAll()
     End Sub
 
     Private Sub SearchBox_TextChanged(sender As Object, e As EventArgs) Handles SearchBox.TextChanged
@@ -292,24 +296,24 @@ Partial Public NotInheritable Class ItemPickerForm
                             CreateSearchCommand(
                                 "SELECT " & _selectQuery & _
                                 " and DBID  like CONCAT('%', @prefix, '%')" _
-                                & " and acname LIKE CONCAT('%', @findText, '%')" _
+                                & " and (acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR Acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR Acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR acname LIKE CONCAT('%', @findText, '%')" _
-                                & " OR Acname LIKE CONCAT('%', @findText, '%')" _
+                                & " OR Acname LIKE CONCAT('%', @findText, '%'))" _
                                 & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", findText)
                         Case "BkOffice;MySQL;Bakery"
                             _dataAdapter.SelectCommand = _
                             CreateSearchCommand(
                                 "SELECT " & _selectQuery & _
                                 " and partial  like CONCAT('%', @prefix, '%')" _
-                                & " and acname LIKE CONCAT('%', @findText, '%')" _
+                                & " and (acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR Acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR Acname LIKE CONCAT('%', @findText, '%')" _
                                 & " OR acname LIKE CONCAT('%', @findText, '%')" _
-                                & " OR Acname LIKE CONCAT('%', @findText, '%')" _
+                                & " OR Acname LIKE CONCAT('%', @findText, '%'))" _
                                 & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", findText)
                     End Select
 
@@ -356,15 +360,15 @@ Partial Public NotInheritable Class ItemPickerForm
                             CreateSearchCommand(
                                 "SELECT " & _selectQuery & _
                                 " and DBID  like CONCAT('%', @prefix, '%')" _
-                                & " and Acname Like  CONCAT(@findText, '%')" _
-                                & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", _selectionText)
+                                & " and " & _findColumn & " Like  CONCAT(@findText, '%')" _
+                                & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", AppContext.Current.InvPOSSettingObject().UserName)
                         Case "BkOffice;MySQL;Bakery"
                             _dataAdapter.SelectCommand = _
                                 CreateSearchCommand(
                                     "SELECT " & _selectQuery & _
                                     " and partial  like CONCAT('%', @prefix, '%')" _
-                                    & " and Acname Like  CONCAT(@findText, '%')" _
-                                    & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", _selectionText)
+                                    & " and " & _findColumn & " Like  CONCAT(@findText, '%')" _
+                                    & "  AND comp_branch= " & AppConfig.SettingNumber05.ToString & "", AppContext.Current.InvPOSSettingObject().UserName)
                     End Select
 
             End Select
