@@ -71,11 +71,11 @@ Public NotInheritable Class ItemPickerForm2
                 ProductsListTableConnection1 = New MySql.Data.MySqlClient.MySqlConnection(AppConfig.ConnectionString2)
 
                 ProductsListTableConnection1.Open()
-                Dim Tblquery As String = "enter"
+                Dim Tblquery As String = String.Empty
                 Dim CountValue1 As Byte = 0
                 Dim TableNames As New List(Of Object)
 
-                CMD = New MySql.Data.MySqlClient.MySqlCommand("SHOW TABLES FROM " & AppConfig.SettingText17 & "')", ProductsListTableConnection1)
+                CMD = New MySql.Data.MySqlClient.MySqlCommand("SHOW TABLES FROM " & AppConfig.SettingText17, ProductsListTableConnection1)
                 Dim ReadTblname1 As MySql.Data.MySqlClient.MySqlDataReader = CMD.ExecuteReader
                 If ReadTblname1.HasRows = True Then
                     Dim ivxuniquevariable1 As MySql.Data.MySqlClient.MySqlDataReader
@@ -91,7 +91,7 @@ Public NotInheritable Class ItemPickerForm2
                         Else
                             Tblquery = Tblquery + " OR (codeforproduct.ActiveColumn = @ActiveColumn" & TableNames.Count.ToString() & ")"
                         End If
-                        TableNames.Add(ivxuniquevariable1.Item("Tables_in_"))
+                        TableNames.Add(ivxuniquevariable1.GetValue(0))
                         ivxuniquevariable1 = Nothing
                     End While
                     ' The filter is appended straight after the @TillLoc placeholder, so it must
@@ -241,10 +241,10 @@ Public NotInheritable Class ItemPickerForm2
                     RowCount = RowCount + 1
                     ' Values are placed by position, so this list must follow the designer's order
                     ' of twenty columns. The count columns start at 0, and Column7 starts at minus
-                    ' the stock (stock 5 gives -5). The column named RefNo receives the stock
+                    ' the stock (stock 5 gives -5). The column named RefNo receives Price1
                     ' formatted to two decimals, and the close handler multiplies that by the
                     ' difference.
-                    Me.ItemsGrid.Rows.Insert(RowCount - 1, RowCount, RecReadRow("Column2"), RecReadRow("Column3"), 0, 0, 0, RecReadRow("Stock") * -1, RecReadRow("Stock"), Price1, Price2, RecReadRow("SP1"), Format(RecReadRow("Stock"), "##0.00"), RecReadRow("TillLoc"), RecReadRow("RefNo"), ColTotQtySold, ColTotSales, ColTotQtySold2, ColTotRefunds, ColTotRefunds2, LastSoldDate)
+                    Me.ItemsGrid.Rows.Insert(RowCount - 1, RowCount, RecReadRow("Column2"), RecReadRow("Column3"), 0, 0, 0, RecReadRow("Stock") * -1, RecReadRow("Stock"), Price1, Price2, RecReadRow("SP1"), Format(Price1, "##0.00"), RecReadRow("TillLoc"), RecReadRow("RefNo"), ColTotQtySold, ColTotSales, ColTotQtySold2, ColTotRefunds, ColTotRefunds2, LastSoldDate)
                     RecReadRow = Nothing
                 End While
                 Me.Enabled = True
@@ -341,7 +341,7 @@ Public NotInheritable Class ItemPickerForm2
                     AppContext.Current.GetCurrentUser().HasPriceQty = True
                 End If
                 ' Each row's product is rounded to two decimals before it is added. A difference
-                ' of -2 with a stock of 5.00 adds -10.00.
+                ' of -2 with a price of 5.00 adds -10.00.
                 AppContext.Current.GetCurrentUser().StockValueTotal = AppContext.Current.GetCurrentUser().StockValueTotal + CDbl(Format((ItemsGrid.Item("Column7", I10).Value * ItemsGrid.Item("RefNo", I10).Value), _
                     "##0.00"))
             Next I10
@@ -357,9 +357,9 @@ Public NotInheritable Class ItemPickerForm2
     ''' </summary>
     Private Sub ItemsGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ItemsGrid.CellEndEdit
         With ItemsGrid
-            If IsNumeric(.CurrentCell.Value) = False Then .CurrentCell.Value = "0"
-            ' CInt rounds half to even ("2.5" gives 2, "3.5" gives 4) and throws for a number
-            ' beyond Integer range. Non-numeric text has already become 0 by this point.
+            If IsNumeric(.CurrentCell.Value) = False OrElse Math.Abs(CDbl(.CurrentCell.Value)) > Integer.MaxValue Then .CurrentCell.Value = "0"
+            ' CInt rounds half to even ("2.5" gives 2, "3.5" gives 4). Non-numeric text and
+            ' numbers beyond Integer range have already become 0 by this point.
             EditedCellValue = CInt(.CurrentCell.Value)
             'Negative values are not allowed
             If EditedCellValue < 0 Then EditedCellValue = 0
