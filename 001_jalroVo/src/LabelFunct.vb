@@ -53,6 +53,8 @@ Public Class LabelFunct
             Return True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
         End Try
@@ -239,6 +241,8 @@ RepeatItem:
             Return True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
     End Function
