@@ -469,6 +469,9 @@ Partial Public NotInheritable Class MainForm3
                     Finally
                         jalroVo.AppErrorDiagnostics.Capture(ex, "MainForm3", "MainForm3_Shown", 195, String.Empty, String.Empty, String.Empty, -1L, False)
                     End Try
+                Finally
+                    If _dataReader IsNot Nothing AndAlso Not _dataReader.IsClosed Then _dataReader.Close()
+                    luConnection.Close()
                 End Try
 
                 ' Example: an end date 10 days ahead gives 10 and shows the warning, 11 gives
