@@ -52,6 +52,7 @@ Partial Public NotInheritable Class MainForm4
     Private Sub RefreshDisplay(sender As Object, e As EventArgs) Handles Me.Shown
         If ExitPending Then
             Me.Close()
+            Exit Sub
         End If
         ' Setup runs only on the first Shown while Initialized is False.
         If Initialized = False Then
