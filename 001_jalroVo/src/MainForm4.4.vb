@@ -140,6 +140,7 @@ Partial Public NotInheritable Class MainForm4
 
             ' The total is rebuilt from the converted amounts. From here each box shows its
             ' converted value, and the amount as typed is kept in column 11 of the row.
+            Dim typedText() As String = {TextBox05.Text, TextBox01.Text, TextBox02.Text, TextBox03.Text, TextBox04.Text, TextBox07.Text, TextBox08.Text, TextBox09.Text}
             bs.CashTendered = 0
             If TextBox05.Visible And IsNumeric(TextBox05.Text.Trim) Then
                 tmpNil = CType(TextBox05.Text, Double)
@@ -313,6 +314,7 @@ Partial Public NotInheritable Class MainForm4
             If AppContext.Current.ActiveTransaction.CurrentState = TransactionKind.UserFree Or AppContext.Current.ActiveTransaction.CurrentState = TransactionKind.UserNonFree Then
                 If bs.CashTendered > Convert.ToDouble(bs.BaseAmount) Then
                     TimedMessageBox.ShowTimedMessageBox("Anda tak diperkenankan memasukkan nilai lebih besar dari Total Tagihan !", "Info User FREE or NON FREE", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
+                    RestoreTypedAmounts(typedText)
                     _activeBox = TextBox05
                     _activeBox.Focus()
                     Return
@@ -324,6 +326,7 @@ Partial Public NotInheritable Class MainForm4
             ' The shortfall check here applies only when the setting is empty. Under "U" the total
             ' was already checked in the foreign unit, and other setting values skip both checks.
             If bs.CashTendered < nilTot And AppConfig.SettingText66 = "" Then
+                RestoreTypedAmounts(typedText)
                 TimedMessageBox.ShowTimedMessageBox("Nilai Tagihan harus lebih Besar atau Sama dengan Jumlah Bayar", "Validasi Nilai Transaksi", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
                 TextBox05.Focus()
                 Return
@@ -399,6 +402,17 @@ Partial Public NotInheritable Class MainForm4
             End If
         End If
 
+    End Sub
+
+    Private Sub RestoreTypedAmounts(typedText() As String)
+        TextBox05.Text = typedText(0)
+        TextBox01.Text = typedText(1)
+        TextBox02.Text = typedText(2)
+        TextBox03.Text = typedText(3)
+        TextBox04.Text = typedText(4)
+        TextBox07.Text = typedText(5)
+        TextBox08.Text = typedText(6)
+        TextBox09.Text = typedText(7)
     End Sub
 
 End Class
