@@ -100,7 +100,7 @@ Partial Public NotInheritable Class MainForm4
         End If
         Label07.Text = Format((Convert.ToDouble(AppContext.Current.GetSalesForm().BaseAmount) + _extraAmount - _firstValue) * -1, "###0.00")
         If AppContext.Current.GetSalesForm().Session.ExchangeRate <> 0 Then
-            Label07.Text = CDbl(Format(Decimal.Divide(AppContext.Current.GetSalesForm().BaseAmount, AppContext.Current.GetSalesForm().Session.ExchangeRate), "###0.00")) + _extraAmount
+            Label07.Text = CDbl(Format(((Convert.ToDouble(AppContext.Current.GetSalesForm().BaseAmount) - _firstValue) * -1 / Convert.ToDouble(AppContext.Current.GetSalesForm().Session.ExchangeRate)), "###0.00")) - _extraAmount
         End If
 
         ' RecalculateTotals reads this back as TaxAmount, so the extra charge entered here is part
