@@ -9,8 +9,7 @@ Public NotInheritable Class MenuForm
         Public Const Tab As String = "{TAB}"
     End Class
     ''' <summary>
-    ''' When True, the Shown handler calls Close. Close does not end that handler, so LoadButtons
-    ''' still runs after it.
+    ''' When True, the Shown handler calls Close and returns before LoadButtons runs.
     ''' </summary>
     Public CloseWhenDone As Boolean
     Public SelectedTag As String
@@ -55,6 +54,7 @@ Public NotInheritable Class MenuForm
 
         If CloseWhenDone Then
             Me.Close()
+            Return
         End If
 
         LoadButtons()
@@ -350,6 +350,7 @@ Public NotInheritable Class MenuForm
                     myReader.Close()
 
                 Catch ex As Exception
+                    If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
                     ' Capture runs here to build the message, and again in Finally with a
                     ' different number, so the error is recorded even if showing the box fails.
                     Try
@@ -357,6 +358,7 @@ Public NotInheritable Class MenuForm
                     Finally
                         jalroVo.AppErrorDiagnostics.Capture(ex, "MenuForm", "AreaBtn_Click", 452, String.Empty, String.Empty, String.Empty, -1L, False)
                     End Try
+                    Return
 
                 End Try
             Else
