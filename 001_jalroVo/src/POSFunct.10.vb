@@ -193,6 +193,7 @@ Partial Public Class POSFunct
             STKMASTDebtorDeleteEditSalesOrderupdate = True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
     End Function
