@@ -21,6 +21,8 @@ Partial Public Class POSFunct
                 SQLTrans = mySQLconn.BeginTransaction()
 
                 If GFunctions.ParkSalesNo(sPOSCo, sTransNo) = False Then
+                    SQLTrans.Rollback()
+                    mySQLconn.Close()
                     Exit Function
                 End If
                 If POSINVDTTEMPCashSaleupdate(SQLTrans, grdSale, SalesType) = False Then
@@ -249,6 +251,8 @@ Partial Public Class POSFunct
         Catch ex As Exception
             ' An exception shows a timed message box and returns False, the Boolean default.
             clsTopMostMessageBox.Show("Error: " + ex.Message, "Error Number: " + Err().Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If Not mySQLconn Is Nothing Then mySQLconn.Close()
+            If Not mySQLStockconn Is Nothing Then mySQLStockconn.Close()
         End Try
 
     End Function
@@ -289,6 +293,8 @@ Partial Public Class POSFunct
             ' The latest balance is read before either transaction begins, so this read is not
             ' part of them.
             If DebtorLatestBalanceOwe(sDebCo, sDebAccCode, dDebLatestBal, False) = False Then
+                mySQLconn.Close()
+                mySQLStockconn.Close()
                 Exit Function
             End If
 
@@ -537,6 +543,8 @@ Partial Public Class POSFunct
             clsTopMostMessageBox.Show("Error: " + ex.Message, "Error Number: " + Err().Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             ' bError is set only when this debtor job throws.
             bError = True
+            If Not mySQLconn Is Nothing Then mySQLconn.Close()
+            If Not mySQLStockconn Is Nothing Then mySQLStockconn.Close()
         End Try
 
     End Function
@@ -563,6 +571,10 @@ Partial Public Class POSFunct
             ' The cash-up number is taken after both transactions have begun. It is keyed on the
             ' stock company, while the till updates below use the system company.
             If GFunctions.CashUpNo(sStkCo, iCashUpNo2) = False Then
+                SQLTrans.Rollback()
+                SQLStockTrans.Rollback()
+                mySQLStockconn.Close()
+                mySQLconn.Close()
                 Exit Function
             End If
 
@@ -595,6 +607,10 @@ Partial Public Class POSFunct
             If StockCounted = True Then
                 If StockDamaged = True Then
                     If GFunctions.StkAdjNo(sStkCo, sTransNo) = False Then
+                        SQLTrans.Rollback()
+                        SQLStockTrans.Rollback()
+                        mySQLStockconn.Close()
+                        mySQLconn.Close()
                         Exit Function
                     End If
                     If STKADJDTAdjupdate(SQLStockTrans, grdTrans, "DAMAGED") = False Then
@@ -634,6 +650,10 @@ Partial Public Class POSFunct
                     ' damaged adjustment put in sTransNo. Damaged and short stock are posted as
                     ' two separate adjustment documents.
                     If GFunctions.StkAdjNo(sStkCo, sTransNo) = False Then
+                        SQLTrans.Rollback()
+                        SQLStockTrans.Rollback()
+                        mySQLStockconn.Close()
+                        mySQLconn.Close()
                         Exit Function
                     End If
                     If STKADJDTAdjupdate(SQLStockTrans, grdTrans, "SHORTQTY") = False Then
@@ -719,6 +739,7 @@ Partial Public Class POSFunct
             End If
 
             SQLTrans.Commit()
+            mySQLconn.Close()
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " + ex.Message, "Error Number: " + Err().Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)

@@ -266,12 +266,16 @@ Partial Public Class POSFunct
                             Exit Function
                         Else
                             ' Auto cash-up runs only after the user agrees, and a failure stops
-                            ' the end-of-day run.
+                            ' the end-of-day run. It opens and closes its own connection in
+                            ' mySQLconn, so this one is closed first and reopened after it.
+                            mySQLdtRead.Close()
+                            mySQLconn.Close()
                             If UpdateEODAutoCashupTrans() = False Then
                                 mySQLdtRead.Close()
                                 mySQLconn.Close()
                                 Exit Function
                             End If
+                            mySQLconn.Open()
                         End If
                 End Select
             End If
@@ -297,6 +301,8 @@ Partial Public Class POSFunct
                             mySQLconn.Close()
                             Exit Function
                         Else
+                            mySQLdtRead.Close()
+                            mySQLconn.Close()
                             If UpdateEODAutoCashupTrans() = False Then
                                 mySQLdtRead.Close()
                                 mySQLconn.Close()
