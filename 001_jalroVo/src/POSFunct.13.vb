@@ -121,6 +121,8 @@ Partial Public Class POSFunct
             USERCASHUPTillCashupupdate = True
 
         Catch myerror As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            myCashUpConn.Close()
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
     End Function
@@ -259,7 +261,7 @@ Partial Public Class POSFunct
                                         mySQLCmd.Parameters.AddWithValue("@QTY", dQty)
                                         mySQLCmd.Parameters.AddWithValue("@BRQTY", dReseverdQty)
                                         If mySQLCmd.ExecuteNonQuery = 0 Then
-                                            clsTopMostMessageBox.Show("Updating of STKWHSEONHANDS table failed !!!", "UPDATING STOCK ITEM : " + .Item("LINKCODE") + " - " + .Item("DESCR1"), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                            clsTopMostMessageBox.Show("Updating of STKWHSEONHANDS table failed !!!", "UPDATING STOCK ITEM : " + .Item("LINKCODE") + " - " + grdSale.Item("DESCR1", m).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                                             MyDataReader.Close()
                                             mySQLconn2.Close()
                                             Exit Function
@@ -312,6 +314,8 @@ Partial Public Class POSFunct
                 STKWHSEONHANDSCashSaleRetDebtorupdate = True
 
             Catch myerror As Exception
+                If MyDataReader IsNot Nothing AndAlso Not MyDataReader.IsClosed Then MyDataReader.Close()
+                If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
                 clsTopMostMessageBox.Show("Error: " & myerror.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
             End Try
@@ -369,6 +373,13 @@ Partial Public Class POSFunct
             UpdateTillDrawingsTrans = True
 
         Catch myerror As Exception
+            If mySQLTrans IsNot Nothing Then
+                Try
+                    mySQLTrans.Rollback()
+                Catch
+                End Try
+                mySQLconn.Close()
+            End If
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Exit Function
         End Try
