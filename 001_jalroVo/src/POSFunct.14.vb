@@ -59,13 +59,13 @@ Partial Public Class POSFunct
             ' two decimals (12.3456 becomes 12.35). The total and the VAT amount are not rounded.
             sProfit = Format(sProfit, "0.00")
 
-            mySQLCmd.Transaction = SQLTrans
             mySQLCmd = New MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,ACC,NAME,DATE,TIME,USERC,TILLNO,ACCPERIOD,DESCR1,TOTAL,PROFIT,TAXIND,VATAMNT) VALUES(@CO,@TRANSNO" _
                                                     & ",@TTYPE,@ACC,@NAME" _
                                                     & ",@DATE,@TIME" _
                                                     & ",@USERC,@TILLNO,@ACCPERIOD" _
                                                     & ",@DESCR1,@TOTAL,@PROFIT" _
                                                     & ",@TAXIND,@VATAMNT)", mySQLconn)
+            mySQLCmd.Transaction = SQLTrans
             mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", sTransNo)
             mySQLCmd.Parameters.AddWithValue("@TTYPE", sTransactionType)
@@ -111,10 +111,10 @@ Partial Public Class POSFunct
         Try
 
             'Update DTRANS
-            mySQLCmd.Transaction = SQLTrans
             mySQLCmd = New MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,ACC,NAME,DATE,TIME,USERC,TILLNO,TOTAL,ACCPERIOD,DESCR1) VALUES(@CO" _
                                          & ",@TRANSNO,'TD',@ACC,@NAME,@DATE,@TIME" _
                                          & ",@USERC,@TILLNO,@TOTAL,@ACCPERIOD,@DESCR1)", mySQLconn)
+            mySQLCmd.Transaction = SQLTrans
             mySQLCmd.Parameters.AddWithValue("@CO", sPOSCo)
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", sTillDrawNo)
             mySQLCmd.Parameters.AddWithValue("@ACC", sDrawExpCode)
@@ -134,13 +134,11 @@ Partial Public Class POSFunct
             End If
 
 
-            DTRANSDrawupdate = True
-
-
             'Update DTRANS2
             mySQLCmd = New MySqlCommand("INSERT INTO DTRANS2 (CO,TRANSNO,TTYPE,ACC,NAME,DATE,TIME,USERC,TILLNO,TILLID,TOTAL,ACCPERIOD,DESCR1) VALUES(@CO" _
                                          & ",@TRANSNO,'TD',@ACC,@NAME,@DATE,@TIME" _
                                          & ",@USERC,@TILLNO,@TILLID,@TOTAL,@ACCPERIOD,@DESCR1)", mySQLconn)
+            mySQLCmd.Transaction = SQLTrans
             mySQLCmd.Parameters.AddWithValue("@CO", sPOSCo)
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", sTillDrawNo)
             mySQLCmd.Parameters.AddWithValue("@ACC", sDrawExpCode)
@@ -158,6 +156,8 @@ Partial Public Class POSFunct
                 clsTopMostMessageBox.Show("Updating of DTRANS2 table failed !!!", "UPDATING DAILY TRANSACTION FILE", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
             End If
+
+            DTRANSDrawupdate = True
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -318,6 +318,8 @@ Partial Public Class POSFunct
             Return True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 
