@@ -18,6 +18,9 @@ Partial Public Class POSFunct
     ''' </summary>
     Public Function UpdateEndOfDayTrans() As Boolean
 
+        Dim myTrans As MySqlTransaction = Nothing
+        Dim myTransStock As MySqlTransaction = Nothing
+
         Try
 
             'OPEN DBASE
@@ -42,8 +45,6 @@ Partial Public Class POSFunct
             '2022-06-18 new stock pack child link update seperated out from normal stock.
             'STRING ALL UPDATES IN A TRANSACTION, AS END OF DAY STOCK UPDATE IS SEPERATE A FLAG FOR SUCCESS, THEN CREATES ISSUES, SO HAVE TO ALL BECOME ENTIRE COMMIT SUCCESFULL THROUGHOUT ALL UPDATES, TO THEN PROCEED
             'WILL ROLLBACK IF ANY ISSUES ARISE
-            Dim myTrans As MySqlTransaction
-            Dim myTransStock As MySqlTransaction
             ' Both transactions begin only after the timeouts are set, so every step below runs
             ' with the longer limits.
             myTrans = mySQLconn.BeginTransaction()
@@ -376,7 +377,9 @@ Partial Public Class POSFunct
 
             ' Main-database postings commit first, then the stock postings.
             myTrans.Commit()
+            myTrans = Nothing
             myTransStock.Commit()
+            myTransStock = Nothing
 
             'SEPERATED ACTION FROM TRANSACTION AS NOT WORKING PROPER DURING TRANSACTION, RELATNG TO STOCK PACK LINK TABLE CAUSING HUGE ISSUE
             FRMPOS130.lblProcess2.Text = "ANNTILLV - HOUSEKEEPING"
@@ -424,6 +427,16 @@ Partial Public Class POSFunct
         Catch ex As Exception
             ' An exception thrown before the result is set returns False. One thrown during the
             ' head office sync returns True, because the close was already committed.
+            Try
+                If myTrans IsNot Nothing Then myTrans.Rollback()
+            Catch
+            End Try
+            Try
+                If myTransStock IsNot Nothing Then myTransStock.Rollback()
+            Catch
+            End Try
+            If mySQLconn IsNot Nothing AndAlso mySQLconn.State = ConnectionState.Open Then mySQLconn.Close()
+            If mySQLStockconn IsNot Nothing AndAlso mySQLStockconn.State = ConnectionState.Open Then mySQLStockconn.Close()
             Call clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 
