@@ -12,7 +12,7 @@ Partial Public Class POSFunct
     Private Function ANNTRANSEndOfDayupdate(ByVal SQLTrans As MySqlTransaction) As Boolean
         ' mySQLRead serves every per-group sub-query in turn, and each use is closed before the
         ' next command.
-        Dim mySQLRead As MySqlDataReader
+        Dim mySQLRead As MySqlDataReader = Nothing
 
         Dim sUserC As String
         Dim iTillNo As Integer
@@ -1426,6 +1426,10 @@ Partial Public Class POSFunct
             ' default.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString,
                 Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, 8000)
+        Finally
+            If mySQLRead IsNot Nothing AndAlso Not mySQLRead.IsClosed Then mySQLRead.Close()
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
     End Function
