@@ -27,9 +27,8 @@ Partial Public Class POSFunct
                                         & "AND USERCASHUP.PAYMV <> '0' AND TILLM.CO = @CO AND TILLM.TILLNO = USERCASHUP.TILLNO", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
             ' Only cash-ups with PAYMV other than '0' and a matching TILLM till are archived. If
-            ' none qualify, zero rows count as failure, the step returns False and USERCASHUP is
-            ' not cleared.
-            If mySQLCmd.ExecuteNonQuery() = 0 Then
+            ' none qualify, nothing is archived and USERCASHUP is still cleared.
+            If mySQLCmd.ExecuteNonQuery() < 0 Then
                 clsTopMostMessageBox.Show("Updating of ANNTILLV table failed !!!", "UPDATING ANNUAL TILL FILE",
                                        MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Return False
@@ -74,6 +73,7 @@ Partial Public Class POSFunct
             mySQLconn.Close()
             EODLOGEndOfDayStart = True
         Catch ex As Exception
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
     End Function
