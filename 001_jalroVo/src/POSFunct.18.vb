@@ -80,6 +80,8 @@ Partial Public Class POSFunct
 
         'Purpose    : determine before printing size column titles if any size colors entered for the particular item and only print those that qty's have been entered for
 
+        Dim mydtr As MySqlDataReader = Nothing
+
         Try
 
             ' The caller's connection is used as it is and must already be open.
@@ -87,7 +89,7 @@ Partial Public Class POSFunct
             mySQLCmd.Parameters.AddWithValue("@CO", StkCo)
             mySQLCmd.Parameters.AddWithValue("@BARCODE", CodeEntered)
 
-            Dim mydtr As MySqlDataReader = mySQLCmd.ExecuteReader
+            mydtr = mySQLCmd.ExecuteReader
 
             While (mydtr.Read())
                 With mydtr
@@ -114,6 +116,7 @@ Partial Public Class POSFunct
             mydtr.Close()
 
         Catch myException As Exception
+            If mydtr IsNot Nothing Then mydtr.Close()
             clsTopMostMessageBox.Show("Error: " & myException.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 
@@ -297,6 +300,7 @@ Partial Public Class POSFunct
             ' for the caller.
             bError = True
             ErrorClose = True
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
         End Try
 
     End Function
