@@ -24,8 +24,6 @@ Partial Public Class POSFunct
 
         Try
 
-            mySQLCmd.Transaction = SQLTrans
-
             With grdSale
                 For iLine = 0 To .RowCount - 1
                     ' The type code is chosen from SalesType. A value outside these four cases
@@ -107,6 +105,7 @@ Partial Public Class POSFunct
                     mySQLCmd.Parameters.AddWithValue("@TILEITEM", .Item("TILEITEM", iLine).Value)
                     mySQLCmd.Parameters.AddWithValue("@SQMBOX", .Item("SQMBOX", iLine).Value)
                     mySQLCmd.Parameters.AddWithValue("@BOXES", .Item("BOXES", iLine).Value)
+                    mySQLCmd.Transaction = SQLTrans
                     If mySQLCmd.ExecuteNonQuery = 0 Then
                         clsTopMostMessageBox.Show("Updating of DBINVDT table failed !!!", "UPDATING TRANSACTION LINE DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                         Exit Function
@@ -159,8 +158,6 @@ Partial Public Class POSFunct
             dProfit = dGrandTotal - dVATTotal - dTotCostExcl
             dProfit = Format(dProfit, "0.00")
 
-            mySQLCmd.Transaction = SQLTrans
-
             mySQLCmd = New MySqlCommand("INSERT INTO DBINVHD (CO,TRANSNO,TTYPE,DBACC,DATE,TIME,USERC,TILLNO,TAXIND,DBNAME,STADDR1,STADDR2,STADDR3,STADDR4,CONTACT,TEL,FAX,CELL,EMAIL,VATNO,INVLINES,TOTINCL,COSTEXCL,COSTINCL,PROFIT,LINEDISCVAL,DOCDISCVAL,VATTOT,VATEXEMPT,PAID,ACCPERIOD,REF1,REF2,DELCODE,RETCODE,REPC,REPN,STKWH) VALUES(@CO,@TRANSNO,@TTYPE,@DBACC,@DATE,@TIME,@USERC,@TILLNO,@TAXIND,@DBNAME,@STADDR1,@STADDR2,@STADDR3,@STADDR4,@CONTACT,@TEL,@FAX,@CELL,@EMAIL,@VATNO,@INVLINES,@TOTINCL,@COSTEXCL,@COSTINCL,@PROFIT,@LINEDISCVAL,@DOCDISCVAL,@VATTOT,@VATEXEMPT,@PAID,@ACCPERIOD,@REF1,@REF2,@DELCODE,@RETCODE,@REPC,@REPN,@STKWH)", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", sDebCo & "")
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", sTransNo & "")
@@ -204,6 +201,7 @@ Partial Public Class POSFunct
             mySQLCmd.Parameters.AddWithValue("@REPC", sRepCode & "")
             mySQLCmd.Parameters.AddWithValue("@REPN", sRepName & "")
             mySQLCmd.Parameters.AddWithValue("@STKWH", sSalesWHouse & "")
+            mySQLCmd.Transaction = SQLTrans
             If mySQLCmd.ExecuteNonQuery = 0 Then
                 clsTopMostMessageBox.Show("Updating of DBINVHD table failed !!!", "UPDATING TRANSACTION HEADER DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
@@ -228,8 +226,6 @@ Partial Public Class POSFunct
         Dim sMatr As String
 
         Try
-
-            mySQLCmd.Transaction = SQLTrans
 
             With grdSale
                 For iLine = 0 To .RowCount - 1
@@ -303,6 +299,7 @@ Partial Public Class POSFunct
                     mySQLCmd.Parameters.AddWithValue("@BOXES", .Item("BOXES", iLine).Value)
                     ' Stops at the first row that reports zero rows affected, leaving any earlier
                     ' rows in the table.
+                    mySQLCmd.Transaction = SQLTrans
                     If mySQLCmd.ExecuteNonQuery = 0 Then
                         clsTopMostMessageBox.Show("Updating of DBINVDTTEMP table failed !!!", "UPDATING TRANSACTION LINE DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                         Exit Function
@@ -339,8 +336,6 @@ Partial Public Class POSFunct
             ' e.g. 115.00 - 15.00 - 60.00 = 40.00.
             dProfit = dGrandTotal - dVATTotal - dTotCostExcl
             dProfit = Format(dProfit, "0.00")
-
-            mySQLCmd.Transaction = SQLTrans
 
             mySQLCmd = New MySqlCommand("INSERT INTO DBINVHDTEMP (CO,TRANSNO,TTYPE,DBACC,DATE,TIME,USERC,TILLNO,TAXIND,DBNAME,STADDR1,STADDR2,STADDR3,STADDR4,CONTACT,TEL,FAX,CELL,EMAIL,VATNO,INVLINES,TOTINCL,COSTEXCL,COSTINCL,PROFIT,LINEDISCVAL,DOCDISCVAL,VATTOT,VATEXEMPT,PAID,ACCPERIOD,REF1,REF2,DELCODE,RETCODE,REPC,REPN,STKWH) VALUES(@CO,@TRANSNO,@TTYPE,@DBACC,@DATE,@TIME,@USERC,@TILLNO,@TAXIND,@DBNAME,@STADDR1,@STADDR2,@STADDR3,@STADDR4,@CONTACT,@TEL,@FAX,@CELL,@EMAIL,@VATNO,@INVLINES,@TOTINCL,@COSTEXCL,@COSTINCL,@PROFIT,@LINEDISCVAL,@DOCDISCVAL,@VATTOT,@VATEXEMPT,@PAID,@ACCPERIOD,@REF1,@REF2,@DELCODE,@RETCODE,@REPC,@REPN,@STKWH)", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", sDebCo & "")
@@ -383,6 +378,7 @@ Partial Public Class POSFunct
             mySQLCmd.Parameters.AddWithValue("@REPC", sRepCode & "")
             mySQLCmd.Parameters.AddWithValue("@REPN", sRepName & "")
             mySQLCmd.Parameters.AddWithValue("@STKWH", sSalesWHouse & "")
+            mySQLCmd.Transaction = SQLTrans
             If mySQLCmd.ExecuteNonQuery = 0 Then
                 clsTopMostMessageBox.Show("Updating of DBINVHDTEMP table failed !!!", "UPDATING TRANSACTION HEADER DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
