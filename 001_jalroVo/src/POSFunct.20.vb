@@ -168,13 +168,13 @@ Partial Public Class POSFunct
                                 .AddWithValue("@USERTIME", Format(Now, "HH:mm:ss"))
                                 .AddWithValue("@ACCPERIOD", If(GlbConst.gsSystemAccPeriod, ""))
                                 .AddWithValue("@ACCNO", If(sDebAccCode, ""))
-                                .AddWithValue("@SIZEC", If(sColCode, ""))
-                                .AddWithValue("@COLC", If(sSizeCode, ""))
+                                .AddWithValue("@SIZEC", If(sSizeCode, ""))
+                                .AddWithValue("@COLC", If(sColCode, ""))
                             End With
                             ' A zero row count counts as failure. The reader and the lookup
                             ' connection are closed before leaving, so the next call starts clean.
                             If mySQLCmd.ExecuteNonQuery = 0 Then
-                                clsTopMostMessageBox.Show("Updating of STKTRANS table failed !!!", "UPDATING STOCK ITEM : " & myReader3("LINKCODE") & " - " & myReader3("DESCR1"), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                clsTopMostMessageBox.Show("Updating of STKTRANS table failed !!!", "UPDATING STOCK ITEM : " & myReader3("LINKCODE").ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                                 myReader3.Close()
                                 mySQLconn2.Close()
                                 GoTo errExit
@@ -203,8 +203,8 @@ Partial Public Class POSFunct
                             .AddWithValue("@USERTIME", Format(Now, "HH:mm:ss"))
                             .AddWithValue("@ACCPERIOD", If(GlbConst.gsSystemAccPeriod, ""))
                             .AddWithValue("@ACCNO", If(sDebAccCode, ""))
-                            .AddWithValue("@SIZEC", If(sColCode, ""))
-                            .AddWithValue("@COLC", If(sSizeCode, ""))
+                            .AddWithValue("@SIZEC", If(sSizeCode, ""))
+                            .AddWithValue("@COLC", If(sColCode, ""))
                         End With
                         If mySQLCmd.ExecuteNonQuery = 0 Then
                             clsTopMostMessageBox.Show("Updating of STKTRANS table failed !!!", "UPDATING STOCK ITEM : " & grdSale.Item("CODE", iCnt).Value & " - " & grdSale.Item("DESCR1", iCnt).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -222,6 +222,8 @@ Partial Public Class POSFunct
         Catch Expr As Exception
             clsTopMostMessageBox.Show("Error: " & Expr.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
+            If myReader3 IsNot Nothing AndAlso Not myReader3.IsClosed Then myReader3.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
 ' The error paths land here without setting a result, so the function returns False.
