@@ -19,6 +19,7 @@ Partial Public Class POSFunct
     Private Function DBMASTDebtorSaleRetPaymRefundupdate(ByVal SQLTrans As MySqlTransaction, ByVal SalesType As SalesTrans) As Boolean
         Dim dDSALESEXCL As Double
         Dim dTemp As Double
+        Dim mySQLconnAlloc As MySqlConnection = Nothing
         Try
             ' VAT-exclusive amount used for every sales total. A grand total of 115 with VAT of 15
             ' posts 100.
@@ -31,22 +32,22 @@ Partial Public Class POSFunct
                 ' Sales and cost totals still grow by the full exclusive amounts.
                 Case SalesTrans.DebCashSale
                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                 "CURR = (CURR + '" & dDebAmntCrAlloc.ToString & "'), " &
-                                                 "CBAL = (CBAL + '" & dDebAmntCrAlloc.ToString & "'), " &
-                                                 "DSALESEXCL = (DSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "WSALESEXCL = (WSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "MSALESEXCL = (MSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "QSALESEXCL = (QSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "YSALESEXCL = (YSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "7DSALESEXCL = (7DSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "TSALESEXCL = (TSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
-                                                 "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
-                                                 "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
+                                                 "CURR = (CURR + '" & dDebAmntCrAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "CBAL = (CBAL + '" & dDebAmntCrAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "DSALESEXCL = (DSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WSALESEXCL = (WSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MSALESEXCL = (MSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QSALESEXCL = (QSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YSALESEXCL = (YSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DSALESEXCL = (7DSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TSALESEXCL = (TSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
                                                  "LASTSOLD = '" & Format$(Today, "yyyy-MM-dd") & "' " &
                                                  "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
@@ -62,20 +63,20 @@ Partial Public Class POSFunct
                 ' LASTSOLD are left unchanged.
                 Case SalesTrans.DebCashRet
                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET  " &
-                                                 "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                 "WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                 "MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                 "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                 "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                 "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                 "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostExcl.ToString & "') " &
+                                                 "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                  "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -88,24 +89,24 @@ Partial Public Class POSFunct
                 ' OITEMNONINV, so new debt always lands in the current bucket.
                 Case SalesTrans.DebAccSale
                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                 "CURR = (CURR + '" & dGrandTotal.ToString & "'), " &
-                                                 "CBAL = (CBAL + '" & dGrandTotal.ToString & "'), " &
-                                                 "DSALESEXCL = (DSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "WSALESEXCL = (WSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "MSALESEXCL = (MSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "QSALESEXCL = (QSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "YSALESEXCL = (YSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "7DSALESEXCL = (7DSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "TSALESEXCL = (TSALESEXCL +  '" & dDSALESEXCL.ToString & "'), " &
-                                                 "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostExcl.ToString & "'), " &
-                                                 "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
-                                                 "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
-                                                 "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostExcl.ToString & "'), " &
+                                                 "CURR = (CURR + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "CBAL = (CBAL + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "DSALESEXCL = (DSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WSALESEXCL = (WSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MSALESEXCL = (MSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QSALESEXCL = (QSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YSALESEXCL = (YSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DSALESEXCL = (7DSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TSALESEXCL = (TSALESEXCL +  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                 "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
                                                  "LASTSOLD = '" & Format$(Today, "yyyy-MM-dd") & "', " &
-                                                 "OITEMNONINV = (OITEMNONINV + '" & dGrandTotal.ToString & "') " &
+                                                 "OITEMNONINV = (OITEMNONINV + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                  "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -122,7 +123,7 @@ Partial Public Class POSFunct
                     If SalesType = SalesTrans.DebPaym Then
                         ' LASTPAID takes the transaction date, whereas sales stamp LASTSOLD with
                         ' today's date.
-                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET LASTPAID = '" & Format$(dTransDate, "yyyy-MM-dd") & "', LPAIDAMNT = '" & dGrandTotal.ToString & "', PAIDMTD = (PAIDMTD + '" & dGrandTotal.ToString & "'), OITEMUNALLOC = (OITEMUNALLOC + '" & dGrandTotal.ToString & "')  WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
+                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET LASTPAID = '" & Format$(dTransDate, "yyyy-MM-dd") & "', LPAIDAMNT = '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "', PAIDMTD = (PAIDMTD + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), OITEMUNALLOC = (OITEMUNALLOC + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "')  WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                         mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                         mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
                         If mySQLCmd.ExecuteNonQuery = 0 Then
@@ -131,7 +132,7 @@ Partial Public Class POSFunct
                         End If
                     End If
                     If SalesType = SalesTrans.DebAccRet Then
-                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET OITEMUNALLOC = (OITEMUNALLOC + '" & dGrandTotal.ToString & "')  WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
+                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET OITEMUNALLOC = (OITEMUNALLOC + '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "')  WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                         mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                         mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
                         If mySQLCmd.ExecuteNonQuery = 0 Then
@@ -142,33 +143,35 @@ Partial Public Class POSFunct
 
                     ' CBAL drops by the full grand total, while each bucket drops by its own
                     ' allocation field. The caller must set dDebCurrAlloc through
-                    ' dDeb180DaysOverAlloc before calling. This statement also reduces the sales
-                    ' and cost totals, for payments as well as for returns.
+                    ' dDeb180DaysOverAlloc before calling. For returns only, this statement also
+                    ' reduces the sales and cost totals.
                     If sDebBalAgeing = "M" Then
+                        Dim dCostExcl As Double = dTotCostExcl
+                        If SalesType = SalesTrans.DebPaym Then dDSALESEXCL = 0 : dCostExcl = 0
                         mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                    "CURR = (CURR -  '" & dDebCurrAlloc.ToString & "'), " &
-                                                    "D030 = (D030 -  '" & dDeb30DaysAlloc.ToString & "'), " &
-                                                    "D060 = (D060 -  '" & dDeb60DaysAlloc.ToString & "'), " &
-                                                    "D090 = (D090 -  '" & dDeb90DaysAlloc.ToString & "'), " &
-                                                    "D120 = (D120 -  '" & dDeb120DaysAlloc.ToString & "'), " &
-                                                    "D150 = (D150 -  '" & dDeb150DaysAlloc.ToString & "'), " &
-                                                    "D180 = (D180 -  '" & dDeb180DaysAlloc.ToString & "'), " &
-                                                    "D180OVER = (D180OVER -  '" & dDeb180DaysOverAlloc.ToString & "'), " &
-                                                    "CBAL = (CBAL -  '" & dGrandTotal.ToString & "'), " &
-                                                    "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                    "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                    "WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                    "MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                    "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                    "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                    "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                    "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostExcl.ToString & "') " &
+                                                    "CURR = (CURR -  '" & dDebCurrAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D030 = (D030 -  '" & dDeb30DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D060 = (D060 -  '" & dDeb60DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D090 = (D090 -  '" & dDeb90DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D120 = (D120 -  '" & dDeb120DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D150 = (D150 -  '" & dDeb150DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D180 = (D180 -  '" & dDeb180DaysAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "D180OVER = (D180OVER -  '" & dDeb180DaysOverAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "CBAL = (CBAL -  '" & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "DCOSTEXCL = (DCOSTEXCL -  '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "WCOSTEXCL = (WCOSTEXCL -  '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "MCOSTEXCL = (MCOSTEXCL -  '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "QCOSTEXCL = (QCOSTEXCL -  '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "YCOSTEXCL = (YCOSTEXCL - '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "7DCOSTEXCL = (7DCOSTEXCL - '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                    "TCOSTEXCL = (TCOSTEXCL - '" & dCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                     "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                         mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                         mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -183,32 +186,33 @@ Partial Public Class POSFunct
                         ' Ageing figures are read on a second connection because Connector/NET
                         ' allows only one open data reader per connection, and the bucket updates
                         ' inside the read loop still run on mySQLconn.
-                        Dim mySQLconnAlloc As New MySqlConnection(GlbConst.gsmySQLConnectString)
+                        mySQLconnAlloc = New MySqlConnection(GlbConst.gsmySQLConnectString)
                         mySQLconnAlloc.Open()
 
                         ' In the accumulative branch only a return reverses sales and cost totals.
                         ' A payment changes only the balance and the buckets.
                         If SalesType = SalesTrans.DebAccRet Then
                             mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                        "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString & "'), " &
-                                                        "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                        "WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                        "MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                        "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostExcl.ToString & "'), " &
-                                                        "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                        "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostExcl.ToString & "'), " &
-                                                        "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostExcl.ToString & "') " &
+                                                        "DSALESEXCL = (DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "WSALESEXCL = (WSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "MSALESEXCL = (MSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "QSALESEXCL = (QSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "YSALESEXCL = (YSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "7DSALESEXCL = (7DSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "TSALESEXCL = (TSALESEXCL -  '" & dDSALESEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                        "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                         "WHERE CO = @CO AND DBACC = @DBACC", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                             mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
                             If mySQLCmd.ExecuteNonQuery = 0 Then
                                 clsTopMostMessageBox.Show("Updating of DBMAST table failed !!!", "UPDATING DEBTOR MASTER FILE", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                mySQLconnAlloc.Close()
                                 Return False
                             End If
                         End If
@@ -242,8 +246,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D180OVER = (D180OVER -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D180OVER = (D180OVER -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -273,8 +277,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D180 = (D180 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D180 = (D180 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -301,8 +305,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D150 = (D150 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D150 = (D150 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -329,8 +333,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D120 = (D120 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D120 = (D120 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -357,8 +361,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D090 = (D090 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D090 = (D090 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -385,8 +389,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D060 = (D060 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D060 = (D060 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -413,8 +417,8 @@ Partial Public Class POSFunct
                                         dTemp = dTemp - dAlloc
                                     End If
                                     mySQLCmd = New MySQLCommand("UPDATE DBMAST SET " &
-                                                                "D030 = (D030 -  '" & dAlloc.ToString & "'), " &
-                                                                "CBAL = (CBAL -  '" & dAlloc.ToString & "') " &
+                                                                "D030 = (D030 -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), " &
+                                                                "CBAL = (CBAL -  '" & dAlloc.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') " &
                                                                 "WHERE CO = @CO AND DBACC = @DBACC ", mySQLconn)
                                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
@@ -443,7 +447,7 @@ Partial Public Class POSFunct
                         ' floor. For a credit of 500 against buckets holding 300 in total, CURR
                         ' and CBAL both drop by 200 here. The CURR value read by the SELECT is not
                         ' consulted.
-                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET CURR = (CURR -  '" & dTemp.ToString & "'), CBAL = (CBAL -  '" & dTemp.ToString & "') WHERE CO = @CO AND DBACC = @DBACC", mySQLconn)
+                        mySQLCmd = New MySQLCommand("UPDATE DBMAST SET CURR = (CURR -  '" & dTemp.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'), CBAL = (CBAL -  '" & dTemp.ToString(System.Globalization.CultureInfo.InvariantCulture) & "') WHERE CO = @CO AND DBACC = @DBACC", mySQLconn)
                         mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                         mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
                         If mySQLCmd.ExecuteNonQuery = 0 Then
@@ -462,6 +466,7 @@ Partial Public Class POSFunct
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
+            If mySQLconnAlloc IsNot Nothing Then mySQLconnAlloc.Close()
         End Try
     End Function
 #End Region
@@ -536,6 +541,13 @@ Partial Public Class POSFunct
             ' Shows the error and sets bError, and the function returns False by default.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
+            If SQLTrans IsNot Nothing Then
+                Try
+                    SQLTrans.Rollback()
+                Catch
+                End Try
+                mySQLconn.Close()
+            End If
         End Try
     End Function
 #End Region
