@@ -14,8 +14,8 @@ Partial Public Class POSFunct
 
         Dim objGlbFunctions As New GlbFunct
 
-        Dim SQLTrans As MySql.Data.MySqlClient.MySqlTransaction
-        Dim StockSQLTrans As MySql.Data.MySqlClient.MySqlTransaction
+        Dim SQLTrans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
+        Dim StockSQLTrans As MySql.Data.MySqlClient.MySqlTransaction = Nothing
         Dim bSalesOrderData As Boolean
 
         'remove the single invert commas as single invert commas will give an error.
@@ -186,6 +186,13 @@ Partial Public Class POSFunct
 
         Catch excep As Exception
             ' An exception shows its message and returns False with bError set.
+            Try
+                If SQLTrans IsNot Nothing Then SQLTrans.Rollback()
+                If StockSQLTrans IsNot Nothing Then StockSQLTrans.Rollback()
+            Catch
+            End Try
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            If mySQLStockconn IsNot Nothing Then mySQLStockconn.Close()
             Call clsTopMostMessageBox.Show("Error: " & excep.Message, _
                                          "Error Number: " & Err.Number.ToString(), _
                                          MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -559,7 +566,7 @@ Partial Public Class POSFunct
         Dim sSaleItemBarcode As String = ""
         Dim iLineNo As Single
         Dim iRowCount As Integer
-        Dim mySQLDataReader As MySql.Data.MySqlClient.MySqlDataReader
+        Dim mySQLDataReader As MySql.Data.MySqlClient.MySqlDataReader = Nothing
 
         'ITEM RELATED FIELDS
         Dim dItemOrdQty As Double
@@ -690,6 +697,7 @@ Partial Public Class POSFunct
                     ' False.
                     If mySQLCmd.ExecuteNonQuery = 0 Then
                         Call clsTopMostMessageBox.Show("Updating of DBSALESORDDT table failed !!!", "UPDATING TRANSACTION LINE DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                        mySQLconn2.Close()
                         Exit Function
                     End If
 
@@ -705,6 +713,7 @@ Partial Public Class POSFunct
                     If mySQLCmd.ExecuteNonQuery = 0 Then
                         Call clsTopMostMessageBox.Show("Updating of STKMAST table failed !!!", "UPDATING STOCK ITEM : " + grdSale.Item("CODE", iRowCount).Value + _
                                                         " - " + grdSale.Item("DESCR1", iRowCount).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                        mySQLconn2.Close()
                         Exit Function
                     End If
 
@@ -724,6 +733,7 @@ Partial Public Class POSFunct
                         If mySQLCmd.ExecuteNonQuery = 0 Then
                             Call clsTopMostMessageBox.Show("Updating of STKMASTMATRIX table failed !!!", "UPDATING STOCK ITEM : " + grdSale.Item("CODE", iRowCount).Value + _
                                                             " - " + grdSale.Item("DESCR1", iRowCount).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                            mySQLconn2.Close()
                             Exit Function
                         End If
                     End If
@@ -735,6 +745,8 @@ Partial Public Class POSFunct
             Return True
 
         Catch excep As Exception
+            If mySQLDataReader IsNot Nothing AndAlso Not mySQLDataReader.IsClosed Then mySQLDataReader.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             Call clsTopMostMessageBox.Show("Error: " & excep.Message, _
                                          "Error Number: " & Err.Number.ToString(), _
                                          MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
