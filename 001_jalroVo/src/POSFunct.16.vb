@@ -320,8 +320,8 @@ Partial Public Class POSFunct
 
                             'WRITE CS
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD,PAYMV,HEADCOUNT,INVCOUNT,NONBANKING)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'CS'," & dAMOUNTINCL.ToString & "," &
-                                                        dCOSTEXCL.ToString & "," & dCOSTINCL.ToString & "," & dPROFIT.ToString & "," & dVAT.ToString & "," & dVATEXEMPT.ToString & "," & dDISC.ToString & ",@ACCPERIOD," & dANNCSSALEQTY.ToString & "," & iAnnTransHD.ToString & "," & iAnnTransCSHD.ToString & "," & dPayNonBnk.ToString & ")", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'CS'," & dAMOUNTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & dANNCSSALEQTY.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & iAnnTransHD.ToString & "," & iAnnTransCSHD.ToString & "," & dPayNonBnk.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")", mySQLconn)
                             ' CO, USERC and ACCPERIOD are bound as parameters, and every row takes
                             ' gsSystemAccPeriod rather than the ACCPERIOD of its DTRANS lines.
                             ' DATE holds the group's day, while EODDATE comes from dTransDate.
@@ -345,8 +345,8 @@ Partial Public Class POSFunct
                             ' CR rows carry HEADCOUNT from the CR lines, but no payment, invoice,
                             ' non-banking or TOTEXPORT figures.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD,HEADCOUNT)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'CR'," & dANNCRTOTINCL.ToString & "," &
-                                                        dANNCRCOSTEXCL.ToString & "," & dANNCRCOSTINCL.ToString & "," & dANNCRPROFIT.ToString & "," & dANNCRVAT.ToString & "," & dANNCRVATEXEMPT.ToString & "," & dANNCRDISC.ToString & ",@ACCPERIOD," & iAnnTransCRHD.ToString & ")", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'CR'," & dANNCRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNCRCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransCRHD.ToString & ")", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -361,7 +361,7 @@ Partial Public Class POSFunct
                             ' TD, SDIS, DJD, DAP, DPR, DPA, LS, LP, LE and LR rows store only
                             ' TOTINCL. Their other ANNTRANS columns take the table's defaults.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'TD'," & dANNTDTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'TD'," & dANNTDTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -375,7 +375,7 @@ Partial Public Class POSFunct
                         'SALES DISCOUNTS
                         If dANNSDISTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'SDIS'," & dANNSDISTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'SDIS'," & dANNSDISTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -389,7 +389,7 @@ Partial Public Class POSFunct
                         'DOCUMENT JOURNAL DISCOUNTS
                         If dANNDJDTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DJD'," & dANNDJDTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DJD'," & dANNDJDTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -405,8 +405,8 @@ Partial Public Class POSFunct
                             ' The DAS nett total, the sum of lines with TAXC and TAXIND both 'Z',
                             ' is written to TOTEXPORT. DAS rows carry no HEADCOUNT.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAS'," & dANNDASTOTINCL.ToString & "," &
-                                                        dANNDASCOSTEXCL.ToString & "," & dANNDASCOSTINCL.ToString & "," & dANNDASPROFIT.ToString & "," & dANNDASVAT.ToString & "," & dANNDASVATEXEMPT.ToString & "," & dANNDASAMOUNTNETT.ToString & "," & dANNDASDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAS'," & dANNDASTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNDASCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -419,8 +419,8 @@ Partial Public Class POSFunct
                         'WRITE DAR TO ANNTRANS
                         If dANNDARTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD)  " &
-                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAR'," & dANNDARTOTINCL.ToString & "," &
-                                                        dANNDARCOSTEXCL.ToString & "," & dANNDARCOSTINCL.ToString & "," & dANNDARPROFIT.ToString & "," & dANNDARVAT.ToString & "," & dANNDARVATEXEMPT.ToString & "," & dANNDARAMOUNTNETT.ToString & "," & dANNDARDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAR'," & dANNDARTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNDARCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -467,8 +467,8 @@ Partial Public Class POSFunct
                             ' lines. INVCOUNT comes from the distinct DCS transaction count read
                             ' just above.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,HEADCOUNT,INVCOUNT,NONBANKING)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DCS'," & dANNDCSTOTINCL.ToString & "," &
-                                                        dANNDCSCOSTEXCL.ToString & "," & dANNDCSCOSTINCL.ToString & "," & dANNDCSPROFIT.ToString & "," & dANNDCSVAT.ToString & "," & dANNDCSVATEXEMPT.ToString & "," & dANNDCSAMOUNTNETT.ToString & "," & dANNDCSDISC.ToString & ",@ACCPERIOD," & iAnnTransDBHD.ToString & "," & iAnnTransDBCSHD.ToString & "," & dPayNonBnk.ToString & ")", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DCS'," & dANNDCSTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNDCSCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransDBHD.ToString & "," & iAnnTransDBCSHD.ToString & "," & dPayNonBnk.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -484,8 +484,8 @@ Partial Public Class POSFunct
                             ' DCR HEADCOUNT comes from iAnnTransDCRHD. Costs and discount were
                             ' negated above, as for CR.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,HEADCOUNT)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DCR'," & dANNDCRTOTINCL.ToString & "," &
-                                                        dANNDCRCOSTEXCL.ToString & "," & dANNDCRCOSTINCL.ToString & "," & dANNDCRPROFIT.ToString & "," & dANNDCRVAT.ToString & "," & dANNDCRVATEXEMPT.ToString & "," & dANNDCRAMOUNTNETT.ToString & "," & dANNDCRDISC.ToString & ",@ACCPERIOD," & iAnnTransDCRHD.ToString & ")", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DCR'," & dANNDCRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNDCRCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransDCRHD.ToString & ")", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -499,7 +499,7 @@ Partial Public Class POSFunct
                         'WRITE DAP to ANNTRANS
                         If dANNDAPTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAP'," & dANNDAPTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAP'," & dANNDAPTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -513,7 +513,7 @@ Partial Public Class POSFunct
                         'WRITE DPR to ANNTRANS
                         If dANNDPRTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DPR'," & dANNDPRTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DPR'," & dANNDPRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -527,7 +527,7 @@ Partial Public Class POSFunct
                         'WRITE DPA to ANNTRANS
                         If dANNDPATOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DPA'," & dANNDPATOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DPA'," & dANNDPATOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -541,7 +541,7 @@ Partial Public Class POSFunct
                         'LOAN SETTLEMENT
                         If dANNLSTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LS'," & dANNLSTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LS'," & dANNLSTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -557,7 +557,7 @@ Partial Public Class POSFunct
                             ' LP holds the totals of DTRANS rows with TTYPE 'P5', so the stored
                             ' type name differs from the source type.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LP'," & dANNLPTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LP'," & dANNLPTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -571,7 +571,7 @@ Partial Public Class POSFunct
                         'LOAN EXPENSES
                         If dANNLETOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LE'," & dANNLETOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LE'," & dANNLETOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -585,7 +585,7 @@ Partial Public Class POSFunct
                         'LOAN REPAYMENTS
                         If dANNLRTOTINCL <> 0 Then
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LR'," & dANNLRTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LR'," & dANNLRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -601,8 +601,8 @@ Partial Public Class POSFunct
                             ' LPU costs and discounts were summed with Math.Abs(QTY) and are
                             ' stored without negation. LPU rows have no TOTEXPORT or HEADCOUNT.
                             mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD)  " &
-                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LPU'," & dANNLPUTOTINCL.ToString & "," &
-                                                        dANNLPUCOSTEXCL.ToString & "," & dANNLPUCOSTINCL.ToString & "," & dANNLPUPROFIT.ToString & "," & dANNLPUVAT.ToString & "," & dANNLPUVATEXEMPT.ToString & "," & dANNLPUDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LPU'," & dANNLPUTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                                        dANNLPUCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                             mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1071,8 +1071,8 @@ Partial Public Class POSFunct
 
                 'WRITE CS
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD,PAYMV,HEADCOUNT,INVCOUNT,NONBANKING)  " &
-                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'CS'," & dAMOUNTINCL.ToString & "," &
-                                        dCOSTEXCL.ToString & "," & dCOSTINCL.ToString & "," & dPROFIT.ToString & "," & dVAT.ToString & "," & dVATEXEMPT.ToString & "," & dDISC.ToString & ",@ACCPERIOD," & dANNCSSALEQTY.ToString & "," & iAnnTransHD.ToString & "," & iAnnTransCSHD.ToString & "," & dPayNonBnk.ToString & ")", mySQLconn)
+                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'CS'," & dAMOUNTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                        dCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & dANNCSSALEQTY.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & iAnnTransHD.ToString & "," & iAnnTransCSHD.ToString & "," & dPayNonBnk.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1086,8 +1086,8 @@ Partial Public Class POSFunct
             'WRITE CR TO ANNTRANS
             If dANNCRTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD,HEADCOUNT)  " &
-                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'CR'," & dANNCRTOTINCL.ToString & "," &
-                                        dANNCRCOSTEXCL.ToString & "," & dANNCRCOSTINCL.ToString & "," & dANNCRPROFIT.ToString & "," & dANNCRVAT.ToString & "," & dANNCRVATEXEMPT.ToString & "," & dANNCRDISC.ToString & ",@ACCPERIOD," & iAnnTransCRHD.ToString & ")", mySQLconn)
+                                        "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'CR'," & dANNCRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                        dANNCRCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNCRDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransCRHD.ToString & ")", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1100,7 +1100,7 @@ Partial Public Class POSFunct
             'TD
             If dANNTDTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'TD'," & dANNTDTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'TD'," & dANNTDTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1114,7 +1114,7 @@ Partial Public Class POSFunct
             'SALES DISCOUNTS
             If dANNSDISTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'SDIS'," & dANNSDISTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'SDIS'," & dANNSDISTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1128,7 +1128,7 @@ Partial Public Class POSFunct
             'DOCUMENT JOURNAL DISCOUNTS
             If dANNDJDTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DJD'," & dANNDJDTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DJD'," & dANNDJDTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1142,8 +1142,8 @@ Partial Public Class POSFunct
             'WRITE DAS TO ANNTRANS
             If dANNDASTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAS'," & dANNDASTOTINCL.ToString & "," &
-                                            dANNDASCOSTEXCL.ToString & "," & dANNDASCOSTINCL.ToString & "," & dANNDASPROFIT.ToString & "," & dANNDASVAT.ToString & "," & dANNDASVATEXEMPT.ToString & "," & dANNDASAMOUNTNETT.ToString & "," & dANNDASDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAS'," & dANNDASTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                            dANNDASCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDASDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1156,8 +1156,8 @@ Partial Public Class POSFunct
             'WRITE DAR TO ANNTRANS
             If dANNDARTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD)  " &
-                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAR'," & dANNDARTOTINCL.ToString & "," &
-                                            dANNDARCOSTEXCL.ToString & "," & dANNDARCOSTINCL.ToString & "," & dANNDARPROFIT.ToString & "," & dANNDARVAT.ToString & "," & dANNDARVATEXEMPT.ToString & "," & dANNDARAMOUNTNETT.ToString & "," & dANNDARDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAR'," & dANNDARTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                            dANNDARCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDARDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1197,8 +1197,8 @@ Partial Public Class POSFunct
                 mySQLRead.Close()
 
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,HEADCOUNT,INVCOUNT,NONBANKING)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DCS'," & dANNDCSTOTINCL.ToString & "," &
-                                            dANNDCSCOSTEXCL.ToString & "," & dANNDCSCOSTINCL.ToString & "," & dANNDCSPROFIT.ToString & "," & dANNDCSVAT.ToString & "," & dANNDCSVATEXEMPT.ToString & "," & dANNDCSAMOUNTNETT.ToString & "," & dANNDCSDISC.ToString & ",@ACCPERIOD," & iAnnTransDBHD.ToString & "," & iAnnTransDBCSHD.ToString & "," & dPayNonBnk.ToString & ")", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DCS'," & dANNDCSTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                            dANNDCSCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCSDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransDBHD.ToString & "," & iAnnTransDBCSHD.ToString & "," & dPayNonBnk.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1212,8 +1212,8 @@ Partial Public Class POSFunct
             'WRITE DCR TO ANNTRANS
             If dANNDCRTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,HEADCOUNT)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DCR'," & dANNDCRTOTINCL.ToString & "," &
-                                            dANNDCRCOSTEXCL.ToString & "," & dANNDCRCOSTINCL.ToString & "," & dANNDCRPROFIT.ToString & "," & dANNDCRVAT.ToString & "," & dANNDCRVATEXEMPT.ToString & "," & dANNDCRAMOUNTNETT.ToString & "," & dANNDCRDISC.ToString & ",@ACCPERIOD," & iAnnTransDCRHD.ToString & ")", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DCR'," & dANNDCRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                            dANNDCRCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRAMOUNTNETT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNDCRDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD," & iAnnTransDCRHD.ToString & ")", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1227,7 +1227,7 @@ Partial Public Class POSFunct
             'WRITE DAP to ANNTRANS
             If dANNDAPTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DAP'," & dANNDAPTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DAP'," & dANNDAPTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1241,7 +1241,7 @@ Partial Public Class POSFunct
             'WRITE DPR to ANNTRANS
             If dANNDPRTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DPR'," & dANNDPRTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DPR'," & dANNDPRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1255,7 +1255,7 @@ Partial Public Class POSFunct
             'WRITE DPA to ANNTRANS
             If dANNDPATOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'DPA'," & dANNDPATOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'DPA'," & dANNDPATOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1269,7 +1269,7 @@ Partial Public Class POSFunct
             'LOAN SETTLEMENT
             If dANNLSTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                    "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LS'," & dANNLSTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                    "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LS'," & dANNLSTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1283,7 +1283,7 @@ Partial Public Class POSFunct
             'LOAN SUBSIDY
             If dANNLPTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LP'," & dANNLPTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LP'," & dANNLPTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1297,7 +1297,7 @@ Partial Public Class POSFunct
             'LOAN EXPENSES
             If dANNLETOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LE'," & dANNLETOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LE'," & dANNLETOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1311,7 +1311,7 @@ Partial Public Class POSFunct
             'LOAN REPAYMENTS
             If dANNLRTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,ACCPERIOD)  " &
-                                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LR'," & dANNLRTOTINCL.ToString & ",@ACCPERIOD)", mySQLconn)
+                                "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LR'," & dANNLRTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
@@ -1325,8 +1325,8 @@ Partial Public Class POSFunct
             'WRITE LPU TO ANNTRANS
             If dANNLPUTOTINCL <> 0 Then
                 mySQLCmd = New MySqlCommand("INSERT INTO ANNTRANS (CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTDISC,ACCPERIOD)  " &
-                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString & ",@USERC," & iPreviousTillNo.ToString & ",'LPU'," & dANNLPUTOTINCL.ToString & "," &
-                                            dANNLPUCOSTEXCL.ToString & "," & dANNLPUCOSTINCL.ToString & "," & dANNLPUPROFIT.ToString & "," & dANNLPUVAT.ToString & "," & dANNLPUVATEXEMPT.ToString & "," & dANNLPUDISC.ToString & ",@ACCPERIOD)", mySQLconn)
+                                            "VALUES(@CO,'" & Format(dPreviousCUDate, "yyyy-MM-dd") & "','" & Format(dTransDate, "yyyy-MM-dd") & "'," & dANNEODNo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@USERC," & iPreviousTillNo.ToString & ",'LPU'," & dANNLPUTOTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," &
+                                            dANNLPUCOSTEXCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUCOSTINCL.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUPROFIT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUVAT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUVATEXEMPT.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & dANNLPUDISC.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",@ACCPERIOD)", mySQLconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@USERC", sSysPreviousUser)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)

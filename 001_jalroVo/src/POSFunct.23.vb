@@ -21,10 +21,9 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
                 mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sQuoteTransNo, ""))
                 mySQLCmd.Parameters.AddWithValue("@DBACC", If(sDebAccCode, ""))
+                mySQLCmd.Transaction = SQLTrans
                 mySQLCmd.ExecuteNonQuery()
             End If
-
-            mySQLCmd.Transaction = SQLTrans
 
             Dim iCounter As Integer
             Dim sStkMatrix As String
@@ -103,10 +102,10 @@ Partial Public Class POSFunct
                                                                 & "@STKWH," _
                                                                 & "@PRINTBOLD," _
                                                                 & "@DISCTYPE," _
-                                                                & dDiscPerct.ToString & "," _
+                                                                & dDiscPerct.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
                                                                 & "@TILEITEM," _
                                                                 & "@SQMBOX," _
-                                                                & "@BOXES)", mySQLconn)
+                                                                & "@BOXES)", mySQLconn, SQLTrans)
                         mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
                         ' Lines are written under sTransNo, but the Edit and Delete removals match
                         ' on sQuoteTransNo. An edit replaces the old lines only when both hold the
@@ -169,7 +168,7 @@ Partial Public Class POSFunct
                     Next
 
                 Case ActionType.Delete
-                    mySQLCmd = New MySqlCommand("DELETE FROM DBQUOTEDT " & "WHERE CO = @CO " & "AND TRANSNO = @TRANSNO " & "AND DBACC = @DBACC AND TTYPE = 'DBQ'", mySQLconn)
+                    mySQLCmd = New MySqlCommand("DELETE FROM DBQUOTEDT " & "WHERE CO = @CO " & "AND TRANSNO = @TRANSNO " & "AND DBACC = @DBACC AND TTYPE = 'DBQ'", mySQLconn, SQLTrans)
                     mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
                     mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sQuoteTransNo, ""))
                     mySQLCmd.Parameters.AddWithValue("@DBACC", If(sDebAccCode, ""))
@@ -209,7 +208,6 @@ Partial Public Class POSFunct
             dTotProfit = dGrandTotal - dVATTotal - dTotCostExcl
             dTotProfit = Format(dTotProfit, "0.00")
 
-            mySQLCmd.Transaction = SQLTrans
             Select Case ActType
                 Case ActionType.Add, ActionType.Split
                     ' Add and Split insert the same header. TRANSNO2 is always '0' and TTYPE
@@ -248,12 +246,12 @@ Partial Public Class POSFunct
                                                                        & "@EMAIL," _
                                                                        & "@VATNO," _
                                                                        & iTotInvLines.ToString & "," _
-                                                                       & dGrandTotal.ToString & "," _
-                                                                       & dTotCostExcl.ToString & "," _
-                                                                       & dTotCostIncl.ToString & ", " _
-                                                                       & dTotProfit.ToString & "," _
-                                                                       & dLineDiscTotal.ToString & "," _
-                                                                       & dVATTotal.ToString & "," _
+                                                                       & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
+                                                                       & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
+                                                                       & dTotCostIncl.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                                                       & dTotProfit.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
+                                                                       & dLineDiscTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
+                                                                       & dVATTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," _
                                                                        & "@ACCPERIOD," _
                                                                        & "@REF1," _
                                                                        & "@REF2," _
@@ -312,12 +310,12 @@ Partial Public Class POSFunct
          & "EMAIL = @EMAIL, " _
          & "VATNO = @VATNO, " _
                                               & "ORDLINES = " & iTotInvLines.ToString & ", " _
-                                              & "TOTINCL = " & dGrandTotal.ToString & ", " _
-                                              & "COSTEXCL = " & dTotCostExcl.ToString & ", " _
-                                              & "COSTINCL = " & dTotCostIncl.ToString & ", " _
-                                              & "PROFIT = " & dTotProfit.ToString & ", " _
-                                              & "DISCTOT = " & dLineDiscTotal.ToString & ", " _
-                                              & "VATTOT = " & dVATTotal.ToString & ", " _
+                                              & "TOTINCL = " & dGrandTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                              & "COSTEXCL = " & dTotCostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                              & "COSTINCL = " & dTotCostIncl.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                              & "PROFIT = " & dTotProfit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                              & "DISCTOT = " & dLineDiscTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
+                                              & "VATTOT = " & dVATTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " _
                                               & "ACCPERIOD = @ACCPERIOD, " _
                                               & "REF1 = @REF1, " _
                                               & "REF2 = @REF2, " _
@@ -372,6 +370,7 @@ Partial Public Class POSFunct
 
             ' Zero rows affected is reported for every action. An Edit whose old order number
             ' matches no row, or a Delete of a missing order, returns False.
+            mySQLCmd.Transaction = SQLTrans
             If mySQLCmd.ExecuteNonQuery = 0 Then
                 clsTopMostMessageBox.Show("Updating of DBSALESORDHD table failed !!!", "UPDATING TRANSACTION HEADER DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
