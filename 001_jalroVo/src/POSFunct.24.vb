@@ -20,10 +20,10 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                 mySQLCmd.Parameters.AddWithValue("@TRANSNO", sSalesOrdTransNo)
                 mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
+                mySQLCmd.Transaction = SQLTrans
                 mySQLCmd.ExecuteNonQuery()
             End If
 
-            mySQLCmd.Transaction = SQLTrans
 
             Select Case ActType
 
@@ -152,6 +152,7 @@ Partial Public Class POSFunct
                             .AddWithValue("@SQMBOX", grdSale.Item("SQMBOX", i).Value.ToString)
                             .AddWithValue("@BOXES", grdSale.Item("BOXES", i).Value.ToString)
                         End With
+                        mySQLCmd.Transaction = SQLTrans
 
                         ' Each line's cost times quantity is rounded to 2 decimals before it is
                         ' added. For example, 3.333 x 3 = 9.999 adds 10.00. These totals are not
@@ -175,6 +176,7 @@ Partial Public Class POSFunct
                     mySQLCmd.Parameters.AddWithValue("@CO", sDebCo)
                     mySQLCmd.Parameters.AddWithValue("@TRANSNO", sSalesOrdTransNo)
                     mySQLCmd.Parameters.AddWithValue("@DBACC", sDebAccCode)
+                    mySQLCmd.Transaction = SQLTrans
                     mySQLCmd.ExecuteNonQuery()
 
             End Select
@@ -284,6 +286,8 @@ Partial Public Class POSFunct
             DebtorQuoteHeaderDetails = True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
         End Try
