@@ -348,6 +348,8 @@ NextRecord:
         Catch myerror As Exception
             ' Any exception is shown, sets bError and makes the function return False. The grid
             ' may already hold some of the lines by then.
+            If mySQLdtReadQte IsNot Nothing AndAlso Not mySQLdtReadQte.IsClosed Then mySQLdtReadQte.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             clsTopMostMessageBox.Show("Error: " + myerror.Message, "Error Number: " & Err.Number.ToString,
                 MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
@@ -454,6 +456,8 @@ NextRecord:
             Return True
 
         Catch myerror As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
             clsTopMostMessageBox.Show("Error: " + myerror.Message, "Error Number: " & Err.Number.ToString,
                 MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
