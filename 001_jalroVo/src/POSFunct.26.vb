@@ -222,6 +222,8 @@ Partial Public Class POSFunct
             Return True
         Catch myerror As Exception
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If myDataReader IsNot Nothing AndAlso Not myDataReader.IsClosed Then myDataReader.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             bError = True
         End Try
     End Function
@@ -261,8 +263,8 @@ Partial Public Class POSFunct
             mySQLdtRead.Close()
 
             '// Clear DTRANS TABLE
-            mySQLCmd.Transaction = SQLTrans
             mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM DTRANS WHERE CO = @CO AND PROCESSED = 'Y' AND DATEDIFF('" & Format(dTransDate, "yyyy-MM-dd") & "',DATE) > " & GlbConst.giDailyTransDaysClear.ToString & "", mySQLconn)
+            mySQLCmd.Transaction = SQLTrans
             mySQLCmd.Parameters.AddWithValue("@CO", GlbConst.gsSYSCo)
             ' Zero rows deleted is reported as failure and returns False.
             If mySQLCmd.ExecuteNonQuery() = 0 Then
@@ -281,8 +283,8 @@ Partial Public Class POSFunct
     Private Function DTRANSEndOfDayPosted(ByVal SQLTrans As MySql.Data.MySqlClient.MySqlTransaction) As Boolean
         Try
             '// UPDATE DTRANS
-            mySQLCmd.Transaction = SQLTrans
             mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("UPDATE DTRANS SET PROCESSED = 'Y' WHERE CO = @CO AND PROCESSED = 'N' ", mySQLconn)
+            mySQLCmd.Transaction = SQLTrans
             mySQLCmd.Parameters.AddWithValue("@CO", GlbConst.gsSYSCo)
             If mySQLCmd.ExecuteNonQuery() = 0 Then
                 clsTopMostMessageBox.Show("Updating of DTRANS table failed !!!", "FLAGGING DAILY TRANSACTIONS AS POSTED AT END OF DAY", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
