@@ -195,6 +195,8 @@ Partial Public Class POSFunct
             ' Any exception is shown and the function returns False. This includes a DBNull in a
             ' column read into a String or Double.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             Exit Function
 
         End Try
@@ -419,6 +421,10 @@ Partial Public Class POSFunct
         Catch ex As Exception
 
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLReadAux IsNot Nothing Then mySQLReadAux.Close()
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
+            If mySQLconnAux IsNot Nothing Then mySQLconnAux.Close()
             Exit Function
 
         End Try
