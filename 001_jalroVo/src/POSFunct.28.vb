@@ -193,6 +193,8 @@ Partial Public Class POSFunct
             Return True
 
         Catch ex As Exception
+            mySQLconn3.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, _
             MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
@@ -269,6 +271,7 @@ LoopStart:
 
                     ' Opened afresh on every pass, including each restart, because the restart
                     ' closes it.
+                    mySQLconn3.Close()
                     mySQLconn3 = New MySqlConnection(GlbConst.gsmySQLStockConnectString)
                     mySQLconn3.Open()
 
@@ -489,6 +492,9 @@ LoopStart:
             Return True
 
         Catch ex As Exception
+            mySQLconn3.Close()
+            mySQLconn4.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, _
             MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
@@ -524,7 +530,7 @@ LoopStart:
             If mySQLdtRead.HasRows = True Then
                 mySQLdtRead.Close()
                 mySQLCmd = New MySqlCommand("UPDATE STKWHSEONHANDS SET ONHAND = (ONHAND" & _
-                                             " + " & Qty.ToString & ")" & _
+                                             " + " & Qty.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")" & _
                                              " WHERE CO = @CO AND WH = @WH" & _
                                              "  AND STCODE = @STCODE", mySQLStockconn)
             Else
@@ -534,7 +540,7 @@ LoopStart:
                         "VALUES(" & _
                         "@CO," & _
                         "@WH," & _
-                        "@STCODE," & Qty.ToString & ")", mySQLStockconn)
+                        "@STCODE," & Qty.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")", mySQLStockconn)
             End If
             mySQLCmd.Parameters.AddWithValue("@CO", Me.sStkCo)
             mySQLCmd.Parameters.AddWithValue("@WH", Warehouse)
@@ -582,8 +588,8 @@ LoopStart:
                       TTYPE & "'," & _
                       "@STCODE,'" & _
                       Format(dTransDate, "yyyy-MM-dd") & "'," & _
-                      Qty.ToString & "," & _
-                      CostExcl.ToString & "," & _
+                      Qty.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
+                      CostExcl.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & _
                       "@REF1," & _
                       "@REF2,'" & _
                       DESCR & "'," & _
@@ -628,7 +634,7 @@ LoopStart:
             '---------------------------------------------------------------------------------------------------------------
             'Update Stock Table
             mySQLCmd = New MySqlCommand("UPDATE STKMAST SET " & _
-                   "ONHAND = (ONHAND + '" & Qty.ToString & "')" & _
+                   "ONHAND = (ONHAND + '" & Qty.ToString(System.Globalization.CultureInfo.InvariantCulture) & "')" & _
                    " WHERE CO = @CO AND STCODE = @STCODE", mySQLStockconn)
             mySQLCmd.Parameters.AddWithValue("@CO", Me.sStkCo)
             mySQLCmd.Parameters.AddWithValue("@STCODE", StockCode)
