@@ -21,6 +21,8 @@ Partial Public Class POSFunct
     ''' </summary>
     Private Function DTRANS3HeadOfficesyncronize() As Boolean
         Dim blnReturn As Boolean
+        Dim cmd1 As MySqlTransaction = Nothing
+        Dim cmd2 As MySqlTransaction = Nothing
 
         Try
             mySQLconn = New MySqlConnection(gsmySQLConnectString)
@@ -36,8 +38,9 @@ Partial Public Class POSFunct
             mySQLCmd = New MySqlCommand("SET NET_WRITE_TIMEOUT=99999; SET NET_READ_TIMEOUT=99999", mySQLconn2)
             mySQLCmd.ExecuteNonQuery()
 
-            Dim cmd1 As MySqlTransaction = mySQLconn.BeginTransaction
-            Dim cmd2 As MySqlTransaction = mySQLconn2.BeginTransaction
+            cmd1 = mySQLconn.BeginTransaction
+            cmd2 = mySQLconn2.BeginTransaction
+            Dim aSyncedRows As New System.Collections.Generic.List(Of String())
 
             '--All CASHIERS Cash refund returns reasons
             mySQLCmd = New MySqlCommand("SELECT CO,TRANSNO,TTYPE,DATE,TIME,USERC,USERN,TILLNO,TILLID,CODE,DESCR1,DESCR2,QTY,MATRIX,SIZEC,COLC,NETTSPRICEEX,NETTSPRICEIN,FLD1,FLD2,FLD3 FROM DTRANS3 WHERE CO = @CO AND SYNC = 'N' AND TTYPE = 'CRR'", mySQLconn)
@@ -82,8 +85,10 @@ Partial Public Class POSFunct
                         mySQLCmd.Parameters.AddWithValue("@FLD3", .Item("FLD3").ToString)
                         If mySQLCmd.ExecuteNonQuery = 0 Then
                             clsTopMostMessageBox.Show("Updating of HEAD OFFICE DTRANS3 table failed !!!", "UPDATING HEAD OFFICE RETURNS REASONS TRANSACTIONS FILE", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                            DTRANS3HeadOfficeRelease(cmd1, cmd2)
                             Exit Function
                         End If
+                        aSyncedRows.Add(New String() {.Item("TRANSNO").ToString, .Item("TILLNO").ToString})
                     Loop
                 End With
 
@@ -92,18 +97,25 @@ Partial Public Class POSFunct
             ' connection.
             mySQLdtRead.Close()
 
-            ' Uses the same filter as the SELECT above, so the rows just copied are the ones
-            ' marked.
-            mySQLCmd = New MySqlCommand("UPDATE DTRANS3 SET SYNC = 'Y' WHERE CO = @CO AND SYNC = 'N' AND TTYPE = 'CRR'", mySQLconn)
-            mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
-            If mySQLCmd.ExecuteNonQuery = 0 Then
+            ' Marks only the transactions copied above, so a row written after the SELECT stays
+            ' pending.
+            Dim intSynced As Integer = 0
+            For Each aSyncedRow As String() In aSyncedRows
+                mySQLCmd = New MySqlCommand("UPDATE DTRANS3 SET SYNC = 'Y' WHERE CO = @CO AND SYNC = 'N' AND TTYPE = 'CRR' AND TRANSNO = @TRANSNO AND TILLNO = @TILLNO", mySQLconn)
+                mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
+                mySQLCmd.Parameters.AddWithValue("@TRANSNO", aSyncedRow(0))
+                mySQLCmd.Parameters.AddWithValue("@TILLNO", aSyncedRow(1))
+                intSynced += mySQLCmd.ExecuteNonQuery
+            Next
+            If intSynced = 0 Then
                 clsTopMostMessageBox.Show("Updating of BRANCH DTRANS3 table failed !!!", "UPDATING BRANCH DAILY 3 TRANSACTIONS FILE", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                DTRANS3HeadOfficeRelease(cmd1, cmd2)
                 Exit Function
             End If
 
             ' The two transactions are on separate connections and commit one after the other,
-            ' branch first.
-            cmd1.Commit() : cmd2.Commit()
+            ' head office first, so the branch rows stay pending if that commit fails.
+            cmd2.Commit() : cmd1.Commit()
 
             mySQLconn.Close()
             mySQLconn2.Close()
@@ -112,11 +124,30 @@ Partial Public Class POSFunct
 
         Catch myerror As Exception
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            DTRANS3HeadOfficeRelease(cmd1, cmd2)
             Exit Function
         End Try
 
         Return blnReturn
     End Function
+
+    Private Sub DTRANS3HeadOfficeRelease(ByVal SQLTrans1 As MySqlTransaction, ByVal SQLTrans2 As MySqlTransaction)
+        Try
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+        Catch
+        End Try
+        For Each SQLTrans As MySqlTransaction In New MySqlTransaction() {SQLTrans1, SQLTrans2}
+            Try
+                If SQLTrans IsNot Nothing Then SQLTrans.Rollback()
+            Catch
+            End Try
+        Next
+        Try
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
+        Catch
+        End Try
+    End Sub
 #End Region
 
 #End Region
