@@ -48,6 +48,7 @@ Partial Public Class POSFunct
             Return True
 
         Catch ex As Exception
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
             ' The VB runtime fills the Err object from the exception caught here, so Err.Number
             ' matches ex.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -540,13 +541,13 @@ Partial Public Class POSFunct
             'UPDATE TILLM
             Me.mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("UPDATE TILLM SET INUSE = 'Y' WHERE CO = @CO AND TILLNO = @TILLNO ", mySQLconn)
             Me.mySQLCmd.Parameters.AddWithValue("@CO", SysCo)
-            Me.mySQLCmd.Parameters.AddWithValue("@TILLNO", giTillNo.ToString)
+            Me.mySQLCmd.Parameters.AddWithValue("@TILLNO", TillNo.ToString)
 
             ' By Connector/NET's default, the count is of matched rows, not changed rows, so a
             ' till already at 'Y' still returns 1. Zero means no row matched the key.
             If Me.mySQLCmd.ExecuteNonQuery = 0 Then
                 clsTopMostMessageBox.Show("Updating of user till details failed !!!", "UPDATING USER TILL DETAILS", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                Me.mySQLconn.Close()
+                mySQLconn.Close()
                 Exit Function
             End If
 
@@ -555,6 +556,7 @@ Partial Public Class POSFunct
             Return True
 
         Catch ex As Exception
+            mySQLconn.Close()
             ' Err.Number comes from the VB Err object, which the runtime fills from the caught
             ' exception.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
