@@ -128,7 +128,7 @@ Partial Public Class POSFunct
                                  "@DISCPERCT," & _
                                  "@TILEITEM," & _
                                  "@SQMBOX," & _
-                                 "@BOXES)", mySQLconn)
+                                 "@BOXES)", mySQLconn, SQLTrans)
                 ' Null strings are stored as empty strings rather than NULL. This pattern is
                 ' repeated for every field read from a class member.
                 mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
@@ -267,7 +267,7 @@ Partial Public Class POSFunct
                              "@LINEDISCVAL," & _
                              "@DOCDISCVAL," & _
                              "@REPC," & _
-                             "@REPN)", mySQLconn)
+                             "@REPN)", mySQLconn, SQLTrans)
             mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
             mySQLCmd.Parameters.AddWithValue("@TTYPE", sTransType)
@@ -424,7 +424,7 @@ Partial Public Class POSFunct
                                  "@DISCPERCT," & _
                                  "@TILEITEM," & _
                                  "@SQMBOX," & _
-                                 "@BOXES)", mySQLconn)
+                                 "@BOXES)", mySQLconn, SQLTrans)
                 ' Debtor rows are keyed on sDebCo, while cash rows use sPOSCo. The clear methods
                 ' match on the same company field as the insert for their table.
                 mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
@@ -589,7 +589,7 @@ Partial Public Class POSFunct
                              "@RETCODE," & _
                              "@REPC," & _
                              "@REPN," & _
-                             "@STKWH)", mySQLconn)
+                             "@STKWH)", mySQLconn, SQLTrans)
             mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
             mySQLCmd.Parameters.AddWithValue("@TTYPE", sTransType)
@@ -657,7 +657,7 @@ Partial Public Class POSFunct
             ' Deleting no rows is not treated as failure, so this returns True even when no parked
             ' header matched.
             mySQLCmd.Transaction = SQLTrans
-            mySQLCmd = New MySqlCommand("DELETE FROM DBINVHDPARKTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn)
+            mySQLCmd = New MySqlCommand("DELETE FROM DBINVHDPARKTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn, SQLTrans)
             ' The company and parked number must match what was used when the sale was parked, or
             ' nothing is deleted.
             mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
@@ -676,7 +676,7 @@ Partial Public Class POSFunct
             ' Deleting no rows still returns True. The parked lines are matched on the same
             ' company and parked number as the header clear.
             mySQLCmd.Transaction = SQLTrans
-            mySQLCmd = New MySqlCommand("DELETE FROM DBINVDTPARKTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn)
+            mySQLCmd = New MySqlCommand("DELETE FROM DBINVDTPARKTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn, SQLTrans)
             mySQLCmd.Parameters.AddWithValue("@CO", If(sDebCo, ""))
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sParkedSaleTransNo, ""))
             mySQLCmd.ExecuteNonQuery()
@@ -698,7 +698,7 @@ Partial Public Class POSFunct
             mySQLCmd.Transaction = SQLTrans
             ' The cash lines are cleared by the sale number passed in, not by sTransNo, under the
             ' POS company code. Finding no rows still returns True.
-            mySQLCmd = New MySqlCommand("DELETE FROM POSINVDTTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn)
+            mySQLCmd = New MySqlCommand("DELETE FROM POSINVDTTEMP WHERE CO = @CO AND TRANSNO = @TRANSNO", mySQLconn, SQLTrans)
             mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(ParkedCashSaleNo, ""))
             mySQLCmd.ExecuteNonQuery()
