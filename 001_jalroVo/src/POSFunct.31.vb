@@ -251,6 +251,9 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
     End Function
     ''' <summary>
