@@ -9,6 +9,7 @@ Partial Public Class POSFunct
     ''' two connections must be different objects.
     ''' </summary>
     Public Function STKMASTcreateupdate(StkCo As String, StkCode As String, mySQLStkLocalconn As MySqlConnection, mySQLStkRemoteconn As MySqlConnection) As Boolean
+        Dim dtRd As MySqlDataReader = Nothing
         Try
             'READ STOCK ITEM RECORD
             mySQLCmd = New MySqlCommand("SELECT CO,STCODE,DESCR1,DESCR2,TAXC,LCSTEXCL,LCSTINCL,WCSTEXCL,WCSTINCL,TCSTEXCL,TCSTINCL,SCSTEXCL,SCSTINCL," &
@@ -22,7 +23,7 @@ Partial Public Class POSFunct
             mySQLCmd.Parameters.AddWithValue("@CO", StkCo)
             mySQLCmd.Parameters.AddWithValue("@STCODE", StkCode)
 
-            Dim dtRd As MySqlDataReader = mySQLCmd.ExecuteReader
+            dtRd = mySQLCmd.ExecuteReader
             ' A missing local item is not treated as an error; the function returns True with
             ' nothing copied.
             If dtRd.HasRows Then
@@ -76,6 +77,7 @@ Partial Public Class POSFunct
             Exit Function
         Catch ex As Exception
             ' Any exception, including one from the remote INSERT, returns False and sets bError.
+            If dtRd IsNot Nothing AndAlso Not dtRd.IsClosed Then dtRd.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True
         End Try
@@ -236,6 +238,7 @@ Partial Public Class POSFunct
     ''' </summary>
     Private Function STKMASTHOADJGRVHeadOfficesyncronize(Qty As Double, StockCode As String, StockDescr1 As String, Matrix As String, SizeCode As String, ColourCode As String, ByRef mySQLconn3 As MySqlConnection, ByRef mySQLconn5 As MySqlConnection) As Boolean
         Dim sBarCode As String = ""
+        Dim dtRd As MySqlDataReader = Nothing
         Try
             If StockCode >= "NOTES0" And StockCode <= "NOTES99" Or StockCode = "MATRIX" Then
                 STKMASTHOADJGRVHeadOfficesyncronize = True
@@ -263,7 +266,7 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                 mySQLCmd.Parameters.AddWithValue("@STCODE", StockCode)
                 mySQLCmd.Parameters.AddWithValue("@BARCODE", sBarCode)
-                Dim dtRd As MySqlDataReader = mySQLCmd.ExecuteReader
+                dtRd = mySQLCmd.ExecuteReader
                 If dtRd.HasRows Then
                     bInsert = False
                 Else
@@ -316,6 +319,7 @@ Partial Public Class POSFunct
             End If
             STKMASTHOADJGRVHeadOfficesyncronize = True
         Catch ex As Exception
+            If dtRd IsNot Nothing AndAlso Not dtRd.IsClosed Then dtRd.Close()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 
