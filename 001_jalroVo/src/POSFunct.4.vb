@@ -50,6 +50,7 @@ Partial Public Class POSFunct
             ' The error is only shown, not rethrown. The caller sees False with the outputs
             ' unchanged or partly filled.
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -85,6 +86,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
             bError = True
         End Try
     End Function
@@ -125,6 +127,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
             bError = True
         End Try
     End Function
@@ -169,6 +172,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -202,6 +206,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -235,6 +240,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -268,6 +274,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -301,6 +308,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -334,6 +342,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -367,6 +376,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -400,6 +410,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -433,6 +444,7 @@ Partial Public Class POSFunct
             Return True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            CloseReaderAndConn()
         End Try
     End Function
 
@@ -466,6 +478,7 @@ Partial Public Class POSFunct
             mySQLdtRead.Close()
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
         End Try
     End Function
 
@@ -494,6 +507,7 @@ Partial Public Class POSFunct
             End If
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
         End Try
     End Function
 
@@ -520,7 +534,13 @@ Partial Public Class POSFunct
             End If
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
         End Try
     End Function
+
+    Private Sub CloseReaderAndConn()
+        If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
+        If mySQLconn IsNot Nothing Then mySQLconn.Close()
+    End Sub
 
 End Class
