@@ -153,10 +153,10 @@ Partial Public Class POSFunct
                     ' Any global setting other than "S" overrides the item's own flag. "S" means
                     ' the item's setting is used.
                     If GlbConst.gsSellBelowCost <> "S" Then SellBelowCost = GlbConst.gsSellBelowCost
+                    SellNegOnhandAvailable = .Item("SELLNEGONHAND")
                     If KitType = "3" Or KitType = "4" Then
                         SellNegOnhandAvailable = "Y"
                     End If
-                    SellNegOnhandAvailable = .Item("SELLNEGONHAND")
 
                     If GlbConst.gsSellNegOnhand <> "S" Then SellNegOnhandAvailable = GlbConst.gsSellNegOnhand
 
@@ -353,6 +353,8 @@ Partial Public Class POSFunct
             StockItemDetails = True
 
         Catch ex As Exception
+
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
 
             ' One specific error, matched by the hash of its message, returns False silently. Any
             ' other error is shown to the user, and the function still returns False.
