@@ -35,7 +35,7 @@ Partial Public Class POSFunct
         Dim DefaultSelPriceIncl As Double = DefaultSellPriceIncl
 
         Dim SQLcmdStock As New MySqlCommand
-        Dim readerStock As MySql.Data.MySqlClient.MySqlDataReader
+        Dim readerStock As MySql.Data.MySqlClient.MySqlDataReader = Nothing
 
         Dim DSPRICE As Double 'Only used as a filter to obtain a break-even price
 
@@ -125,10 +125,12 @@ Partial Public Class POSFunct
                                     Else
                                         DSPRICE = Format(DefaultSellPriceExcl * (1 - (readerStock("DISCPERCT") / 100)), "0.00")
                                         If DSPRICE >= DefaultSelPriceExcl Then Continue Do
-                                        DiscAmnt = Format(DefaultSelPrceExcl - DSPRICE, "0.00")
+                                        DiscAmnt = Format(DefaultSellPriceExcl - DSPRICE, "0.00")
                                         DefaultSelPriceExcl = DSPRICE
                                         DefaultSelPriceIncl = Format(((1 + TaxPerct / 100) * DSPRICE), "0.00")
                                     End If
+                                    DefaultSelPrceExcl = DefaultSellPriceExcl
+                                    DefaultSelPrceIncl = DefaultSellPriceIncl
                                     MaxDiscPerct = readerStock("DISCPERCT")
                                     DiscPerct = MaxDiscPerct
 
@@ -188,6 +190,8 @@ Partial Public Class POSFunct
             PromotionPricing = True
 
         Catch ex As Exception
+            If readerStock IsNot Nothing AndAlso Not readerStock.IsClosed Then readerStock.Close()
+            SQLcmdStock.Dispose()
             clsTopMostMessageBox.Show("Error: " & ex.Message,
                             "Error Number: " & Err.Number.ToString,
                             MessageBoxButtons.OK,
