@@ -29,7 +29,7 @@ Partial Public Class POSFunct
                                            ByVal SalesType As SalesTrans) As Boolean
 
         Dim mySQLStockCmd2 As New MySqlCommand
-        Dim mySQLStockdtRead2 As MySqlDataReader
+        Dim mySQLStockdtRead2 As MySqlDataReader = Nothing
 
         Dim dFromTime As Date
         Dim dToTime As Date
@@ -287,6 +287,9 @@ Skip:
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             ' After an exception bError is set and the function returns False.
             bError = True
+            If mySQLStockdtRead2 IsNot Nothing AndAlso Not mySQLStockdtRead2.IsClosed Then
+                mySQLStockdtRead2.Close()
+            End If
         End Try
 
 Exitsub:
@@ -335,6 +338,12 @@ Exitsub:
             CashReturnMessages = True
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then
+                mySQLdtRead.Close()
+            End If
+            If mySQLconn IsNot Nothing Then
+                mySQLconn.Close()
+            End If
         End Try
 
     End Function
