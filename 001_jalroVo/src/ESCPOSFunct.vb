@@ -275,7 +275,7 @@ Partial Public Class ESCPOSFunct
                 For x = 0 To POSTrans.aPaymType.GetUpperBound(0)
                     ' Column 0 holds the payment code and column 2 its amount; only rows with an
                     ' amount are printed.
-                    If Not POSTrans.aPaymType(x, 2) = "" And Not POSTrans.aPaymType(x, 2) = 0 Then
+                    If Not POSTrans.aPaymType(x, 2) = "" AndAlso Not POSTrans.aPaymType(x, 2) = 0 Then
                         PaymentType = POSTrans.aPaymType(x, 0)
                         PaymentAmount = POSTrans.aPaymType(x, 2)
                         If PaymentType = "CASH" Then PaymentType = "CASH"
@@ -315,7 +315,7 @@ Partial Public Class ESCPOSFunct
                 End If
                 StrmWrter.WriteLine("")
                 For x = 0 To POSTrans.aPaymType.GetUpperBound(0)
-                    If Not POSTrans.aPaymType(x, 2) = "" And Not POSTrans.aPaymType(x, 2) = 0 Then
+                    If Not POSTrans.aPaymType(x, 2) = "" AndAlso Not POSTrans.aPaymType(x, 2) = 0 Then
                         PaymentType = POSTrans.aPaymType(x, 0)
                         PaymentAmount = POSTrans.aPaymType(x, 2) * (-1)
                         If PaymentType = "CASH" Then PaymentType = "CASH"

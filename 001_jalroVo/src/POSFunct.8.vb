@@ -190,7 +190,7 @@ Partial Public Class POSFunct
 
         Try
             For iCount = 0 To aPaymType.GetUpperBound(0)
-                If aPaymType(iCount, 0) <> "" And aPaymType(iCount, 2) <> 0 Then
+                If aPaymType(iCount, 0) <> "" AndAlso aPaymType(iCount, 2) <> "" AndAlso aPaymType(iCount, 2) <> 0 Then
                     ' Change is deducted from the CASH line only. Every other code is stored at
                     ' its full amount.
                     If aPaymType(iCount, 0) = "CASH" Then
@@ -289,7 +289,7 @@ Partial Public Class POSFunct
 
         Try
             For iCount = 0 To aPaymType.GetUpperBound(0)
-                If aPaymType(iCount, 0) <> "" And aPaymType(iCount, 2) <> 0 Then
+                If aPaymType(iCount, 0) <> "" AndAlso aPaymType(iCount, 2) <> "" AndAlso aPaymType(iCount, 2) <> 0 Then
                     ' As in the POSPAYMV writer, change is deducted only from the CASH line.
                     If aPaymType(iCount, 0) = "CASH" Then
                         bCashRefund = True
