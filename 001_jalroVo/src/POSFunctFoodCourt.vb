@@ -219,6 +219,8 @@ Partial Public Class POSFunct
 
         Catch myerror As Exception
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
     End Function
 
@@ -428,6 +430,8 @@ Partial Public Class POSFunct
 
         Catch myerror As Exception
             clsTopMostMessageBox.Show("Error: " & myerror.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
     End Function
