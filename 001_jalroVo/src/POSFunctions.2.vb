@@ -28,6 +28,7 @@ Partial Public Class POSFunct
             ' If the check fails, the function returns False and no sync step runs.
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                mySQLconn2.Close()
                 clsTopMostMessageBox.Show("Failure..Remote site is not a head office company", "REMOTE SITE HEAD OFFICE VERIFICATION", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
             End If
@@ -226,6 +227,10 @@ Partial Public Class POSFunct
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
     End Function
@@ -304,6 +309,10 @@ Partial Public Class POSFunct
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
         End Try
 
     End Function
@@ -332,7 +341,7 @@ Partial Public Class POSFunct
             sqlInTrans = mySQLconn.BeginTransaction
             sqlOutTrans = mySQLconn2.BeginTransaction
 
-            mySQLCmd = New MySqlCommand("SELECT STCODE,DESCR1,BRQTY,BRTOTEXCL,BRTOTINCL,BRCOSTEXCL,BRCOSTINCL,BRPROFIT,BRTOTEXEMPT FROM STKMAST WHERE (BRCOSTEXCL <> 0 OR BRTOTEXCL <> 0) AND CO = @CO", mySQLconn)
+            mySQLCmd = New MySqlCommand("SELECT STCODE,DESCR1,BRQTY,BRTOTEXCL,BRTOTINCL,BRCOSTEXCL,BRCOSTINCL,BRPROFIT,BRTOTEXEMPT FROM STKMAST WHERE (BRCOSTEXCL <> 0 OR BRTOTEXCL <> 0 OR BRQTY <> 0) AND CO = @CO FOR UPDATE", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
@@ -405,6 +414,11 @@ Partial Public Class POSFunct
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+        Finally
+            If mySQLdtRead IsNot Nothing Then mySQLdtRead.Close()
+            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            If mySQLconn2 IsNot Nothing Then mySQLconn2.Close()
+            mySQLconn3.Close()
         End Try
 
     End Function
