@@ -154,6 +154,7 @@ Partial Public Class POSFunct
               ' Only the first inserted line carries the head count. iHead is zeroed after that,
               ' so one sale adds its head count once.
               mySQLCmd.Parameters.AddWithValue("@HEADCOUNT", iHead.ToString)
+              mySQLCmd.Transaction = SQLTrans
               ' When nothing is inserted, the function exits and returns False. Rows already
               ' inserted stay unless the caller rolls back SQLTrans.
               If mySQLCmd.ExecuteNonQuery() = 0 Then
@@ -206,6 +207,7 @@ Partial Public Class POSFunct
             mySQLCmd.Parameters.AddWithValue("@DESCR1", sDescr1)
           End If
 
+          mySQLCmd.Transaction = SQLTrans
           If mySQLCmd.ExecuteNonQuery() = 0 Then
             clsTopMostMessageBox.Show("Updating of DTRANS table failed !!!", "UPDATING DAILY TRANSACTION FILE", MessageBoxButtons.OK, _
                                            MessageBoxIcon.Error, 8000)
@@ -257,6 +259,7 @@ Partial Public Class POSFunct
       mySQLCmd.Parameters.AddWithValue("@TOTAL", dGrandTotal)
       mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
       mySQLCmd.Parameters.AddWithValue("@DESCR1", sDescr1)
+      mySQLCmd.Transaction = SQLTrans
       If mySQLCmd.ExecuteNonQuery() = 0 Then
         clsTopMostMessageBox.Show("Updating of DTRANS table failed !!!", "UPDATING DAILY TRANSACTION FILE", MessageBoxButtons.OK, _
                                       MessageBoxIcon.Error, 8000)
@@ -317,6 +320,7 @@ Partial Public Class POSFunct
       mySQLCmd.Parameters.AddWithValue("@USERC", gsUserCode)
       mySQLCmd.Parameters.AddWithValue("@TILLNO", giTillNo.ToString)
       mySQLCmd.Parameters.AddWithValue("@DBNAME", sDebAccName)
+      mySQLCmd.Transaction = SQLTrans
       ' When nothing is inserted, the function exits and returns False. The balance was already
       ' changed above.
       If mySQLCmd.ExecuteNonQuery() = 0 Then
