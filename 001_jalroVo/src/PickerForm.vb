@@ -36,7 +36,9 @@ Public NotInheritable Class PickerForm
     Private Sub PickerForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' CloseWhenShown lets a caller have the picker close as soon as it appears.
         If CloseWhenShown = True Then
+            AppContext.Current.GetSalesForm().RefreshPending = False
             Close()
+            Exit Sub
         End If
 
         ' Build and Revision are read once per showing, before LoadWaiters runs. They are the
