@@ -202,7 +202,7 @@ Public NotInheritable Class PinEntryForm
                     FourthOptionButton.Visible = True
                     DigitOneButton.Visible = True
                     If Not AppContext.Current.MainForm3._showReports Then FifthOptionButton.Visible = True
-                    If Strings.Left(myPay.PrintButton.Text, 4) = "Kiosk" Then FirstOptionButton.Visible = True
+                    If Strings.Left(myPay.PrintButton.Text, 5) = "Kiosk" Then FirstOptionButton.Visible = True
                 Else
                     FirstOptionButton.Visible = True
                     If myPay.ResultsGrid.RowCount > 0 Then
