@@ -317,7 +317,7 @@ macIDFound:
         If IsEditMode Then
 
             Dim mc_pwd As New MySqlCommand
-            Dim mr_pwdReader As MySqlDataReader
+            Dim mr_pwdReader As MySqlDataReader = Nothing
 
             Try
                 mysqlconn = New MySqlConnection(AppConfig.ConnectionString)
@@ -350,6 +350,8 @@ macIDFound:
                 ButtonConfirm_Click(ButtonConfirm, Nothing)
 
             Catch ex As Exception
+                If mr_pwdReader IsNot Nothing Then mr_pwdReader.Close()
+                If mysqlconn IsNot Nothing Then mysqlconn.Close()
                 Try
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex,
                      CallerInspector.GetString(-599123334),
