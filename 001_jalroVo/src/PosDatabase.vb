@@ -58,6 +58,8 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             ' Capture produces the text shown in the box. The Finally calls it again so the
             ' failure is still recorded if showing the box throws.
             Try
@@ -95,6 +97,8 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdTy", "AppComponents", 154, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -130,6 +134,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNt", "AppComponents", 225, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -165,6 +171,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNtHd", "AppComponents", 296, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -214,6 +222,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNtTiHd", "AppComponents", 367, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -249,6 +259,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdEx", "AppComponents", 438, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -284,6 +296,8 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdN", "AppComponents", 500, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -330,6 +344,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdO", "AppComponents", 571, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -377,6 +393,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdAs", "AppComponents", 643, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -423,6 +441,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdR", "AppComponents", 715, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -469,6 +489,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdCn", "AppComponents", 787, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -515,6 +537,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdPch", "AppComponents", 859, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -562,6 +586,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdJV", "AppComponents", 931, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -608,6 +634,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdF1", "AppComponents", 1003, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -657,6 +685,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdF2", "AppComponents", 1074, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -702,6 +732,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdD1", "AppComponents", 1145, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -751,6 +783,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdD2", "AppComponents", 1216, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -792,13 +826,15 @@ Public NotInheritable Class PosDatabase
             End If
             Do While reader.Read
                 With reader
-                    itemCombo.Items.Add(.Item("@Code") + Space(1 - .Item("@Code").ToString.Length) + "::" + Format(.Item("@US"), "yyyy-MM-dd"))
+                    itemCombo.Items.Add(.Item("@Code") + Space(Math.Max(0, 1 - .Item("@Code").ToString.Length)) + "::" + Format(.Item("@US"), "yyyy-MM-dd"))
                 End With
             Loop
             reader.Close()
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersLoadData", "AppComponents", 1284, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -838,6 +874,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "BankDepositLoadData", "AppComponents", 1329, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -872,6 +910,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadData", "AppComponents", 1375, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -909,6 +949,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadDataBid", "AppComponents", 1421, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -944,6 +986,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadDataBi", "AppComponents", 1467, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -974,6 +1018,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1513, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1007,6 +1053,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1559, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1037,6 +1085,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1605, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1070,6 +1120,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1651, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1100,6 +1152,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1697, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1133,6 +1187,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersAllDataLoad", "AppComponents", 1743, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1162,6 +1218,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersAllDataLoad", "AppComponents", 1788, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1195,6 +1253,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveDT", "AppComponents", 1844, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1230,6 +1290,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadData", "AppComponents", 1889, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1260,6 +1322,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataC", "AppComponents", 1935, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1290,6 +1354,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataE", "AppComponents", 1981, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1320,6 +1386,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataS", "AppComponents", 2027, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1351,6 +1419,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataCPD", "AppComponents", 2073, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1382,6 +1452,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataEPD", "AppComponents", 2119, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1415,6 +1487,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSPD", "AppComponents", 2165, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1448,6 +1522,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSHPD", "AppComponents", 2211, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1481,6 +1557,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSPD", "AppComponents", 2257, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1511,6 +1589,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataWDPD", "AppComponents", 2303, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1541,6 +1621,8 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoad", "AppComponents", 2348, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1638,6 +1720,8 @@ CheckDone:
             End If
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoad", "AppComponents", 2472, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1690,6 +1774,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadT", "AppComponents", 2540, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -1716,6 +1802,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadTL", "AppComponents", 2579, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1768,6 +1856,8 @@ CheckDone:
             reader.Close()
             connection.Close()
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadTM", "AppComponents", 2641, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -1803,6 +1893,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "DrawersForTills", "AppComponents", 2690, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1841,6 +1933,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "AssignedDrawerRoles", "AppComponents", 2737, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1875,6 +1969,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboDrawerUserLoadData", "AppComponents", 2782, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1909,6 +2005,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboDrawerUserLoadDataP", "AppComponents", 2828, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1939,6 +2037,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TillWorkstations", "AppComponents", 2873, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1973,6 +2073,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TillWorkstationsD", "AppComponents", 2918, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2019,6 +2121,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CounterUsersLoadData", "AppComponents", 2976, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2028,6 +2132,7 @@ CheckDone:
 
     End Function
     Public Function LoadValueByColumnIndex(ByVal userKey As String, ByRef userValue As String, ByVal columnIndex As Byte, ByRef userCode As String) As Boolean
+        Dim enteredValue As String = userValue
         Try
             connection = New MySqlConnection(AppConfig.ConnectionString)
             connection.Open()
@@ -2062,7 +2167,7 @@ CheckDone:
             ' lookup.
             command = New MySqlCommand("CALL PROC_USERS_FINDMeUP(@Key,@Value)", connection)
             command.Parameters.AddWithValue("@Key", userKey)
-            command.Parameters.AddWithValue("@Value", userValue)
+            command.Parameters.AddWithValue("@Value", If(columnIndex = 2, enteredValue, userValue))
             reader = command.ExecuteReader
             If reader.HasRows = False Then
                 TimedMessageBox.ShowTimedMessageBox("No User [" & userKey & "]  found in record, pleases register!", "No Data", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
@@ -2103,6 +2208,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UserRowCrediential", "AppComponents", 3088, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2135,6 +2242,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "FixedDatesBillDateRange", "AppComponents", 3137, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2169,6 +2278,8 @@ CheckDone:
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdPI", "AppComponents", 3199, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2199,6 +2310,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Brancheses", "AppComponents", 3244, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2232,6 +2345,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboBranchesLoadData", "AppComponents", 3289, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2264,6 +2379,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "DrawersForTillsList", "AppComponents", 3334, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2303,6 +2420,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRF", "AppComponents", 3385, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2336,6 +2455,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersDetailsDataLoad", "AppComponents", 3431, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2366,6 +2487,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboBranchesRangeLoadData", "AppComponents", 3476, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2529,6 +2652,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadV", "AppComponents", 3656, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -2569,6 +2694,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRB", "AppComponents", 3722, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2609,6 +2736,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRC", "AppComponents", 3769, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2642,6 +2771,8 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+            connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdC", "AppComponents", 3840, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
