@@ -165,7 +165,7 @@ Public NotInheritable Class PriceEntryForm
     End Sub
 
     Private Sub PriceEntryForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        If Me.CloseRequested Then Me.Close()
+        If Me.CloseRequested Then Me.Close() : Exit Sub
 
         If Not Me.HasShown Then
             Me.HasShown = True
@@ -530,14 +530,14 @@ Public NotInheritable Class PriceEntryForm
                 .ResultsGrid("Price", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmPrice
                 .ResultsGrid("DiscountAmount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.discAmount
                 .ResultsGrid("Discount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.DiscountInput.Value
-                .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value = Me.TypeCombo.Text.Substring(0, 1)
+                .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value = If(Me.TypeCombo.Text = "", .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value, Me.TypeCombo.Text.Substring(0, 1))
                 .ResultsGrid("Amount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.newAmount
                 .ResultsGrid("TaxAmount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.taxamt
                 .ResultsGrid("NetPrice", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmNetPrice
                 .ResultsGrid("GrossPrice", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmGrossPrice
                 .ResultsGrid("MaxDiscount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmMaxDisc
                 .ResultsGrid("Discount", .ResultsGrid.CurrentCell.RowIndex).Value = Me.DiscountInput.Value
-                .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value = Me.TypeCombo.Text.Substring(0, 1)
+                .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value = If(Me.TypeCombo.Text = "", .ResultsGrid("DiscountType", .ResultsGrid.CurrentCell.RowIndex).Value, Me.TypeCombo.Text.Substring(0, 1))
                 ' The Org prices are overwritten with the edited prices.
                 .ResultsGrid("OrgNetPrice", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmNetPrice
                 .ResultsGrid("OrgGrossPrice", .ResultsGrid.CurrentCell.RowIndex).Value = Me.itmGrossPrice
