@@ -62,6 +62,8 @@ Public Class frmAddOutlet
 
             If QCHK = True Then
                 MessageBox.Show("This Restuarant is already existed.", "WARNING", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Panel3.Visible = False
+                Panel1.Visible = True
                 Exit Sub
             End If
 
@@ -86,6 +88,8 @@ Public Class frmAddOutlet
             Me.Close()
 
         Catch ex As Exception
+            Panel3.Visible = False
+            Panel1.Visible = True
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
