@@ -44,10 +44,11 @@ Public NotInheritable Class ProductSelectionForm
 
     Private Sub frmOrderTableLayout_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
-        ' When the caller has flagged an exit after selection, the form starts closing here, but
-        ' the button load below still runs.
-        If _exitAfterSelection Then
+        ' When the caller has flagged an exit after selection, the form closes here only once an
+        ' order has been placed; otherwise the buttons load below.
+        If _exitAfterSelection AndAlso _isOrderPlaced Then
             Me.Close()
+            Exit Sub
         End If
 
         LoadAreaButtons()
@@ -357,6 +358,7 @@ Public NotInheritable Class ProductSelectionForm
                             ' the first check, the whole form closes rather than showing a stale
                             ' list.
                             If IsProductAvailable(args) = False Then
+                                cButtonDataReader.Close()
                                 Me.Close()
                                 Exit Function
                             End If
@@ -486,6 +488,7 @@ Public NotInheritable Class ProductSelectionForm
             Exit Function
         Catch ex As Exception
             Try
+                tillSettingsConn.Close()
                 MessageBox.Show(AppErrorDiagnostics.Capture(ex).Message).ToString()
                 Close()
             Finally
