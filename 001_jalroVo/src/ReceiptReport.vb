@@ -60,6 +60,8 @@ Public NotInheritable Class ReceiptReport
 
             LoadReceiptInfo = True
         Catch ex As Exception
+            If mTransReader IsNot Nothing Then mTransReader.Close()
+            MyConn.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, , , , , , , , False).Message, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 mInterruption = True
@@ -79,6 +81,7 @@ Public NotInheritable Class ReceiptReport
         Dim pPrinted As Boolean
         Dim RepeatOrder As Boolean
         Dim CopyIndex As Integer
+        Dim OrderStart As Integer
         Dim f As Single
         Dim OrderCount As Single
         Dim CopyCount As Integer
@@ -147,6 +150,7 @@ Public NotInheritable Class ReceiptReport
                             ' this order.
                             CopyCount = CInt(dgv("stockvalue", pndx).Value)
                             CopyIndex = 1
+                            OrderStart = pndx
                         End If
 
                         pOutputWriter.WriteLine("")
@@ -197,11 +201,13 @@ Public NotInheritable Class ReceiptReport
                         pOutputWriter.WriteLine("  " & NumStr & " - " & Strings.Trim(Strings.Format(TotalAmount, "#0.00")))
                         pOutputWriter.WriteLine("    " & Strings.Trim("-----------------------------"))
 
-                        ' While copies remain, the Do loop writes the current row again and
-                        ' reprints the total. The total is cleared only after the last copy.
+                        ' While copies remain, printing goes back to the order's header row and
+                        ' writes the whole order again. The total is cleared only after the last copy.
                         If CopyIndex < CopyCount Then
                             CopyIndex += 1
                             RepeatOrder = True
+                            pndx = OrderStart - 1
+                            Exit Do
                         Else
                             RepeatOrder = False
                             TotalAmount = 0
@@ -211,7 +217,7 @@ Public NotInheritable Class ReceiptReport
 
                     pPrinted = False
                     '-----------
-                Loop While RepeatOrder
+                Loop While False
 
             Next pndx
 
@@ -245,7 +251,7 @@ Public NotInheritable Class ReceiptReport
                 With mTransReader
 
                     numTotal = .Item("totalcust")
-                    numPaid = .Item("paid")
+                    If IsDBNull(.Item("paid")) Then numPaid = 0 Else numPaid = .Item("paid")
 
                 End With
 
@@ -256,6 +262,8 @@ Public NotInheritable Class ReceiptReport
 
             LoadDimensions = True
         Catch ex As Exception
+            If mTransReader IsNot Nothing Then mTransReader.Close()
+            MyConn.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, , , , , , , , False).Message, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
