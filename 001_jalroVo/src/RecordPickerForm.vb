@@ -167,7 +167,7 @@ Public NotInheritable Class RecordPickerForm
         End If
         ' SendKeys goes to the focused control, so the grid must take focus first.
         ResultsGrid.Focus()
-        SendKeys.Send("{HOME}")
+        SendKeys.Send("{UP}")
     End Sub
 
     Private Sub GridDownButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GridDownButton.Click
@@ -175,7 +175,7 @@ Public NotInheritable Class RecordPickerForm
             Exit Sub
         End If
         ResultsGrid.Focus()
-        SendKeys.Send("{TAB}")
+        SendKeys.Send("{DOWN}")
     End Sub
 
     Private Sub SearchBox_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles SearchBox.GotFocus
