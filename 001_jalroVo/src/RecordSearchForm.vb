@@ -9,6 +9,7 @@ Public NotInheritable Class RecordSearchForm
     Public LoadFailed As Boolean
     Public SelectedId As Integer
     Public RecordBindings As New BindingSource
+    Private apostropheSent As Boolean
 
     Sub New()
 
@@ -32,9 +33,12 @@ Public NotInheritable Class RecordSearchForm
 
         ' Keys.Oem7 without Shift is the apostrophe key on a US layout; the key press is swallowed
         ' and a plain apostrophe is sent in its place.
-        If e.KeyCode = Keys.Oem7 And e.Shift = False Then
+        If e.KeyCode = Keys.Oem7 And e.Shift = False And Not apostropheSent Then
             e.SuppressKeyPress = True
+            apostropheSent = True
             SendKeys.Send("'")
+        ElseIf e.KeyCode = Keys.Oem7 Then
+            apostropheSent = False
         End If
         ' Enter on the grid confirms the current row; anywhere else Enter is turned into Tab and
         ' moves focus on.
@@ -100,7 +104,10 @@ Public NotInheritable Class RecordSearchForm
     ''' row whose columns are not null, so the top rows by points are listed.
     ''' </summary>
     Private Sub RecordSearchForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        If LoadFailed Then Me.Close()
+        If LoadFailed Then
+            Me.Close()
+            Exit Sub
+        End If
 
         SearchBox_TextChanged(SearchBox, Nothing)
     End Sub
@@ -123,7 +130,7 @@ Public NotInheritable Class RecordSearchForm
                 da1.Fill(ds1)
                 ' This refetches with the last SelectCommand set by SearchBox_TextChanged. Before
                 ' any search has run there is none, and the Fill fails into the Catch below.
-                RecordBindings.Position = RecordBindings.Find("pri_id", SelectedId)
+                RecordBindings.Position = RecordBindings.Find("cust_id", SelectedId)
             End If
 
             ' Select and seek are enabled only while rows are shown. Their handlers check Enabled,
