@@ -65,7 +65,7 @@ Partial Public Class ReportForm
     End Sub
 
     Private Sub OnShown(sender As Object, e As EventArgs) Handles Me.Shown
-        If CloseRequested Then : Close() : End If
+        If CloseRequested Then : Close() : Exit Sub : End If
         If Initialized = False Then
             Initialized = True
             If Not _printService.LoadDateRange(AppConfig.SettingText02, AppConfig.SettingText53, Grid.StartDate, Grid.EndDate) Then : Close() : Exit Sub : End If
