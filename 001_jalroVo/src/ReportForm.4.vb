@@ -21,7 +21,7 @@ Partial Public NotInheritable Class ReportForm
             connection = New MySql.Data.MySqlClient.MySqlConnection(AppConfig.ConnectionString)
             connection.Open()
 
-            command = New MySql.Data.MySqlClient.MySqlCommand("SELECT sum(tblSales.amount) as amount FROM tblSales INNER JOIN tblSaleslines ON tblSales.id = tblSaleslines.saleid WHERE (tblSales.type='Receipts' AND receipt=@receipt)", connection)
+            command = New MySql.Data.MySqlClient.MySqlCommand("SELECT method, sum(tblSales.amount) as amount FROM tblSales INNER JOIN tblSaleslines ON tblSales.id = tblSaleslines.saleid WHERE (tblSales.type='Receipts' AND receipt=@receipt) GROUP BY method", connection)
             ' Invariant culture keeps the decimal separator as "." whatever the till's regional
             ' settings are.
             command.Parameters.AddWithValue("@receipt", Amount.ToString(System.Globalization.CultureInfo.InvariantCulture))
@@ -203,6 +203,8 @@ Partial Public NotInheritable Class ReportForm
             LoadPrices = True
 
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
+            connection.Close()
             ' The error message stays up for 8000 ms, and then the form closes.
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "J51:J135", "DEPO", 720, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error Code:" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F) : Close()
