@@ -43,7 +43,8 @@ Partial Public NotInheritable Class ReportForm
         If e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Delete) And e.KeyChar <> ChrW(Keys.Left) And
             e.KeyChar <> ChrW(Keys.Right) And e.KeyChar <> ChrW(Keys.Home) And e.KeyChar <> ChrW(Keys.End) And
             e.KeyChar <> ChrW(Keys.Tab) And e.KeyChar <> ChrW(Keys.Y) And e.KeyChar <> ChrW(Keys.N) And
-            e.KeyChar <> "y"c And e.KeyChar <> "."c And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "-"c Then
+            e.KeyChar <> "y"c And e.KeyChar <> "."c And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "-"c And
+            Not Char.IsDigit(e.KeyChar) Then
             e.KeyChar = ChrW(0)
         End If
 
@@ -76,8 +77,8 @@ Partial Public NotInheritable Class ReportForm
         If Not sender Is Nothing Then
             If Not sender.Name = "-" Then
 
-                If Not IsNumeric(sender.Name) Then
-                    sender.Name = String.Empty
+                If Not IsNumeric(sender.Text) Then
+                    sender.Text = String.Empty
                 End If
 
                 InfoLabel13.Text = 0
