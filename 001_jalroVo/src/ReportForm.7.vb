@@ -74,6 +74,14 @@ Partial Public NotInheritable Class ReportForm
                             Dim Str2 As String
                             Dim Str3 As String
 
+                            pDailySalesTotal = 0
+                            pMorningSaleTotal = 0
+                            pNewsSaleTotal = 0
+                            pSaleGrandCategoryTotal = 0
+                            pPreviousCategory = 99
+                            pFormatStringGroups = String.Empty
+                            pFormatStringSubTotals = String.Empty
+
                             If AppContext.Current.GetSundryForm().SundryGrid.RowCount <> 0 Then
                                 For lngIndex = 0 To AppContext.Current.GetSundryForm().SundryGrid.RowCount - 1
                                     Str1 = AppContext.Current.GetSundryForm().SundryGrid.Item(CallerInspector.GetText(-599120019), lngIndex).Value.ToString()
@@ -162,7 +170,7 @@ Partial Public NotInheritable Class ReportForm
                                     End Select
 
                                     'Amount
-                                    pFormatStringSubTotals = pFormatStringSubTotals & pSubCategoryName & Space(19 - Len(pSubCategoryName)) & Space(16 - Len(Format(pDailyCategoryTotal, "##,##0.00"))) & Format(pDailyCategoryTotal, "##,##0.00") & Space(19 - Len(Format(pSubCategoryTotal, "##,##0.00"))) & Format(pSubCategoryTotal, "##,##0.00") & Space(19 - Len(Format(pDailyGroupTotal, "##,##0.00"))) & Format(pDailyGroupTotal, "##,##0.00") & vbCr
+                                    pFormatStringSubTotals = pFormatStringSubTotals & pSubCategoryName & Space(Math.Max(0, 19 - Len(pSubCategoryName))) & Space(16 - Len(Format(pDailyCategoryTotal, "##,##0.00"))) & Format(pDailyCategoryTotal, "##,##0.00") & Space(19 - Len(Format(pSubCategoryTotal, "##,##0.00"))) & Format(pSubCategoryTotal, "##,##0.00") & Space(19 - Len(Format(pDailyGroupTotal, "##,##0.00"))) & Format(pDailyGroupTotal, "##,##0.00") & vbCr
                                 End If
                             Next
                             pFormatStringSubTotals = pFormatStringSubTotals & "______________________" & vbCr
@@ -259,8 +267,7 @@ Partial Public NotInheritable Class ReportForm
 
         Catch ex As Exception
             Try
-                ' Only this error code restores the default printer before closing; the other
-                ' branch closes without restoring it.
+                ' Both branches restore the default printer before closing.
                 Select Case Err.Number.ToString
                     Case CStr(-2147483135)
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Describe(ex, CallerInspector.GetText(-599067648), CallerInspector.GetText(-599097147), "Called from Private Sub BtnPrintCashedUp_Click()", 1365), "Error Code: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning, 8000)
@@ -268,6 +275,7 @@ Partial Public NotInheritable Class ReportForm
                         Me.Close()
                     Case Else
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetText(-599097147), "Called from Private Sub BtnPrintCashedUp_Click()", 1370, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error Code: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                        AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
                         Me.Close()
                 End Select
             Finally
@@ -275,6 +283,8 @@ Partial Public NotInheritable Class ReportForm
                 ' after the message is shown.
                 AppErrorDiagnostics.Capture(ex, CallerInspector.GetText(-599097147), "Called from Private Sub BtnPrintCashedUp_Click()", 1375, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+        Finally
+            pSQLConnection.Dispose()
         End Try
     End Function
 
