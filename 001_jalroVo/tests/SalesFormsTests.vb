@@ -67,10 +67,12 @@ Public Class SalesFormsTests
 
     <Fact>
     Public Sub ServicesBill_ListsEveryServiceWithQuantityZero()
+        Sql("INSERT INTO items (id,name,vattp,vatrt) VALUES (1122,'PRESS','S',15)")
         Sql("INSERT INTO items (name,item,itemNET,vattp,vatrt) VALUES ('WASH',10,8.7,'S',15),('IRON',5,4.35,'S',15)")
         Dim f As New CheckoutForm
-        Dim rows = Shown(f, Function() CType(Member(f, "ItemsGrid"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "x" & r.Cells(4).Value).ToArray())
-        Assert.Equal({"WASHx0", "IRONx0"}, rows)
+        Dim rows = Shown(f, Function() CType(Member(f, "ItemsGrid"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "x" & r.Cells(4).Value & If(r.Cells(5).ReadOnly, "", " open")).ToArray())
+        ' The 1122 service's subtotal is typed in, also when it is the first row.
+        Assert.Equal({"PRESSx0 open", "WASHx0", "IRONx0"}, rows)
     End Sub
 
     <Fact>
