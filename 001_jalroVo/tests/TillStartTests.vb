@@ -100,13 +100,17 @@ Public Class TillStartTests
         Assert.Contains("THANK YOU FOR SHOPPING", File.ReadAllText(Path.Combine(PrinterDir, "SLIP1.txt")))
     End Sub
 
-    <Fact>
-    Public Sub MultiplePricing_PromotionDiscountIsTakenOnce()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub MultiplePricing_PromotionDiscountIsTakenOnce(dearerFixedPriceFirst As Boolean)
+        ' A fixed price of 9.00 excl. (10.35 incl.) read first loses to the cheaper 20 % row.
+        If dearerFixedPriceFirst Then Sql("INSERT INTO STKMSPRICE (CO,STCODE,SPRICEC,STATUS,TYPE,SPRICEEXCL,SDATE,EDATE,STIME,ETIME) VALUES ('01','COLA','PROMOTION','A','S',9,CURDATE(),CURDATE(),'00:00','23:59')")
         Sql("INSERT INTO STKMSPRICE (CO,STCODE,SPRICEC,STATUS,TYPE,DISCPERCT,SDATE,EDATE,STIME,ETIME) VALUES ('01','COLA','PROMOTION','A','D',20,CURDATE(),CURDATE(),'00:00','23:59')")
         SellColaForCash()
         ' 20 % off 11.50.
         Assert.Equal("9.2000", Scalar("SELECT TOTINCL FROM POSINVHD WHERE CO = '01'"))
-        Assert.Equal("1.0000", Scalar("SELECT QTYSOLD FROM STKMSPRICE WHERE CO = '01'"))
+        Assert.Equal("1.0000", Scalar("SELECT QTYSOLD FROM STKMSPRICE WHERE CO = '01' AND TYPE = 'D'"))
     End Sub
 
     <Fact>
