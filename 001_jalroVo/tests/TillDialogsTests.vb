@@ -338,6 +338,30 @@ Public Class TillDialogsTests
         Assert.Equal("BREOD", Scalar("SELECT GROUP_CONCAT(IND) FROM t_tilldialogs_ho.HOBRSYNCLOG WHERE BRACC = 'BR1'"))
     End Sub
 
+    <Fact>
+    Public Sub EndOfDayOnACommaDecimalMachineBreaksAPackIntoHalfUnits()
+        ' A pack of 5 breaks into singles of 2 units (2.5 singles a pack): 6 singles short takes 3 packs, giving 7.5.
+        Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')",
+            "INSERT INTO STKMAST (CO,STCODE,DESCR1,ONHAND) VALUES ('01','PACK','PACK',10),('01','ONE','ONE',-6)",
+            "INSERT INTO STKPACKLINKHD (CO,STCODE,DIRECTLINK,UNITS) VALUES ('01','PACK','Y',5)",
+            "INSERT INTO STKPACKLINKDT (CO,STCODE,DESCR1,LINKCODE,POS,UNITS) VALUES ('01','PACK','ONE','ONE',1,2)",
+            "INSERT INTO STKWHSEONHANDS (CO,WH,STCODE,ONHAND) VALUES ('01','W1','PACK',10),('01','W1','ONE',-6)")
+        Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim closeMessage As Action(Of Form) = Sub(f) If TypeOf f Is FRMPOS118 Then f.Close()
+        Try
+            Using Drive(closeMessage, closeMessage)
+                Till.FRMPOS130.ShowDialog()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
+        Assert.Equal("7.0000 1.5000", Scalar("SELECT GROUP_CONCAT(ONHAND ORDER BY STCODE DESC SEPARATOR ' ') FROM STKWHSEONHANDS"))
+        Assert.Equal("7.0000 1.5000", Scalar("SELECT GROUP_CONCAT(ONHAND ORDER BY STCODE DESC SEPARATOR ' ') FROM STKMAST"))
+    End Sub
+
     <Theory>
     <InlineData("pw", "S1")>
     <InlineData("nope", Nothing)>
