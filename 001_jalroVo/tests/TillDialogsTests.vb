@@ -61,6 +61,22 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
+    Public Sub TenderExactAmountWithTheGratuityShownPaysTheSale()
+        Till.FRMPOS100.sUserDeactivateGratuity = "N"
+        Till.FRMPOS101.dGrandTotal = 18.4D : Till.FRMPOS101.POSTrans.dGrandTotal = 18.4
+        Using Drive(Sub(f)
+                        Click(f, "btnExactAmount")
+                        Click(f, "btnContinue")
+                        If f.Visible Then Click(f, "btnClose")
+                    End Sub)
+            Till.FRMPOS104.ShowDialog()
+        End Using
+        Assert.True(Till.FRMPOS101.bTendered)
+        Assert.Equal(0, Till.FRMPOS101.dGratuity, 2)
+        Assert.Equal(0, Till.FRMPOS101.dChange, 2)
+    End Sub
+
+    <Fact>
     Public Sub TenderShortOfTheTotalIsRefused()
         Till.FRMPOS101.dGrandTotal = 18.4D : Till.FRMPOS101.POSTrans.dGrandTotal = 18.4
         Using Drive(Sub(f)
@@ -161,6 +177,26 @@ Public Class TillDialogsTests
         End Using
         Assert.Contains("REPORT CASHUP.RPT" & vbLf & "USER = 'ANNE'" & vbLf & "TILL = '1'", Printed())
         Assert.Contains("SHORT/OVER" & Space(57) & "-10.00", Printed())
+    End Sub
+
+    <Fact>
+    Public Sub CashUpWithTheCountedFloatLeftBlankIsSavedAndPrinted()
+        Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')")
+        With Till.FRMPOS100
+            .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserCashUpCoinageCalculator = "N" : .sUserManageFloats = "Y" : .sUserDailyStockCountCashup = "N"
+            .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
+        End With
+        Using Drive(Sub(f)
+                        Type(f, "txtPaymAmnt1User", "130")
+                        Type(f, "txtFloatUser", "")
+                        Click(f, "btnContinue")
+                    End Sub,
+                    Sub(f) Click(f, "btnContinue"))
+            Till.FRMPOS150.ShowDialog()
+        End Using
+        Assert.DoesNotContain(Boxes, Function(b) b.Contains("EXCEPTION") Or b.Contains("Error:"))
+        Assert.Equal("130.0000", Scalar("SELECT PAYMV FROM USERCASHUP WHERE PAYMC = 'CASH' AND TILLNO = 1"))
+        Assert.NotEqual("", Printed())
     End Sub
 
     Private Shared Sub SuperUser(Optional expires As String = "CURDATE() + INTERVAL 30 DAY")
