@@ -69,4 +69,12 @@ Public Class TillLogicTests
             Assert.Matches("CHANGE +27\.00", File.ReadAllText(Path.Combine(PrnDir, form & ".txt")))
         Next
     End Sub
+
+    <Fact>
+    Public Sub CashUpSlipForm1_BeforeAnySale_IsPrintedWithNoStockSold()
+        Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1)")
+        Dim pay(0, 2) As String : pay(0, 0) = "CASH" : pay(0, 1) = "0" : pay(0, 2) = "0"
+        Assert.True(New ESCPOSFunct().ESCPOSTillCashUpSlipPrinter("Slip Paper Form 1", "CASHUP", 1, 1, 0, 0, pay, New DataGridView, New DataGridView, New POSFunct, 0))
+        Assert.Contains("LESS: STOCK SOLD" & Space(21) & "0.00", File.ReadAllText(Path.Combine(PrnDir, "CASHUP.txt")))
+    End Sub
 End Class
