@@ -71,6 +71,20 @@ Public Class TillLogicTests
     End Sub
 
     <Fact>
+    Public Sub SaleSlipForm2_ThreeDecimalQuantityOf100OrMore_PrintsItsLine()
+        Dim pos As New POSFunct
+        Dim g = RingSale(pos)
+        MyForms.FRMPOS100.sUserSlipLogo = "N"
+        g("QTY", 0).Value = 123.456 : GlbConst.giQtyDecFormat = 3
+        Try
+            Assert.True(New ESCPOSFunct().ESCPOSSaleSlipPrinter("Slip Paper Form 2", "FORM2", SalesTrans.CashSale, pos, g))
+        Finally
+            GlbConst.giQtyDecFormat = 0
+        End Try
+        Assert.Matches("ITEM1 +123 +23\.00", File.ReadAllText(Path.Combine(PrnDir, "FORM2.txt")))
+    End Sub
+
+    <Fact>
     Public Sub CashUpSlipForm1_BeforeAnySale_IsPrintedWithNoStockSold()
         Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1)")
         Dim pay(0, 2) As String : pay(0, 0) = "CASH" : pay(0, 1) = "0" : pay(0, 2) = "0"
