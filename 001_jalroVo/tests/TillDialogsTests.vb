@@ -358,7 +358,8 @@ Public Class TillDialogsTests
         Sql("INSERT INTO COMAST (CO,BRANCH) VALUES ('01','N')")
         gsSYSCoBranch = "Y" : gsSYSCoBranchHOSync = "1" : gsSYSCoBranchCode = "BR1" : gsSYSCoBranchHODBPath = Cs : Cs = branch
         Sql("INSERT INTO DTRANS (CO,DATE,PROCESSED) VALUES ('01',CURDATE(),'N')", "INSERT INTO STKMAST (CO,STCODE,DQTYSOLD) VALUES ('01','A1',5)",
-            "INSERT INTO STKMOVE (CO,STCODE,DATE,SOLD,LASTSOLD) VALUES ('01','A1',CURDATE(),5,'2001-01-01')")
+            "INSERT INTO STKMOVE (CO,STCODE,DATE,SOLD,LASTSOLD) VALUES ('01','A1',CURDATE(),5,'2001-01-01')",
+            "INSERT INTO USERCASHUP (CO,TILLNO,PAYMC,PAYMV,USERC) VALUES ('01',1,'CARD',0,'U1')")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
         ' The end-of-day message closes; FRMPOS130 may or may not be driven first, as its run may disable it at once.
         Dim closeMessage As Action(Of Form) = Sub(f) If TypeOf f Is FRMPOS118 Then f.Close()
@@ -370,6 +371,7 @@ Public Class TillDialogsTests
         Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
         Assert.Equal("STARTED (TILL),COMPLETED (TILL)", Scalar("SELECT GROUP_CONCAT(EODPROCESS ORDER BY FLGIND) FROM EODLOG WHERE CO = '01'"))
         Assert.Equal("Y", Scalar("SELECT PROCESSED FROM DTRANS"))
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM USERCASHUP"))
         Assert.Equal("BR1 A1 5.0000 2001-01-01", Scalar("SELECT CONCAT_WS(' ',SYNCBRACC,STCODE,SOLD,LASTSOLD) FROM t_tilldialogs_ho.STKMOVE"))
         Assert.Equal("BREOD", Scalar("SELECT GROUP_CONCAT(IND) FROM t_tilldialogs_ho.HOBRSYNCLOG WHERE BRACC = 'BR1'"))
     End Sub
