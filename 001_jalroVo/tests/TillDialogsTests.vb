@@ -128,9 +128,16 @@ Public Class TillDialogsTests
             .sUserDailyStockCountCashup = "Y" : .sCashUpPrint = "A" : .sCashUpPrinterIntf = "SLIP2" : .sCashUpFormType = "Slip" : .iCashUpCopies = 1 : .sCashUpReprint = "N"
         End With
         Dim cash As String = Nothing, header As String = Nothing
+        ' The stock count fills its grid after it shows, so the count waits on a timer for the grid's row.
+        Dim count As New Timer With {.Interval = 100}
         Using Drive(Sub(f)
-                        EditCell(Grid(f, "grdTrans"), "COUNTED", 0, "10")
-                        Click(f, "btnClose")
+                        AddHandler count.Tick, Sub()
+                                                   If Grid(f, "grdTrans").RowCount = 0 Then Return
+                                                   count.Stop()
+                                                   EditCell(Grid(f, "grdTrans"), "COUNTED", 0, "10")
+                                                   Click(f, "btnClose")
+                                               End Sub
+                        count.Start()
                     End Sub,
                     Sub(f)
                         Click(f, "btnItemsSoldClass")
