@@ -318,8 +318,7 @@ Partial Public Class POSFunct
             Return True
 
         Catch ex As Exception
-            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
-            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            CloseReaderAndConn()
             clsTopMostMessageBox.Show("Error: " & ex.Message, "Error Number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
         End Try
 

@@ -456,8 +456,7 @@ NextRecord:
             Return True
 
         Catch myerror As Exception
-            If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
-            If mySQLconn IsNot Nothing Then mySQLconn.Close()
+            CloseReaderAndConn()
             clsTopMostMessageBox.Show("Error: " + myerror.Message, "Error Number: " & Err.Number.ToString,
                 MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             bError = True

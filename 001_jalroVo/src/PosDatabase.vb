@@ -17,6 +17,13 @@ Public NotInheritable Class PosDatabase
     ''' </summary>
     Private connection As New MySqlConnection
     Private reader As MySqlDataReader
+
+    ''' <summary>Closes the reader, when one is open, and the connection after a failed call.</summary>
+    Private Sub CloseReaderAndConnection()
+        If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
+        connection.Close()
+    End Sub
+
     Private command As New MySqlCommand
     ''' <summary>
     ''' Some Catch blocks set this to True. Nothing in this class sets it back to False.
@@ -58,8 +65,7 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             ' Capture produces the text shown in the box. The Finally calls it again so the
             ' failure is still recorded if showing the box throws.
             Try
@@ -97,8 +103,7 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdTy", "AppComponents", 154, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -134,8 +139,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNt", "AppComponents", 225, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -171,8 +175,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNtHd", "AppComponents", 296, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -222,8 +225,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdNtTiHd", "AppComponents", 367, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -259,8 +261,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdEx", "AppComponents", 438, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -296,8 +297,7 @@ Public NotInheritable Class PosDatabase
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdN", "AppComponents", 500, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -344,8 +344,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdO", "AppComponents", 571, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -393,8 +392,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdAs", "AppComponents", 643, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -441,8 +439,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdR", "AppComponents", 715, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -489,8 +486,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdCn", "AppComponents", 787, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -537,8 +533,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdPch", "AppComponents", 859, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -586,8 +581,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdJV", "AppComponents", 931, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -634,8 +628,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdF1", "AppComponents", 1003, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -685,8 +678,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdF2", "AppComponents", 1074, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -732,8 +724,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdD1", "AppComponents", 1145, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -783,8 +774,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdD2", "AppComponents", 1216, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -833,8 +823,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersLoadData", "AppComponents", 1284, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -874,8 +863,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "BankDepositLoadData", "AppComponents", 1329, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -910,8 +898,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadData", "AppComponents", 1375, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -949,8 +936,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadDataBid", "AppComponents", 1421, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -986,8 +972,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CustomersLoadDataBi", "AppComponents", 1467, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1018,8 +1003,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1513, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1053,8 +1037,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1559, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1085,8 +1068,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1605, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1120,8 +1102,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1651, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1152,8 +1133,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboRoleLoadData", "AppComponents", 1697, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1187,8 +1167,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersAllDataLoad", "AppComponents", 1743, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1218,8 +1197,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersAllDataLoad", "AppComponents", 1788, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1253,8 +1231,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveDT", "AppComponents", 1844, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1290,8 +1267,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadData", "AppComponents", 1889, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1322,8 +1298,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataC", "AppComponents", 1935, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1354,8 +1329,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataE", "AppComponents", 1981, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1386,8 +1360,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataS", "AppComponents", 2027, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1419,8 +1392,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataCPD", "AppComponents", 2073, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1452,8 +1424,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataEPD", "AppComponents", 2119, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1487,8 +1458,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSPD", "AppComponents", 2165, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1522,8 +1492,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSHPD", "AppComponents", 2211, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1557,8 +1526,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataSPD", "AppComponents", 2257, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1589,8 +1557,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboShiftLoadDataWDPD", "AppComponents", 2303, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1621,8 +1588,7 @@ Public NotInheritable Class PosDatabase
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoad", "AppComponents", 2348, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1720,8 +1686,7 @@ CheckDone:
             End If
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoad", "AppComponents", 2472, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1774,8 +1739,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadT", "AppComponents", 2540, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -1802,8 +1766,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadTL", "AppComponents", 2579, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1856,8 +1819,7 @@ CheckDone:
             reader.Close()
             connection.Close()
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadTM", "AppComponents", 2641, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -1893,8 +1855,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "DrawersForTills", "AppComponents", 2690, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1933,8 +1894,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "AssignedDrawerRoles", "AppComponents", 2737, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -1969,8 +1929,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboDrawerUserLoadData", "AppComponents", 2782, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2005,8 +1964,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboDrawerUserLoadDataP", "AppComponents", 2828, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2037,8 +1995,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TillWorkstations", "AppComponents", 2873, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2073,8 +2030,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TillWorkstationsD", "AppComponents", 2918, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2121,8 +2077,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CounterUsersLoadData", "AppComponents", 2976, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2208,8 +2163,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UserRowCrediential", "AppComponents", 3088, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2242,8 +2196,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "FixedDatesBillDateRange", "AppComponents", 3137, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2278,8 +2231,7 @@ CheckDone:
             nextId = prefix + nextId
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdPI", "AppComponents", 3199, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2310,8 +2262,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Brancheses", "AppComponents", 3244, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2345,8 +2296,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboBranchesLoadData", "AppComponents", 3289, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2379,8 +2329,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "DrawersForTillsList", "AppComponents", 3334, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2420,8 +2369,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRF", "AppComponents", 3385, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2455,8 +2403,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UsersDetailsDataLoad", "AppComponents", 3431, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2487,8 +2434,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "CboBranchesRangeLoadData", "AppComponents", 3476, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2652,8 +2598,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadV", "AppComponents", 3656, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 hasError = True
@@ -2694,8 +2639,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRB", "AppComponents", 3722, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2736,8 +2680,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowDataLoadNRC", "AppComponents", 3769, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -2771,8 +2714,7 @@ CheckDone:
             connection.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
-            connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "RowSaveIdC", "AppComponents", 3840, String.Empty, String.Empty, String.Empty, -1, False).Message, "Error " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
