@@ -103,7 +103,7 @@ Public NotInheritable Class ReportForm2
         Dim MySQLCon_Zoom As New MySqlConnection
 
         ' When the caller set _exitOnLoad, the form closes as soon as it is shown.
-        If _exitOnLoad Then Me.Close()
+        If _exitOnLoad Then Me.Close() : Exit Sub
 
         ' The flag keeps this setup to a single run per form instance.
         If Not bFlag Then
@@ -151,7 +151,7 @@ Public NotInheritable Class ReportForm2
 
                 ' A business date outside StartDate to EndDate only shows a message. The form
                 ' stays open, and PROCEED is still available.
-                If Format(.BusinessDate, "dd MMMM yyyy") < Format(.StartDate, "dd MMMM yyyy") Or Format(.BusinessDate, "dd MMMM yyyy") > Format(.EndDate, "dd MMMM yyyy") Then
+                If .BusinessDate.Date < .StartDate.Date Or .BusinessDate.Date > .EndDate.Date Then
                     TimedMessageBox.ShowTimedMessageBox("Date is invalid!", "Validation!", MessageBoxButtons.OK, MessageBoxIcon.Error, 0)
                 End If
 
@@ -548,10 +548,10 @@ Public NotInheritable Class ReportForm2
                     ' where CByte(i_byte + 1) would overflow.
                     If i_byte = 200 Then Exit While
                     ' CStr throws on a DBNull column. That sends control to the outer Catch, and
-                    ' the method returns False with no report built. A NULL Email_CC1 or Email_CC2
-                    ' in any recipient row is enough to stop this report.
+                    ' the method returns False with no report built. A NULL Email_CC1 in any
+                    ' recipient row is enough to stop this report; a NULL Email_CC2 is stored as "".
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -584,10 +584,9 @@ Public NotInheritable Class ReportForm2
             dataset_selfprove1.Clear()
             objMySQLCon.Close()
 
-            ' Load appends the file name directly to SettingText57 with no separator. The report
-            ' is found only when SettingText57 already ends in a backslash. The Summary path below
-            ' works with either form.
-            Me.CR_Report.Load(AppConfig.SettingText57 & "EOD_SalesSummary_Flat.rpt")
+            ' Path.Combine adds a separator when SettingText57 lacks one, so the report is found
+            ' with or without a trailing backslash, like the Summary path below.
+            Me.CR_Report.Load(Path.Combine(AppConfig.SettingText57, "EOD_SalesSummary_Flat.rpt"))
             Me.CR_Report.SummaryInfo.ReportTitle = "EOD - Sales Summary"
             Me.CR_Report.DataDefinition.FormulaFields("outlet").Text = UCase("")
             Me.CR_Report.DataDefinition.FormulaFields("branchname").Text = ""
@@ -678,18 +677,21 @@ Public NotInheritable Class ReportForm2
                         Dim data As New Attachment(PDFFile)
                         oMessage.Attachments.Add(data)
 
-                        ' Dispose runs only after a successful send. MailMessage.Dispose also
-                        ' disposes its attachments, which releases the PDF file.
+                        ' Dispose runs here after a successful send and in the Catch below after a
+                        ' failed one. MailMessage.Dispose also disposes its attachments, which
+                        ' releases the PDF file.
                         oSmtpClient.Send(oMessage)
                         oSmtpClient.Dispose()
                         oMessage.Dispose()
 
                     Catch ex As Exception
-                        ' Send failures are only logged here, and the method still returns True. A
-                        ' caller cannot tell a failed mail from a sent one.
+                        ' Send failures are logged here without being reported, and the method
+                        ' still returns True. A caller cannot tell a failed mail from a sent one.
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -702,6 +704,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -748,6 +751,7 @@ Public NotInheritable Class ReportForm2
             If strMYSQL.HasRows = False Then
                 strMYSQL.Close()
                 objMySQLCon.Close()
+                objMySQLCon2.Close()
                 Return True
             End If
 
@@ -755,7 +759,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -899,6 +903,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -911,6 +917,8 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
+                objMySQLCon2.Close()
             End Try
         End Try
 
@@ -964,7 +972,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -1079,6 +1087,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -1091,6 +1101,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -1166,7 +1177,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -1352,6 +1363,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -1364,6 +1377,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -1416,7 +1430,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -1526,6 +1540,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -1538,6 +1554,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -1594,7 +1611,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -1630,27 +1647,31 @@ Public NotInheritable Class ReportForm2
             objFile = New FileStream(Export_Path & Export_File, FileMode.Create)
             objWrite = New StreamWriter(objFile)
 
-            objMySQLCon = New MySqlConnection(AppConfig.ConnectionString2)
-            objMySQLCon.Open()
-            objMySQLCon2 = New MySqlConnection(AppConfig.SettingText28)
-            objMySQLCon2.Open()
+            objMySQLCon.Close()
+            Try
+                objMySQLCon = New MySqlConnection(AppConfig.ConnectionString2)
+                objMySQLCon.Open()
+                objMySQLCon2 = New MySqlConnection(AppConfig.SettingText28)
+                objMySQLCon2.Open()
 
-            clsREADER = New MySqlCommand("" & AppConfig.SettingText01 & "" & stFilter & "", objMySQLCon)
-            strMYSQL = clsREADER.ExecuteReader
-            While strMYSQL.Read
-                With strMYSQL
-                    ' Rows whose checked value is zero or below are left out of the file. Each
-                    ' written line joins two trimmed values.
-                    If .Item("") > 0 Then
-                        objWrite.WriteLine(.Item("").ToString.Trim & "" & .Item("").ToString.Trim)
-                    End If
-                End With
-            End While
-            strMYSQL.Close()
-            ' Closing the writer flushes its buffer, so the file on disk is complete before it is
-            ' attached below.
-            objWrite.Close()
-            objFile.Close()
+                clsREADER = New MySqlCommand("" & AppConfig.SettingText01 & "" & stFilter & "", objMySQLCon)
+                strMYSQL = clsREADER.ExecuteReader
+                While strMYSQL.Read
+                    With strMYSQL
+                        ' Rows whose checked value is zero or below are left out of the file. Each
+                        ' written line joins two trimmed values.
+                        If .Item("") > 0 Then
+                            objWrite.WriteLine(.Item("").ToString.Trim & "" & .Item("").ToString.Trim)
+                        End If
+                    End With
+                End While
+                strMYSQL.Close()
+            Finally
+                ' Closing the writer flushes its buffer, so the file on disk is complete before it is
+                ' attached below.
+                objWrite.Close()
+                objFile.Close()
+            End Try
 
             Threading.Thread.Sleep(500)
             Application.DoEvents()
@@ -1719,7 +1740,7 @@ Public NotInheritable Class ReportForm2
             exportOpts.ExportDestinationType = ExportDestinationType.DiskFile
             ' The PDF name is built from SettingText50 and Now, the same way as the text export
             ' file name.
-            PDFFile = Newppath_Subcategory & Trim(AppConfig.SettingText50 & "") & "" & Format(Now, "").ToString() & ""
+            PDFFile = Newppath_Subcategory & "\" & Trim(AppConfig.SettingText50 & "") & "" & Format(Now, "").ToString() & ""
 
             If FileIO.FileSystem.FileExists(PDFFile) Then
                 FileIO.FileSystem.DeleteFile(PDFFile, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
@@ -1782,6 +1803,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -1794,6 +1817,8 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
+                objMySQLCon2.Close()
             End Try
         End Try
 
@@ -1846,7 +1871,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -1956,6 +1981,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -1968,6 +1995,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -2017,7 +2045,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -2121,6 +2149,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -2133,6 +2163,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -2184,7 +2215,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -2293,6 +2324,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -2305,6 +2338,7 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
             End Try
         End Try
 
@@ -2352,6 +2386,7 @@ Public NotInheritable Class ReportForm2
             If strMYSQL.HasRows = False Then
                 strMYSQL.Close()
                 objMySQLCon.Close()
+                objMySQLCon2.Close()
                 Return True
             End If
 
@@ -2359,7 +2394,7 @@ Public NotInheritable Class ReportForm2
                 With strMYSQL
                     If i_byte = 200 Then Exit While
                     arReceiver(i_byte, 0) = CStr(.Item("Email_CC1"))
-                    arReceiver(i_byte, 1) = CStr(.Item("Email_CC2"))
+                    arReceiver(i_byte, 1) = .Item("Email_CC2").ToString()
                     i_byte = CByte(i_byte + 1)
                 End With
             End While
@@ -2467,6 +2502,8 @@ Public NotInheritable Class ReportForm2
                         Try
                         Finally
                             AppErrorDiagnostics.Capture(ex)
+                            oSmtpClient.Dispose()
+                            oMessage.Dispose()
                         End Try
                     End Try
                     Application.DoEvents()
@@ -2479,6 +2516,8 @@ Public NotInheritable Class ReportForm2
             Try
             Finally
                 AppErrorDiagnostics.Capture(ex)
+                objMySQLCon.Close()
+                objMySQLCon2.Close()
             End Try
         End Try
 
