@@ -13,6 +13,7 @@ Partial Public NotInheritable Class SalesForm2
         '**************************************************************************
         Dim cellIndex As Single = 0
         Dim dbReader As MySql.Data.MySqlClient.MySqlDataReader = Nothing
+        Dim dbRead As MySql.Data.MySqlClient.MySqlDataReader = Nothing
         ' Stays False unless every query completes; the Catch path never sets it.
         Dim loaded As Boolean = False
         Dim dbCommand As New MySql.Data.MySqlClient.MySqlCommand
@@ -359,7 +360,6 @@ Partial Public NotInheritable Class SalesForm2
 
             Dim reg As String = String.Empty
             Dim area As String = String.Empty
-            Dim dbRead As MySql.Data.MySqlClient.MySqlDataReader
             ' ItemCounter is shared by both lists and reset before each one. After the method ends
             ' it holds the Footers count, not the Items count.
             ItemCounter = 0
@@ -416,6 +416,8 @@ Partial Public NotInheritable Class SalesForm2
             loaded = True
 
         Catch ex As Exception
+            If dbReader IsNot Nothing AndAlso Not dbReader.IsClosed Then dbReader.Close()
+            If dbRead IsNot Nothing AndAlso Not dbRead.IsClosed Then dbRead.Close()
             ' The message text comes from this first capture. The form is then closed and the
             ' method returns False.
             Try
