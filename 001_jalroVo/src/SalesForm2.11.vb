@@ -12,7 +12,7 @@ Partial Public NotInheritable Class SalesForm2
         Dim rowIndex As Single
         Dim applst As New MySqlCommand
         Dim cmd As New MySqlCommand
-        Dim GetTables As MySqlDataReader
+        Dim GetTables As MySqlDataReader = Nothing
         ' A second connection is needed because the Table_Setup reader keeps Connection busy, and
         ' Connector/NET allows only one open reader per connection. The per-table order query runs
         ' on this one.
@@ -88,6 +88,8 @@ Partial Public NotInheritable Class SalesForm2
             SEconnection.Close()
             Return True
         Catch ex As Exception
+            If GetTables IsNot Nothing Then GetTables.Close()
+            SEconnection.Close()
             ' The Finally still records the error, under 3704, if showing the message or closing
             ' the form throws.
             Try
@@ -109,10 +111,11 @@ Partial Public NotInheritable Class SalesForm2
     Private Function LoadItemRows() As Boolean
         Dim currentRowFound As New MySqlCommand
         Dim rowIndex As Single
+        Dim getTableSeats As MySqlDataReader = Nothing
         Try
             Dim seatsCommand As New MySqlCommand("SELECT * FROM Table_Seats " & " where Restaurant_ID = @RestaurantID order by Table_ID", Connection)
             seatsCommand.Parameters.AddWithValue("@RestaurantID", Session.DocumentType)
-            Dim getTableSeats As MySqlDataReader = seatsCommand.ExecuteReader
+            getTableSeats = seatsCommand.ExecuteReader
             If getTableSeats.HasRows = False Then
                 getTableSeats.Close()
                 Return True
@@ -128,6 +131,7 @@ Partial Public NotInheritable Class SalesForm2
             getTableSeats.Close()
             Return True
         Catch ex As Exception
+            If getTableSeats IsNot Nothing Then getTableSeats.Close()
             Try
                 MessageBox.Show(jalroVo.AppErrorDiagnostics.Capture(ex,
                             "LoadSeats", NameOf(SalesForm2), 3755, "", "", "", -1L, False).Message).ToString()
