@@ -159,20 +159,23 @@ Partial Public Class SalesForm2
                         If Strings.Left(printSettings.SessionText157, 4) = "Text" Then
                             If Not SaleValidator.PrintTextReceipt(printSettings.SessionText157, _printerName, printSettings.CurrentState, Session, ResultsGrid) Then Return False
                         End If
-                        If Strings.Left(printSettings.SessionText157, 2) = "PO" Or Strings.Left(printSettings.SessionText157, 10) = "MATERIALIZE" Then
+                        If Strings.Left(printSettings.SessionText157, 2) = "PO" Or Strings.Left(printSettings.SessionText157, 11) = "MATERIALIZE" Then
                             If Not (_dataAccess.LoadDetailedReport(Connection, "11", Session._saleNumber, Session.TerminalId, Session.AccountCode, printSettings.SessionText157, printSettings.SessionText006, "TBUYS", "Terminals", copyLabel, ReportSource)) Then Return False
                             ' The chosen printer is made the Windows default only for this print,
                             ' and the default from AppConfig.SettingText61 is put back right after
                             ' it.
                             AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(_printerName)
-                            ReportSource.PrintOptions.PrinterName = _printerName
-                            If printSettings.SessionText204 <> String.Empty Then
-                                ReportSource.PrintOptions.PaperSize = _dataAccess.GetPaperKindByName(_printerName, printSettings.SessionText204)
-                            End If
-                            ' One copy, not collated; start and end pages of 0 print every page of
-                            ' the report.
-                            ReportSource.PrintToPrinter(1, False, 0, 0)
-                            AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                            Try
+                                ReportSource.PrintOptions.PrinterName = _printerName
+                                If printSettings.SessionText204 <> String.Empty Then
+                                    ReportSource.PrintOptions.PaperSize = _dataAccess.GetPaperKindByName(_printerName, printSettings.SessionText204)
+                                End If
+                                ' One copy, not collated; start and end pages of 0 print every page of
+                                ' the report.
+                                ReportSource.PrintToPrinter(1, False, 0, 0)
+                            Finally
+                                AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                            End Try
                             Application.DoEvents()
                         End If
                     Next copyIndex
