@@ -200,7 +200,7 @@ Partial Public NotInheritable Class SalesForm2
                 Refresh()
                 Application.DoEvents()
             ElseIf WindowState = FormWindowState.Maximized Then
-                AppContext.Current.MainForm3.Visible = True
+                AppContext.Current.SideForm.Visible = True
                 AppContext.Current.ToolbarForm.Visible = True
             ElseIf WindowState = FormWindowState.Normal Then
                 ' When SettingText58 matches, a restored window is forced back to maximized, so
@@ -497,7 +497,7 @@ Partial Public NotInheritable Class SalesForm2
         Dim command As New MySqlCommand
         Dim category1 As String
         Dim ChoiceCode_Str As String = CallerInspector.GetString(-599103835)
-        Dim r As MySqlDataReader
+        Dim r As MySqlDataReader = Nothing
         Try
             ' At most 13 rows are read, into LineItems rows 0 to 12. With no rows the function
             ' returns at once, which skips both the row 5 to 7 overrides and the schedules query.
@@ -522,7 +522,7 @@ Partial Public NotInheritable Class SalesForm2
                         End If
                         ' ChoiceCode_Str keeps the value from the last matching row. If no row
                         ' matches, rows 5 to 7 get its initial value.
-                        If dr.Item(CallerInspector.GetString(-599115791)) = CallerInspector.GetString(-599106000) Then ChoiceCode_Str = CStr(dr.Item(CallerInspector.GetString(-599070532)))
+                        If dr.Item(CallerInspector.GetString(-599115791)) = CallerInspector.GetString(-599106000) Then ChoiceCode_Str = .LineItems(CInt(i), 3)
                         ' Columns 9 and 10 are left as they were when the field is null, unlike
                         ' column 3, which gets a default.
                         If Not IsDBNull(dr.Item(CallerInspector.GetString(-599070547))) Then
@@ -583,6 +583,7 @@ Partial Public NotInheritable Class SalesForm2
             dr1.Close()
             Return True
         Catch er As Exception
+            If r IsNot Nothing AndAlso Not r.IsClosed Then r.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(er, CallerInspector.GetString(-599066717), CallerInspector.GetString(-599070168), 605, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Close()
@@ -596,7 +597,7 @@ Partial Public NotInheritable Class SalesForm2
     ''' </summary>
     Private Function LoadCategoryTable() As Boolean
         Dim command As New MySqlCommand
-        Dim r As MySqlDataReader
+        Dim r As MySqlDataReader = Nothing
         Try
             r = New MySqlCommand(CallerInspector.GetString(-599066743), Connection).ExecuteReader
             If Not r.HasRows Then
@@ -620,6 +621,7 @@ Partial Public NotInheritable Class SalesForm2
             dr.Close()
             Return True
         Catch ex As Exception
+            If r IsNot Nothing AndAlso Not r.IsClosed Then r.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599067068), CallerInspector.GetString(-599070168), 658, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Close()
