@@ -139,7 +139,7 @@ LNKReceipt:
 
                             ' Rows with an empty or zero amount in column 2 are left off the
                             ' receipt. Column 0 holds the payment name that is shown.
-                            If Session.LineItems(ItemCounter, 2) <> String.Empty And Session.LineItems(ItemCounter, 2) <> 0.00 Then
+                            If Session.LineItems(ItemCounter, 2) <> String.Empty AndAlso Session.LineItems(ItemCounter, 2) <> 0.00 Then
 
                                 paymentName = Session.LineItems(ItemCounter, 0)
                                 amount = Session.LineItems(ItemCounter, 2)
@@ -174,13 +174,16 @@ LNKReceipt:
                         ' new steps outside this pair so the default is not left pointing at the
                         ' receipt printer.
                         AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(_printerName)
-                        ReportSource.PrintOptions.PrinterName = _printerName
-                        If state.SessionText202 <> String.Empty = True Then ReportSource.PrintOptions.PaperSize = CType(_dataAccess.GetPaperKindByName(_printerName, state.SessionText202), CrystalDecisions.Shared.PaperSize)
-                        ' This prints one copy of all pages (0, 0 as the page range). Extra copies
-                        ' come from the outer loop instead, so each copy can carry its own
-                        ' copyText.
-                        ReportSource.PrintToPrinter(1, False, 0, 0)
-                        AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                        Try
+                            ReportSource.PrintOptions.PrinterName = _printerName
+                            If state.SessionText202 <> String.Empty = True Then ReportSource.PrintOptions.PaperSize = CType(_dataAccess.GetPaperKindByName(_printerName, state.SessionText202), CrystalDecisions.Shared.PaperSize)
+                            ' This prints one copy of all pages (0, 0 as the page range). Extra
+                            ' copies come from the outer loop instead, so each copy can carry its
+                            ' own copyText.
+                            ReportSource.PrintToPrinter(1, False, 0, 0)
+                        Finally
+                            AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                        End Try
 
                         ' The form processes pending window messages between copies, so other
                         ' handlers on this form can run here.
@@ -273,7 +276,7 @@ LNKReceiptGROUP:
 
                         For ItemCounter = 0 To Session.LineItems.GetUpperBound(0)
 
-                            If Session.LineItems(ItemCounter, 2) <> String.Empty And Session.LineItems(ItemCounter, 2) <> 0.00 Then
+                            If Session.LineItems(ItemCounter, 2) <> String.Empty AndAlso Session.LineItems(ItemCounter, 2) <> 0.00 Then
 
                                 paymentName = Session.LineItems(ItemCounter, 0)
                                 amount = Session.LineItems(ItemCounter, 2)
@@ -295,10 +298,13 @@ LNKReceiptGROUP:
                         ' The default printer is switched only around the print call, as in
                         ' PrintReceipt. Keep the restore right after PrintToPrinter.
                         AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(_printerName)
-                        ReportSource.PrintOptions.PrinterName = _printerName
-                        If state.SessionText203 <> String.Empty = True Then ReportSource.PrintOptions.PaperSize = CType(_dataAccess.GetPaperKindByName(_printerName, state.SessionText203), CrystalDecisions.Shared.PaperSize)
-                        ReportSource.PrintToPrinter(1, False, 0, 0)
-                        AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                        Try
+                            ReportSource.PrintOptions.PrinterName = _printerName
+                            If state.SessionText203 <> String.Empty = True Then ReportSource.PrintOptions.PaperSize = CType(_dataAccess.GetPaperKindByName(_printerName, state.SessionText203), CrystalDecisions.Shared.PaperSize)
+                            ReportSource.PrintToPrinter(1, False, 0, 0)
+                        Finally
+                            AppConfig.SettingFlag02 = AppConfig.SetDefaultPrinterA(AppConfig.SettingText61)
+                        End Try
 
                         System.Windows.Forms.Application.DoEvents()
 
