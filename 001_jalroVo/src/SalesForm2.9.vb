@@ -41,9 +41,10 @@ Partial Public NotInheritable Class SalesForm2
         Dim oQueryDB As New MySqlCommand
         Dim oQueryReader As MySqlDataReader
         Dim i As Single
+        Dim oData As MySqlDataReader = Nothing
         Try
             oQueryDB = New MySqlCommand(CallerInspector.GetString(-599065611) & Session.DocumentType & CallerInspector.GetString(-599065683), Connection)
-            Dim oData As MySqlDataReader = oQueryDB.ExecuteReader
+            oData = oQueryDB.ExecuteReader
             If oData.HasRows = False Then
                 oData.Close()
                 ' An empty result still counts as success, and Headers is left as it was.
@@ -69,6 +70,7 @@ Partial Public NotInheritable Class SalesForm2
             oData.Close()
             Return True
         Catch ex As Exception
+            If oData IsNot Nothing AndAlso Not oData.IsClosed Then oData.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599066011), CallerInspector.GetString(-599070168), 2956, String.Empty, String.Empty, String.Empty, -1, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Me.Close()
@@ -84,9 +86,10 @@ Partial Public NotInheritable Class SalesForm2
         Dim oQueryDB As New MySqlCommand
         Dim oQueryReader As MySqlDataReader
         Dim i As Single
+        Dim oData As MySqlDataReader = Nothing
         Try
             oQueryDB = New MySqlCommand(CallerInspector.GetString(-599066039) & AppConfig.SettingText17 & CallerInspector.GetString(-599066095), Connection)
-            Dim oData As MySqlDataReader = oQueryDB.ExecuteReader
+            oData = oQueryDB.ExecuteReader
             If oData.HasRows = False Then
                 oData.Close()
                 ' Session.Location records whether any codes were found. It gets one value for an
@@ -106,6 +109,7 @@ Partial Public NotInheritable Class SalesForm2
             Session.Location = CallerInspector.GetString(-599109261)
             Return True
         Catch ex As Exception
+            If oData IsNot Nothing AndAlso Not oData.IsClosed Then oData.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599066105), CallerInspector.GetString(-599070168), 3012, String.Empty, String.Empty, String.Empty, -1, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Me.Close()
@@ -199,7 +203,10 @@ Partial Public NotInheritable Class SalesForm2
                     If Session.Charge + lineTotal > Session.Interest Then
                         If Session.Plan = CallerInspector.GetString(-599070339) Or Session.Plan = CallerInspector.GetString(-599067351) Then
                             TimedMessageBox.ShowTimedMessageBox(CallerInspector.GetString(-599067359), CallerInspector.GetString(-599067391), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
-                            If Session.Plan = CallerInspector.GetString(-599070339) Then Return result
+                            If Session.Plan = CallerInspector.GetString(-599070339) Then
+                                If Direction = CallerInspector.GetString(-599109261) Then DiscountRate *= -1
+                                Return result
+                            End If
                         End If
                     End If
                 End If
@@ -214,9 +221,9 @@ Partial Public NotInheritable Class SalesForm2
                 ' column -599071423 is overwritten.
                 AmountPaid = CDec(AmountPaid + Amount - PreviousAmount)
 
-                ' Only positive additions are counted, and the column test reads the grid's
-                ' current row, not the matched row.
-                If TaxRate > 0 And ResultsGrid(CallerInspector.GetString(-599106962), ResultsGrid.CurrentCell.RowIndex).Value = CallerInspector.GetString(-599106991) Then
+                ' Only positive additions are counted, and the column test reads the matched
+                ' row.
+                If TaxRate > 0 And ResultsGrid(CallerInspector.GetString(-599106962), rowIndex).Value = CallerInspector.GetString(-599106991) Then
                     ItemCount = CDec(ItemCount + TaxRate)
                 End If
 
