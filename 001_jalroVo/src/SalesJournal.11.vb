@@ -31,13 +31,13 @@ Partial Public NotInheritable Class SalesJournal
                     linkedCode = itemCode + grid.Item(CallerInspector.GetString(-599071337), i).Value + grid.Item(CallerInspector.GetString(-599071357), i).Value
                 End If
                 If Not (((itemCode >= CallerInspector.GetString(-599107189)) And (itemCode <= CallerInspector.GetString(-599107194))) Or (itemCode = CallerInspector.GetString(-599106868)) Or (itemCode = CallerInspector.GetString(-599107476)) Or (itemCode = CallerInspector.GetString(-599106959))) Then
-                    _command = New MySqlCommand(CallerInspector.GetString(-599012688) & quantity.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599013000) & price.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599055230) & SiteCode & CallerInspector.GetString(-598999623) & itemCode & CallerInspector.GetString(-599100291), _secondaryConnection)
+                    _command = New MySqlCommand(CallerInspector.GetString(-599012688) & quantity.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599013000) & price.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599055230) & SiteCode & CallerInspector.GetString(-598999623) & MySqlHelper.EscapeString(itemCode) & CallerInspector.GetString(-599100291), _secondaryConnection)
                     If _command.ExecuteNonQuery = 0 Then
                         TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599012103), CallerInspector.GetString(-599012142) + grid.Item(CallerInspector.GetString(-599106642), i).Value + CallerInspector.GetString(-599116338) + grid.Item(CallerInspector.GetString(-599106661), i).Value, CallerInspector.GetString(-599013025), CallerInspector.GetString(-599004355), 3369).Message, CallerInspector.GetString(-599012142) + grid.Item(CallerInspector.GetString(-599106642), i).Value + CallerInspector.GetString(-599116338) + grid.Item(CallerInspector.GetString(-599106661), i).Value, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                         Exit Function
                     End If
                     If mode = CallerInspector.GetString(-599109261) Then
-                        _command = New MySqlCommand(CallerInspector.GetString(-599013068) & quantity.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599013000) & price.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599055230) & SiteCode & CallerInspector.GetString(-598999623) & itemCode & CallerInspector.GetString(-599012479) & linkedCode & CallerInspector.GetString(-599100291), _secondaryConnection)
+                        _command = New MySqlCommand(CallerInspector.GetString(-599013068) & quantity.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599013000) & price.ToString(Globalization.CultureInfo.InvariantCulture) & CallerInspector.GetString(-599055230) & SiteCode & CallerInspector.GetString(-598999623) & MySqlHelper.EscapeString(itemCode) & CallerInspector.GetString(-599012479) & MySqlHelper.EscapeString(linkedCode) & CallerInspector.GetString(-599100291), _secondaryConnection)
                         If _command.ExecuteNonQuery = 0 Then
                             TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599012803), CallerInspector.GetString(-599012142) + grid.Item(CallerInspector.GetString(-599106642), i).Value + CallerInspector.GetString(-599116338) + grid.Item(CallerInspector.GetString(-599106661), i).Value, CallerInspector.GetString(-599013025), CallerInspector.GetString(-599004355), 3380).Message, CallerInspector.GetString(-599012142) + grid.Item(CallerInspector.GetString(-599106642), i).Value + CallerInspector.GetString(-599116338) + grid.Item(CallerInspector.GetString(-599106661), i).Value, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                             Exit Function
@@ -103,6 +103,8 @@ Partial Public NotInheritable Class SalesJournal
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599013143), CallerInspector.GetString(-599004355), 3481, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
                 AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599013143), CallerInspector.GetString(-599004355), 3483, String.Empty, String.Empty, String.Empty, -1L, False)
+                If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+                If _connection IsNot Nothing Then _connection.Close()
             End Try
         End Try
     End Function
