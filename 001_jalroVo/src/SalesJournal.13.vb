@@ -59,34 +59,34 @@ Partial Public NotInheritable Class SalesJournal
                         _command = New MySqlCommand(My.Resources.Resource.bx_INSERT_INTO_cashBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + _
                                                entryType + My.Resources.Resource.cp_Comma7 + Format(BusinessDate, My.Resources.Resource.cz_DateTime) + My.Resources.Resource.cp_Comma7 + _
                                                Format(Now, My.Resources.Resource.da2_DateTimeSeconds) + My.Resources.Resource.cp_Comma7 + AppConfig.SettingText17 + My.Resources.Resource.cp_Comma7 + AppConfig.SettingNumber01.ToString + My.Resources.Resource.cp_Comma7 + AppConfig.SettingText53 + My.Resources.Resource.cp_Comma7 + _
-                                               grid("cshBalTrnsId", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(Convert.ToString(grid("cshBalTrnsId", rowIndex).Value)) + My.Resources.Resource.cp_Comma7 + _
                                                grid("itmDtlId", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
                                                grid("itmId", rowIndex).Value + My.Resources.Resource.cp_Comma3 + _
-                                               grid("itmQty", rowIndex).Value.ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("unitPrc", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma5 + _
-                                               (grid("quantity", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("fees", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("fullAmt", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("grossAmt", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma5 + _
-                                               (grid("taxAmt", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("dscntAmt", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("pymntTndrdAmnt", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("itmQty", rowIndex).Value, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("unitPrc", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma5 + _
+                                               Convert.ToString(grid("quantity", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("fees", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("fullAmt", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("grossAmt", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma5 + _
+                                               Convert.ToString(grid("taxAmt", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("dscntAmt", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("pymntTndrdAmnt", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
                                                (balance * multiplier).ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma9 + _
                                                DiscountMode + My.Resources.Resource.cp_Comma7 + _
                                                grid("pymntTndrdId", rowIndex).Value + My.Resources.Resource.cp_Comma3 + _
-                                               grid("floatCount", rowIndex).Value.ToString + My.Resources.Resource.cp_Comma1 + _
-                                               (grid("floats", rowIndex).Value * multiplier).ToString + My.Resources.Resource.cp_Comma9 + _
-                                               grid("pymntRefNo", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
+                                               Convert.ToString(grid("floatCount", rowIndex).Value, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + _
+                                               Convert.ToString(grid("floats", rowIndex).Value * multiplier, Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma9 + _
+                                               MySqlHelper.EscapeString(Convert.ToString(grid("pymntRefNo", rowIndex).Value)) + My.Resources.Resource.cp_Comma7 + _
                                                direction + My.Resources.Resource.cp_Comma7 + _
                                                grid("rctLnNmbr", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
                                                grid("rctLnId", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
                                                grid("arcId", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
                                                grid("usrId", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
                                                grid("nml", rowIndex).Value + My.Resources.Resource.cp_Comma7 + _
-                                               _remarkOne + My.Resources.Resource.cp_Comma7 + _
-                                               _remarkTwo + My.Resources.Resource.cp_Comma7 + _
-                                               _remarkOne + My.Resources.Resource.cp_Comma7 + _
-                                               _notes + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(_remarkOne & "") + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(_remarkTwo & "") + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(_remarkOne & "") + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(_notes & "") + My.Resources.Resource.cp_Comma7 + _
                                                firstRow.ToString + My.Resources.Resource.cp_Closing_Parenthesis, _connection, transaction)
                         _command.Parameters.AddWithValue(My.Resources.Resource.bm_tillCd, SqlHelper.ToDbValue(CashierId))
                         If _command.ExecuteNonQuery = 0 Then
@@ -172,7 +172,7 @@ Partial Public NotInheritable Class SalesJournal
                             End If
                     End Select
                     If grid("ftype", rowIndex).Value = My.Resources.Resource.bj_MINI_FOODCOURT_DEBIT Or grid("ftype", rowIndex).Value = My.Resources.Resource.bj8_MINI_FOODCOURT_DEBIT Then
-                        _command = New MySqlCommand(My.Resources.Resource.eb6_SELECT_Amt_FROM_floatBal + SiteCode + My.Resources.Resource.eb7_AND_Name_ + transactionId + My.Resources.Resource.cp_Single_Quote, _lookupConnection)
+                        _command = New MySqlCommand(My.Resources.Resource.eb6_SELECT_Amt_FROM_floatBal + SiteCode + My.Resources.Resource.eb7_AND_Name_ + MySqlHelper.EscapeString(transactionId & "") + My.Resources.Resource.cp_Single_Quote, _lookupConnection)
                         reader = _command.ExecuteReader
                         While reader.Read
                             With reader
@@ -183,7 +183,7 @@ Partial Public NotInheritable Class SalesJournal
                                 Else
                                     credit = .Item(My.Resources.Resource.eh__CurAmt)
                                 End If
-                                _command = New MySqlCommand(My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + _notes + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + direction + My.Resources.Resource.cp_Comma7 + .Item(My.Resources.Resource.cg) + My.Resources.Resource.cp_Comma7 + _
+                                _command = New MySqlCommand(My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + MySqlHelper.EscapeString(_notes & "") + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + direction + My.Resources.Resource.cp_Comma7 + .Item(My.Resources.Resource.cg) + My.Resources.Resource.cp_Comma7 + _
                                                    Format(BusinessDate, My.Resources.Resource.cz_DateTime) + My.Resources.Resource.cp_Comma3 + debit.ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + credit.ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma9 + _
                                                    Cashier + My.Resources.Resource.cp_Comma3 + AppConfig.SettingNumber01.ToString + My.Resources.Resource.cp_Comma9 + description + My.Resources.Resource.cp_Comma7 + _
                                                    AppConfig.SettingText17 + My.Resources.Resource.cp_Comma7 + _
@@ -203,8 +203,8 @@ Partial Public NotInheritable Class SalesJournal
                         End While
                         reader.Close()
                     Else
-                        _command = New MySqlCommand(My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + _notes + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + direction + My.Resources.Resource.cp_Comma7 + _
-                                               transactionId + My.Resources.Resource.cp_Comma7 + _
+                        _command = New MySqlCommand(My.Resources.Resource.eb8_INSERT_INTO_floatBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + MySqlHelper.EscapeString(_notes & "") + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + direction + My.Resources.Resource.cp_Comma7 + _
+                                               MySqlHelper.EscapeString(transactionId & "") + My.Resources.Resource.cp_Comma7 + _
                                                Format(BusinessDate, My.Resources.Resource.cz_DateTime) + My.Resources.Resource.cp_Comma3 + debit.ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma1 + credit.ToString(Globalization.CultureInfo.InvariantCulture) + My.Resources.Resource.cp_Comma9 + _
                                                Cashier + My.Resources.Resource.cp_Comma3 + AppConfig.SettingNumber01.ToString + My.Resources.Resource.cp_Comma9 + description + My.Resources.Resource.cp_Comma7 + _
                                                AppConfig.SettingText17 + My.Resources.Resource.cp_Comma7 + _
@@ -225,6 +225,7 @@ Partial Public NotInheritable Class SalesJournal
             _lookupConnection.Close()
             SaveDetailEntries = True
         Catch ex As Exception
+            If _lookupConnection IsNot Nothing Then _lookupConnection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, My.Resources.Resource.eb8_INSERT_INTO_floatBalItems, My.Resources.Resource.cd77, 3927, String.Empty, String.Empty, String.Empty, -1, False).Message, My.Resources.Resource.ce12_Error + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
