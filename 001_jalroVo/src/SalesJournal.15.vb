@@ -245,7 +245,7 @@ Partial Public NotInheritable Class SalesJournal
             _reader.Close()
 
             ' last_update is stamped with today's date in yyyy-MM-dd form.
-            _command = New MySql.Data.MySqlClient.MySqlCommand("update tse_transfers set hasTipUnkd=1, last_update='" + Format(Now, "yyyy-MM-dd") + "','" + Format(Now, "yyyy-MM-dd") + "' where entity_id=" + AppConfig.SettingText01 + " and entity_type=1 and entity_id=" + AppConfig.SettingText01 + " and entity_type=1", _connection)
+            _command = New MySql.Data.MySqlClient.MySqlCommand("update tse_transfers set hasTipUnkd=1, last_update='" + Format(Now, "yyyy-MM-dd") + "' where entity_id=" + AppConfig.SettingText01 + " and entity_type=1 and entity_id=" + AppConfig.SettingText01 + " and entity_type=1", _connection)
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("TillsTransferCustomer.unv(7)", "tse_transfers", "TillsTransferCustomer.unv(10)", "PriraVik", 4960).Message, "tse_transfers", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Return False
@@ -337,7 +337,7 @@ Partial Public NotInheritable Class SalesJournal
                 adjamt = tamt - amt
                 ' The description is escaped because it is placed inside a quoted SQL literal.
                 ' Dates are written as yyyy-MM-dd, the form MySQL reads as a date.
-                rea_cmd = New MySql.Data.MySqlClient.MySqlCommand("insert into tse_transfer_details(notes,orig_amt,osamt,tamt,usera,the_date,last_update,parent_id,amount,amount1,amount2) values('" + MySql.Data.MySqlClient.MySqlHelper.EscapeString(pamt) + "','" + tamt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + amt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + AppConfig.SettingNumber01.ToString() + "','" + AppConfig.SettingText01 + "','" + adjamt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + Format(Now, "yyyy-MM-dd") + "','" + Format(Now, "yyyy-MM-dd") + "'," + SequenceNumber.ToString + "," + uamt.ToString(Globalization.CultureInfo.InvariantCulture) + "," + samt.ToString(Globalization.CultureInfo.InvariantCulture) + "," + vamt.ToString(Globalization.CultureInfo.InvariantCulture) + ")", _connection)
+                rea_cmd = New MySql.Data.MySqlClient.MySqlCommand("insert into tse_transfer_details(notes,orig_amt,osamt,tamt,usera,the_date,last_update,parent_id,amount,amount1,amount2) values('" + MySql.Data.MySqlClient.MySqlHelper.EscapeString(pamt) + "','" + tamt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + amt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + adjamt.ToString(Globalization.CultureInfo.InvariantCulture) + "','" + AppConfig.SettingText01 + "','" + Format(Now, "yyyy-MM-dd") + "','" + Format(Now, "yyyy-MM-dd") + "'," + SequenceNumber.ToString + "," + uamt.ToString(Globalization.CultureInfo.InvariantCulture) + "," + samt.ToString(Globalization.CultureInfo.InvariantCulture) + "," + vamt.ToString(Globalization.CultureInfo.InvariantCulture) + ")", _connection)
                 If rea_cmd.ExecuteNonQuery = 0 Then
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("TillsTransferCustomer.unv(7)", "tse_transfers", "TillsTransferCustomer.unk(8)", "PriraVik", 5081).Message, "tse_transfers", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                     Return False
@@ -350,6 +350,8 @@ Partial Public NotInheritable Class SalesJournal
             Finally
                 AppErrorDiagnostics.Capture(ex, "TillsTransferCustomer.unk(8)", "PriraVik", 5094, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+            If rea_readr IsNot Nothing Then rea_readr.Close()
+            rea_cn.Close()
             Return False
         End Try
     End Function
