@@ -57,11 +57,11 @@ Partial Public NotInheritable Class SalesJournal
             ' original amount and the debit are not rounded.
             vNetAmount = CDbl(Format(vNetAmount, "0.00"))
 
-            _command.Transaction = vtrans
             _command = New MySqlCommand("INSERT INTO tblstockledger (stockId,stockAccCode, " &
 "sldGLdesc,sldeUPay,sldeCash,sldValueDate,sldDate,sldTime,sldlogged,sldOperator,sldType," &
 "sldAmount,sldNetAmount,sldCreditAccountOp,sldDebit)" &
 " Values (@stockId, @stockAccCode, @glDesc, @ePay, @eCash, @valueDate, @date, @time, @logged, @operator, @type, @amount, @netAmount, @creditAccountOp, @debit)", _connection)
+            _command.Transaction = vtrans
             _command.Parameters.AddWithValue("@stockId", _saleNumber)
             _command.Parameters.AddWithValue("@stockAccCode", AccountCode)
             _command.Parameters.AddWithValue("@glDesc", MyDescription)
@@ -112,10 +112,10 @@ Partial Public NotInheritable Class SalesJournal
     Private Function PostSummary(ByVal vtrans As MySqlTransaction) As Boolean
         Try
 
-            _command.Transaction = vtrans
             _command = New MySqlCommand("INSERT INTO tblTransactionLedger (accId, " &
 "tldGLdesc,tldePUp,tldRepId,tldValueDate,tldDate,tldTime,tldlogged,tldAmount,tldCurrency,tldOperator)" &
 " Values (@accId, @glDesc, @ePUp, @repId, @valueDate, @date, @time, @logged, @amount, @currency, @operator)", _connection)
+            _command.Transaction = vtrans
             _command.Parameters.AddWithValue("@accId", DocumentType)
             _command.Parameters.AddWithValue("@glDesc", DocumentNo)
             _command.Parameters.AddWithValue("@ePUp", Barcode)
@@ -135,11 +135,11 @@ Partial Public NotInheritable Class SalesJournal
                 Exit Function
             End If
 
-            PostSummary = True
 
             _command = New MySqlCommand("INSERT INTO tblTransactionLedger (accId, " &
 "tldGLdesc,tldePUp,tldRepId,tldValueDate,tldDate,tldTime,tldlogged,tldRepNo,tldAmount,tldCurrency,tldOperator)" &
 " Values (@accId, @glDesc, @ePUp, @repId, @valueDate, @date, @time, @logged, @repNo, @amount, @currency, @operator)", _connection)
+            _command.Transaction = vtrans
             _command.Parameters.AddWithValue("@accId", DocumentType)
             _command.Parameters.AddWithValue("@glDesc", DocumentNo)
             _command.Parameters.AddWithValue("@ePUp", Barcode)
@@ -157,6 +157,8 @@ Partial Public NotInheritable Class SalesJournal
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("error: second entry", "Message", "DoTransactionLedger", "ReadySetGoStock.vb", 5715).Message, "Message", MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, 8000)
                 Exit Function
             End If
+
+            PostSummary = True
 
         Catch ex As Exception
             Try
@@ -299,6 +301,8 @@ Partial Public NotInheritable Class SalesJournal
             CheckPostingAllowed = True
 
         Catch ex As Exception
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
 
 
