@@ -76,8 +76,9 @@ Partial Public NotInheritable Class SalesJournal
             Do While _reader.Read
                 With _reader
                     ' CStr, CInt and CDate throw on a NULL. A line with a missing code, number or
-                    ' date therefore ends the whole export through the Catch.
-                    Dim rowCode As String = CStr(.Item(CallerInspector.us(-599116477)))
+                    ' date therefore ends the whole export through the Catch. The code is escaped
+                    ' once here, because every lookup and insert below splices it in as text.
+                    Dim rowCode As String = MySqlHelper.EscapeString(CStr(.Item(CallerInspector.us(-599116477))))
                     Dim rowNumber As Integer = CInt(.Item(CallerInspector.us(-599119168)))
                     rowDate = CDate(.Item(CallerInspector.us(-599100880)))
 
@@ -1356,8 +1357,8 @@ Partial Public NotInheritable Class SalesJournal
             countH = 0
             countI = 0
 
-            ' The reader is closed before its connection. This happens only on the path where
-            ' every write succeeded.
+            ' The reader is closed before its connection. Here this happens on the path where
+            ' every write succeeded; the Finally below closes them on every other path.
             _reader.Close()
             _workConnection.Close()
 
@@ -1375,6 +1376,10 @@ Partial Public NotInheritable Class SalesJournal
             Finally
                 AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599017518), CallerInspector.us(-599004355), 7582, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+        Finally
+            If lookupReader IsNot Nothing AndAlso Not lookupReader.IsClosed Then lookupReader.Close()
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _workConnection IsNot Nothing Then _workConnection.Close()
         End Try
 
         ' False after any zero-row insert or caught exception; True only when the whole day was
