@@ -239,8 +239,10 @@ Partial Public NotInheritable Class SalesJournal
             Loop
             ' _reader has to be closed here, before LoadRecordRows reuses _connection and _reader
             ' for its own query. A reader still open on the same connection makes the next
-            ' ExecuteReader throw.
+            ' ExecuteReader throw. GetGroupRecord puts a connection of its own in _connection and
+            ' closes it, so this one is closed here and that one is opened again after the call.
             _reader.Close()
+            _connection.Close()
 
             ' Arguments are matched by position, and the option numbers here are not in ascending
             ' order: 18, 19, 20, 22 and 24 come before 4. The parameter order of
@@ -251,6 +253,7 @@ Partial Public NotInheritable Class SalesJournal
                 _connection.Close()
                 Return False
             End If
+            _connection.Open()
 
             ' The record loads run in this fixed order, and the first failure returns False at
             ' once. Sections not yet loaded keep their seeded header values.
@@ -409,6 +412,9 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
+            If day IsNot Nothing Then day.Close()
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             ' The inner Try/Finally makes the error capture run even if showing the message box
             ' throws. When the message does show, Capture runs twice for the same exception. After
             ' this block the function ends without a Return, so it yields False, the Boolean
@@ -430,9 +436,9 @@ Partial Public NotInheritable Class SalesJournal
     Private Function LoadRecordRows(ByVal keyValue As String, ByVal criteria As String, ByRef value1 As String, ByRef value2 As String, ByRef value3 As String, ByRef value4 As Byte, ByRef value5 As String, ByRef value6 As String, ByRef detail As String) As Boolean
 
         Try
-            ' Rows always come from mybranch_profile, with keyValue matched against Company_Name.
-            _command = New MySqlCommand("SELECT * FROM mybranch_profile WHERE Company_Name=@CompanyName AND " & criteria & " LIMIT 0,1", _connection)
-            _command.Parameters.AddWithValue("@CompanyName", keyValue)
+            ' Rows come from the table named in criteria, with keyValue matched against its key column.
+            _command = New MySqlCommand(criteria & "@KeyValue LIMIT 0,1", _connection)
+            _command.Parameters.AddWithValue("@KeyValue", keyValue)
             _reader = _command.ExecuteReader
             Do While _reader.Read
                 With _reader
