@@ -71,6 +71,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             Return True
         Catch ex As Exception
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599016491), CallerInspector.GetString(-599004355), 7659, String.Empty, String.Empty, String.Empty, -1, False).Message, CallerInspector.GetString(-599108446), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
@@ -91,11 +92,13 @@ Partial Public NotInheritable Class SalesJournal
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.GetString(-599016672), CallerInspector.GetString(-599016549), CallerInspector.GetString(-599016842), CallerInspector.GetString(-599004355), 7678).Message, CallerInspector.GetString(-599016549), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
+                _connection.Close()
                 Return False
             End If
             _connection.Close()
             Return True
         Catch ex As Exception
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599016842), CallerInspector.GetString(-599004355), 7690, String.Empty, String.Empty, String.Empty, -1, False).Message, CallerInspector.GetString(-599108446), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
 
@@ -317,8 +320,8 @@ Partial Public NotInheritable Class SalesJournal
             ' DayOfWeek values run from 0 (Sunday) to 6 (Saturday), and today holds the result of
             ' the culture lookup converted to that enum.
             Dim today As DayOfWeek = CType(CInt(CallByName(CallByName(Globalization.CultureInfo.CreateSpecificCulture(CallerInspector.GetString(-599030933)), CallerInspector.GetString(-599030937), CallType.Get), CallerInspector.GetString(-599030956), CallType.Get, Date.Today)), DayOfWeek)
-            Dim dayNumber As Byte
-            ' If SettingText56 matches none of the cases, dayNumber keeps its Byte default of 0.
+            Dim dayNumber As Byte = Byte.MaxValue
+            ' If SettingText56 matches none of the cases, dayNumber keeps Byte.MaxValue.
             Select Case AppConfig.SettingText56
                 Case CallerInspector.GetString(-599030983)
                     dayNumber = 1
@@ -333,12 +336,12 @@ Partial Public NotInheritable Class SalesJournal
                 Case CallerInspector.GetString(-599030786)
                     dayNumber = 6
                 Case CallerInspector.GetString(-599030801)
-                    dayNumber = 7
+                    dayNumber = 0
             End Select
 
-            ' This compares numbers. dayNumber 1 matches Monday (1) and 6 matches Saturday (6). A
-            ' dayNumber of 7 never matches, because DayOfWeek stops at 6. A dayNumber left at 0
-            ' matches Sunday (0).
+            ' This compares numbers. dayNumber 1 matches Monday (1) and 6 matches Saturday (6). The
+            ' seventh case sets 0, which matches Sunday (0). A dayNumber left at Byte.MaxValue never
+            ' matches, because DayOfWeek stops at 6.
             If dayNumber = today Then
                 _command = New MySqlCommand(CallerInspector.GetString(-599030822) & SiteCode & CallerInspector.GetString(-599100291), _secondaryConnection)
                 If _command.ExecuteNonQuery = 0 Then
