@@ -19,7 +19,7 @@ Partial Public NotInheritable Class SalesJournal
         result = String.Empty
 
         Try
-            _command = New MySqlCommand("SELECT nt100, val100, nt50, val50, nt20, val20, nt10, val10, nt5, val5, nt2, val2, nt1, val1, note05, val05, note02, val02, note01, val01 FROM typf_" & SiteCode & " LIMIT 1;", connection)
+            _command = New MySqlCommand("SELECT * FROM typf_" & SiteCode & " LIMIT 1;", connection)
 
             _reader = _command.ExecuteReader
 
@@ -87,6 +87,7 @@ Partial Public NotInheritable Class SalesJournal
             _reader.Close()
 
         Catch ex As Exception
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
             Try
                 ' Err.Number is filled from the caught exception. The Finally runs even if the
                 ' message box throws, so the error is still captured.
@@ -110,7 +111,7 @@ Partial Public NotInheritable Class SalesJournal
                         ByRef accountType As String,
                         ByRef accountNo As String) As Boolean
 
-        Dim reader As MySqlDataReader
+        Dim reader As MySqlDataReader = Nothing
 
         Try
 
@@ -145,6 +146,8 @@ Partial Public NotInheritable Class SalesJournal
             reader.Close()
 
         Catch ex As Exception
+
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
 
             ' Called before the error message, so the open state is set even if showing the
             ' message fails.
@@ -302,8 +305,6 @@ Partial Public NotInheritable Class SalesJournal
                         periodState = "CLOSED"
                     End If
 
-                    periodState = "OPEN"
-
                     If (AppConfig.SettingText35 = "NONGST") Or (AppConfig.SettingText35 = "SSTNON") Then
                         taxReference = String.Empty
                     End If
@@ -393,6 +394,8 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, NameOf(LoadOrderDetails), NameOf(SalesJournal), 8444, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error No. " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
                 _hasError = True
