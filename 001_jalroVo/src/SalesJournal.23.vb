@@ -40,7 +40,6 @@ Partial Public NotInheritable Class SalesJournal
             netAmount = Me._amount - Me._discountAmount - Me.ItemsTotal
             netAmount = CDbl(Format(netAmount, My.Resources.AmountFormat))
 
-            _command.Transaction = transaction
             ' Appending "" turns an unset field into an empty string, so EscapeString always
             ' receives a string and unset properties are written as empty text.
             _command = New MySqlCommand("INSERT INTO tblsales (RefNo,TillNo,Description,Type,TransDate,TransDateTime,UserName,SalesPerson,DeptCode,StockCode,StockDescription,Price,PriceExcTax,LineDiscAmt,SaleQty,VATAmount,TotalSale,CostPrice,Received,Cash,Cheque,CCard,Vouchers,VoucherCode,Tendered,Change,CustomerAccountCode,OrderNo,PONumber,Charge1,QtyOrdered,Allergy1,Allergy2,Allergy3,Allergy4) VALUES ('" &
@@ -82,6 +81,7 @@ Partial Public NotInheritable Class SalesJournal
                 MySqlHelper.EscapeString(Me._remarkOne & "") & "', '" &
                 MySqlHelper.EscapeString(Me._remarkTwo & "") & "', '" &
                 MySqlHelper.EscapeString(Me._notes & "") & "');", _connection)
+            _command.Transaction = transaction
 
             ' Comparing the Integer result with Nothing compares it with 0. An insert that affects
             ' no rows is therefore reported and returns False, the same as an exception.
@@ -196,7 +196,6 @@ Partial Public NotInheritable Class SalesJournal
 
             End Select
 
-            _command.Transaction = transaction
             Select Case summaryOnly
                 Case False
 
@@ -216,8 +215,8 @@ Partial Public NotInheritable Class SalesJournal
                                 lineNet = grid.Item(My.Resources.as399, i).Value - (grid.Item(My.Resources.as56, i).Value * grid.Item(My.Resources.as408, i).Value)
                             End If
 
-                            ' Each line's net is rounded the same way as the header net. It is the
-                            ' only signed amount in this insert formatted with InvariantCulture.
+                            ' Each line's net is rounded the same way as the header net. Like the
+                            ' other amounts in this insert, it is formatted with InvariantCulture.
                             lineNet = CDbl(Format(lineNet, My.Resources.AmountFormat))
 
                             If grid.Item(My.Resources.as2071, i).Value = My.Resources.as101 Then
@@ -243,20 +242,20 @@ Partial Public NotInheritable Class SalesJournal
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as46, i).Value & "") & "', '" &
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as62, i).Value & "") & "', '" &
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as2058, i).Value & "") & "', " &
-                                grid.Item(My.Resources.as404, i).Value.ToString & ", " &
-                                (grid.Item(My.Resources.as408, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.as56, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.as428, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.SaleLineColumn4, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.as402, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.as2059, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.SaleLineColumn7, i).Value * sign).ToString & ", " &
-                                (grid.Item(My.Resources.as399, i).Value * sign).ToString & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as404, i).Value, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as408, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as56, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as428, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.SaleLineColumn4, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as402, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as2059, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.SaleLineColumn7, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.as399, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", " &
                                 (lineNet * sign).ToString(Globalization.CultureInfo.InvariantCulture) & ", '" &
                                 MySqlHelper.EscapeString(Me.DiscountMode & "") & "', '" &
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as386, i).Value & "") & "', " &
-                                grid.Item(My.Resources.as424, i).Value.ToString & ", " &
-                                (grid.Item(My.Resources.SaleLineExtraColumn, i).Value * sign).ToString & ", '" &
+                                Convert.ToString(grid.Item(My.Resources.as424, i).Value, Globalization.CultureInfo.InvariantCulture) & ", " &
+                                Convert.ToString(grid.Item(My.Resources.SaleLineExtraColumn, i).Value * sign, Globalization.CultureInfo.InvariantCulture) & ", '" &
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as2004, i).Value & "") & "', '" &
                                 lineFlag & "', '" &
                                 MySqlHelper.EscapeString(grid.Item(My.Resources.as393, i).Value & "") & "', '" &
@@ -269,6 +268,7 @@ Partial Public NotInheritable Class SalesJournal
                                 MySqlHelper.EscapeString(Me._remarkOne & "") & "', '" &
                                 MySqlHelper.EscapeString(Me._notes & "") & "', '" &
                                 lineRank.ToString & "');", _connection)
+                            _command.Transaction = transaction
 
                             If _command.ExecuteNonQuery = Nothing Then
                                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Saving Sale Line Data", "INSERTING", "AODO").Message, "INSERTING", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -329,6 +329,7 @@ Partial Public NotInheritable Class SalesJournal
 
             End Select
 
+            _command.Transaction = transaction
             If _command.ExecuteNonQuery = Nothing Then
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Saving Sale Line Data", "INSERTING", "AODO").Message, "INSERTING", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Return False
@@ -376,7 +377,6 @@ Partial Public NotInheritable Class SalesJournal
 
             End Select
 
-            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.as64 &
                 MySqlHelper.EscapeString(Me._saleNumber & "") & "', '" &
                 MySqlHelper.EscapeString(Me.AccountCode & "") & "', '" &
@@ -390,6 +390,7 @@ Partial Public NotInheritable Class SalesJournal
                 Me._amount.ToString(Globalization.CultureInfo.InvariantCulture) & ", '" &
                 MySqlHelper.EscapeString(AppConfig.SettingText53 & "") & "', '" &
                 entryType & "');", _connection)
+            _command.Transaction = transaction
 
             If _command.ExecuteNonQuery = Nothing Then
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Saving Sale Line Data", "INSERTING", "AODO").Message, "INSERTING", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -450,7 +451,6 @@ Partial Public NotInheritable Class SalesJournal
 
             ' The description and entry type are set only for VOID, as in SaveVoid. Other kinds
             ' write them empty and leave Elevation unchanged.
-            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.as76 &
                 MySqlHelper.EscapeString(Me._saleNumber & "") & "', '" &
                 MySqlHelper.EscapeString(Me.AccountCode & "") & "', '" &
@@ -467,6 +467,7 @@ Partial Public NotInheritable Class SalesJournal
                 MySqlHelper.EscapeString(AppConfig.SettingText17 & "") & "', '" &
                 AppConfig.SettingNumber01.ToString & "', '" &
                 MySqlHelper.EscapeString(Me.KeyValue & "") & "');", _connection)
+            _command.Transaction = transaction
 
             If _command.ExecuteNonQuery = Nothing Then
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Saving Account Save Till", "INSERT", "AODO").Message, "INSERT", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
