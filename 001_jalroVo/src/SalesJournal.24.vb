@@ -184,6 +184,7 @@ Partial Public NotInheritable Class SalesJournal
             _lookupConnection.Close()
             Return True
         Catch ex As Exception
+            If _lookupConnection IsNot Nothing Then _lookupConnection.Close()
             ' Finally makes sure Capture runs even if showing the message fails. The function then
             ' returns False, its default value.
             Try
@@ -255,8 +256,8 @@ Partial Public NotInheritable Class SalesJournal
                 End Select
             End If
             _command.Transaction = transaction
-            ' The advance update matches on sale number, account, entry type, terminal, business
-            ' date and botSTAMP. botSTAMP is the time-of-day string taken when this call runs.
+            ' The advance update matches on sale number, account, entry type, terminal and business
+            ' date.
             Select Case isAdvance
                 Case False
                     _command = New MySqlCommand("INSERT INTO `calronia`.`tblbanktransactions`(`lnkTibID`,`lnkbadID`,`botcode`,`lnkbrcID`,`botdate`,`botSTAMP`,`botamount`,`deviceID`,`botqty`,`lnkipadcode`,`lnktbmID`,`botDoc`,`botDeb`,`botuser`,`botbah`,`Details`)Values(@lnkTibID,@lnkbadID,@botcode,@lnkbrcID,@botdate,@botSTAMP,@botamount,@deviceID,@botqty,@lnkipadcode,@lnktbmID,@botDoc,@botDeb,@botuser,@botbah,@Details)", _connection)
@@ -264,15 +265,15 @@ Partial Public NotInheritable Class SalesJournal
                     _command.Parameters.AddWithValue("@botDeb", _discountAmount.ToString(CultureInfo.InvariantCulture))
                 Case True
                     If useDiscountAmount = False Then
-                        _command = New MySqlCommand("Update `calronia`.`tblbanktransactions` SET `botamount`= @botamount,`deviceID`=@deviceID,`botqty`=@botqty,`lnkipadcode`=@lnkipadcode,`lnktbmID`=@lnktbmID,`botDoc`=@botDoc,`botuser`=@botuser,`botbah`=@botbah,`Details`=@Details Where lnkTibID = @lnkTibID And lnkbadID = @lnkbadID And botcode = @botcode And lnkbrcID = @lnkbrcID And botdate = @botdate And botSTAMP = @botSTAMP", _connection)
+                        _command = New MySqlCommand("Update `calronia`.`tblbanktransactions` SET `botamount`= @botamount,`deviceID`=@deviceID,`botqty`=@botqty,`lnkipadcode`=@lnkipadcode,`lnktbmID`=@lnktbmID,`botDoc`=@botDoc,`botuser`=@botuser,`botbah`=@botbah,`Details`=@Details Where lnkTibID = @lnkTibID And lnkbadID = @lnkbadID And botcode = @botcode And lnkbrcID = @lnkbrcID And botdate = @botdate", _connection)
                         _command.Parameters.AddWithValue("@botamount", _amount.ToString(CultureInfo.InvariantCulture))
                     ElseIf useDiscountAmount = True Then
-                        _command = New MySqlCommand("Update `calronia`.`tblbanktransactions` SET `botamount`= @botamount,`deviceID`=@deviceID,`botqty`=@botqty,`lnkipadcode`=@lnkipadcode,`lnktbmID`=@lnktbmID,`botDoc`=@botDoc,`botuser`=@botuser,`botbah`=@botbah,`Details`=@Details Where lnkTibID = @lnkTibID And lnkbadID = @lnkbadID And botcode = @botcode And lnkbrcID = @lnkbrcID And botdate = @botdate And botSTAMP = @botSTAMP", _connection)
+                        _command = New MySqlCommand("Update `calronia`.`tblbanktransactions` SET `botamount`= @botamount,`deviceID`=@deviceID,`botqty`=@botqty,`lnkipadcode`=@lnkipadcode,`lnktbmID`=@lnktbmID,`botDoc`=@botDoc,`botuser`=@botuser,`botbah`=@botbah,`Details`=@Details Where lnkTibID = @lnkTibID And lnkbadID = @lnkbadID And botcode = @botcode And lnkbrcID = @lnkbrcID And botdate = @botdate", _connection)
                         _command.Parameters.AddWithValue("@botamount", DiscountAmount.ToString(CultureInfo.InvariantCulture))
                     End If
             End Select
             ' These parameters serve both statements. In the update, lnkTibID, lnkbadID, botcode,
-            ' lnkbrcID, botdate and botSTAMP appear only in the WHERE clause.
+            ' lnkbrcID and botdate appear only in the WHERE clause, and botSTAMP is not used.
             _command.Parameters.AddWithValue("@lnkTibID", _saleNumber)
             ' Here lnkbadID gets AccountCode and botcode gets the entry type. SaveGridRows fills
             ' the same columns with the bank account and AccountCode.
