@@ -11,6 +11,7 @@ Partial Public NotInheritable Class SalesJournal
         ' Computed once for all kinds from _amount and _discountAmount. DiscountAmount is a
         ' separate field and does not enter it. For example, 120 - 20 gives 100.
         Dim netAmount = _amount - _discountAmount
+        Dim poolConnection As MySqlConnection = Nothing
 
 
         Try
@@ -147,7 +148,7 @@ Partial Public NotInheritable Class SalesJournal
                         ' whole loop, and Connector/NET cannot run other commands on a connection
                         ' while one of its readers is open. The reader uses poolConnection and
                         ' every UPDATE in the loop goes through _connection.
-                        Dim poolConnection As New MySqlConnection(AppConfig.ConnectionString)
+                        poolConnection = New MySqlConnection(AppConfig.ConnectionString)
                         poolConnection.Open()
 
                         ' The draw-down starts from the full _amount, not netAmount.
@@ -169,6 +170,7 @@ Partial Public NotInheritable Class SalesJournal
                             If _command.ExecuteNonQuery = 0 Then
 
                                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9231).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+                                poolConnection.Close()
                                 Exit Function
                             End If
                         End If
@@ -213,8 +215,9 @@ Partial Public NotInheritable Class SalesJournal
                                     ' The amount taken off the balance is added to pel_profit, so
                                     ' sold_n and pel_profit change by the same usedAmount.
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_1 = sold_1 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     ' On failure only the reader and the pool connection are
                                     ' closed, and _connection is left open.
@@ -244,8 +247,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_2 = sold_2 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9307).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -269,8 +273,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_3 = sold_3 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9340).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -294,8 +299,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_4 = sold_4 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9374).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -319,8 +325,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_5 = sold_5 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9408).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -344,8 +351,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_6 = sold_6 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9442).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -369,8 +377,9 @@ Partial Public NotInheritable Class SalesJournal
                                     End If
 
                                     _command = New MySqlCommand("UPDATE tbl_sales_pelvoucher SET sold_7 = sold_7 - '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "'," &
-                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId ORDER BY counter LIMIT 1", _connection)
+                                    " pel_profit = pel_profit + '" & usedAmount.ToString(System.Globalization.CultureInfo.InvariantCulture) & "' WHERE card_no = @saleNumber AND branch_code = @terminalId AND counter = @counter", _connection)
                                     BindSaleKeys(_command)
+                                    _command.Parameters.AddWithValue("@counter", .Item("counter"))
 
                                     If _command.ExecuteNonQuery = 0 Then
                                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("a-143", "Server Error", "Inserting sales record for sold package failed", "Server Error", 9476).Message, "Server Error", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -414,6 +423,8 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
+
+            If poolConnection IsNot Nothing Then poolConnection.Close()
 
             ' The inner Try/Finally makes sure the exception is captured again even if showing the
             ' message throws. In that case _hasError stays unset.
