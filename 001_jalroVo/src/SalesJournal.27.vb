@@ -108,6 +108,7 @@ Partial Public NotInheritable Class SalesJournal
                     ' are not processed.
                     If _command.ExecuteNonQuery = Nothing Then
                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Update salesproducts", "Out of Stock Information", "modVB | iomodule | dgz", "iomodule", 9990).Message, "Out of Stock Information", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                        _lookupConnection.Close()
                         Exit Function
                     End If
 
@@ -119,6 +120,7 @@ Partial Public NotInheritable Class SalesJournal
                     _command.Parameters.AddWithValue("@ProductCode", productCode)
                     If _command.ExecuteNonQuery = Nothing Then
                         TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Update products", CStr("Stock Update Information: " + grid.Item("ProductCode", rowIndex).Value + " - " + grid.Item("ProductName", rowIndex).Value), "modVB | iomodule | dgz", "iomodule", 10001).Message, CStr("Stock Update Information: " + grid.Item("ProductCode", rowIndex).Value + " - " + grid.Item("ProductName", rowIndex).Value), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                        _lookupConnection.Close()
                         Exit Function
                     End If
 
@@ -130,6 +132,7 @@ Partial Public NotInheritable Class SalesJournal
                         _command.Parameters.AddWithValue("@PackageCode", packageCode)
                         If _command.ExecuteNonQuery = Nothing Then
                             TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure("Update packageproducts", CStr("Stock Update Information: " + grid.Item("ProductCode", rowIndex).Value + " - " + grid.Item("ProductName", rowIndex).Value), "modVB | iomodule | dgz", "iomodule", 10013).Message, CStr("Stock Update Information: " + grid.Item("ProductCode", rowIndex).Value + " - " + grid.Item("ProductName", rowIndex).Value), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
+                            _lookupConnection.Close()
                             Exit Function
                         End If
                     End If
@@ -141,6 +144,7 @@ Partial Public NotInheritable Class SalesJournal
             SaveGridRows2 = True
 
         Catch ex As Exception
+            If _lookupConnection IsNot Nothing Then _lookupConnection.Close()
             Try
                 ' Any exception lands here, so the function returns False.
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, "modVB | iomodule | dgz", "iomodule", 10033, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -162,7 +166,7 @@ Partial Public NotInheritable Class SalesJournal
             If mode = OrderMode.Sales Then
                 _command = New MySqlCommand("DELETE FROM salesproducts WHERE DeliveryDocNo=@DocNo AND CashRegisterNo=@RegisterNo AND TransDetails=@TransDetails", _connection) 'Records of previous menu should be removed.
                 _command.Parameters.AddWithValue("@DocNo", _saleNumber)
-                _command.Parameters.AddWithValue("@RegisterNo", Serial)
+                _command.Parameters.AddWithValue("@RegisterNo", Grade)
                 _command.Parameters.AddWithValue("@TransDetails", TerminalId)
                 ' The result is not checked, so an order with no earlier lines deletes zero rows
                 ' and still goes on.
@@ -265,7 +269,7 @@ Partial Public NotInheritable Class SalesJournal
                 Case OrderMode.SalesRemovals
                     _command = New MySqlCommand("DELETE FROM salesproducts WHERE DeliveryDocNo=@DocNo AND CashRegisterNo=@RegisterNo AND TransDetails=@TransDetails", _connection)
                     _command.Parameters.AddWithValue("@DocNo", _saleNumber)
-                    _command.Parameters.AddWithValue("@RegisterNo", Serial)
+                    _command.Parameters.AddWithValue("@RegisterNo", Grade)
                     _command.Parameters.AddWithValue("@TransDetails", TerminalId)
                     ' Unlike the pre-delete in Sales mode, here removing zero lines counts as a
                     ' failure.
