@@ -80,7 +80,7 @@ Partial Public NotInheritable Class SalesJournal
             _readConnection.Open()
             ' Only keyValue is sent as a parameter. tableName and keyColumn are pasted into the
             ' SQL text, so callers must pass fixed table and column names, never user input.
-            _command = New MySqlCommand("SELECT * FROM " & tableName & " WHERE " & keyColumn & "@keyValue", _readConnection)
+            _command = New MySqlCommand("SELECT * FROM " & tableName & " WHERE " & keyColumn & " = @keyValue", _readConnection)
             _command.Parameters.AddWithValue("@keyValue", keyValue)
             itemReader = _command.ExecuteReader
             ' With no rows the function leaves without a Return, so it returns False, the Boolean
@@ -334,6 +334,8 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
+            If itemReader IsNot Nothing Then itemReader.Close()
+            If _readConnection IsNot Nothing Then _readConnection.Close()
 
             Try
                 ' Any exception makes the function return False. The row that failed and all later
@@ -360,7 +362,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Open()
             ' tableName and keyColumn are concatenated into the SQL text, as in LoadGridRows, so
             ' callers must pass fixed identifiers.
-            _command = New MySqlCommand("SELECT * FROM " & tableName & " WHERE " & keyColumn & "@keyValue", _connection)
+            _command = New MySqlCommand("SELECT * FROM " & tableName & " WHERE " & keyColumn & " = @keyValue", _connection)
             _command.Parameters.AddWithValue("@keyValue", keyValue)
             _reader = _command.ExecuteReader
             If _reader.HasRows = False Then
@@ -429,6 +431,7 @@ Partial Public NotInheritable Class SalesJournal
             End If
 
         Catch ex As Exception
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, AppConfig.nj00, AppConfig.ne, 10725, String.Empty, String.Empty, String.Empty, -1L, False).Message, AppConfig.ni44 & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
                 _hasError = True
