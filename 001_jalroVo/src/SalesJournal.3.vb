@@ -367,6 +367,8 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             ' The Catch path reaches End Function without a Return, so the caller gets False.
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "GetGroupRecord", "ClsAccessRightsGroup", 744, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                                 "Error in ClsAccessRightsGroup. Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
@@ -426,9 +428,9 @@ Partial Public NotInheritable Class SalesJournal
 
             ' The lock is written on the same connection that performed the check, so no second
             ' connection is opened.
-            _command = New MySqlCommand("UPDATE tblrecordstatus SET Status = 'Locked' WHERE Code = @Code AND Number = @Number;", conCheck)
+            _command = New MySqlCommand("UPDATE tblrecordstatus SET Status = 'Locked' WHERE Code = @Code AND Number = @Number AND (Status IS NULL OR Status <> 'Locked');", conCheck)
             _command.Parameters.AddWithValue("@Code", strCode)
-            _command.Parameters.AddWithValue("@Number", AppConfig.SettingNumber01)
+            _command.Parameters.AddWithValue("@Number", intNumber)
             ' A count of zero rows from the update is treated as failure. It is reported through
             ' CaptureFailure so that it is logged as well as shown.
             If _command.ExecuteNonQuery = 0 Then
@@ -442,6 +444,8 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             ' The Catch path reaches End Function without a Return, so the caller gets False.
+            If rdrCheck IsNot Nothing Then rdrCheck.Close()
+            If conCheck IsNot Nothing Then conCheck.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TryUpdateStatus", "ClsAccessRightsGroup", 822, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                                 "Error in ClsAccessRightsGroup. Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
@@ -503,6 +507,8 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             ' The Catch path reaches End Function without a Return, so the caller gets False.
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "LoadRecord", "ClsAccessRightsGroup", 878, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                                 "Error in ClsAccessRightsGroup. Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
