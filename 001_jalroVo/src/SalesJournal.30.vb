@@ -324,6 +324,8 @@ ReadNext:
             PendingLines = Nothing
             LoadSaleRows = True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
+            If _readConnection IsNot Nothing Then _readConnection.Close()
             ' An exception leaves the function returning False and sets _hasError; the Finally
             ' block records the exception a second time whether or not the message box is shown.
             Try
@@ -362,9 +364,9 @@ ReadNext:
                 Return True
             End If
             _reader.Close()
-            _command.Transaction = transaction
             _command = New MySql.Data.MySqlClient.MySqlCommand("UPDATE " + AppConfig.SettingText01 + _
                                                           " SET Status = 'Idle' WHERE BusinessDate = @businessDate AND  MachineNumber = @machineNumber", _connection)
+            _command.Transaction = transaction
             _command.Parameters.AddWithValue("@businessDate", Format(BusinessDate, "yyyy-MM-dd"))
             _command.Parameters.AddWithValue("@machineNumber", AppConfig.SettingNumber06.ToString)
             ' Zero affected rows is reported to the user and makes the function return False.
@@ -394,8 +396,8 @@ ReadNext:
     ''' </summary>
     Private Function ApplyTransactionUpdate(ByVal transaction As MySql.Data.MySqlClient.MySqlTransaction) As Boolean
         Try
-            _command.Transaction = transaction
             _command = New MySql.Data.MySqlClient.MySqlCommand("UPDATE " + AppConfig.SettingText01 + " SET SyncStatus = 'Pending'", _connection)
+            _command.Transaction = transaction
             If _command.ExecuteNonQuery() = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure( _
                         "Exception caught in Function setupdstate ", _
