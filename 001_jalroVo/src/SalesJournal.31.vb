@@ -134,8 +134,8 @@ Partial Public NotInheritable Class SalesJournal
                 End If
             End If
 
-            ' This point is reached only on success. Early returns and exceptions skip these
-            ' closes.
+            ' This point is reached only on success. Early returns and exceptions close them in
+            ' the Finally block.
             _reader.Close()
             _readerConnection.Close()
             Return True
@@ -146,6 +146,9 @@ Partial Public NotInheritable Class SalesJournal
             Finally
                 AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599228915), CallerInspector.us(-599004355), 11257, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+        Finally
+            If _reader IsNot Nothing Then _reader.Close()
+            If _readerConnection IsNot Nothing Then _readerConnection.Close()
         End Try
 
         Return False
@@ -263,20 +266,25 @@ Partial Public NotInheritable Class SalesJournal
                 ' queries and adds its discounts at most once per call.
                 If discountKeys.Add(discountKey) Then
 
+                    Dim hasLookup As Boolean = True
                     discountType = row.Item(CallerInspector.us(-599116723))
                     If discountType = CallerInspector.us(-599103058) OrElse discountType = CallerInspector.us(-599103079) Then
                         _command = New MySqlCommand(CallerInspector.us(-599128874) & SqlHelper.cep(Convert.ToString(row.Item(CallerInspector.us(-599103153))), String.Empty) & CallerInspector.us(-599229247), discountConnection)
                     ElseIf discountType = CallerInspector.us(-599116565) OrElse discountType = CallerInspector.us(-599116793) OrElse discountType = CallerInspector.us(-599116571) OrElse discountType = CallerInspector.us(-599116559) Then
                         _command = New MySqlCommand(CallerInspector.us(-599128924) + SqlHelper.cep(Convert.ToString(row.Item(CallerInspector.us(-599116723)))) + CallerInspector.us(-599129238) + AppConfig.SettingText01 + CallerInspector.us(-599098638) + SqlHelper.cep(category) + CallerInspector.us(-599098582) + SqlHelper.cep(subCategory) + CallerInspector.us(-599229265), discountConnection)
+                    Else
+                        hasLookup = False
                     End If
 
-                    discountReader = _command.ExecuteReader()
-                    While discountReader.Read()
-                        ' Each looked-up value is added with its sign flipped, so 2.00 read here
-                        ' lowers discountTotal by 2.00.
-                        discountTotal = discountTotal + discountReader.Item(CallerInspector.us(-599115795)) * -1
-                    End While
-                    discountReader.Close()
+                    If hasLookup Then
+                        discountReader = _command.ExecuteReader()
+                        While discountReader.Read()
+                            ' Each looked-up value is added with its sign flipped, so 2.00 read here
+                            ' lowers discountTotal by 2.00.
+                            discountTotal = discountTotal + discountReader.Item(CallerInspector.us(-599115795)) * -1
+                        End While
+                        discountReader.Close()
+                    End If
 
                 End If
 
@@ -312,6 +320,10 @@ Partial Public NotInheritable Class SalesJournal
             Finally
                 AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599229435), CallerInspector.us(-599004355), 11430, String.Empty, String.Empty, String.Empty, -1L, False)
             End Try
+        Finally
+            If _reader IsNot Nothing Then _reader.Close()
+            If _readerConnection IsNot Nothing Then _readerConnection.Close()
+            If discountConnection IsNot Nothing Then discountConnection.Close()
         End Try
 
         Return False
