@@ -114,6 +114,8 @@ Partial Public NotInheritable Class SalesJournal
             _workConnection.Close()
             Return True
         Catch myerror As Exception
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _workConnection IsNot Nothing Then _workConnection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(myerror, CallerInspector.us(-599230078), CallerInspector.us(-599004355), 11604, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -238,6 +240,7 @@ Partial Public NotInheritable Class SalesJournal
             _workConnection.Close()
             Return True
         Catch myerror As Exception
+            If _workConnection IsNot Nothing Then _workConnection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(myerror, CallerInspector.us(-599243014), CallerInspector.us(-599004355), 11781, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
@@ -265,6 +268,7 @@ Partial Public NotInheritable Class SalesJournal
             _reader.Close()
             Return True
         Catch myerror As Exception
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(myerror, CallerInspector.us(-599243092), CallerInspector.us(-599004355), 11823, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 _hasError = True
