@@ -268,6 +268,10 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
 
+            ' Closing each connection also closes the reader open on it.
+            componentConnection.Close()
+            If _stockConnection IsNot Nothing Then _stockConnection.Close()
+
             Try
                 ' The error is shown for 8 seconds, and the function then ends without a return
                 ' value, which gives False.
@@ -303,6 +307,8 @@ Partial Public NotInheritable Class SalesJournal
         Dim componentCategory As String
         Dim levelReader As MySqlDataReader
         Dim componentStockCode As String
+        Dim rowsRead As Integer
+        Dim rowIndex As Integer
         ' Note that the transaction resources track the connections and transactions opened here.
         Dim resources As New AppTransactionResources("ReplayStockMovements", "Classes\SalesJournal.vb", 11983)
         Try
@@ -373,6 +379,8 @@ Partial Public NotInheritable Class SalesJournal
 
                         End If
 
+                        rowsRead = 0
+
 ReadComponents:
                         ' Opened on every pass through this label: once per stock row and again
                         ' after each restart.
@@ -404,10 +412,14 @@ ReadComponents:
                         _command.Parameters.AddWithValue("@stockCode", stockCode)
 
                         componentReader = _command.ExecuteReader()
+                        rowIndex = 0
 
                         Do While componentReader.Read
 
                             With componentReader
+
+                                rowIndex += 1
+                                If rowIndex <= rowsRead Then Continue Do
 
                                 ' Only components with a stored selling price below zero are
                                 ' replayed. A null or non-negative price skips the row. Math.Abs
@@ -654,11 +666,12 @@ ReadComponents:
                                 ' The level lookup may have replaced stockCode, stockCategory,
                                 ' stockPrice and vatRate. So the component reader is closed, its
                                 ' connection is released, stockCode is set back to the outer stock
-                                ' row, and the component query runs again from its first row on a
-                                ' fresh connection.
+                                ' row, and the component query runs again on a fresh connection,
+                                ' skipping the rows already read.
                                 If reloadComponents Then
 
                                     reloadComponents = False
+                                    rowsRead = rowIndex
                                     componentReader.Close()
                                     AppTransactionResources.CloseConnection(componentConnection)
                                     stockCode = stockReader.Item("Stock_ID")
@@ -897,8 +910,8 @@ ReadComponents:
     End Function
 
     ''' <summary>
-    ''' Overwrites uho on the existing trxstocklevel row for the site and stock code with the given
-    ''' quantity. It never inserts, so a stock code without a level row returns False.
+    ''' Adds the given quantity to uho on the existing trxstocklevel row for the site and stock
+    ''' code. It never inserts, so a stock code without a level row returns False.
     ''' </summary>
     Private Function UpdateStockQuantity(ByVal transaction As MySqlTransaction, ByVal stockCode As String, ByVal quantity As Double, ByVal itemName As String, ByVal categoryName As String) As Boolean
 
@@ -908,7 +921,7 @@ ReadComponents:
             _command.Transaction = transaction
 
             _command = New MySqlCommand("UPDATE " &
-                                                          "Ignore trxstocklevel SET trxstocklevel.uho = " & quantity.ToString(CultureInfo.InvariantCulture) & "  " &
+                                                          "Ignore trxstocklevel SET trxstocklevel.uho = trxstocklevel.uho + " & quantity.ToString(CultureInfo.InvariantCulture) & "  " &
                                                           "WHERE trxstocklevel.Site_Code = @siteCode " &
                                                           "AND trxstocklevel.bfk = @stockCode  ", _secondaryConnection)
             _command.Parameters.AddWithValue("@siteCode", SiteCode)
@@ -971,11 +984,12 @@ ReadComponents:
                     ' Close the reader.
                     _reader.Close()
 
-                    ' This update matches on klu only, so every trxcustomers row for the terminal
-                    ' gets bfg set to the sale number. KeyValue is not written on this path.
+                    ' This update matches on the sale number and terminal, and writes KeyValue
+                    ' to the existing row.
                     _command = New MySqlCommand("UPDATE " &
-                                                                  "Ignore trxcustomers SET trxcustomers.bfg = @saleNumber  " &
-                                                                  "WHERE trxcustomers.klu = @terminalId  ", _connection)
+                                                                  "Ignore trxcustomers SET trxcustomers.bfk = @keyValue  " &
+                                                                  "WHERE trxcustomers.bfg = @saleNumber  " &
+                                                                  "AND trxcustomers.klu = @terminalId  ", _connection)
 
                 Else
 
