@@ -108,10 +108,10 @@ Partial Public NotInheritable Class SalesJournal
                     Exit Function
                 End If
 
-                ' Local delete is committed first, then the accounts copy; both run only after
+                ' The accounts copy is committed first, then the local delete; both run only after
                 ' every row succeeded.
-                AppTransactionResources.Commit(lTrans, "SubTrans")
                 AppTransactionResources.Commit(lTransAccount, "AccountsTrans")
+                AppTransactionResources.Commit(lTrans, "SubTrans")
                 AppTransactionResources.CloseConnection(_connection)
                 AppTransactionResources.CloseConnection(_accountsConnection)
                 AppTransactionResources.CloseConnection(lConn)
@@ -231,8 +231,8 @@ Partial Public NotInheritable Class SalesJournal
                     Exit Function
                 End If
 
-                AppTransactionResources.Commit(lTrans, "SubTrans")
                 AppTransactionResources.Commit(lTransAccount, "AccountsTrans")
+                AppTransactionResources.Commit(lTrans, "SubTrans")
                 AppTransactionResources.CloseConnection(_connection)
                 AppTransactionResources.CloseConnection(_accountsConnection)
                 Return True
@@ -269,9 +269,9 @@ Partial Public NotInheritable Class SalesJournal
                 ' number, so it must hold numeric text.
                 If Not Groups(I, 0) = String.Empty And Not Groups(I, 1) = 0 Then
 
-                    _command.Transaction = lTrans
                     _command = New MySqlCommand("select ItemCode, CurQty, Perc from tblproductperlocationcounts where ItemCode = @ItemCode and " & _
                                            "DateCounted = @DateCounted and CompanyCode = @CompanyCode", _connection)
+                    _command.Transaction = lTrans
                     _command.Parameters.AddWithValue("@ItemCode", Groups(I, 0))
                     ' Each Format(Now) call is evaluated separately, so the lookup and the write
                     ' can land on different days if run across midnight.
@@ -299,6 +299,7 @@ Partial Public NotInheritable Class SalesJournal
                         _command.Parameters.AddWithValue("@CurQty", Groups(I, 1).ToString)
                         _command.Parameters.AddWithValue("@Perc", Groups(I, 2).ToString)
                     End If
+                    _command.Transaction = lTrans
                     ' Closed before ExecuteNonQuery because the update or insert uses the same
                     ' connection as the lookup.
                     _reader.Close()
@@ -334,7 +335,6 @@ Partial Public NotInheritable Class SalesJournal
     Private Function PostItemEntries(ByVal lTrans As MySqlTransaction) As Boolean
 
         Try
-            _command.Transaction = lTrans
             For I As Integer = 0 To Entries.GetUpperBound(0)
                 If Entries(I, 0) = String.Empty Then
                     Exit For
@@ -349,6 +349,7 @@ Partial Public NotInheritable Class SalesJournal
                     _command.Parameters.AddWithValue("@Deduct", Entries(I, 2).ToString)
                     _command.Parameters.AddWithValue("@SiteCode", SiteCode)
                     _command.Parameters.AddWithValue("@ItemCode", Entries(I, 0))
+                    _command.Transaction = lTrans
                     ' Zero rows means the item has no inventory row for this site.
                     If _command.ExecuteNonQuery = 0 Then
 
