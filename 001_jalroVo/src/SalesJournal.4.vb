@@ -31,6 +31,8 @@ Partial Public NotInheritable Class SalesJournal
             ' result False.
             TryReadSingleValue = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff ID", "Sub ", 924, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                 ' Only TryReadSingleValue and TryReadRecord set _hasError. The TryReadDatedValue
@@ -78,6 +80,8 @@ Partial Public NotInheritable Class SalesJournal
             ' through leaves the result False.
             TryReadRecord = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Name", "Sub ", 975, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                 _hasError = True
@@ -118,6 +122,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue1 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Access Level Name", "Sub ", 1024, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -142,6 +148,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue2 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Location Access Level Name", "Sub ", 1072, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -166,6 +174,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue3 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Register Access Level Name", "Sub ", 1120, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -190,6 +200,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue4 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Safe Access Level Name", "Sub ", 1168, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -214,6 +226,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue5 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Tips Access Level Name", "Sub ", 1216, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -238,6 +252,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue6 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Takeout Access Level Name", "Sub ", 1264, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -262,6 +278,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue7 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Expenses Register Access Level Name", "Sub ", 1312, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -286,6 +304,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue8 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Covers Access Level Name", "Sub ", 1360, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -310,6 +330,8 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue9 = True
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Safe Till Access Level Name", "Sub ", 1408, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -339,6 +361,7 @@ Partial Public NotInheritable Class SalesJournal
             End While
             _reader.Close()
         Catch ex As Exception
+            If _reader IsNot Nothing Then _reader.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff ID From Name", "Sub ", 1446, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -366,6 +389,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryApplyChangeById = True
         Catch ex As Exception
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TryApplyChangeById", "Sub ", 1477, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -389,6 +413,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryApplyChangeByIdAlt = True
         Catch ex As Exception
+            If _connection IsNot Nothing Then _connection.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "TryApplyChangeByIdAlt", "Sub ", 1508, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
