@@ -10,7 +10,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Dim Cmd As New MySqlCommand
         Dim DiscAmount As Double
-        Dim RdrGetDiscDetailCustom As MySqlDataReader
+        Dim RdrGetDiscDetailCustom As MySqlDataReader = Nothing
 
         Dim DiscountPerc As Double
         Dim TicketsRow_Line_Total_Excl_Incl_DBL As Double
@@ -67,8 +67,8 @@ Partial Public NotInheritable Class SalesJournal
             Cmd.Connection = DBConnectionName
             Cmd.Parameters.AddWithValue("@PriceLevelID", TicketsRow_PriceLevelID)
             Cmd.Parameters.AddWithValue("@ProductID", Discount_ProductID)
-            Cmd.Parameters.AddWithValue("@DateFrom", Format(BusinessDate, "YYYY-MM-dd"))
-            Cmd.Parameters.AddWithValue("@DateTo", Format(BusinessDate, "YYYY-MM-dd"))
+            Cmd.Parameters.AddWithValue("@DateFrom", Format(BusinessDate, "yyyy-MM-dd"))
+            Cmd.Parameters.AddWithValue("@DateTo", Format(BusinessDate, "yyyy-MM-dd"))
             RdrGetDiscDetailCustom = Cmd.ExecuteReader
 
             ' With no rows, the after-discount totals and BelowCost keep the values passed in.
@@ -85,9 +85,9 @@ Partial Public NotInheritable Class SalesJournal
 
                     ' The start date is compared with the clock date, not BusinessDate, and only
                     ' for rows whose DiscountLevel equals the business date.
-                    If Format(.Item("DiscountLevel"), "YYYY-MM-dd") <> Format(BusinessDate, "YYYY-MM-dd") OrElse Format(Now, "YYYY-MM-dd") >= Format(Discounts_DateStart, "YYYY-MM-dd") Then
+                    If Format(.Item("DiscountLevel"), "yyyy-MM-dd") <> Format(BusinessDate, "yyyy-MM-dd") OrElse Format(Now, "yyyy-MM-dd") >= Format(Discounts_DateStart, "yyyy-MM-dd") Then
 
-                        If Format(.Item("DiscountLevelEnd"), "YYYY-MM-dd") <> Format(BusinessDate, "YYYY-MM-dd") OrElse Format(Now, "YYYY-MM-dd") <= Format(Discounts_DateStop, "YYYY-MM-dd") Then
+                        If Format(.Item("DiscountLevelEnd"), "yyyy-MM-dd") <> Format(BusinessDate, "yyyy-MM-dd") OrElse Format(Now, "yyyy-MM-dd") <= Format(Discounts_DateStop, "yyyy-MM-dd") Then
 
                             ' Rows flagged both Incl and Excl apply only to Sale, Refund, Quote,
                             ' Order and Transfer.
@@ -149,6 +149,8 @@ Partial Public NotInheritable Class SalesJournal
                 End With
             Loop
 
+            ' A percentage alone leaves these at the input totals; its reduction is reported in
+            ' TicketsRow_Line_Discount, which the caller subtracts itself.
             TicketsRow_SubTotalAfterDiscount = TicketsRow_Line_Total_Excl_Incl_Custom
             TicketsRow_Line_Discounted_Total = TicketsRow_Line_Incl_Excl_Custom
 
@@ -165,6 +167,7 @@ Partial Public NotInheritable Class SalesJournal
             Finally
                 ' Runs even if showing the message box throws, so the error is still captured.
                 AppErrorDiagnostics.Capture(ex, "CheckDiscountCodeOld", "Module_Database", 15452, "", "", "", -1, False)
+                If RdrGetDiscDetailCustom IsNot Nothing Then RdrGetDiscDetailCustom.Close()
             End Try
         End Try
 
