@@ -17,7 +17,7 @@ Partial Public NotInheritable Class SalesJournal
         bestNetPrice = netPrice
         Dim bestGrossPrice As Double = grossPrice
 
-        Dim reader As MySqlDataReader
+        Dim reader As MySqlDataReader = Nothing
         Dim manualPercent As Double
 
         ' A manual discount counts only when its type matches this code, and its value is read as
@@ -86,7 +86,7 @@ Partial Public NotInheritable Class SalesJournal
                                             newPrice = CDbl(Format(grossPrice * (1 - row(CallerInspector.us(-598999987)) / 100), CallerInspector.us(-599106999)))
                                             ' A tie keeps the earlier best price.
                                             If newPrice >= bestGrossPrice Then Continue While
-                                            discountAmount = CDbl(Format(grossPrice - newPrice, CallerInspector.us(-599106999)))
+                                            discountAmount = CDbl(Format(workGrossPrice - newPrice, CallerInspector.us(-599106999)))
                                             bestGrossPrice = newPrice
                                             bestNetPrice = CDbl(Format(newPrice / (1 + taxRate / 100), CallerInspector.us(-599106999)))
                                         Case Else
@@ -152,6 +152,7 @@ Partial Public NotInheritable Class SalesJournal
             reader.Close()
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599000003), CallerInspector.us(-599004355), 2279, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
