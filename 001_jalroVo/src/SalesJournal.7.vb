@@ -77,7 +77,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Try
 
-            ReadSpecOff = New MySqlCommand(CallerInspector.us(-599000030) & ItemCode & CallerInspector.us(-598999623) & CustCode & CallerInspector.us(-598999892) & Auditor & CallerInspector.us(-599000194) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599100291), DWConnect).ExecuteReader
+            ReadSpecOff = New MySqlCommand(CallerInspector.us(-599000030) & MySqlHelper.EscapeString(ItemCode) & CallerInspector.us(-598999623) & MySqlHelper.EscapeString(CustCode) & CallerInspector.us(-598999892) & Auditor & CallerInspector.us(-599000194) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599100291), DWConnect).ExecuteReader
             If Not ReadSpecOff.HasRows Then
                 ReadSpecOff.Close()
                 Return True
@@ -198,6 +198,8 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
 
+            If ReadSpecOff IsNot Nothing AndAlso Not ReadSpecOff.IsClosed Then ReadSpecOff.Close()
+
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599000263), CallerInspector.us(-599004355), 2550, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
 
@@ -223,7 +225,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection = New MySqlConnection(AppConfig.ConnectionString)
             _connection.Open()
 
-            _command = New MySqlCommand(CallerInspector.us(-599001422) & NoteKey & CallerInspector.us(-599000284) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599039220), _connection)
+            _command = New MySqlCommand(CallerInspector.us(-599001422) & MySqlHelper.EscapeString(NoteKey) & CallerInspector.us(-599000284) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599039220), _connection)
             _reader = _command.ExecuteReader
 
             While _reader.Read
@@ -244,6 +246,9 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
 
+            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+            If _connection IsNot Nothing Then _connection.Close()
+
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599000081), CallerInspector.us(-599004355), 2599, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
 
@@ -263,8 +268,6 @@ Partial Public NotInheritable Class SalesJournal
     Private Function SaveEntry(ByVal TillsToExport As MySqlTransaction, ByVal myPOSTSaleType As TransactionKind) As Boolean
 
         Try
-            _command.Transaction = TillsToExport
-
             Select Case myPOSTSaleType
                 Case TransactionKind.PostCashOrCreditSale
                     _command = New MySqlCommand(CallerInspector.us(-599000106) & _amount.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599055230) & DocumentType & CallerInspector.us(-599119509) & AppConfig.SettingNumber01.ToString & CallerInspector.us(-599039220), _connection)
@@ -285,6 +288,8 @@ Partial Public NotInheritable Class SalesJournal
                     _command = New MySqlCommand(CallerInspector.us(-599000156) & _amount.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599055230) & _saleNumber & CallerInspector.us(-599119509) & AppConfig.SettingNumber01.ToString & CallerInspector.us(-599039220), _connection)
 
             End Select
+
+            _command.Transaction = TillsToExport
 
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.us(-599000546), CallerInspector.us(-599004740), CallerInspector.us(-599000343), CallerInspector.us(-599004355), 2636).Message, CallerInspector.us(-599004740), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
