@@ -23,7 +23,7 @@ Partial Public NotInheritable Class SalesJournal
             For rowIndex As Single = 0 To upperBound
                 ' Column 2 is compared with 0.0# as a number, so it must parse as one. Zero-amount
                 ' rows post nothing.
-                If LineItems(rowIndex, 2) <> String.Empty And LineItems(rowIndex, 2) <> 0.0# Then
+                If LineItems(rowIndex, 2) <> String.Empty AndAlso LineItems(rowIndex, 2) <> 0.0# Then
                     _command.Transaction = transaction
                     _command = New MySqlCommand("Select * from Ledger_1100 WHERE Ledger_Name = ?ledgerName AND GL_Code = " & AppConfig.SettingNumber01.ToString & " AND GL_Action = ?glAction;", _connection)
                     _command.Parameters.AddWithValue("?ledgerName", LineItems(rowIndex, 0))
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class SalesJournal
             Dim rowIndex As Single = 0
             Dim upperBound As Single = LineItems.GetUpperBound(0)
             For rowIndex = 0 To upperBound
-                If LineItems(rowIndex, 2) <> String.Empty And LineItems(rowIndex, 2) <> 0.0# Then
+                If LineItems(rowIndex, 2) <> String.Empty AndAlso LineItems(rowIndex, 2) <> 0.0# Then
                     _command.Transaction = transaction
                     _command = New MySqlCommand("Select * from Ledger_1100 WHERE Ledger_Name = ?ledgerName AND GL_Code = " & AppConfig.SettingNumber01.ToString & " AND GL_Action = ?glAction;", _connection)
                     _command.Parameters.AddWithValue("?ledgerName", LineItems(rowIndex, 0))
@@ -248,9 +248,9 @@ Partial Public NotInheritable Class SalesJournal
         Try
             Dim upperBound As Single = LineItems.GetUpperBound(0)
             For rowIndex = 0 To upperBound
-                ' This filter tests column 0 for an empty name, whereas the posting methods test
-                ' column 2.
-                If LineItems(rowIndex, 0) <> String.Empty And LineItems(rowIndex, 2) <> 0.0# Then
+                ' This filter tests column 0 for an empty name as well as column 2, whereas the
+                ' posting methods test only column 2.
+                If LineItems(rowIndex, 0) <> String.Empty AndAlso LineItems(rowIndex, 2) <> String.Empty AndAlso LineItems(rowIndex, 2) <> 0.0# Then
                     ' Only the "3320 - Cash" row carries money, and its amount is Offset rather
                     ' than the row's own column 2. Every other row posts 0. cashAmount is reset on
                     ' each row, so a later row never inherits the cash figure.

@@ -25,7 +25,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Try
             For row = 0 To LineItems.GetUpperBound(0)
-                If LineItems(row, 0) <> String.Empty And LineItems(row, 2) <> 0 Then
+                If LineItems(row, 0) <> String.Empty AndAlso LineItems(row, 2) <> String.Empty AndAlso LineItems(row, 2) <> 0 Then
                     If LineItems(row, 0) = CallerInspector.us(-599105977) Then
                         hasOffsetLine = True
                         lineOffset = Offset
