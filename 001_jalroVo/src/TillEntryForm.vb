@@ -41,7 +41,7 @@ Public Class TillEntryForm
         If e.KeyCode = Keys.F3 Then txtWorker.Focus()
     End Sub
     Private Sub frmReportOptions_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        If ExitOnLoad Then Me.Close()
+        If ExitOnLoad Then Me.Close() : Return
         If (bFormLoaded = False) Then
             bFormLoaded = True
             ' If the date range cannot be loaded, the form closes before any date check or data
@@ -154,7 +154,7 @@ Public Class TillEntryForm
                     txtReportOption.Focus()
                     Exit Sub
                 ElseIf txtWorker.Text.Trim = String.Empty Then
-                    TimedMessageBox.ShowTimedMessageBox("Selection entry must be less than one million", "INVALID ENTRY",
+                    TimedMessageBox.ShowTimedMessageBox("Worker entry cannot be blank", "INVALID ENTRY",
                                            MessageBoxButtons.OK, MessageBoxIcon.Error, 0)
                     txtWorker.Focus()
                     Exit Sub
@@ -256,9 +256,9 @@ Public Class TillEntryForm
     Private Function DoWork() As Boolean
         Dim cmdMySQL As New MySqlCommand
         Dim rInt As Single
+        Dim drMySQL As MySqlDataReader = Nothing
 
         Try
-            Dim drMySQL As MySqlDataReader
             conMySQL = New MySqlConnection(AppConfig.ConnectionString)
             conMySQL.Open()
             ' The query in gsSQLQuery must return the columns FieldName and FieldHeader.
@@ -282,6 +282,8 @@ Public Class TillEntryForm
             conMySQL.Close()
             Return True
         Catch Ex As Exception
+            If drMySQL IsNot Nothing Then drMySQL.Close()
+            conMySQL.Close()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(Ex, "DoWork", "frmReportOptions", 323, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                               "ERROR:" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
@@ -310,14 +312,15 @@ Public Class TillEntryForm
             CStr(e.KeyChar) <> "3" And
             CStr(e.KeyChar) <> "." And
             CStr(e.KeyChar) <> "■" Then e.KeyChar = ""
-        ' When the selected text holds a point, a further point or a third digit after it is
-        ' dropped.
+        ' The text is checked as it would be after the key, which replaces any selection. A
+        ' second point or a third digit after the point is dropped.
         If CStr(e.KeyChar) <> "■" Then
-            If InStr(1, CStr(sender.SelectedText), ".", CompareMethod.Text) > 0 Then
-                If CStr(e.KeyChar) = "." Then
+            Dim sNext As String = CStr(sender.Text).Remove(sender.SelectionStart, sender.SelectionLength).Insert(sender.SelectionStart, CStr(e.KeyChar))
+            If InStr(1, sNext, ".", CompareMethod.Text) > 0 Then
+                If InStr(1, sNext, ".", CompareMethod.Text) <> InStrRev(sNext, ".") Then
                     e.KeyChar = ""
                 End If
-                If Len(sender.SelectedText) > InStr(1, CStr(sender.SelectedText), ".", CompareMethod.Text) + 1 Then
+                If Len(sNext) > InStr(1, sNext, ".", CompareMethod.Text) + 2 Then
                     e.KeyChar = ""
                 End If
             End If
