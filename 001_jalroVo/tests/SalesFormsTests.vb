@@ -122,4 +122,15 @@ Public Class SalesFormsTests
         Assert.Equal({"1", "12.50", "2", "-"}, {till.Grid(0, 1), till.Grid(0, 5), till.Grid(1, 1), till.Grid(1, 5)})
         Assert.Null(till.Grid(2, 1))
     End Sub
+
+    <Fact>
+    Public Sub TillTables_AfterABadRow_LeaveTheConnectionFree()
+        Sql("INSERT INTO Table_Setup (Table_ID,Restaurant_ID,Table_No,CustomerTotal) VALUES ('A','R1','1',NULL)")
+        Dim till = AppContext.Current.SalesForm2
+        till.Session.DocumentType = "R1"
+        Using Drive(Boxes, DialogResult.OK, Nothing)
+            Assert.False(CBool(GetType(SalesForm2).GetMethod("LoadOrderRows", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(till, Nothing)))
+        End Using
+        Assert.Equal(1L, CLng(New MySqlCommand("SELECT 1", till.Connection).ExecuteScalar()))
+    End Sub
 End Class
