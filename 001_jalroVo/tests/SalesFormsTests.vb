@@ -133,4 +133,15 @@ Public Class SalesFormsTests
         End Using
         Assert.Equal(1L, CLng(New MySqlCommand("SELECT 1", till.Connection).ExecuteScalar()))
     End Sub
+
+    <Fact>
+    Public Sub TransferLineItem_SavesItsDetailRow()
+        AppConfig.SettingText01 = "1"
+        Dim j As New SalesJournal, cn As New MySqlConnection(Cs)
+        cn.Open()
+        j.LineItems(0, 0) = "Cola" : j.LineItems(0, 1) = "8" : j.LineItems(0, 2) = "10"
+        GetType(SalesJournal).GetField("_connection", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(j, cn)
+        Assert.True(CBool(GetType(SalesJournal).GetMethod("SaveLineItems", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(j, {Nothing, 20.0, 12.0})))
+        Assert.Equal("Cola 10.0000 8.0000 2.0000", Scalar("SELECT CONCAT_WS(' ', notes, orig_amt, osamt, tamt) FROM tse_transfer_details"))
+    End Sub
 End Class
