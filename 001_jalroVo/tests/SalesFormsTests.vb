@@ -144,4 +144,13 @@ Public Class SalesFormsTests
         Assert.True(CBool(GetType(SalesJournal).GetMethod("SaveLineItems", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(j, {Nothing, 20.0, 12.0})))
         Assert.Equal("Cola 10.0000 8.0000 2.0000", Scalar("SELECT CONCAT_WS(' ', notes, orig_amt, osamt, tamt) FROM tse_transfer_details"))
     End Sub
+
+    <Fact>
+    Public Sub RecordFields_AreReadByTheirKeyColumn()
+        Sql("CREATE TABLE t_rec (k VARCHAR(10), last_updated VARCHAR(10)); INSERT INTO t_rec VALUES ('K1','x')")
+        Dim s As String = "", d As Date
+        Using Drive(Boxes, DialogResult.OK, Nothing)
+            Assert.True(New SalesJournal().ReadRecordFields("t_rec", "K1", "k", OrderMode.Sale, False, s, s, s, s, s, s, s, s, s, s, s, s, s, s, s, d, d, d, s), String.Join(" | ", Boxes))
+        End Using
+    End Sub
 End Class
