@@ -103,8 +103,7 @@ Partial Public NotInheritable Class SalesJournal
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599013143), CallerInspector.GetString(-599004355), 3481, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.GetString(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
                 AppErrorDiagnostics.Capture(ex, CallerInspector.GetString(-599013143), CallerInspector.GetString(-599004355), 3483, String.Empty, String.Empty, String.Empty, -1L, False)
-                If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
-                If _connection IsNot Nothing Then _connection.Close()
+                CloseReaderAndConnection()
             End Try
         End Try
     End Function

@@ -301,8 +301,7 @@ Partial Public NotInheritable Class SalesJournal
             CheckPostingAllowed = True
 
         Catch ex As Exception
-            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
 
 

@@ -413,8 +413,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             If day IsNot Nothing Then day.Close()
-            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             ' The inner Try/Finally makes the error capture run even if showing the message box
             ' throws. When the message does show, Capture runs twice for the same exception. After
             ' this block the function ends without a Return, so it yields False, the Boolean

@@ -394,8 +394,7 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
-            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, NameOf(LoadOrderDetails), NameOf(SalesJournal), 8444, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error No. " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
                 _hasError = True

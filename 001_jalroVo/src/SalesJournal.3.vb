@@ -367,8 +367,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             ' The Catch path reaches End Function without a Return, so the caller gets False.
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "GetGroupRecord", "ClsAccessRightsGroup", 744, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                                 "Error in ClsAccessRightsGroup. Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)
@@ -507,8 +506,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
             ' The Catch path reaches End Function without a Return, so the caller gets False.
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "LoadRecord", "ClsAccessRightsGroup", 878, String.Empty, String.Empty, String.Empty, -1L, False).Message,
                                 "Error in ClsAccessRightsGroup. Error Number: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)

@@ -31,8 +31,7 @@ Partial Public NotInheritable Class SalesJournal
             ' result False.
             TryReadSingleValue = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff ID", "Sub ", 924, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                 ' Only TryReadSingleValue and TryReadRecord set _hasError. The TryReadDatedValue
@@ -80,8 +79,7 @@ Partial Public NotInheritable Class SalesJournal
             ' through leaves the result False.
             TryReadRecord = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Name", "Sub ", 975, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                 _hasError = True
@@ -122,8 +120,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue1 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Access Level Name", "Sub ", 1024, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -148,8 +145,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue2 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Location Access Level Name", "Sub ", 1072, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -174,8 +170,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue3 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Register Access Level Name", "Sub ", 1120, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -200,8 +195,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue4 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Staff Safe Access Level Name", "Sub ", 1168, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -226,8 +220,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue5 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Tips Access Level Name", "Sub ", 1216, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -252,8 +245,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue6 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Takeout Access Level Name", "Sub ", 1264, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -278,8 +270,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue7 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Expenses Register Access Level Name", "Sub ", 1312, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -304,8 +295,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue8 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Covers Access Level Name", "Sub ", 1360, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally
@@ -330,8 +320,7 @@ Partial Public NotInheritable Class SalesJournal
             _connection.Close()
             TryReadDatedValue9 = True
         Catch ex As Exception
-            If _reader IsNot Nothing Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "Set Safe Till Access Level Name", "Sub ", 1408, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Critical System Error" & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
             Finally

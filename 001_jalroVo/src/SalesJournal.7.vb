@@ -246,8 +246,7 @@ Partial Public NotInheritable Class SalesJournal
 
         Catch ex As Exception
 
-            If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
-            If _connection IsNot Nothing Then _connection.Close()
+            CloseReaderAndConnection()
 
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599000081), CallerInspector.us(-599004355), 2599, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)

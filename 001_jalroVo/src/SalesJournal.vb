@@ -207,4 +207,12 @@ Partial Public NotInheritable Class SalesJournal
     Public Sub SetIsOpen(value As Boolean)
         _isOpen = value
     End Sub
+
+    ''' <summary>
+    ''' Closes _reader when it is open and then _connection, for the error paths of the reads.
+    ''' </summary>
+    Private Sub CloseReaderAndConnection()
+        If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
+        If _connection IsNot Nothing Then _connection.Close()
+    End Sub
 End Class
