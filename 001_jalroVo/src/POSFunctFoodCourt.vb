@@ -11,13 +11,13 @@ Partial Public Class POSFunct
     ''' same unprocessed rows again.
     ''' </summary>
     Private Function STKMASTSALESEndOfDayupdate(ByVal SQLTrans As MySqlTransaction) As Boolean
-        Dim V1 As Double = 0
-        Dim V2 As Double = 0
-        Dim V3 As Double = 0
-        Dim V4 As Double = 0
-        Dim V5 As Double = 0
-        Dim V6 As Double = 0
-        Dim TD1 As Double = 0
+        Dim dTotIncl As Double = 0
+        Dim dTotExcl As Double = 0
+        Dim dCostExcl As Double = 0
+        Dim dCostIncl As Double = 0
+        Dim dProfit As Double = 0
+        Dim dTotExempt As Double = 0
+        Dim dTotQty As Double = 0
         Dim Code As String
         Dim PrevCode As String = ""
 
@@ -52,17 +52,17 @@ Partial Public Class POSFunct
                         ' the new row is added.
                         If Code <> PrevCode Then
                             'FORMAT SIGNIFICANT DECIMALS TO CORRECT AMOUNT OF SIGNIFICANT DECIMALS
-                            TD1 = Format(TD1, "0.000")
+                            dTotQty = Format(dTotQty, "0.000")
                             ' Format rounds through a string and the result converts back to
-                            ' Double, so 12.3467 becomes 12.35. TD1 keeps three decimals instead.
-                            V2 = Format(V2, "0.00")
-                            V1 = Format(V1, "0.00")
-                            V3 = Format(V3, "0.00")
-                            V4 = Format(V4, "0.00")
-                            V5 = Format(V5, "0.00")
-                            V6 = Format(V6, "0.00")
+                            ' Double, so 12.3467 becomes 12.35. dTotQty keeps three decimals instead.
+                            dTotExcl = Format(dTotExcl, "0.00")
+                            dTotIncl = Format(dTotIncl, "0.00")
+                            dCostExcl = Format(dCostExcl, "0.00")
+                            dCostIncl = Format(dCostIncl, "0.00")
+                            dProfit = Format(dProfit, "0.00")
+                            dTotExempt = Format(dTotExempt, "0.00")
                             'AS ZERO CREDIT SALES MEANS NO STOCK LEFT
-                            If V1 <> 0 Then
+                            If dTotIncl <> 0 Then
                                 'Verify if record exist
                                 mySQLCmd = New MySqlCommand("SELECT STCODE FROM STKMASTSALES WHERE CO = @CO AND ACCPERIOD = @ACCPERIOD AND STCODE = @STCODE LIMIT 1", mySQLStockconn)
                                 ' A group whose inclusive total rounds to zero, such as a sale of
@@ -92,13 +92,13 @@ Partial Public Class POSFunct
                                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
                                 mySQLCmd.Parameters.AddWithValue("@STCODE", PrevCode)
-                                mySQLCmd.Parameters.AddWithValue("@TOTQTY", TD1)
-                                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", V2)
-                                mySQLCmd.Parameters.AddWithValue("@TOTINCL", V1)
-                                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", V3)
-                                mySQLCmd.Parameters.AddWithValue("@COSTINCL", V4)
-                                mySQLCmd.Parameters.AddWithValue("@PROFIT", V5)
-                                mySQLCmd.Parameters.AddWithValue("@TOTEXEMPT", V6)
+                                mySQLCmd.Parameters.AddWithValue("@TOTQTY", dTotQty)
+                                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", dTotExcl)
+                                mySQLCmd.Parameters.AddWithValue("@TOTINCL", dTotIncl)
+                                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dCostExcl)
+                                mySQLCmd.Parameters.AddWithValue("@COSTINCL", dCostIncl)
+                                mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit)
+                                mySQLCmd.Parameters.AddWithValue("@TOTEXEMPT", dTotExempt)
 
                                 ' A zero row count shows a message and leaves with the default
                                 ' False, so the remaining groups are not posted.
@@ -114,13 +114,13 @@ Partial Public Class POSFunct
 
                             ' The accumulators are reset even when the group was skipped, so a
                             ' zero group's values never carry into the next code.
-                            V3 = 0
-                            V4 = 0
-                            V5 = 0
-                            V1 = 0
-                            V2 = 0
-                            V6 = 0
-                            TD1 = 0
+                            dCostExcl = 0
+                            dCostIncl = 0
+                            dProfit = 0
+                            dTotIncl = 0
+                            dTotExcl = 0
+                            dTotExempt = 0
+                            dTotQty = 0
                             PrevCode = Code
                         End If
 
@@ -129,29 +129,29 @@ Partial Public Class POSFunct
                         ' example, TOTAL 100 and VATAMNT 15 give 100 excl and 115 incl under E,
                         ' and 85 excl and 100 incl otherwise.
                         If .Item("TAXIND") = "E" Then
-                            V2 = V2 + .Item("TOTAL")
-                            V1 = V1 + .Item("TOTAL") + .Item("VATAMNT")
+                            dTotExcl = dTotExcl + .Item("TOTAL")
+                            dTotIncl = dTotIncl + .Item("TOTAL") + .Item("VATAMNT")
                         Else
-                            V1 = V1 + .Item("TOTAL")
-                            V2 = V2 + .Item("TOTAL") - .Item("VATAMNT")
+                            dTotIncl = dTotIncl + .Item("TOTAL")
+                            dTotExcl = dTotExcl + .Item("TOTAL") - .Item("VATAMNT")
                         End If
 
                         ' Cost is always added as cost times the size of QTY, so a return of -2 at
-                        ' cost 10 adds 20 to cost, while TD1 still adds the signed -2.
+                        ' cost 10 adds 20 to cost, while dTotQty still adds the signed -2.
                         If .Item("QTY") < 0 Then
-                            V3 = V3 - (.Item("COSTEXCL") * .Item("QTY"))
-                            V4 = V4 - (.Item("COSTINCL") * .Item("QTY"))
+                            dCostExcl = dCostExcl - (.Item("COSTEXCL") * .Item("QTY"))
+                            dCostIncl = dCostIncl - (.Item("COSTINCL") * .Item("QTY"))
                         Else
-                            V3 = V3 + (.Item("COSTEXCL") * .Item("QTY"))
-                            V4 = V4 + (.Item("COSTINCL") * .Item("QTY"))
+                            dCostExcl = dCostExcl + (.Item("COSTEXCL") * .Item("QTY"))
+                            dCostIncl = dCostIncl + (.Item("COSTINCL") * .Item("QTY"))
                         End If
-                        V5 = V5 + .Item("PROFIT")
-                        TD1 = TD1 + .Item("QTY")
+                        dProfit = dProfit + .Item("PROFIT")
+                        dTotQty = dTotQty + .Item("QTY")
 
                         ' Only rows with no VAT amount count toward the exempt total, whatever
                         ' their TAXIND.
                         If .Item("VATAMNT") = 0 Then
-                            V6 = V6 + .Item("TOTAL")
+                            dTotExempt = dTotExempt + .Item("TOTAL")
                         End If
                     End If
 
@@ -159,17 +159,17 @@ Partial Public Class POSFunct
             End While
 
             'FORMAT SIGNIFICANT DECIMALS TO CORRECT AMOUNT OF SIGNIFICANT DECIMALS
-            TD1 = Format(TD1, "0.000")
+            dTotQty = Format(dTotQty, "0.000")
             ' After the loop the last group is still unposted. With no counted rows, PrevCode is
-            ' empty and V1 is zero, so nothing is written and the function still returns True.
-            V2 = Format(V2, "0.00")
-            V1 = Format(V1, "0.00")
-            V3 = Format(V3, "0.00")
-            V4 = Format(V4, "0.00")
-            V5 = Format(V5, "0.00")
-            V6 = Format(V6, "0.00")
+            ' empty and dTotIncl is zero, so nothing is written and the function still returns True.
+            dTotExcl = Format(dTotExcl, "0.00")
+            dTotIncl = Format(dTotIncl, "0.00")
+            dCostExcl = Format(dCostExcl, "0.00")
+            dCostIncl = Format(dCostIncl, "0.00")
+            dProfit = Format(dProfit, "0.00")
+            dTotExempt = Format(dTotExempt, "0.00")
             'AS ZERO CREDIT SALES MEANS NO STOCK LEFT
-            If V1 <> 0 Then
+            If dTotIncl <> 0 Then
                 'Verify if record exist
                 mySQLCmd = New MySqlCommand("SELECT STCODE FROM STKMASTSALES WHERE CO = @CO AND ACCPERIOD = @ACCPERIOD AND STCODE = @STCODE LIMIT 1", mySQLStockconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
@@ -194,13 +194,13 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod)
                 mySQLCmd.Parameters.AddWithValue("@STCODE", PrevCode)
-                mySQLCmd.Parameters.AddWithValue("@TOTQTY", TD1)
-                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", V2)
-                mySQLCmd.Parameters.AddWithValue("@TOTINCL", V1)
-                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", V3)
-                mySQLCmd.Parameters.AddWithValue("@COSTINCL", V4)
-                mySQLCmd.Parameters.AddWithValue("@PROFIT", V5)
-                mySQLCmd.Parameters.AddWithValue("@TOTEXEMPT", V6)
+                mySQLCmd.Parameters.AddWithValue("@TOTQTY", dTotQty)
+                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", dTotExcl)
+                mySQLCmd.Parameters.AddWithValue("@TOTINCL", dTotIncl)
+                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dCostExcl)
+                mySQLCmd.Parameters.AddWithValue("@COSTINCL", dCostIncl)
+                mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit)
+                mySQLCmd.Parameters.AddWithValue("@TOTEXEMPT", dTotExempt)
 
                 If mySQLCmd.ExecuteNonQuery() = 0 Then
                     clsTopMostMessageBox.Show("Updating of STKMASTSALES table failed !!!", "UPDATING STOCK MASTER SALES FILE ",
@@ -230,12 +230,12 @@ Partial Public Class POSFunct
     ''' Unlike that query, LE and LR types are kept and the NOTES codes are not skipped.
     ''' </summary>
     Private Function STKMASTMATRIXSALESEndOfDayupdate(ByVal SQLTrans As MySqlTransaction) As Boolean
-        Dim V1 As Double = 0
-        Dim V2 As Double = 0
-        Dim V3 As Double = 0
-        Dim V4 As Double = 0
-        Dim V5 As Double = 0
-        Dim TD1 As Double = 0
+        Dim dTotIncl As Double = 0
+        Dim dTotExcl As Double = 0
+        Dim dCostExcl As Double = 0
+        Dim dCostIncl As Double = 0
+        Dim dProfit As Double = 0
+        Dim dTotQty As Double = 0
         Dim Code As String
         Dim PrevCode As String = ""
         Dim CodeRead As String = ""
@@ -279,15 +279,15 @@ Partial Public Class POSFunct
                     ' key. For example, AB, C, empty and A, BC, empty both give ABC.
                     If Code <> PrevCode Or CodeRead <> StCode Or SizeCRead <> SizeC Or ColC <> ColCRead Then
                         'FORMAT SIGNIFICANT DECIMALS TO CORRECT AMOUNT OF SIGNIFICANT DECIMALS
-                        TD1 = Format(TD1, "0.000")
-                        V2 = Format(V2, "0.00")
-                        V1 = Format(V1, "0.00")
-                        V3 = Format(V3, "0.00")
-                        V4 = Format(V4, "0.00")
-                        V5 = Format(V5, "0.00")
+                        dTotQty = Format(dTotQty, "0.000")
+                        dTotExcl = Format(dTotExcl, "0.00")
+                        dTotIncl = Format(dTotIncl, "0.00")
+                        dCostExcl = Format(dCostExcl, "0.00")
+                        dCostIncl = Format(dCostIncl, "0.00")
+                        dProfit = Format(dProfit, "0.00")
 
                         'AS ZERO CREDIT SALES MEANS NO STOCK LEFT
-                        If V1 <> 0 Then
+                        If dTotIncl <> 0 Then
                             'Verify if record exist
                             mySQLCmd = New MySqlCommand("SELECT STCODE FROM STKMASTMATRIXSALES WHERE CO = @CO AND ACCPERIOD = @ACCPERIOD AND STCODE = @STCODE AND BARCODE = @BARCODE LIMIT 1", mySQLStockconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
@@ -318,12 +318,12 @@ Partial Public Class POSFunct
                             ' matches on STCODE and BARCODE alone.
                             mySQLCmd.Parameters.AddWithValue("@SIZEC", SizeC)
                             mySQLCmd.Parameters.AddWithValue("@COLC", ColC)
-                            mySQLCmd.Parameters.AddWithValue("@TOTQTY", TD1)
-                            mySQLCmd.Parameters.AddWithValue("@TOTEXCL", V2)
-                            mySQLCmd.Parameters.AddWithValue("@TOTINCL", V1)
-                            mySQLCmd.Parameters.AddWithValue("@COSTEXCL", V3)
-                            mySQLCmd.Parameters.AddWithValue("@COSTINCL", V4)
-                            mySQLCmd.Parameters.AddWithValue("@PROFIT", V5)
+                            mySQLCmd.Parameters.AddWithValue("@TOTQTY", dTotQty)
+                            mySQLCmd.Parameters.AddWithValue("@TOTEXCL", dTotExcl)
+                            mySQLCmd.Parameters.AddWithValue("@TOTINCL", dTotIncl)
+                            mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dCostExcl)
+                            mySQLCmd.Parameters.AddWithValue("@COSTINCL", dCostIncl)
+                            mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit)
 
 
                             If mySQLCmd.ExecuteNonQuery() = 0 Then
@@ -334,12 +334,12 @@ Partial Public Class POSFunct
                                 Exit Function
                             End If
                         End If
-                        V3 = 0
-                        V4 = 0
-                        V5 = 0
-                        V1 = 0
-                        V2 = 0
-                        TD1 = 0
+                        dCostExcl = 0
+                        dCostIncl = 0
+                        dProfit = 0
+                        dTotIncl = 0
+                        dTotExcl = 0
+                        dTotQty = 0
                         PrevCode = Code
                         StCode = CodeRead
                         SizeC = SizeCRead
@@ -348,36 +348,36 @@ Partial Public Class POSFunct
 
 
                     If .Item("TAXIND") = "E" Then
-                        V2 = V2 + .Item("TOTAL")
-                        V1 = V1 + .Item("TOTAL") + .Item("VATAMNT")
+                        dTotExcl = dTotExcl + .Item("TOTAL")
+                        dTotIncl = dTotIncl + .Item("TOTAL") + .Item("VATAMNT")
                     Else
-                        V1 = V1 + .Item("TOTAL")
-                        V2 = V2 + .Item("TOTAL") - .Item("VATAMNT")
+                        dTotIncl = dTotIncl + .Item("TOTAL")
+                        dTotExcl = dTotExcl + .Item("TOTAL") - .Item("VATAMNT")
                     End If
 
                     If .Item("QTY") < 0 Then
-                        V3 = V3 - (.Item("COSTEXCL") * .Item("QTY"))
-                        V4 = V4 - (.Item("COSTINCL") * .Item("QTY"))
+                        dCostExcl = dCostExcl - (.Item("COSTEXCL") * .Item("QTY"))
+                        dCostIncl = dCostIncl - (.Item("COSTINCL") * .Item("QTY"))
                     Else
-                        V3 = V3 + (.Item("COSTEXCL") * .Item("QTY"))
-                        V4 = V4 + (.Item("COSTINCL") * .Item("QTY"))
+                        dCostExcl = dCostExcl + (.Item("COSTEXCL") * .Item("QTY"))
+                        dCostIncl = dCostIncl + (.Item("COSTINCL") * .Item("QTY"))
                     End If
-                    V5 = V5 + .Item("PROFIT")
-                    TD1 = TD1 + .Item("QTY")
+                    dProfit = dProfit + .Item("PROFIT")
+                    dTotQty = dTotQty + .Item("QTY")
 
                 End With
             End While
 
             'FORMAT SIGNIFICANT DECIMALS TO CORRECT AMOUNT OF SIGNIFICANT DECIMALS
-            TD1 = Format(TD1, "0.000")
-            V2 = Format(V2, "0.00")
-            V1 = Format(V1, "0.00")
-            V3 = Format(V3, "0.00")
-            V4 = Format(V4, "0.00")
-            V5 = Format(V5, "0.00")
+            dTotQty = Format(dTotQty, "0.000")
+            dTotExcl = Format(dTotExcl, "0.00")
+            dTotIncl = Format(dTotIncl, "0.00")
+            dCostExcl = Format(dCostExcl, "0.00")
+            dCostIncl = Format(dCostIncl, "0.00")
+            dProfit = Format(dProfit, "0.00")
 
             'AS ZERO CREDIT SALES MEANS NO STOCK LEFT
-            If V1 <> 0 Then
+            If dTotIncl <> 0 Then
                 'Verify if record exist
                 mySQLCmd = New MySqlCommand("SELECT STCODE FROM STKMASTMATRIXSALES WHERE CO = @CO AND ACCPERIOD = @ACCPERIOD AND STCODE = @STCODE AND BARCODE = @BARCODE LIMIT 1", mySQLStockconn)
                 mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
@@ -406,12 +406,12 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@BARCODE", PrevCode)
                 mySQLCmd.Parameters.AddWithValue("@SIZEC", SizeC)
                 mySQLCmd.Parameters.AddWithValue("@COLC", ColC)
-                mySQLCmd.Parameters.AddWithValue("@TOTQTY", TD1)
-                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", V2)
-                mySQLCmd.Parameters.AddWithValue("@TOTINCL", V1)
-                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", V3)
-                mySQLCmd.Parameters.AddWithValue("@COSTINCL", V4)
-                mySQLCmd.Parameters.AddWithValue("@PROFIT", V5)
+                mySQLCmd.Parameters.AddWithValue("@TOTQTY", dTotQty)
+                mySQLCmd.Parameters.AddWithValue("@TOTEXCL", dTotExcl)
+                mySQLCmd.Parameters.AddWithValue("@TOTINCL", dTotIncl)
+                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dCostExcl)
+                mySQLCmd.Parameters.AddWithValue("@COSTINCL", dCostIncl)
+                mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit)
 
 
                 If mySQLCmd.ExecuteNonQuery() = 0 Then
