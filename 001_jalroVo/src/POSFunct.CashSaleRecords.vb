@@ -210,8 +210,8 @@ Partial Public Class POSFunct
             Dim dPPQty As Double
             Dim mySTKreader As MySql.Data.MySqlClient.MySqlDataReader
             Dim iRow As Integer
-            Dim ssc As String
-            Dim scc As String
+            Dim sSizeC As String
+            Dim sColC As String
             Dim sCode As String
 
             ' Kit component rows are read on this second connection while the inserts go out on
@@ -229,8 +229,8 @@ Partial Public Class POSFunct
                 dPPQty = 0
 
                 sCode = grdSale("CODE", iRow).Value
-                ssc = grdSale("SIZEC", iRow).Value
-                scc = grdSale("COLC", iRow).Value
+                sSizeC = grdSale("SIZEC", iRow).Value
+                sColC = grdSale("COLC", iRow).Value
                 ' These codes carry no stock. The string range also matches codes such as "NOTES5"
                 ' or "NOTES123", because it compares text, not numbers.
                 Select Case sCode
@@ -310,8 +310,8 @@ Partial Public Class POSFunct
                                         mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod & "")
                                         ' Each component line takes the size and colour codes of
                                         ' the parent grid row.
-                                        mySQLCmd.Parameters.AddWithValue("@SIZEC", If(ssc, ""))
-                                        mySQLCmd.Parameters.AddWithValue("@COLC", If(scc, ""))
+                                        mySQLCmd.Parameters.AddWithValue("@SIZEC", If(sSizeC, ""))
+                                        mySQLCmd.Parameters.AddWithValue("@COLC", If(sColC, ""))
                                         mySQLCmd.Parameters.AddWithValue("@STCODE", !LINKCODE & "")
                                         mySQLCmd.Parameters.AddWithValue("@REF1", If(sRef1, ""))
                                         If mySQLCmd.ExecuteNonQuery() = 0 Then
@@ -341,8 +341,8 @@ Partial Public Class POSFunct
                             mySQLCmd.Parameters.AddWithValue("@DESCR", If(sDescr, ""))
                             mySQLCmd.Parameters.AddWithValue("@USERC", gsUserCode & "")
                             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", gsSystemAccPeriod & "")
-                            mySQLCmd.Parameters.AddWithValue("@SIZEC", If(ssc, ""))
-                            mySQLCmd.Parameters.AddWithValue("@COLC", If(scc, ""))
+                            mySQLCmd.Parameters.AddWithValue("@SIZEC", If(sSizeC, ""))
+                            mySQLCmd.Parameters.AddWithValue("@COLC", If(sColC, ""))
                             mySQLCmd.Parameters.AddWithValue("@STCODE", If(sCode, ""))
                             mySQLCmd.Parameters.AddWithValue("@REF1", If(sRef1, ""))
                             If mySQLCmd.ExecuteNonQuery() = 0 Then

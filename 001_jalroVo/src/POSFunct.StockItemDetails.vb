@@ -17,7 +17,7 @@ Partial Public Class POSFunct
     Public Function StockItemDetails(ByVal StkCo As String, ByVal CodeEntered As String, ByVal SalesType As SalesTrans, ByVal ActType As ActionType, ByVal mySQLStockConn As MySqlConnection, ByVal mySQLStockConn2 As MySqlConnection, ByVal UserViewCostCodeExclAlways As String, ByRef StkCode As String, ByRef Descr1 As String, ByRef Descr2 As String, ByRef CostExcl As Double, ByRef CostIncl As Double, ByRef Per As Double, ByRef UnitsPack As Double, ByRef DepartmentCode As String, ByRef Onhand As Double, ByRef Available As Double, ByRef SellPrice As Double, ByRef SellExcl As Double, ByRef SellIncl As Double, ByRef DiscAmnt As Double, ByRef DiscPerct As Double, ByRef MaxDiscPerct As Double, ByRef TaxCode As String, ByRef TaxPerct As Double, ByRef ServiceItem As String, ByRef SellBelowCost As String, ByRef SellNegOnhandAvailable As String, ByRef MatrixItem As Boolean, ByRef OnPromotion As Boolean, ByRef PromoMaxQty As Double, ByRef PromoQtySold As Double, ByRef PromoFlagInd As Integer, ByRef Pic1 As String, ByRef SecretCostCode As String, ByRef QtyDecimal As Byte, ByRef NonStockItem As String, ByRef NonStockCostCalc As String, ByRef NonStockMinGP As Double, ByRef Qty As Double, ByRef ScaleItem As Boolean, ByRef ScalePriceTotal As Double, ByRef SizeCode As String, ByRef ColCode As String, ByRef DisplayMatrix As Boolean, ByRef MatrixCode As String, ByRef DebtorPricing As Boolean, ByRef CommissionItem As String, ByRef PrintBold As String, ByRef MinGPPerct As Double, ByRef MaxDiscStd As String, ByRef TileItem As String, ByRef SQMBox As Double,
     ByRef DepositItem As String, ByRef KitType As String) As Boolean
         'Per = Nr of units per pack
-        Dim dSDM As Double
+        Dim dMaxDiscStdPerct As Double
         Dim bFound As Boolean
         Dim i As Integer
 
@@ -167,15 +167,15 @@ Partial Public Class POSFunct
                     Select Case GlbConst.gsSellLineDisc
                         Case "N"
                             MaxDiscPerct = 0
-                            dSDM = 0
+                            dMaxDiscStdPerct = 0
                             MaxDiscStd = "N"
                         Case "Y"
                             MaxDiscPerct = GlbConst.gdSellMaxDiscPerct
-                            dSDM = GlbConst.gdSellMaxDiscPerct
+                            dMaxDiscStdPerct = GlbConst.gdSellMaxDiscPerct
                             MaxDiscStd = "N"
                         Case "S"
                             MaxDiscPerct = .Item("DMAXDISCPERCT")
-                            dSDM = MaxDiscPerct
+                            dMaxDiscStdPerct = MaxDiscPerct
                             MaxDiscStd = .Item("DMAXDISCSTD")
                     End Select
                     MinGPPerct = .Item("MINGP")
@@ -199,11 +199,11 @@ Partial Public Class POSFunct
                     ' then checked against that result, with the master prices passed in as the
                     ' base. A False from either call aborts the lookup.
                     If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccSale Or SalesType = SalesTrans.DebAccRet Or SalesType = SalesTrans.DebQuote Or SalesType = SalesTrans.DebSalesOrd Then
-                        If Not PromotionDebtorPricing(StkCo, StkCode, .Item("DSELLEXCL"), .Item("DSELLINCL"), mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, DebtorPricing, MaxDiscStd, dSDM, dDebPricingPerct, TaxPerct, SalesType) Then
+                        If Not PromotionDebtorPricing(StkCo, StkCode, .Item("DSELLEXCL"), .Item("DSELLINCL"), mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, DebtorPricing, MaxDiscStd, dMaxDiscStdPerct, dDebPricingPerct, TaxPerct, SalesType) Then
                             mySQLdtRead.Close()
                             Exit Function
                         End If
-                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dSDM, .Item("DSELLEXCL"), .Item("DSELLINCL"), SellBelowCost, TaxPerct, SalesType) Then
+                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dMaxDiscStdPerct, .Item("DSELLEXCL"), .Item("DSELLINCL"), SellBelowCost, TaxPerct, SalesType) Then
                             mySQLdtRead.Close()
                             Exit Function
                         End If
@@ -211,23 +211,23 @@ Partial Public Class POSFunct
                         ' that value.
                         If GlbConst.gsSellLineDisc = "Y" And MaxDiscPerct < GlbConst.gdSellMaxDiscPerct Then
                             MaxDiscPerct = GlbConst.gdSellMaxDiscPerct
-                            dSDM = GlbConst.gdSellMaxDiscPerct
+                            dMaxDiscStdPerct = GlbConst.gdSellMaxDiscPerct
                             MaxDiscStd = "N"
                         End If
                     Else
                         ' Non-debtor sales get general promotion pricing first, then single-item
                         ' promotions.
-                        If Not PromotionPricing(StkCo, StkCode, .Item("DSELLEXCL"), .Item("DSELLINCL"), mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dSDM, TaxPerct, SalesType) Then
+                        If Not PromotionPricing(StkCo, StkCode, .Item("DSELLEXCL"), .Item("DSELLINCL"), mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dMaxDiscStdPerct, TaxPerct, SalesType) Then
                             mySQLdtRead.Close()
                             Exit Function
                         End If
-                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dSDM, .Item("DSELLEXCL"), .Item("DSELLINCL"), SellBelowCost, TaxPerct, SalesType) Then
+                        If Not PromotionSinglePricing(StkCo, StkCode, SellExcl, SellIncl, CostExcl, mySQLStockConn2, SellExcl, SellIncl, MaxDiscPerct, DiscAmnt, DiscPerct, OnPromotion, PromoMaxQty, PromoQtySold, PromoFlagInd, MaxDiscStd, dMaxDiscStdPerct, .Item("DSELLEXCL"), .Item("DSELLINCL"), SellBelowCost, TaxPerct, SalesType) Then
                             mySQLdtRead.Close()
                             Exit Function
                         End If
                         If GlbConst.gsSellLineDisc = "Y" And MaxDiscPerct < GlbConst.gdSellMaxDiscPerct Then
                             MaxDiscPerct = GlbConst.gdSellMaxDiscPerct
-                            dSDM = GlbConst.gdSellMaxDiscPerct
+                            dMaxDiscStdPerct = GlbConst.gdSellMaxDiscPerct
                             MaxDiscStd = "N"
                         End If
                     End If
