@@ -133,7 +133,7 @@ Partial Public Class POSFunct
                         ' This is the line total despite its name: balance qty times the price
                         ' less the unit discount, rounded to 2 places. For example, 3 * (10.00 -
                         ' 1.00) = 27.00.
-                        dExclCalAmnt = CDbl(dNQty) * (dSPriceIncl - dDiscAmnt)
+                        dExclCalAmnt = dNQty * (dSPriceIncl - dDiscAmnt)
                         dExclCalAmnt = Format(dExclCalAmnt, "0.00")
 
                         '// Calculate TAX and TOTAL Line details
