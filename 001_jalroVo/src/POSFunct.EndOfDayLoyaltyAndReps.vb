@@ -45,19 +45,19 @@ Partial Public Class POSFunct
             Dim currentDay As DayOfWeek = CObj(CultureInfo.CreateSpecificCulture("en-US")).Calendar.GetDayOfWeek(Date.Today)
             Select Case gsEndOfWeekDay
                 Case "Monday"
-                    iEndofWeekDay = 1
+                    iEndofWeekDay = DayOfWeek.Monday
                 Case "Tuesday"
-                    iEndofWeekDay = 2
+                    iEndofWeekDay = DayOfWeek.Tuesday
                 Case "Wednesday"
-                    iEndofWeekDay = 3
+                    iEndofWeekDay = DayOfWeek.Wednesday
                 Case "Thursday"
-                    iEndofWeekDay = 4
+                    iEndofWeekDay = DayOfWeek.Thursday
                 Case "Friday"
-                    iEndofWeekDay = 5
+                    iEndofWeekDay = DayOfWeek.Friday
                 Case "Saturday"
-                    iEndofWeekDay = 6
+                    iEndofWeekDay = DayOfWeek.Saturday
                 Case "Sunday"
-                    iEndofWeekDay = 0
+                    iEndofWeekDay = DayOfWeek.Sunday
                 Case Else
                     'Do nothing
             End Select
