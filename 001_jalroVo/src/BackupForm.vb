@@ -13,7 +13,7 @@ Public NotInheritable Class BackupForm
     Dim blnRan As Boolean
     Dim oCastings As New PosDatabase()
     Dim blnListOpen As Boolean
-    Dim bInclitade As Boolean
+    Dim bHadError As Boolean
 
     Dim ConnCat As New MySqlConnection
     Dim DRCat As MySqlDataReader
@@ -215,7 +215,7 @@ Public NotInheritable Class BackupForm
             Catch ex As Exception
                 Try
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex).Message, My.Resources.AppTitle & " Error - " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                    bInclitade = True
+                    bHadError = True
                     Me.Close()
                 Finally
                     AppErrorDiagnostics.Capture(ex)
@@ -227,7 +227,7 @@ Public NotInheritable Class BackupForm
     End Sub
 
     Private Sub OKButton_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles BackupButton.Click
-        Dim myMessage As String = String.Empty
+        Dim backupFileName As String = String.Empty
         ' Any result other than No goes on with the backup.
         If TimedMessageBox.ShowTimedMessageBox("Are you sure you want to take a backup?", My.Resources.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) <> Windows.Forms.DialogResult.No Then
 
@@ -246,22 +246,22 @@ Public NotInheritable Class BackupForm
             ' click.
             FolderTextBox.Text = FolderTextBox.Text & "\"
 
-            myMessage = OutputPathTextBox.Text.Trim
+            backupFileName = OutputPathTextBox.Text.Trim
             ' The spinner limits the port to 1..999999.
             intPort = Convert.ToInt32(PortNumericUpDown.Value)
 
             ' Every character Windows forbids in a file name becomes "-", so the whole entry,
             ' backslashes included, becomes one file name in the chosen folder. For example,
             ' C:\x\a.sql becomes C--x-a.sql.
-            myMessage = Replace(myMessage.Trim, "\", "-")
-            myMessage = Replace(myMessage.Trim, ":", "-")
-            myMessage = Replace(myMessage.Trim, "/", "-")
-            myMessage = Replace(myMessage.Trim, "?", "-")
-            myMessage = Replace(myMessage.Trim, "*", "-")
-            myMessage = Replace(myMessage.Trim, "<", "-")
-            myMessage = Replace(myMessage.Trim, ">", "-")
-            myMessage = Replace(myMessage.Trim, "|", "-")
-            myMessage = Replace(myMessage.Trim, """", "-")
+            backupFileName = Replace(backupFileName.Trim, "\", "-")
+            backupFileName = Replace(backupFileName.Trim, ":", "-")
+            backupFileName = Replace(backupFileName.Trim, "/", "-")
+            backupFileName = Replace(backupFileName.Trim, "?", "-")
+            backupFileName = Replace(backupFileName.Trim, "*", "-")
+            backupFileName = Replace(backupFileName.Trim, "<", "-")
+            backupFileName = Replace(backupFileName.Trim, ">", "-")
+            backupFileName = Replace(backupFileName.Trim, "|", "-")
+            backupFileName = Replace(backupFileName.Trim, """", "-")
 
         Else
             Exit Sub
@@ -295,7 +295,7 @@ Public NotInheritable Class BackupForm
                         ' before ExportToFile is called.
                         cmd.Connection = conn
                         Dim mb As New MySqlBackup(cmd)
-                        mb.ExportToFile(FolderTextBox.Text.Trim & myMessage)
+                        mb.ExportToFile(FolderTextBox.Text.Trim & backupFileName)
 
                     Finally
                         conn.Close()
@@ -328,7 +328,7 @@ Public NotInheritable Class BackupForm
 
                     ' The password must follow -p with no space between them. WaitForExit blocks
                     ' the UI thread until the tool ends.
-                    Diagnostics.Process.Start(AppConfig.SettingText57 & "mysqldump.exe", "-h" & strServer & " -u" & AppConfig.SettingText26 & " -p" & AppConfig.SettingText25 & " -P" & intPort.ToString & " " & DatabaseTextBox.Text.Trim & " --result-file=""" & FolderTextBox.Text.Trim & myMessage & """").WaitForExit()
+                    Diagnostics.Process.Start(AppConfig.SettingText57 & "mysqldump.exe", "-h" & strServer & " -u" & AppConfig.SettingText26 & " -p" & AppConfig.SettingText25 & " -P" & intPort.ToString & " " & DatabaseTextBox.Text.Trim & " --result-file=""" & FolderTextBox.Text.Trim & backupFileName & """").WaitForExit()
 
                     oProcessP.Close()
 
@@ -341,7 +341,7 @@ Public NotInheritable Class BackupForm
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex).Message, My.Resources.AppTitle & " Error - " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                bInclitade = True
+                bHadError = True
                 Close()
             Finally
                 AppErrorDiagnostics.Capture(ex)
@@ -365,7 +365,7 @@ Public NotInheritable Class BackupForm
             Catch ex As Exception
                 Try
                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex).Message, My.Resources.AppTitle & " Error - " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
-                    bInclitade = True
+                    bHadError = True
                 Finally
                     AppErrorDiagnostics.Capture(ex)
                 End Try
