@@ -22,15 +22,15 @@ Public NotInheritable Class FingerprintCaptureForm
     End Sub
 
     'Fingerprint capture-related code
-    Dim _miList As List(Of Fmd) = New List(Of Fmd)
+    Dim _memberPrints As List(Of Fmd) = New List(Of Fmd)
     ''' <summary>
-    ''' The lists work in pairs: _miList(i) belongs to _MemberNumber(i), and _euList(i) belongs to
-    ''' _farList(i). Identify returns positions in a template list, so any add must add to both
-    ''' lists of a pair.
+    ''' The lists work in pairs: _memberPrints(i) belongs to _MemberNumber(i), and _euroPrints(i)
+    ''' belongs to _euroMemberNumber(i). Identify returns positions in a template list, so any add
+    ''' must add to both lists of a pair.
     ''' </summary>
-    Dim _euList As List(Of Fmd) = New List(Of Fmd)
+    Dim _euroPrints As List(Of Fmd) = New List(Of Fmd)
     Dim _MemberNumber As List(Of String) = New List(Of String)
-    Dim _farList As List(Of String) = New List(Of String)
+    Dim _euroMemberNumber As List(Of String) = New List(Of String)
     Dim _Reader As Reader = Nothing
     Dim _readerLock As New Object
     Dim _CaptureThread As Thread
@@ -145,11 +145,11 @@ Public NotInheritable Class FingerprintCaptureForm
                             ' The member list is searched first. A match there closes the form,
                             ' and the euro list is searched only when the member list gives no
                             ' match or is empty.
-                            If (_miList.Count > 0) Then
+                            If (_memberPrints.Count > 0) Then
                                 ' The euro search uses the same threshold and result cap. Change
                                 ' both together, or the two lists will match with different
                                 ' strictness.
-                                score = Comparison.Identify(resultConversion.Data, 0, _miList, 21475, 4)
+                                score = Comparison.Identify(resultConversion.Data, 0, _memberPrints, 21475, 4)
 
                                 If (score.ResultCode <> Constants.ResultCode.DP_SUCCESS) Then
                                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("Error: ", "Biometric Reader",
@@ -178,8 +178,8 @@ Public NotInheritable Class FingerprintCaptureForm
                                     Continue While
                                 End If
                             End If
-                            If (_euList.Count > 0) Then
-                                score = Comparison.Identify(resultConversion.Data, 0, _euList, 21475, 4)
+                            If (_euroPrints.Count > 0) Then
+                                score = Comparison.Identify(resultConversion.Data, 0, _euroPrints, 21475, 4)
 
                                 If (score.ResultCode <> Constants.ResultCode.DP_SUCCESS) Then
                                     TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure("Error: ", "Biometric Reader",
@@ -203,7 +203,7 @@ Public NotInheritable Class FingerprintCaptureForm
                                                     ' The "euro-" prefix and Finger = "no" tell the
                                                     ' verification screen that the match came from the
                                                     ' euro list.
-                                                    KioskForm.TbMemberIn.Text = "euro-" & _farList(score.Indexes(0)(0))
+                                                    KioskForm.TbMemberIn.Text = "euro-" & _euroMemberNumber(score.Indexes(0)(0))
                                                     Me.Close()
                                                     Return True
                                                 End Function)
@@ -308,15 +308,15 @@ Public NotInheritable Class FingerprintCaptureForm
                             Dim data As String = .Item("FingerData")
                             ' If DeserializeXml throws, the number is never added and Load ends in
                             ' the Catch, so no capture starts.
-                            _miList.Add(Fmd.DeserializeXml(data))
+                            _memberPrints.Add(Fmd.DeserializeXml(data))
                             _MemberNumber.Add(.Item("MemberNo"))
                         End If
                     End If
                     If Not IsDBNull(.Item("FingerEuro")) Then
                         If .Item("FingerEuro").ToString.Trim <> String.Empty Then
                             Dim data As String = .Item("FingerEuro")
-                            _euList.Add(Fmd.DeserializeXml(data))
-                            _farList.Add(.Item("MemberNo"))
+                            _euroPrints.Add(Fmd.DeserializeXml(data))
+                            _euroMemberNumber.Add(.Item("MemberNo"))
                         End If
                     End If
                 End With
