@@ -11,10 +11,10 @@ Public NotInheritable Class FingerprintCaptureForm2
 
     Public _dataAdapter As MySqlDataAdapter
     Public _dataSet As DataSet
-    Private freeClientPrintCollection As List(Of Fmd) = New List(Of Fmd)
     Private premiumClientPrintCollection As List(Of Fmd) = New List(Of Fmd)
-    Private freeClientStaffNumberCollection As List(Of String) = New List(Of String)
+    Private freeClientPrintCollection As List(Of Fmd) = New List(Of Fmd)
     Private premiumClientStaffNumberCollection As List(Of String) = New List(Of String)
+    Private freeClientStaffNumberCollection As List(Of String) = New List(Of String)
 
     Private currentReader As Reader
     Private captureThread As Threading.Thread
@@ -170,12 +170,12 @@ Public NotInheritable Class FingerprintCaptureForm2
                                                                                  Return True
                                                                              End Function))
 
-                                If freeClientPrintCollection.Count > 0 Then
+                                If premiumClientPrintCollection.Count > 0 Then
 
                                     ' 21475 is passed as the score threshold and 4 as the most
                                     ' candidates to return. A match here closes the form, so the
                                     ' second list is not searched.
-                                    idResult = Comparison.Identify(data.Data, 0, freeClientPrintCollection, 21475, 4)
+                                    idResult = Comparison.Identify(data.Data, 0, premiumClientPrintCollection, 21475, 4)
 
                                     If idResult.ResultCode <> Constants.ResultCode.DP_SUCCESS Then
 
@@ -204,9 +204,9 @@ Public NotInheritable Class FingerprintCaptureForm2
                                                                                          ' candidate. Both lists were filled in the same
                                                                                          ' order, so it maps to the staff number at the same
                                                                                          ' position.
-                                                                                         lblStatus.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         lblStatus.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          AppContext.Current.LoginForm.IsEditMode = True
-                                                                                         AppContext.Current.LoginForm.PinEntry.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         AppContext.Current.LoginForm.PinEntry.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          Close()
                                                                                          Return False
                                                                                      End Function))
@@ -222,9 +222,9 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                 End If
 
-                                If premiumClientPrintCollection.Count > 0 Then
+                                If freeClientPrintCollection.Count > 0 Then
 
-                                    idResult = Comparison.Identify(data.Data, 0, premiumClientPrintCollection, 21475, 4)
+                                    idResult = Comparison.Identify(data.Data, 0, freeClientPrintCollection, 21475, 4)
 
                                     If idResult.ResultCode <> Constants.ResultCode.DP_SUCCESS Then
 
@@ -245,9 +245,9 @@ Public NotInheritable Class FingerprintCaptureForm2
 
                                         Me.BeginInvoke(New Func(Of Boolean)(Function()
                                                                                          lblStatus.BackColor = Color.LightGreen
-                                                                                         lblStatus.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         lblStatus.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          AppContext.Current.LoginForm.IsEditMode = True
-                                                                                         AppContext.Current.LoginForm.PinEntry.Text = premiumClientStaffNumberCollection(idResult.Indexes(0)(0))
+                                                                                         AppContext.Current.LoginForm.PinEntry.Text = freeClientStaffNumberCollection(idResult.Indexes(0)(0))
                                                                                          Close()
                                                                                          Return False
                                                                                      End Function))
@@ -401,12 +401,12 @@ Public NotInheritable Class FingerprintCaptureForm2
                         printHash = dr("PrintPremium")
 
                         'we put the templates into the data engine
-                        Me.freeClientPrintCollection.Add(Fmd.DeserializeXml(printHash))
+                        Me.premiumClientPrintCollection.Add(Fmd.DeserializeXml(printHash))
 
                         ' The template and its staff number are added together, so index N in
-                        ' freeClientPrintCollection and freeClientStaffNumberCollection always
-                        ' refers to the same employee row.
-                        Me.freeClientStaffNumberCollection.Add(dr("Staff_No"))
+                        ' premiumClientPrintCollection and premiumClientStaffNumberCollection
+                        ' always refers to the same employee row.
+                        Me.premiumClientStaffNumberCollection.Add(dr("Staff_No"))
 
                     End If
 
@@ -419,9 +419,9 @@ Public NotInheritable Class FingerprintCaptureForm2
                         printHash = dr("PrintFree")
 
                         'same for free
-                        Me.premiumClientPrintCollection.Add(Fmd.DeserializeXml(printHash))
+                        Me.freeClientPrintCollection.Add(Fmd.DeserializeXml(printHash))
 
-                        Me.premiumClientStaffNumberCollection.Add(dr("Staff_No"))
+                        Me.freeClientStaffNumberCollection.Add(dr("Staff_No"))
 
                     End If
 
