@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 Public NotInheritable Class CheckoutForm
     Private myConnectionFoodCourt As New MySqlConnection
     Dim FoodCourtadap As New MySqlDataAdapter
-    Private Multiply As Integer
+    Private RowIndex As Integer
     Private clsCustomOrders As New ReceiptPrinter
     Private tPrinterSelected As String
     Public CloseRequested As Boolean
@@ -13,8 +13,8 @@ Public NotInheritable Class CheckoutForm
     Private cndlBillno As TextBox
     Private ItemPrice As Double
     Private ItemNetPrice As Double
-    Private RowIDX As Integer
-    Private ReceiptLines As Double
+    Private Quantity As Integer
+    Private OrderTotal As Double
     Private LineFlag As Boolean
     Private ReceiptTotal As Double
     Private HouseLoaded As Boolean
@@ -135,20 +135,20 @@ Public NotInheritable Class CheckoutForm
 
         ' Rejects a tendered amount above the order total. For example, total 10.00 and tendered
         ' 12.00 gives -2.00, so the cashier is sent back to the amount box.
-        If ReceiptLines - valueInsert < 0 Then
+        If OrderTotal - valueInsert < 0 Then
             TimedMessageBox.ShowTimedMessageBox("Balance cannot be less than zero", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning, 0)
             Me.TenderedAmountBox.Focus()
             Exit Sub
         End If
 
         If Me.CancelButton.Enabled Then
-            If ReceiptLines > 0 Then
+            If OrderTotal > 0 Then
                 Dim House As ReportForm = AppContext.Current.ActiveReportForm()
                 If Not House.InputBox Is Nothing Then
                     House.InputBox.Enabled = False
                     ' The remaining balance goes to the main screen, e.g. 25.00 - 20.00 shows
                     ' "5.00". The box is disabled and the table marked orange-red.
-                    House.InputBox.Text = Format(ReceiptLines - valueInsert, "N2")
+                    House.InputBox.Text = Format(OrderTotal - valueInsert, "N2")
                     House.InputBox.BackColor = Color.OrangeRed
                 End If
                 House.ActionButton49.BackColor = Color.OrangeRed
@@ -176,7 +176,7 @@ Public NotInheritable Class CheckoutForm
                 Me.RemoveItemButton.Enabled = True
             End If
             ' Right after loading this shows 0, because nothing has been totalled yet.
-            Me.TotalAmountLabel.Text = Format(ReceiptLines, "C2")
+            Me.TotalAmountLabel.Text = Format(OrderTotal, "C2")
         Catch myerror As Exception
             Try
                 CloseRequested = True
@@ -205,10 +205,10 @@ Public NotInheritable Class CheckoutForm
 
     Private Sub DataGridView1_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) _
         Handles ItemsGrid.CellValueChanged
-        Multiply = 0
+        RowIndex = 0
         ' The total is zeroed before the LineFlag check, so a change before loading ends leaves it
         ' at 0.
-        ReceiptLines = 0
+        OrderTotal = 0
         If LineFlag = True Then
             With ItemsGrid
                 Select Case Not IsNumeric(.CurrentCell.Value)
@@ -220,20 +220,20 @@ Public NotInheritable Class CheckoutForm
                         If Me.ItemsGrid.Columns.Item(e.ColumnIndex).Name.Equals("bill") = True Then
                             ' A numeric string is rounded into an Integer, e.g. "2.5" becomes 2
                             ' and "3.5" becomes 4.
-                            RowIDX = .CurrentCell.Value
-                            If RowIDX < 0 Then
-                                RowIDX = 0
+                            Quantity = .CurrentCell.Value
+                            If Quantity < 0 Then
+                                Quantity = 0
                             End If
                             ' Above 1000 the cashier must confirm. Answering No resets the
                             ' quantity to 0.
-                            If RowIDX > 1000 Then
+                            If Quantity > 1000 Then
                                 Select Case TimedMessageBox.ShowTimedMessageBox("Quantity is very large. Continue?", "Warning",
                                                            MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0)
                                     Case DialogResult.No
-                                        RowIDX = 0
+                                        Quantity = 0
                                 End Select
                             End If
-                            .CurrentCell.Value = Format(RowIDX, "0")
+                            .CurrentCell.Value = Format(Quantity, "0")
                             ' The subtotal is worked out only for id "1111" rows: quantity times
                             ' itemNET, e.g. 3 × 4.50 = 13.50. Other rows keep whatever subtotal
                             ' they already hold.
@@ -245,19 +245,19 @@ Public NotInheritable Class CheckoutForm
                         End If
                 End Select
 
-                Multiply = 0
-                ReceiptLines = 0
-                For Multiply = 0 To Me.ItemsGrid.RowCount - 1
-                    If Me.ItemsGrid.Item("DataGridViewTextBoxColumn23Value", Multiply).Value > 0 Then
-                        Me.ItemsGrid.Item("bill", Multiply).Style.BackColor = Color.LightGreen
+                RowIndex = 0
+                OrderTotal = 0
+                For RowIndex = 0 To Me.ItemsGrid.RowCount - 1
+                    If Me.ItemsGrid.Item("DataGridViewTextBoxColumn23Value", RowIndex).Value > 0 Then
+                        Me.ItemsGrid.Item("bill", RowIndex).Style.BackColor = Color.LightGreen
                     Else
-                        Me.ItemsGrid.Item("bill", Multiply).Style.BackColor = Color.White
+                        Me.ItemsGrid.Item("bill", RowIndex).Style.BackColor = Color.White
                     End If
                     ' The order total is the sum of every row's subtotal, whatever its id.
-                    ReceiptLines += Me.ItemsGrid.Item("DataGridViewTextBoxColumn23Value", Multiply).Value
+                    OrderTotal += Me.ItemsGrid.Item("DataGridViewTextBoxColumn23Value", RowIndex).Value
                 Next
             End With
-            TotalAmountLabel.Text = Format(ReceiptLines, "C2")
+            TotalAmountLabel.Text = Format(OrderTotal, "C2")
         End If
     End Sub
 
