@@ -64,14 +64,14 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
         Dim RegText As String = String.Empty
         Dim Ctr As Single
 
-        Dim Arry1 As TillEntryForm = AppContext.Current.Get_AppInfo()
+        Dim tillEntry As TillEntryForm = AppContext.Current.Get_AppInfo()
         ' An empty list (upper bound -1) runs no passes and leaves every button hidden. Rows past
         ' the 64th match no Case and are ignored.
-        For Ctr = 0 To Arry1.Items.GetUpperBound(0)
+        For Ctr = 0 To tillEntry.Items.GetUpperBound(0)
             RegTag = String.Empty
             RegText = String.Empty
-            RegTag = Arry1.Items(Ctr, 0)
-            RegText = Arry1.Items(Ctr, 1)
+            RegTag = tillEntry.Items(Ctr, 0)
+            RegText = tillEntry.Items(Ctr, 1)
             ' List rows do not follow the button names. Each tab holds 16 rows on a 4 by 4 grid,
             ' filled left to right and top to bottom. For list row i: tab = (i - 1) \ 16 + 1, p =
             ' (i - 1) Mod 16, grid row = p \ 4, column = p Mod 4. For example, i = 21 gives tab 2
@@ -476,7 +476,7 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
             End Select
 
         Next
-        Arry1 = Nothing
+        tillEntry = Nothing
 
     End Function
     Private Sub RBQ_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RB1.Click, RB2.Click, RB3.Click, RB4.Click, RB5.Click, RB6.Click, RB7.Click, RB8.Click,
@@ -489,14 +489,14 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
                                                                                             RB57.Click, RB58.Click, RB59.Click, RB60.Click, RB61.Click, RB62.Click, RB63.Click, RB64.Click
         ' Shared handler for all 64 buttons. A user can only click a visible button, and
         ' visibility is only set where the tag is non-empty.
-        Dim N As TillEntryForm = AppContext.Current.Get_AppInfo()
+        Dim tillEntry As TillEntryForm = AppContext.Current.Get_AppInfo()
 
         ' sender is a late-bound Object. Tag and Text come from whichever button raised the click.
-        N.Sale.Barcode = sender.Tag
-        N.Sale.Brand = sender.Text
+        tillEntry.Sale.Barcode = sender.Tag
+        tillEntry.Sale.Brand = sender.Text
         ' The tag and caption are stored before the choice is marked confirmed, and Close comes
         ' last. The cancel path never reaches here.
-        N.PaymentConfirmed = True
+        tillEntry.PaymentConfirmed = True
         Me.Close()
     End Sub
 
