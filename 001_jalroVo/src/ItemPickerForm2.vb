@@ -78,10 +78,8 @@ Public NotInheritable Class ItemPickerForm2
                 CMD = New MySql.Data.MySqlClient.MySqlCommand("SHOW TABLES FROM " & AppConfig.SettingText17, ProductsListTableConnection1)
                 Dim ReadTblname1 As MySql.Data.MySqlClient.MySqlDataReader = CMD.ExecuteReader
                 If ReadTblname1.HasRows = True Then
-                    Dim ivxuniquevariable1 As MySql.Data.MySqlClient.MySqlDataReader
                     Tblquery = String.Empty
                     While ReadTblname1.Read
-                        ivxuniquevariable1 = ReadTblname1
                         If CountValue1 = 0 Then
                             CountValue1 = 1
                             ' The placeholder index is read before TableNames.Add, so
@@ -91,8 +89,7 @@ Public NotInheritable Class ItemPickerForm2
                         Else
                             Tblquery = Tblquery + " OR (codeforproduct.ActiveColumn = @ActiveColumn" & TableNames.Count.ToString() & ")"
                         End If
-                        TableNames.Add(ivxuniquevariable1.GetValue(0))
-                        ivxuniquevariable1 = Nothing
+                        TableNames.Add(ReadTblname1.GetValue(0))
                     End While
                     ' The filter is appended straight after the @TillLoc placeholder, so it must
                     ' start with a space.
