@@ -126,7 +126,7 @@ Public NotInheritable Class FingerprintCaptureForm
                         ' The converted bitmap is disposed here. The PictureBox keeps a separate
                         ' copy scaled to its own size.
                         Using bmp = ConvertRawToBitmap(captureResult.Data.Views(0).RawImage, captureResult.Data.Views(0).Width, captureResult.Data.Views(0).Height)
-                            Dim scaled As Image = DirectCast(New Bitmap(bmp, FingerprintPictureBox.Width, FingerprintPictureBox.Height), Image)
+                            Dim scaled As Image = New Bitmap(bmp, FingerprintPictureBox.Width, FingerprintPictureBox.Height)
                             BeginInvoke(Function()
                                             Dim oldImage = FingerprintPictureBox.Image
                                             FingerprintPictureBox.Image = scaled
