@@ -15,7 +15,7 @@ Public Class ChallengeForm
         ' KeyPreview is on, so the form sees keys before the focused control. Enter sends a Tab
         ' and moves focus in tab order; it does not confirm.
         If (e.KeyCode = Keys.Enter) Then
-            SendKeys.Send(Chr(9))
+            SendKeys.Send(vbTab)
         End If
         If (e.KeyCode = Keys.F2) Then
             NameInput.Focus()
