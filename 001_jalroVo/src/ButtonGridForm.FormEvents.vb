@@ -28,7 +28,7 @@ Partial Public NotInheritable Class ButtonGridForm
     End Sub
 
     Private Sub OnFormShown(sender As Object, e As EventArgs) Handles Me.Shown
-        If Flag01 Then
+        If HasError Then
             Close()
             Return
         End If

@@ -25,11 +25,11 @@ Partial Public Class ButtonGridForm
             End With
             With AppContext.Current.doa().Session
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
-                ' open unless Flag01 is set by then.
+                ' open unless HasError is set by then.
                 CloseOnExit = False
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, Flag08) Then
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, Flag08) Then
                     AppContext.Current.dnz().CurrentState = TransactionKind.None
-                    If Flag01 Then Me.Close() : Exit Sub
+                    If HasError Then Me.Close() : Exit Sub
                     Exit Sub
                 Else
                     CloseOnExit = True
@@ -186,9 +186,9 @@ Partial Public Class ButtonGridForm
             With AppContext.Current.doa().Session
                 CloseOnExit = False
                 ' On failure the state goes back to None and the handler always exits, closing the
-                ' form only when Flag01 is set. CloseOnExit becomes True only when the load
+                ' form only when HasError is set. CloseOnExit becomes True only when the load
                 ' succeeds. Unlike recall, this call passes False where recall passes Flag08.
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If Flag01 Then Me.Close() : Exit Sub Else Exit Sub
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If HasError Then Me.Close() : Exit Sub Else Exit Sub
                 CloseOnExit = True
             End With
 

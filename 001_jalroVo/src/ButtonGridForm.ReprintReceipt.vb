@@ -38,12 +38,12 @@ Partial Public NotInheritable Class ButtonGridForm
                                          .Spread, .Premium, .Penalty,
                                          .Bonus, .Commission, .Fare,
                                          .Charge, .Supervisor, .ClosureNote,
-                                         .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) = False Then
+                                         .ArchiveNote, .ShippingAddress, .Destination, HasError, False) = False Then
 
                         AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
-                        ' On a failed load the form closes only when Flag01 is True; otherwise it
+                        ' On a failed load the form closes only when HasError is True; otherwise it
                         ' stays open for another choice.
-                        If Flag01 = True Then
+                        If HasError = True Then
                             Me.Close()
                         End If
                         Exit Sub

@@ -332,9 +332,9 @@ Partial Public NotInheritable Class ButtonGridForm
 
         With AppContext.Current.SalesForm2.Session
             CloseOnExit = False
-            If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.TillState.CurrentTransactionKind, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, Flag01, False) Then
+            If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.TillState.CurrentTransactionKind, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, False) Then
                 AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.None
-                If Flag01 = True Then
+                If HasError = True Then
                     Me.Close()
                 End If
                 Exit Sub

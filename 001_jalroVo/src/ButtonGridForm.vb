@@ -93,7 +93,7 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' These public fields can be read and changed by any code that holds the form. Booleans start
     ''' False, and object fields start Nothing until something sets them.
     ''' </summary>
-    Public Flag01 As Boolean
+    Public HasError As Boolean
     ''' <summary>
     ''' This starts as Nothing, not an empty string. A check for a chosen code has to treat both
     ''' cases, for example with String.IsNullOrEmpty.

@@ -271,9 +271,9 @@ Public NotInheritable Class PinEntryForm
                     End With
                     journal = AppContext.Current.SalesForm2.Session
                     AppContext.Current.ButtonGridForm.CloseOnExit = False
-                    If Not journal.LoadOrderDetails(journal._saleNumber, journal.TerminalId, AppContext.Current.MainForm3.CurrentState, journal.KeyValue, journal.Operator, journal.Header, journal.Footer, journal.Reference, journal.Comment, journal.Attachment, journal.Location2, journal.Folder, journal.Department, journal.Notes, journal._barcode, journal._remarkOne, journal.DiscountMode, journal.Interest, journal.Term, journal.Plan, journal.Schedule, journal.Cap, journal.Auditor, journal.Floor, journal.Ceiling, journal.Spread, journal.Premium, journal.Penalty, journal.Bonus, journal.Commission, journal.Fare, journal.Charge, journal.Supervisor, journal.ClosureNote, journal.ArchiveNote, journal.ShippingAddress, journal.Destination, AppContext.Current.ButtonGridForm.Flag01, False) Then
+                    If Not journal.LoadOrderDetails(journal._saleNumber, journal.TerminalId, AppContext.Current.MainForm3.CurrentState, journal.KeyValue, journal.Operator, journal.Header, journal.Footer, journal.Reference, journal.Comment, journal.Attachment, journal.Location2, journal.Folder, journal.Department, journal.Notes, journal._barcode, journal._remarkOne, journal.DiscountMode, journal.Interest, journal.Term, journal.Plan, journal.Schedule, journal.Cap, journal.Auditor, journal.Floor, journal.Ceiling, journal.Spread, journal.Premium, journal.Penalty, journal.Bonus, journal.Commission, journal.Fare, journal.Charge, journal.Supervisor, journal.ClosureNote, journal.ArchiveNote, journal.ShippingAddress, journal.Destination, AppContext.Current.ButtonGridForm.HasError, False) Then
                         AppContext.Current.MainForm3.CurrentState = TransactionKind.None
-                        If AppContext.Current.ButtonGridForm.Flag01 Then Me.Close()
+                        If AppContext.Current.ButtonGridForm.HasError Then Me.Close()
                         Exit Sub
                     End If
                     AppContext.Current.ButtonGridForm.CloseOnExit = True
