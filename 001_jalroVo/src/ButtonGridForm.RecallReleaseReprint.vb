@@ -61,10 +61,10 @@ Partial Public Class ButtonGridForm
                 End With
             End If
             CloseOnExit = True
-            ' Credit handling runs only when _remarkOne holds a transaction and Flag05 is clear.
+            ' Credit handling runs only when _remarkOne holds a transaction and SkipAuthorisation is clear.
             ' The supervisor prompt appears when no Credits row matches this transaction and
             ' department, or when SessionText096 is "Credit Override".
-            If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not Flag05 Then
+            If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
                 Flag03 = True
                 _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                 _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
@@ -236,7 +236,7 @@ Partial Public Class ButtonGridForm
                     ' This runs after Maximum, so only _amount changes for Tender discounts.
                     If .DiscountMode = "Tender" Then ._amount = ._amount + ._discountAmount
                 End With
-                If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not Flag05 Then
+                If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
                     Flag03 = True
                     _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                     _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)

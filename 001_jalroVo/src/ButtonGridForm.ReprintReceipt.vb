@@ -99,7 +99,7 @@ Partial Public NotInheritable Class ButtonGridForm
                 CloseOnExit = True
 
                 'This is to make sure the Sale was successfuly reversed
-                If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And Flag05 = False Then
+                If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And SkipAuthorisation = False Then
                     Flag03 = True
                     'Verify the return has not been Done
                     _command = New MySql.Data.MySqlClient.MySqlCommand("SELECT ItmRPa FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm", AppContext.Current.SalesForm2.Connection)

@@ -365,7 +365,7 @@ Partial Public NotInheritable Class ButtonGridForm
         End If
 
         CloseOnExit = True
-        If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And Flag05 = False Then
+        If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And SkipAuthorisation = False Then
             Flag03 = True
             _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "", AppContext.Current.SalesForm2.Connection)
             _dataReader = _command.ExecuteReader

@@ -106,7 +106,7 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' </summary>
     Public SelectedButton As Button
     Public CloseOnExit As Boolean
-    Public Flag05 As Boolean
+    Public SkipAuthorisation As Boolean
     Public Flag06 As Boolean
     ''' <summary>
     ''' Typed as Object, so it holds Nothing until set and needs a cast before it can be used as a

@@ -297,7 +297,7 @@ Public NotInheritable Class PinEntryForm
 
     Private Sub SeventhOptionButton_Click(sender As Object, e As EventArgs) Handles SeventhOptionButton.Click
         If sender.Enabled = False Or sender.Visible = False Then Exit Sub
-        AppContext.Current.ButtonGridForm.Flag05 = True
+        AppContext.Current.ButtonGridForm.SkipAuthorisation = True
         Me.Close()
     End Sub
 
