@@ -27,7 +27,7 @@ Partial Public Class ButtonGridForm
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
                 ' open unless HasError is set by then.
                 CloseOnExit = False
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, Flag08) Then
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, _initPending) Then
                     AppContext.Current.dnz().CurrentState = TransactionKind.None
                     If HasError Then Me.Close() : Exit Sub
                     Exit Sub
@@ -65,15 +65,15 @@ Partial Public Class ButtonGridForm
             ' The supervisor prompt appears when no Credits row matches this transaction and
             ' department, or when SessionText096 is "Credit Override".
             If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
-                Flag03 = True
+                NeedsAuthorisation = True
                 _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                 _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
                 _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                 _dataReader = _command.ExecuteReader
-                If _dataReader.HasRows Then Flag03 = False : _dataReader.Close()
+                If _dataReader.HasRows Then NeedsAuthorisation = False : _dataReader.Close()
                 _dataReader.Close()
-                If AppContext.Current.dnz().SessionText096 = "Credit Override" Then Flag03 = True
-                If Flag03 Then
+                If AppContext.Current.dnz().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
+                If NeedsAuthorisation Then
                     ' These are cleared before the dialog opens, so a result from an earlier
                     ' prompt cannot authorise this credit.
                     _dialogConfirmed = False
@@ -82,10 +82,10 @@ Partial Public Class ButtonGridForm
                     AppContext.Current.dog().ShowDialog()
                     If Not _dialogConfirmed Then Me.Close() : AppContext.Current.dnz().CurrentState = TransactionKind.None : Exit Sub
                     Try
-                        ' Flag06 picks the Reason written, Authorised or Voided. CreditID is set
+                        ' MarkAuthorised picks the Reason written, Authorised or Voided. CreditID is set
                         ' to the code the dialog returned, matched on the same transaction and
                         ' department as the lookup.
-                        If Flag06 Then
+                        If MarkAuthorised Then
                             _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                         Else
                             _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
@@ -187,7 +187,7 @@ Partial Public Class ButtonGridForm
                 CloseOnExit = False
                 ' On failure the state goes back to None and the handler always exits, closing the
                 ' form only when HasError is set. CloseOnExit becomes True only when the load
-                ' succeeds. Unlike recall, this call passes False where recall passes Flag08.
+                ' succeeds. Unlike recall, this call passes False where recall passes _initPending.
                 If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If HasError Then Me.Close() : Exit Sub Else Exit Sub
                 CloseOnExit = True
             End With
@@ -237,18 +237,18 @@ Partial Public Class ButtonGridForm
                     If .DiscountMode = "Tender" Then ._amount = ._amount + ._discountAmount
                 End With
                 If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
-                    Flag03 = True
+                    NeedsAuthorisation = True
                     _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                     _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
                     _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
                     _dataReader = _command.ExecuteReader
                     If _dataReader.HasRows Then
-                        Flag03 = False
+                        NeedsAuthorisation = False
                         _dataReader.Close()
                     End If
                     _dataReader.Close()
-                    If AppContext.Current.dnz().SessionText096 = "Credit Override" Then Flag03 = True
-                    If Flag03 Then
+                    If AppContext.Current.dnz().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
+                    If NeedsAuthorisation Then
                         _dialogConfirmed = False
                         _selectedCode = String.Empty
                         AppContext.Current.dog().cls = 1
@@ -259,7 +259,7 @@ Partial Public Class ButtonGridForm
                             Exit Sub
                         End If
                         Try
-                            If Flag06 Then
+                            If MarkAuthorised Then
                                 _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
                             Else
                                 _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)

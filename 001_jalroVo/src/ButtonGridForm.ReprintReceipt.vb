@@ -100,24 +100,24 @@ Partial Public NotInheritable Class ButtonGridForm
 
                 'This is to make sure the Sale was successfuly reversed
                 If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And SkipAuthorisation = False Then
-                    Flag03 = True
+                    NeedsAuthorisation = True
                     'Verify the return has not been Done
                     _command = New MySql.Data.MySqlClient.MySqlCommand("SELECT ItmRPa FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm", AppContext.Current.SalesForm2.Connection)
                     _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm2.Session._remarkOne)
                     _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm2.Session.DocumentType)
                     _dataReader = _command.ExecuteReader
-                    ' Existing return rows clear Flag03, so the password step is skipped unless
+                    ' Existing return rows clear NeedsAuthorisation, so the password step is skipped unless
                     ' the role check below sets it again.
                     If _dataReader.HasRows Then
-                        Flag03 = False
+                        NeedsAuthorisation = False
                         _dataReader.Close()
                     End If
                     _dataReader.Close()
 
                     'If reprint is unathorised Reversals have to also be.
-                    If AppContext.Current.MainScreen.UserRole = "owner" Then Flag03 = True
+                    If AppContext.Current.MainScreen.UserRole = "owner" Then NeedsAuthorisation = True
 
-                    If Flag03 = True Then
+                    If NeedsAuthorisation = True Then
 
                         ' Both are cleared before the dialog, so values from an earlier run are
                         ' never reused. If they are still unconfirmed afterwards, the form closes.
@@ -134,7 +134,7 @@ Partial Public NotInheritable Class ButtonGridForm
                         End If
                         'Delete Reversal record deleting the FLAGGED ROW numbers
                         Try
-                            If Flag06 Then
+                            If MarkAuthorised Then
                                 _command = New MySql.Data.MySqlClient.MySqlCommand("DELETE FROM itemsreturned WHERE ItmRRI = @ItmRRI AND ItmRNm = @ItmRNm AND Authorisation = @Authorisation", AppContext.Current.SalesForm2.Connection)
                                 _command.Parameters.AddWithValue("@ItmRRI", AppContext.Current.SalesForm2.Session._remarkOne)
                                 _command.Parameters.AddWithValue("@ItmRNm", AppContext.Current.SalesForm2.Session.DocumentType)
@@ -179,11 +179,11 @@ Partial Public NotInheritable Class ButtonGridForm
                     End If
                 End If
 
-                ' Reset before the dialog. The form closes only if Flag07 is True afterwards and
+                ' Reset before the dialog. The form closes only if RecallConfirmed is True afterwards and
                 ' the sale loaded fully.
-                Me.Flag07 = False
+                Me.RecallConfirmed = False
                 AppContext.Current.RecallSaleMessage.ShowDialog()
-                If Me.Flag07 = True AndAlso CloseOnExit = True Then
+                If Me.RecallConfirmed = True AndAlso CloseOnExit = True Then
                     AppContext.Current.SalesForm2.OrderType = OrderMode.Recall
                     Me.Close()
                 End If

@@ -366,19 +366,19 @@ Partial Public NotInheritable Class ButtonGridForm
 
         CloseOnExit = True
         If AppContext.Current.SalesForm2.Session._remarkOne <> String.Empty And SkipAuthorisation = False Then
-            Flag03 = True
+            NeedsAuthorisation = True
             _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "", AppContext.Current.SalesForm2.Connection)
             _dataReader = _command.ExecuteReader
             If _dataReader.HasRows = True Then
-                Flag03 = False
+                NeedsAuthorisation = False
                 _dataReader.Close()
             End If
             _dataReader.Close()
             If AppContext.Current.TillState.UserRole = "" Then
-                Flag03 = True
+                NeedsAuthorisation = True
             End If
 
-            If Flag03 = True Then
+            If NeedsAuthorisation = True Then
                 _dialogConfirmed = False
                 _selectedCode = String.Empty
                 AppContext.Current.AuthorizationForm.Mode = 1
@@ -390,7 +390,7 @@ Partial Public NotInheritable Class ButtonGridForm
                 End If
 
                 Try
-                    If Flag06 = True Then
+                    If MarkAuthorised = True Then
                         _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm2.Connection)
                     Else
                         _command = New MySqlCommand("" & AppContext.Current.SalesForm2.Session._remarkOne & "" & AppContext.Current.SalesForm2.Session.DocumentType & "" & _selectedCode & "", AppContext.Current.SalesForm2.Connection)

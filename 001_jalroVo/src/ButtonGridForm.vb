@@ -100,20 +100,20 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' </summary>
     Public _selectedCode As String
     Public _dialogConfirmed As Boolean
-    Public Flag03 As Boolean
+    Public NeedsAuthorisation As Boolean
     ''' <summary>
     ''' This stays Nothing until a button is assigned, so test it before reading its properties.
     ''' </summary>
     Public SelectedButton As Button
     Public CloseOnExit As Boolean
     Public SkipAuthorisation As Boolean
-    Public Flag06 As Boolean
+    Public MarkAuthorised As Boolean
     ''' <summary>
     ''' Typed as Object, so it holds Nothing until set and needs a cast before it can be used as a
     ''' colour.
     ''' </summary>
     Public OriginalColor As Object
-    Public Flag07 As Boolean
+    Public RecallConfirmed As Boolean
     ''' <summary>
     ''' Created together with the form, so every instance of this form has its own printer object.
     ''' </summary>
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' CommandText before each new query.
     ''' </summary>
     Dim _command As New MySqlCommand
-    Dim Flag08 As Boolean
+    Dim _initPending As Boolean
 #End Region
 
     ''' <summary>
