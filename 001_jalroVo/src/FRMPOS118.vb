@@ -52,7 +52,7 @@ Public Class FRMPOS118
 
             Case Is = 10 'if line items have been modified, reset discount
                 btnContinue.Text = "DOCUMENT DISCOUNT IS RESET TO ZERO AS LINE ITEMS HAVE BEEN MODIFIED. " & _
-                    "PLEASE RECALCULATE DOCUMENT DISCOUNT" & Chr(13) & Chr(13) & _
+                    "PLEASE RECALCULATE DOCUMENT DISCOUNT" & vbCr & vbCr & _
                     "PRESS HERE OR (ENTER) TO PROCEED"
                 With FRMPOS101
                     ' This lays the form over FRMPOS101's sale grid. It is 200 taller than the
@@ -75,9 +75,9 @@ Public Class FRMPOS118
             Case Else
                 Select Case FRMPOS100.iSalesTrans
                     Case Is = SalesTrans.CashUp
-                        btnContinue.Text = "CASH-UP PROCEDURE COMPLETE" & Chr(13) & Chr(13) & Chr(13) & _
-                                "(ESC) TO LOG OUT" & Chr(13) & Chr(13) & _
-                                "(F5) TO CONTINUE WITH END OF DAY PROCEDURE" & Chr(13) & Chr(13) & _
+                        btnContinue.Text = "CASH-UP PROCEDURE COMPLETE" & vbCr & vbCr & vbCr & _
+                                "(ESC) TO LOG OUT" & vbCr & vbCr & _
+                                "(F5) TO CONTINUE WITH END OF DAY PROCEDURE" & vbCr & vbCr & _
                                 "PRESS HERE OR (ENTER) TO PROCEED WITH NEW CASH SALE"
                         With FRMPOS150
                             ' This places the form just under FRMPOS150's float button and
@@ -98,10 +98,10 @@ Public Class FRMPOS118
                         btnEOD.Width = btnContinue.Width
 
                     Case Is = SalesTrans.EndOfDay
-                        btnContinue.Text = "END OF DAY PROCEDURE COMPLETE" & Chr(13) & Chr(13) & _
-                            "Date : " & Format(Now(), "dd/MM/yyyy dddd") & Chr(13) & _
-                            "Time : " & Format(Now(), "HH:mm") & Chr(13) & _
-                            "User : " & GlbConst.gsUserName & Chr(13) & Chr(13) & _
+                        btnContinue.Text = "END OF DAY PROCEDURE COMPLETE" & vbCr & vbCr & _
+                            "Date : " & Format(Now(), "dd/MM/yyyy dddd") & vbCr & _
+                            "Time : " & Format(Now(), "HH:mm") & vbCr & _
+                            "User : " & GlbConst.gsUserName & vbCr & vbCr & _
                             "PRESS HERE OR (ENTER) TO LOG OUT"
                         With FRMPOS130
                             Me.Left = .Panel3.Left - 2
@@ -111,7 +111,7 @@ Public Class FRMPOS118
                         End With
 
                     Case Is = SalesTrans.DebAccSale
-                        btnContinue.Text = "ACCOUNT SALE NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & Chr(13) & Chr(13) & _
+                        btnContinue.Text = "ACCOUNT SALE NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & vbCr & vbCr & _
                             "PRESS HERE OR (ENTER) TO PROCEED WITH DEBTORS"
                         With FRMPOS101
                             Me.Left = .btnTakeAway.Left
@@ -130,7 +130,7 @@ Public Class FRMPOS118
                         End With
 
                     Case Is = SalesTrans.DebAccRet
-                        btnContinue.Text = "ACC RETURN NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & Chr(13) & Chr(13) & _
+                        btnContinue.Text = "ACC RETURN NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & vbCr & vbCr & _
                                     "PRESS HERE OR (ENTER) TO PROCEED WITH DEBTORS"
                         With FRMPOS101
                             Me.Left = .btnTakeAway.Left
@@ -153,7 +153,7 @@ Public Class FRMPOS118
 
                         Select Case FRMPOS101.iQuoteOrdAction
                             Case Is = ActionType.Add, ActionType.Edit, ActionType.Split
-                                btnContinue.Text = sField & " (" & FRMPOS101.POSTrans.sDebAccName & ") ORDER NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & Chr(13) & Chr(13) & _
+                                btnContinue.Text = sField & " (" & FRMPOS101.POSTrans.sDebAccName & ") ORDER NUMBER : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & vbCr & vbCr & _
                                     "PRESS HERE OR (ENTER) TO PROCEED"
                                 With FRMPOS101
                                     Me.Left = .btnTakeAway.Left
@@ -172,7 +172,7 @@ Public Class FRMPOS118
                             ' A deleted order shows the sales order number and keeps the default
                             ' size and centred position, with no change to FRMPOS128.
                             Case Is = ActionType.Delete
-                                btnContinue.Text = sField & " ORDER NO : " & FRMPOS101.POSTrans.sSalesOrdTransNo & " DELETED" & Chr(13) & Chr(13) & _
+                                btnContinue.Text = sField & " ORDER NO : " & FRMPOS101.POSTrans.sSalesOrdTransNo & " DELETED" & vbCr & vbCr & _
                                     "PRESS HERE OR (ENTER) TO PROCEED"
 
                         End Select
@@ -216,7 +216,7 @@ Public Class FRMPOS118
                     Case Else
                         Select Case FRMPOS101.bParkSale
                             Case Is = True
-                                btnContinue.Text = "PARKED SALE : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & Chr(13) & Chr(13) & _
+                                btnContinue.Text = "PARKED SALE : " & FRMPOS101.POSTrans.sTransNo & " PROCESSED" & vbCr & vbCr & _
                                         "PRESS HERE OR (ENTER) TO PROCEED"
                                 With FRMPOS101
                                     Me.Left = .btnTakeAway.Left
@@ -233,7 +233,7 @@ Public Class FRMPOS118
                                 End With
 
                             Case Else
-                                btnContinue.Text = "CHANGE DUE TO CUSTOMER : " & Format(FRMPOS101.dChange, "0.00") & Chr(13) & Chr(13) & _
+                                btnContinue.Text = "CHANGE DUE TO CUSTOMER : " & Format(FRMPOS101.dChange, "0.00") & vbCr & vbCr & _
                                             "PRESS HERE OR (ENTER) TO PROCEED WITH NEW CASH SALE"
                                 With FRMPOS101
                                     Me.Left = .btnTakeAway.Left

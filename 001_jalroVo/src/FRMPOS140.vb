@@ -44,12 +44,12 @@ Public Class FRMPOS140
             SendKeys.Send("{TAB}")
         End If
 
-        If e.KeyCode = 27 Then
+        If e.KeyCode = Keys.Escape Then
             ' escape
             btnClose_Click(btnClose, Nothing)
         End If
 
-        If e.KeyCode = 122 Then
+        If e.KeyCode = Keys.F11 Then
             ' F11 continue transaction
             btnContinue.Focus()
             btnContinue_Click(btnContinue, Nothing)

@@ -196,9 +196,9 @@ Partial Public Class FRMPOS150
         End Select
     End Sub
     Private Sub txtPaymAmnt1User_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPaymAmnt1User.KeyPress, txtPaymAmnt2User.KeyPress, txtPaymAmnt3User.KeyPress, txtPaymAmnt4User.KeyPress, txtPaymAmnt5User.KeyPress, txtPaymAmnt6User.KeyPress, txtPaymAmnt7User.KeyPress, txtFloatUser.KeyPress
-        ' Only digits, "." and backspace get through. Setting KeyChar to ChrW(0) suppresses the
+        ' Only digits, "." and backspace get through. Setting KeyChar to ControlChars.NullChar suppresses the
         ' key.
-        If e.KeyChar <> "0" And e.KeyChar <> "1" And e.KeyChar <> "2" And e.KeyChar <> "3" And e.KeyChar <> "4" And e.KeyChar <> "5" And e.KeyChar <> "6" And e.KeyChar <> "7" And e.KeyChar <> "8" And e.KeyChar <> "9" And e.KeyChar <> "." And e.KeyChar <> vbBack Then e.KeyChar = ChrW(0)
+        If e.KeyChar <> "0" And e.KeyChar <> "1" And e.KeyChar <> "2" And e.KeyChar <> "3" And e.KeyChar <> "4" And e.KeyChar <> "5" And e.KeyChar <> "6" And e.KeyChar <> "7" And e.KeyChar <> "8" And e.KeyChar <> "9" And e.KeyChar <> "." And e.KeyChar <> vbBack Then e.KeyChar = ControlChars.NullChar
         ' When the whole text is selected, the box is cleared first, so the next digit replaces
         ' the entry instead of being blocked by the two-decimal limit. An empty box also matches
         ' (0 = 0), which does no harm. This runs even when the key was just suppressed.
@@ -206,11 +206,11 @@ Partial Public Class FRMPOS150
         ' Backspace is exempt, so a full entry can always be shortened.
         If e.KeyChar <> vbBack Then
             If InStr(1, sender.Text, ".", CompareMethod.Text) > 0 Then
-                If e.KeyChar = "." Then e.KeyChar = ChrW(0)
+                If e.KeyChar = "." Then e.KeyChar = ControlChars.NullChar
                 ' This allows at most two digits after the point. For "12.3", the length is 4 and
                 ' the point is at 3, and since 4 > 4 is false, the key is accepted. For "12.34", 5
                 ' > 4, so further keys are rejected, wherever the caret is.
-                If Len(sender.Text) > InStr(1, sender.Text, ".", CompareMethod.Text) + 1 Then e.KeyChar = ChrW(0)
+                If Len(sender.Text) > InStr(1, sender.Text, ".", CompareMethod.Text) + 1 Then e.KeyChar = ControlChars.NullChar
             End If
         End If
     End Sub
