@@ -243,11 +243,10 @@ Partial Public NotInheritable Class ButtonGridForm
                 If dr.HasRows = True Then
                     While dr.Read
 
-                        Dim dr2 As MySqlDataReader = dr
 
 
-                        tmpStartDate = dr2.Item("startTime")
-                        tmpEndDate = dr2.Item("endTime")
+                        tmpStartDate = dr.Item("startTime")
+                        tmpEndDate = dr.Item("endTime")
 
                     End While
                     dr.Close()

@@ -11,8 +11,7 @@ Public Class FRMPOS164
     End Sub
 
     Private Sub btnDelLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelLine.Click, btnVoid.Click, btnCashReturn.Click, btnLogOut.Click, btnLineDisc.Click, btnDocDisc.Click, btnTillDrawings.Click, btnSellPrice.Click
-        Dim oSender As Object = sender
-        If oSender.Enabled = False Or oSender.Visible = False Then
+        If sender.Enabled = False Or sender.Visible = False Then
             Exit Sub
         End If
         ActOnCaller()
@@ -303,8 +302,7 @@ Public Class FRMPOS164
     End Sub
 
     Private Sub btnDelTableOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelTableOrder.Click
-        Dim oSender As Object = sender
-        If oSender.Enabled = False Or oSender.Visible = False Then
+        If sender.Enabled = False Or sender.Visible = False Then
             Exit Sub
         End If
         ActOnCaller()
@@ -356,8 +354,7 @@ Public Class FRMPOS164
     End Sub
 
     Private Sub btnOverridePWD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOverridePWD.Click
-        Dim oSender As Object = sender
-        If oSender.Enabled = False Or oSender.Visible = False Then
+        If sender.Enabled = False Or sender.Visible = False Then
             Exit Sub
         End If
         'table override password
@@ -366,8 +363,7 @@ Public Class FRMPOS164
     End Sub
 
     Private Sub btnDelTelOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelTelOrder.Click
-        Dim oSender As Object = sender
-        If oSender.Enabled = False Or oSender.Visible = False Then
+        If sender.Enabled = False Or sender.Visible = False Then
             Exit Sub
         End If
         ActOnCaller()
