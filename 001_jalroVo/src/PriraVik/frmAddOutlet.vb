@@ -53,7 +53,7 @@ Public Class frmAddOutlet
 
             QCheck = "SELECT * FROM tbl_restuarant WHERE restuarant=@Restuarant and restuarant_status='Active'"
 
-            cmd = New MySqlCommand(QCheck, PriraVik.ConnectionString)
+            cmd = New MySqlCommand(QCheck, PriraVik.Connection)
             cmd.Parameters.AddWithValue("@Restuarant", restuarant)
             rdr = cmd.ExecuteReader
             QCHK = rdr.HasRows
@@ -77,7 +77,7 @@ Public Class frmAddOutlet
 
             SystemDateChecker()
 
-            cmd = New MySqlCommand(Q, PriraVik.ConnectionString)
+            cmd = New MySqlCommand(Q, PriraVik.Connection)
             cmd.Parameters.AddWithValue("@Restuarant", restuarant)
             cmd.Parameters.AddWithValue("@User", PriraVik.AuthenticatedUsername)
             cmd.Parameters.AddWithValue("@Date", CurrentSystemDate)

@@ -63,7 +63,7 @@ Public Class frmChangePassword
 
         CheckMySQLServerStatus()
 
-        cmd = New MySqlCommand(_M, PriraVik.ConnectionString)
+        cmd = New MySqlCommand(_M, PriraVik.Connection)
         cmd.Parameters.AddWithValue("@Name", _Name)
 
         Dim hold As String = ""
@@ -97,7 +97,7 @@ Public Class frmChangePassword
 
             SystemDateChecker()
 
-            cmd = New MySqlCommand(_Q, PriraVik.ConnectionString)
+            cmd = New MySqlCommand(_Q, PriraVik.Connection)
             cmd.Parameters.AddWithValue("@NewPass", _NewPass)
             cmd.Parameters.AddWithValue("@ModifiedBy", PriraVik.AuthenticatedFullName)
             cmd.Parameters.AddWithValue("@DateModified", CurrentSystemDate)

@@ -11,7 +11,7 @@ Public Module modRptRecords
     Private _connection As MySql.Data.MySqlClient.MySqlConnection
 
     ''' <summary>The back-office forms' shared connection to the program's database, opened on first use and again after CloseConnections.</summary>
-    Public ReadOnly Property ConnectionString As MySql.Data.MySqlClient.MySqlConnection
+    Public ReadOnly Property Connection As MySql.Data.MySqlClient.MySqlConnection
         Get
             If _connection Is Nothing Then _connection = New MySql.Data.MySqlClient.MySqlConnection(AppConfig.ConnectionString)
             If _connection.State <> ConnectionState.Open Then _connection.Open()
@@ -26,7 +26,7 @@ Public Module modRptRecords
     ''' <summary>True when the database server answers; otherwise shows why and returns False.</summary>
     Public Function CheckMySQLServerStatus() As Boolean
         Try
-            Return ConnectionString.Ping()
+            Return Connection.Ping()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Server", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
