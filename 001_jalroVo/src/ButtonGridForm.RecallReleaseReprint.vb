@@ -224,7 +224,7 @@ Partial Public Class ButtonGridForm
                     ._amount = Format(AppContext.Current.doa().BaseAmount, "0.00")
                     ._discountAmount = Format(AppContext.Current.doa().AmountPaid, "0.00")
                     ' Maximum is taken before the Tender adjustment below, so it stays amount
-                    ' minus discount. For example, agh 25 and agi 5 give "20.00".
+                    ' minus discount. For example, _amount 25 and _discountAmount 5 give "20.00".
                     .Maximum = Format(._amount - ._discountAmount, "0.00")
                     .BaseAmount = Format(AppContext.Current.doa().PendingAmount, "0.00")
                     .Discounts = Format(AppContext.Current.doa().Depth, "0.00")
