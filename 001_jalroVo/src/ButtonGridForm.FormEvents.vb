@@ -5,7 +5,7 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' Handles Activated, not Load, so this assignment is repeated every time the form regains
     ''' focus, not only on first display.
     ''' </summary>
-    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub OnFormActivated(sender As Object, e As EventArgs) Handles Me.Activated
         AppConfig.ParentForm = AppContext.Current.doa
     End Sub
 

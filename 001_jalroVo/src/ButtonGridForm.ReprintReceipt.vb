@@ -4,7 +4,7 @@ Partial Public NotInheritable Class ButtonGridForm
     'Click to re-print receipts
     'Remember the button Back Color i.e. if record paid or not
 
-    Private Sub ConfirmButtonClick(sender As Object, e As EventArgs) Handles ExtraButton.Click
+    Private Sub ExtraButton_Click(sender As Object, e As EventArgs) Handles ExtraButton.Click
         ' Returns early unless ExtraButton is both enabled and visible. Both sides of Or are always
         ' evaluated, which is harmless because neither has side effects.
         If ExtraButton.Enabled = False Or ExtraButton.Visible = False Then Exit Sub
