@@ -67,11 +67,11 @@ Public Class frmChangePassword
         cmd.Parameters.AddWithValue("@Name", _Name)
 
         Dim hold As String = ""
-        Dim R7 As MySqlDataReader = cmd.ExecuteReader
-        While R7.Read
-            hold = R7.GetValue(0).ToString
+        Dim reader As MySqlDataReader = cmd.ExecuteReader
+        While reader.Read
+            hold = reader.GetValue(0).ToString
         End While
-        R7.Dispose()
+        reader.Dispose()
         cmd.Dispose()
 
 
