@@ -34,7 +34,7 @@ Partial Public NotInheritable Class ButtonGridForm
         End If
         ' If LoadTables returns False, ActionButton36 stays enabled even for admin.
         If LoadTables() Then
-            If AppContext.Current.dnz.cwl = "admin" Then
+            If AppContext.Current.MainForm3.cwl = "admin" Then
                 ActionButton36.Enabled = False
             End If
         End If

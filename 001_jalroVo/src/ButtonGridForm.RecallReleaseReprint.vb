@@ -17,7 +17,7 @@ Partial Public Class ButtonGridForm
             ' An unset OriginalColor converts to an empty Color, which never matches, so nothing
             ' happens. Recall needs a LightGreen, enabled table.
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
-            AppContext.Current.dnz().CurrentState = TransactionKind.Recall
+            AppContext.Current.MainForm3().CurrentState = TransactionKind.Recall
             AppContext.Current.doa().OrderType = OrderMode.Saved
             With AppContext.Current.doa().Session
                 .TerminalId = SelectedButton.Tag
@@ -27,8 +27,8 @@ Partial Public Class ButtonGridForm
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
                 ' open unless HasError is set by then.
                 CloseOnExit = False
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, _initPending) Then
-                    AppContext.Current.dnz().CurrentState = TransactionKind.None
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainForm3().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, _initPending) Then
+                    AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                     If HasError Then Me.Close() : Exit Sub
                     Exit Sub
                 Else
@@ -38,14 +38,14 @@ Partial Public Class ButtonGridForm
             If AppContext.Current.doa().OrderType = OrderMode.Saved Then
                 With AppContext.Current.doa().Session
                     If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
-                        AppContext.Current.dnz().CurrentState = TransactionKind.None
+                        AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     ' IsArchived is True only while LoadSaleRows runs. Both failure paths close
                     ' the form before it is reset.
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then
-                        AppContext.Current.dnz().CurrentState = TransactionKind.None
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then
+                        AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     .IsArchived = False
@@ -72,7 +72,7 @@ Partial Public Class ButtonGridForm
                 _dataReader = _command.ExecuteReader
                 If _dataReader.HasRows Then NeedsAuthorisation = False : _dataReader.Close()
                 _dataReader.Close()
-                If AppContext.Current.dnz().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
+                If AppContext.Current.MainForm3().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
                 If NeedsAuthorisation Then
                     ' These are cleared before the dialog opens, so a result from an earlier
                     ' prompt cannot authorise this credit.
@@ -80,7 +80,7 @@ Partial Public Class ButtonGridForm
                     _selectedCode = String.Empty
                     AppContext.Current.dog().cls = 1
                     AppContext.Current.dog().ShowDialog()
-                    If Not _dialogConfirmed Then Me.Close() : AppContext.Current.dnz().CurrentState = TransactionKind.None : Exit Sub
+                    If Not _dialogConfirmed Then Me.Close() : AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Exit Sub
                     Try
                         ' MarkAuthorised picks the Reason written, Authorised or Voided. CreditID is set
                         ' to the code the dialog returned, matched on the same transaction and
@@ -100,12 +100,12 @@ Partial Public Class ButtonGridForm
                         _dataReader = _command.ExecuteReader
                         If Not _dataReader.HasRows Then
                             TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
-                            _dataReader.Close() : AppContext.Current.dnz().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
+                            _dataReader.Close() : AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
                         End If
                         While _dataReader.Read
                             If _dataReader.Item("Reason") = "Voided" Then
                                 TimedMessageBox.ShowTimedMessageBox("Transaction has already been voided", "Void", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
-                                _dataReader.Close() : AppContext.Current.dnz().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
+                                _dataReader.Close() : AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
                             End If
                         End While
                         _dataReader.Close()
@@ -174,21 +174,21 @@ Partial Public Class ButtonGridForm
             End If
             ' Only a Crimson, enabled table can be reprinted from the current order.
             If CType(OriginalColor, Color) <> Color.Crimson Or Not SelectedButton.Enabled Then Exit Sub
-            AppContext.Current.dnz().CurrentState = TransactionKind.Reprint
+            AppContext.Current.MainForm3().CurrentState = TransactionKind.Reprint
             AppContext.Current.doa().OrderType = OrderMode.Current
             AppContext.Current.doa().Session.TerminalId = SelectedButton.Tag
             ' Under "Credit Override", the session's remarks replace the order's before loading,
             ' so the credit prompt works on those values.
-            If AppContext.Current.dnz().SessionText079 = "Credit Override" Then
-                AppContext.Current.doa().Session._remarkOne = AppContext.Current.dnz().SessionText080
-                AppContext.Current.doa().Session._remarkTwo = AppContext.Current.dnz().SessionText081
+            If AppContext.Current.MainForm3().SessionText079 = "Credit Override" Then
+                AppContext.Current.doa().Session._remarkOne = AppContext.Current.MainForm3().SessionText080
+                AppContext.Current.doa().Session._remarkTwo = AppContext.Current.MainForm3().SessionText081
             End If
             With AppContext.Current.doa().Session
                 CloseOnExit = False
                 ' On failure the state goes back to None and the handler always exits, closing the
                 ' form only when HasError is set. CloseOnExit becomes True only when the load
                 ' succeeds. Unlike recall, this call passes False where recall passes _initPending.
-                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.dnz().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, False) Then AppContext.Current.dnz().CurrentState = TransactionKind.None : If HasError Then Me.Close() : Exit Sub Else Exit Sub
+                If Not .LoadOrderDetails(._saleNumber, .TerminalId, AppContext.Current.MainForm3().CurrentState, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Notes, ._barcode, ._remarkOne, .DiscountMode, .Interest, .Term, .Plan, .Schedule, .Cap, .Auditor, .Floor, .Ceiling, .Spread, .Premium, .Penalty, .Bonus, .Commission, .Fare, .Charge, .Supervisor, .ClosureNote, .ArchiveNote, .ShippingAddress, .Destination, HasError, False) Then AppContext.Current.MainForm3().CurrentState = TransactionKind.None : If HasError Then Me.Close() : Exit Sub Else Exit Sub
                 CloseOnExit = True
             End With
 
@@ -206,7 +206,7 @@ Partial Public Class ButtonGridForm
             ' A saved order can be reprinted only from a LightGreen, enabled table.
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
             Try
-                AppContext.Current.dnz().CurrentState = TransactionKind.Reprint
+                AppContext.Current.MainForm3().CurrentState = TransactionKind.Reprint
                 AppContext.Current.doa().OrderType = OrderMode.Saved
                 With AppContext.Current.doa().Session
                     .TerminalId = SelectedButton.Tag
@@ -219,7 +219,7 @@ Partial Public Class ButtonGridForm
                 With AppContext.Current.doa().Session
                     If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.dnz().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.dnz().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then Me.Close() : Exit Sub
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then Me.Close() : Exit Sub
                     .IsArchived = False
                     ._amount = Format(AppContext.Current.doa().BaseAmount, "0.00")
                     ._discountAmount = Format(AppContext.Current.doa().AmountPaid, "0.00")
@@ -247,7 +247,7 @@ Partial Public Class ButtonGridForm
                         _dataReader.Close()
                     End If
                     _dataReader.Close()
-                    If AppContext.Current.dnz().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
+                    If AppContext.Current.MainForm3().SessionText096 = "Credit Override" Then NeedsAuthorisation = True
                     If NeedsAuthorisation Then
                         _dialogConfirmed = False
                         _selectedCode = String.Empty
@@ -255,7 +255,7 @@ Partial Public Class ButtonGridForm
                         AppContext.Current.dog().ShowDialog()
                         If Not _dialogConfirmed Then
                             Me.Close()
-                            AppContext.Current.dnz().CurrentState = TransactionKind.None
+                            AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                             Exit Sub
                         End If
                         Try
@@ -275,7 +275,7 @@ Partial Public Class ButtonGridForm
                             If Not _dataReader.HasRows Then
                                 TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                                 _dataReader.Close()
-                                AppContext.Current.dnz().CurrentState = TransactionKind.None
+                                AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                                 Me.Close()
                                 Exit Sub
                             End If
@@ -283,7 +283,7 @@ Partial Public Class ButtonGridForm
                                 If _dataReader.Item("Reason") = "Voided" Then
                                     TimedMessageBox.ShowTimedMessageBox("Transaction has already been voided", "Void", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                                     _dataReader.Close()
-                                    AppContext.Current.dnz().CurrentState = TransactionKind.None
+                                    AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                                     Me.Close()
                                     Exit Sub
                                 End If
@@ -299,7 +299,7 @@ Partial Public Class ButtonGridForm
                         End Try
                     End If
                 End If
-                With AppContext.Current.dnz()
+                With AppContext.Current.MainForm3()
                     ' With no receipt printer configured, the handler returns here without
                     ' printing.
                     If .SessionText176 = "None" Then Exit Sub
@@ -320,7 +320,7 @@ Partial Public Class ButtonGridForm
                 End With
                 ' The state is reset only after the print step, so the printer service sees
                 ' Reprint.
-                AppContext.Current.dnz().CurrentState = TransactionKind.None
+                AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                 Me.Close()
             Catch ex As System.Exception
                 Try

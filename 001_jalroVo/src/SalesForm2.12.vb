@@ -55,7 +55,7 @@ Partial Public NotInheritable Class SalesForm2
 
         ' These two transaction kinds return before the form is disabled and before any grid row
         ' or total is touched.
-        If AppContext.Current.dnz().CurrentState = TransactionKind.BulkQtyDiscount Or AppContext.Current.dnz().CurrentState = TransactionKind.BuyQtyGetLowerPrice Then Exit Sub
+        If AppContext.Current.MainForm3().CurrentState = TransactionKind.BulkQtyDiscount Or AppContext.Current.MainForm3().CurrentState = TransactionKind.BuyQtyGetLowerPrice Then Exit Sub
         Try
             ' The form stays disabled while rows are removed and inserted. It is re-enabled on
             ' both normal exits, and on the error path the form is closed instead.
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class SalesForm2
                     ' transaction kind is BulkQtyDiscount, StaffMeal, Refund, VoidSale or
                     ' TrainingMode. The inner And and Or operators do not short-circuit, so every
                     ' operand is evaluated.
-                    If Format(Now, CallerInspector.us(-599128870)) >= Format(startDate, CallerInspector.us(-599128870)) AndAlso Format(Now, CallerInspector.us(-599128870)) <= Format(endDate, CallerInspector.us(-599128870)) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And (Not (AppContext.Current.dnz().CurrentState = TransactionKind.BulkQtyDiscount) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.Refund) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.VoidSale) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.TrainingMode))) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And Session.IsLocked) Then
+                    If Format(Now, CallerInspector.us(-599128870)) >= Format(startDate, CallerInspector.us(-599128870)) AndAlso Format(Now, CallerInspector.us(-599128870)) <= Format(endDate, CallerInspector.us(-599128870)) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And (Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.BulkQtyDiscount) And Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.Refund) And Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.VoidSale) And Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.TrainingMode))) AndAlso Not (.Item(CallerInspector.us(-599080091)) = CallerInspector.us(-599109261) And Session.IsLocked) Then
                         ' The promotion applies when its CallerInspector.us(-599080110) value is
                         ' empty or equal to Session.TerminalId.
                         If Not (.Item(CallerInspector.us(-599080110)) <> String.Empty) OrElse Not (Session.TerminalId <> .Item(CallerInspector.us(-599080110))) Then
@@ -290,7 +290,7 @@ Partial Public NotInheritable Class SalesForm2
                                             ' does not exceed maxQty, or the transaction is
                                             ' StaffMeal or Wholesale, in which case the cap is
                                             ' ignored.
-                                            If Not (discountPrice = 0 And discountGross = 0) AndAlso (maxQty = 0 OrElse Not (maxQty < totalQty And (Not (AppContext.Current.dnz().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.dnz().CurrentState = TransactionKind.Wholesale)))) Then
+                                            If Not (discountPrice = 0 And discountGross = 0) AndAlso (maxQty = 0 OrElse Not (maxQty < totalQty And (Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.StaffMeal) And Not (AppContext.Current.MainForm3().CurrentState = TransactionKind.Wholesale)))) Then
                                                 CurrentRow = 0
                                                 For CurrentRow = 0 To ResultsGrid.RowCount - 1
                                                     articleIndex = 0
