@@ -71,9 +71,6 @@ Public NotInheritable Class AppContext
     Public Function dny() As jalroVo.DnyForm
         Return My.Forms.DnyForm
     End Function
-    Public Function doa() As jalroVo.SalesForm2
-        Return My.Forms.SalesForm2
-    End Function
     Public Function dog() As jalroVo.AccessForm
         Return My.Forms.AccessForm
     End Function

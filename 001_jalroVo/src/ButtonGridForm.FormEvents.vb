@@ -6,7 +6,7 @@ Partial Public NotInheritable Class ButtonGridForm
     ''' focus, not only on first display.
     ''' </summary>
     Private Sub OnFormActivated(sender As Object, e As EventArgs) Handles Me.Activated
-        AppConfig.ParentForm = AppContext.Current.doa
+        AppConfig.ParentForm = AppContext.Current.SalesForm2
     End Sub
 
     Private Overloads Sub OnFormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed

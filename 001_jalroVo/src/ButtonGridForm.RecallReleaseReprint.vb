@@ -18,12 +18,12 @@ Partial Public Class ButtonGridForm
             ' happens. Recall needs a LightGreen, enabled table.
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
             AppContext.Current.MainForm3().CurrentState = TransactionKind.Recall
-            AppContext.Current.doa().OrderType = OrderMode.Saved
-            With AppContext.Current.doa().Session
+            AppContext.Current.SalesForm2().OrderType = OrderMode.Saved
+            With AppContext.Current.SalesForm2().Session
                 .TerminalId = SelectedButton.Tag
                 .Grade = SelectedButton.AccessibleName
             End With
-            With AppContext.Current.doa().Session
+            With AppContext.Current.SalesForm2().Session
                 ' CloseOnExit is False until the order loads, so a failed load leaves the grid
                 ' open unless HasError is set by then.
                 CloseOnExit = False
@@ -35,23 +35,23 @@ Partial Public Class ButtonGridForm
                     CloseOnExit = True
                 End If
             End With
-            If AppContext.Current.doa().OrderType = OrderMode.Saved Then
-                With AppContext.Current.doa().Session
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
+            If AppContext.Current.SalesForm2().OrderType = OrderMode.Saved Then
+                With AppContext.Current.SalesForm2().Session
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then
                         AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     ' IsArchived is True only while LoadSaleRows runs. Both failure paths close
                     ' the form before it is reset.
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.SalesForm2().OrderType, AppContext.Current.SalesForm2().ResultsGrid, AppContext.Current.SalesForm2().LocalConnection, AppContext.Current.SalesForm2().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.SalesForm2().BaseAmount, AppContext.Current.SalesForm2().AmountPaid, AppContext.Current.SalesForm2().ItemCount, AppContext.Current.SalesForm2().Category3) Then
                         AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                         Me.Close() : Exit Sub
                     End If
                     .IsArchived = False
                     ' This is the next row number after the loaded rows. For example, 3 rows give
                     ' 4.
-                    AppContext.Current.doa().LineNumber = AppContext.Current.doa().ResultsGrid.RowCount + 1
+                    AppContext.Current.SalesForm2().LineNumber = AppContext.Current.SalesForm2().ResultsGrid.RowCount + 1
                     .IsVerified = True
                     ' The dates are compared as fixed-width year-month-day strings, which sort in
                     ' date order, so only the calendar day counts and the time of day is ignored.
@@ -64,11 +64,11 @@ Partial Public Class ButtonGridForm
             ' Credit handling runs only when _remarkOne holds a transaction and SkipAuthorisation is clear.
             ' The supervisor prompt appears when no Credits row matches this transaction and
             ' department, or when SessionText096 is "Credit Override".
-            If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
+            If Not AppContext.Current.SalesForm2().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
                 NeedsAuthorisation = True
-                _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
-                _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
+                _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                 _dataReader = _command.ExecuteReader
                 If _dataReader.HasRows Then NeedsAuthorisation = False : _dataReader.Close()
                 _dataReader.Close()
@@ -86,17 +86,17 @@ Partial Public Class ButtonGridForm
                         ' to the code the dialog returned, matched on the same transaction and
                         ' department as the lookup.
                         If MarkAuthorised Then
-                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
                         Else
-                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                            _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
                         End If
                         _command.Parameters.AddWithValue("@CreditID", _selectedCode)
-                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                        _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                        _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                         Dim updateCommand As MySqlCommand = _command
-                        _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
-                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                        _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                        _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
+                        _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                        _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                         _dataReader = _command.ExecuteReader
                         If Not _dataReader.HasRows Then
                             TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -136,7 +136,7 @@ Partial Public Class ButtonGridForm
                 ' A table name cannot be a bound parameter, so the Last table is chosen by
                 ' concatenating _saleNumber. The table tag is bound as a parameter. Clearing
                 ' Activity on the rows that hold this tag releases the lock.
-                With New MySqlCommand("update Last" & AppContext.Current.doa().Session._saleNumber & " set Activity=Null where Activity=@Activity", AppContext.Current.doa().Connection)
+                With New MySqlCommand("update Last" & AppContext.Current.SalesForm2().Session._saleNumber & " set Activity=Null where Activity=@Activity", AppContext.Current.SalesForm2().Connection)
                     .Parameters.AddWithValue("@Activity", CStr(SelectedButton.Tag))
                     ' If no row held the tag, nothing was locked. The message is shown and the
                     ' button keeps its colour and visible actions.
@@ -175,15 +175,15 @@ Partial Public Class ButtonGridForm
             ' Only a Crimson, enabled table can be reprinted from the current order.
             If CType(OriginalColor, Color) <> Color.Crimson Or Not SelectedButton.Enabled Then Exit Sub
             AppContext.Current.MainForm3().CurrentState = TransactionKind.Reprint
-            AppContext.Current.doa().OrderType = OrderMode.Current
-            AppContext.Current.doa().Session.TerminalId = SelectedButton.Tag
+            AppContext.Current.SalesForm2().OrderType = OrderMode.Current
+            AppContext.Current.SalesForm2().Session.TerminalId = SelectedButton.Tag
             ' Under "Credit Override", the session's remarks replace the order's before loading,
             ' so the credit prompt works on those values.
             If AppContext.Current.MainForm3().SessionText079 = "Credit Override" Then
-                AppContext.Current.doa().Session._remarkOne = AppContext.Current.MainForm3().SessionText080
-                AppContext.Current.doa().Session._remarkTwo = AppContext.Current.MainForm3().SessionText081
+                AppContext.Current.SalesForm2().Session._remarkOne = AppContext.Current.MainForm3().SessionText080
+                AppContext.Current.SalesForm2().Session._remarkTwo = AppContext.Current.MainForm3().SessionText081
             End If
-            With AppContext.Current.doa().Session
+            With AppContext.Current.SalesForm2().Session
                 CloseOnExit = False
                 ' On failure the state goes back to None and the handler always exits, closing the
                 ' form only when HasError is set. CloseOnExit becomes True only when the load
@@ -207,40 +207,40 @@ Partial Public Class ButtonGridForm
             If CType(OriginalColor, Color) <> Color.LightGreen Or Not SelectedButton.Enabled Then Exit Sub
             Try
                 AppContext.Current.MainForm3().CurrentState = TransactionKind.Reprint
-                AppContext.Current.doa().OrderType = OrderMode.Saved
-                With AppContext.Current.doa().Session
+                AppContext.Current.SalesForm2().OrderType = OrderMode.Saved
+                With AppContext.Current.SalesForm2().Session
                     .TerminalId = SelectedButton.Tag
                     .Grade = SelectedButton.AccessibleName
                     .AccountCode = SelectedButton.AccessibleName
                 End With
                 ' The rows are cleared first, so a reprint never carries lines left from an
                 ' earlier order.
-                AppContext.Current.doa().ResultsGrid.Rows.Clear()
-                With AppContext.Current.doa().Session
-                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.doa().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
+                AppContext.Current.SalesForm2().ResultsGrid.Rows.Clear()
+                With AppContext.Current.SalesForm2().Session
+                    If Not .ReadRecordFields(._saleNumber, .TerminalId, .Grade, AppContext.Current.SalesForm2().OrderType, True, .KeyValue, .[Operator], .Header, .Footer, .Reference, .Comment, .Attachment, .Location2, .Folder, .Department, .Approver, .Operator2, ._barcode, ._remarkOne, ._remarkTwo, .ApprovedOn, .ExpiresOn, .ReceivedOn, .Creator) Then Me.Close() : Exit Sub
                     .IsArchived = True
-                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.doa().OrderType, AppContext.Current.doa().ResultsGrid, AppContext.Current.doa().LocalConnection, AppContext.Current.doa().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.doa().BaseAmount, AppContext.Current.doa().AmountPaid, AppContext.Current.doa().ItemCount, AppContext.Current.doa().Category3) Then Me.Close() : Exit Sub
+                    If Not .LoadSaleRows(._saleNumber, .TerminalId, .Grade, AppContext.Current.MainForm3().CurrentState, AppContext.Current.SalesForm2().OrderType, AppContext.Current.SalesForm2().ResultsGrid, AppContext.Current.SalesForm2().LocalConnection, AppContext.Current.SalesForm2().ReaderConnection, AppContext.Current.MainForm3().SessionText074, AppContext.Current.SalesForm2().BaseAmount, AppContext.Current.SalesForm2().AmountPaid, AppContext.Current.SalesForm2().ItemCount, AppContext.Current.SalesForm2().Category3) Then Me.Close() : Exit Sub
                     .IsArchived = False
-                    ._amount = Format(AppContext.Current.doa().BaseAmount, "0.00")
-                    ._discountAmount = Format(AppContext.Current.doa().AmountPaid, "0.00")
+                    ._amount = Format(AppContext.Current.SalesForm2().BaseAmount, "0.00")
+                    ._discountAmount = Format(AppContext.Current.SalesForm2().AmountPaid, "0.00")
                     ' Maximum is taken before the Tender adjustment below, so it stays amount
                     ' minus discount. For example, _amount 25 and _discountAmount 5 give "20.00".
                     .Maximum = Format(._amount - ._discountAmount, "0.00")
-                    .BaseAmount = Format(AppContext.Current.doa().PendingAmount, "0.00")
-                    .Discounts = Format(AppContext.Current.doa().Depth, "0.00")
-                    .CardIn = Format(AppContext.Current.doa().Padding, "0.00")
-                    .Refunds = Format(AppContext.Current.doa().Offset, "0.00")
+                    .BaseAmount = Format(AppContext.Current.SalesForm2().PendingAmount, "0.00")
+                    .Discounts = Format(AppContext.Current.SalesForm2().Depth, "0.00")
+                    .CardIn = Format(AppContext.Current.SalesForm2().Padding, "0.00")
+                    .Refunds = Format(AppContext.Current.SalesForm2().Offset, "0.00")
                     ' Left returns the whole string when it is shorter than 60 characters. Trim
                     ' then strips spaces left at either end of the cut.
                     ._remarkTwo = Microsoft.VisualBasic.Left(._remarkTwo, 60).Trim
                     ' This runs after Maximum, so only _amount changes for Tender discounts.
                     If .DiscountMode = "Tender" Then ._amount = ._amount + ._discountAmount
                 End With
-                If Not AppContext.Current.doa().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
+                If Not AppContext.Current.SalesForm2().Session._remarkOne = String.Empty And Not SkipAuthorisation Then
                     NeedsAuthorisation = True
-                    _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
-                    _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                    _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                    _command = New MySqlCommand("select CreditID from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
+                    _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                    _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                     _dataReader = _command.ExecuteReader
                     If _dataReader.HasRows Then
                         NeedsAuthorisation = False
@@ -260,17 +260,17 @@ Partial Public Class ButtonGridForm
                         End If
                         Try
                             If MarkAuthorised Then
-                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Authorised' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
                             Else
-                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
+                                _command = New MySqlCommand("update Credits set CreditID=@CreditID, Reason='Voided' where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
                             End If
                             _command.Parameters.AddWithValue("@CreditID", _selectedCode)
-                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                            _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                            _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                             Dim updateCommand As MySqlCommand = _command
-                            _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.doa().Connection)
-                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.doa().Session._remarkOne)
-                            _command.Parameters.AddWithValue("@Department", AppContext.Current.doa().Session.DocumentType)
+                            _command = New MySqlCommand("select Reason from Credits where TransactionID=@TransactionID and Department=@Department", AppContext.Current.SalesForm2().Connection)
+                            _command.Parameters.AddWithValue("@TransactionID", AppContext.Current.SalesForm2().Session._remarkOne)
+                            _command.Parameters.AddWithValue("@Department", AppContext.Current.SalesForm2().Session.DocumentType)
                             _dataReader = _command.ExecuteReader
                             If Not _dataReader.HasRows Then
                                 TimedMessageBox.ShowTimedMessageBox("Database update error - Voided After Last Sale", "Database Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
@@ -311,7 +311,7 @@ Partial Public Class ButtonGridForm
                         ' Only layouts whose name starts with "Text" are printed here. A failed
                         ' print closes the form.
                         If Microsoft.VisualBasic.Left(.SessionText177, 4) = "Text" Then
-                            If Not Service.aoi(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.doa().Session, AppContext.Current.doa().ResultsGrid) Then
+                            If Not Service.aoi(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.SalesForm2().Session, AppContext.Current.SalesForm2().ResultsGrid) Then
                                 Me.Close()
                                 Exit Sub
                             End If

@@ -44,7 +44,7 @@ Public Class MainForm
         Dim description As String
         Dim calories As String
         Dim i As System.Single
-        Dim sales As SalesForm2 = AppContext.Current.doa()
+        Dim sales As SalesForm2 = AppContext.Current.SalesForm2()
         ' Nothing for an Integer is 0, so the first row goes to button 1.
         Dim counter As Integer = Nothing
 

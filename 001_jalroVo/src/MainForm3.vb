@@ -353,10 +353,10 @@ Partial Public NotInheritable Class MainForm3
     End Sub
 
     ''' <summary>
-    ''' Wired to the TRANSACTION button. It opens doa modally, the same dialog the menu loop shows.
+    ''' Wired to the TRANSACTION button. It opens SalesForm2 modally, the same dialog the menu loop shows.
     ''' </summary>
     Private Sub btnSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSale.Click
-        AppContext.Current.doa.ShowDialog()
+        AppContext.Current.SalesForm2.ShowDialog()
     End Sub
 
 #End Region
@@ -498,7 +498,7 @@ Partial Public NotInheritable Class MainForm3
             End If
 
             ' The flag is cleared at the top of each pass, so another pass happens only if
-            ' RepeatMenu is True again when doa closes. When the loop ends, End stops the process.
+            ' RepeatMenu is True again when SalesForm2 closes. When the loop ends, End stops the process.
             RepeatMenu = True
             CurrentState = TransactionKind.MainMenu
             Do While RepeatMenu = True
@@ -523,7 +523,7 @@ Partial Public NotInheritable Class MainForm3
                             _showStatistics = True
                         End If
                 End Select
-                AppContext.Current.doa.ShowDialog()
+                AppContext.Current.SalesForm2.ShowDialog()
                 ' Hidden after each pass, so the form stays out of sight behind the next dialog.
                 Me.Hide()
 

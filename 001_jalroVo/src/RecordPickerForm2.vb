@@ -25,7 +25,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
     Private Sub Form_Activated(ByVal ACTION As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
-        AppConfig.CurrentUser = AppContext.Current.doa()
+        AppConfig.CurrentUser = AppContext.Current.SalesForm2()
     End Sub
 
 
@@ -63,7 +63,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
         Try
 
-            recordAdapter.SelectCommand = New MySqlCommand(CallerInspector.us(-599055063), AppContext.Current.doa().Connection)
+            recordAdapter.SelectCommand = New MySqlCommand(CallerInspector.us(-599055063), AppContext.Current.SalesForm2().Connection)
             recordAdapter.Fill(recordSet)
             recordSource.DataSource = recordSet.Tables(0)
             ' This must precede binding, or the grid would add its own columns beside the designer
@@ -136,7 +136,7 @@ Partial Public NotInheritable Class RecordPickerForm2
         ' With no rows there is no current cell to read from.
         If ResultGrid.RowCount = 0 Then Exit Sub
 
-        With AppContext.Current.doa().Session
+        With AppContext.Current.SalesForm2().Session
 
 
             .Remarks = ResultGrid(CallerInspector.us(-599054669), ResultGrid.CurrentCell.RowIndex).Value
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
             ' This flag is set only here, after a row's values are copied, so closing by Escape or
             ' the exit button leaves it unchanged.
-            AppContext.Current.doa().IsClosed = True
+            AppContext.Current.SalesForm2().IsClosed = True
 
         End With
 
