@@ -71,9 +71,6 @@ Public NotInheritable Class AppContext
     Public Function dny() As jalroVo.DnyForm
         Return My.Forms.DnyForm
     End Function
-    Public Function dog() As jalroVo.AccessForm
-        Return My.Forms.AccessForm
-    End Function
     Public Function dol() As jalroVo.NoticeForm
         Return My.Forms.NoticeForm
     End Function

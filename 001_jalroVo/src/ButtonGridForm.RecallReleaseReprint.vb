@@ -78,8 +78,8 @@ Partial Public Class ButtonGridForm
                     ' prompt cannot authorise this credit.
                     _dialogConfirmed = False
                     _selectedCode = String.Empty
-                    AppContext.Current.dog().cls = 1
-                    AppContext.Current.dog().ShowDialog()
+                    AppContext.Current.AccessForm().cls = 1
+                    AppContext.Current.AccessForm().ShowDialog()
                     If Not _dialogConfirmed Then Me.Close() : AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Exit Sub
                     Try
                         ' MarkAuthorised picks the Reason written, Authorised or Voided. CreditID is set
@@ -251,8 +251,8 @@ Partial Public Class ButtonGridForm
                     If NeedsAuthorisation Then
                         _dialogConfirmed = False
                         _selectedCode = String.Empty
-                        AppContext.Current.dog().cls = 1
-                        AppContext.Current.dog().ShowDialog()
+                        AppContext.Current.AccessForm().cls = 1
+                        AppContext.Current.AccessForm().ShowDialog()
                         If Not _dialogConfirmed Then
                             Me.Close()
                             AppContext.Current.MainForm3().CurrentState = TransactionKind.None
