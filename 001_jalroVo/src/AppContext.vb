@@ -74,9 +74,6 @@ Public NotInheritable Class AppContext
     Public Function dol() As jalroVo.NoticeForm
         Return My.Forms.NoticeForm
     End Function
-    Public Function dor() As jalroVo.ReportForm
-        Return My.Forms.ReportForm
-    End Function
     Public Function dox() As jalroVo.PinEntryForm
         Return My.Forms.PinEntryForm
     End Function

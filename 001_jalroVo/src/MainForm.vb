@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Food-type picker. The choice is not returned through DialogResult. It is written onto the form
-''' from AppContext.Current.dor(), and the dialog disposes itself when it closes.
+''' from AppContext.Current.ReportForm(), and the dialog disposes itself when it closes.
 ''' </summary>
 Public Class MainForm
 
@@ -10,7 +10,7 @@ Public Class MainForm
     ''' This runs every time the dialog becomes active, not only when it first opens.
     ''' </summary>
     Private Sub MainForm_Activated(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        AppConfig.CurrentUser = AppContext.Current.dor()
+        AppConfig.CurrentUser = AppContext.Current.ReportForm()
     End Sub
 
     Private Sub MainForm_KeyDown(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -342,7 +342,7 @@ Public Class MainForm
         Item1Button.Click, Item2Button.Click, Item3Button.Click, Item4Button.Click, Item5Button.Click, Item6Button.Click, Item12Button.Click, Item11Button.Click, Item10Button.Click, Item9Button.Click, Item8Button.Click, Item7Button.Click, Item18Button.Click, Item17Button.Click, Item16Button.Click, Item15Button.Click, Item14Button.Click, Item13Button.Click, Item24Button.Click, Item23Button.Click, _
         Item22Button.Click, Item21Button.Click, Item20Button.Click, Item19Button.Click, Item30Button.Click, Item29Button.Click, Item28Button.Click, Item27Button.Click, Item26Button.Click, Item25Button.Click, Item36Button.Click, Item35Button.Click, Item34Button.Click, Item33Button.Click, Item32Button.Click, Item31Button.Click
 
-        Dim report As ReportForm = AppContext.Current.dor()
+        Dim report As ReportForm = AppContext.Current.ReportForm()
         report.SelectedCode = Sender.Tag
         ' The label carries both lines of the button text. For example, description "Rice" and
         ' calories "350" give "Rice", a line break, then "350".
