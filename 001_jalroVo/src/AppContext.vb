@@ -65,9 +65,6 @@ Public NotInheritable Class AppContext
     Public Function DisplayForm() As jalroVo.DisplayForm
         Return My.Forms.DisplayForm
     End Function
-    Public Function dnw() As jalroVo.PinEntryForm2
-        Return My.Forms.PinEntryForm2
-    End Function
     Public Function dny() As jalroVo.DnyForm
         Return My.Forms.DnyForm
     End Function

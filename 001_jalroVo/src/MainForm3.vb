@@ -503,7 +503,7 @@ Partial Public NotInheritable Class MainForm3
             CurrentState = TransactionKind.MainMenu
             Do While RepeatMenu = True
                 RepeatMenu = False
-                AppContext.Current.dnw.Hide()
+                AppContext.Current.LoginForm.Hide()
 
                 AppContext.Current.dny.Show()
                 ' The text is compared as a number: "1" turns on reports and "2" turns on
