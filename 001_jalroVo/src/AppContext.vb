@@ -71,9 +71,6 @@ Public NotInheritable Class AppContext
     Public Function dol() As jalroVo.NoticeForm
         Return My.Forms.NoticeForm
     End Function
-    Public Function dox() As jalroVo.PinEntryForm
-        Return My.Forms.PinEntryForm
-    End Function
     Public Function DriverList() As jalroVo.MenuForm
         Return My.Forms.MenuForm
     End Function

@@ -22,8 +22,8 @@ Partial Public NotInheritable Class ButtonGridForm
         If e.KeyCode = Keys.F1 Then
             ' Set before ShowDialog, which blocks until the dialog closes, so the dialog can read
             ' which form opened it.
-            AppContext.Current.dox.CallerForm = Me
-            AppContext.Current.dox.ShowDialog()
+            AppContext.Current.HelpForm.CallerForm = Me
+            AppContext.Current.HelpForm.ShowDialog()
         End If
     End Sub
 
