@@ -65,7 +65,7 @@ Public NotInheritable Class AppContext
     Public Function DisplayForm() As jalroVo.DisplayForm
         Return My.Forms.DisplayForm
     End Function
-    Public Function dny() As jalroVo.DnyForm
+    Public Function DnyForm() As jalroVo.DnyForm
         Return My.Forms.DnyForm
     End Function
     Public Function dol() As jalroVo.NoticeForm

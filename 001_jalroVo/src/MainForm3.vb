@@ -505,7 +505,7 @@ Partial Public NotInheritable Class MainForm3
                 RepeatMenu = False
                 AppContext.Current.LoginForm.Hide()
 
-                AppContext.Current.dny.Show()
+                AppContext.Current.DnyForm.Show()
                 ' The text is compared as a number: "1" turns on reports and "2" turns on
                 ' statistics. Text that is not a number raises a cast error.
                 Select Case SessionText133
