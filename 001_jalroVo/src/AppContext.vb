@@ -68,7 +68,7 @@ Public NotInheritable Class AppContext
     Public Function DnyForm() As jalroVo.DnyForm
         Return My.Forms.DnyForm
     End Function
-    Public Function dol() As jalroVo.NoticeForm
+    Public Function NoticeForm() As jalroVo.NoticeForm
         Return My.Forms.NoticeForm
     End Function
     Public Function DriverList() As jalroVo.MenuForm

@@ -409,11 +409,11 @@ Partial Public NotInheritable Class MainForm3
                 If .TryUpdateStatus(AppConfig.SettingText02, AppConfig.SettingNumber01) = False Then Me.Close() : Exit Sub
             End With
 
-            ' dol is shown up to four times in this method, each time after CurrentState is set to
+            ' NoticeForm is shown up to four times in this method, each time after CurrentState is set to
             ' a different value.
             CurrentState = TransactionKind.Login
 
-            AppContext.Current.dol.ShowDialog()
+            AppContext.Current.NoticeForm.ShowDialog()
 
             ' The batch and licence checks run only when this text equals "1". Any other value
             ' goes straight to the menu.
@@ -441,7 +441,7 @@ Partial Public NotInheritable Class MainForm3
                         End While
                     End If
                     _dataReader.Close()
-                    ' The second query returns at most one row, so dol is shown at most once in
+                    ' The second query returns at most one row, so NoticeForm is shown at most once in
                     ' the out-of-date state.
                     If CurrentState = TransactionKind.BatchOutOfDate Then
                         luCommand = New MySql.Data.MySqlClient.MySqlCommand("select Date from tblbatch where date = @stationId order by id desc limit 1 ;", luConnection)
@@ -450,7 +450,7 @@ Partial Public NotInheritable Class MainForm3
                         If _dataReader.HasRows Then
                             While _dataReader.Read
                                 With _dataReader
-                                    AppContext.Current.dol.ShowDialog()
+                                    AppContext.Current.NoticeForm.ShowDialog()
                                 End With
                             End While
                         End If
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class MainForm3
                 ' short-circuit.
                 If DaysRemaining >= 0 And DaysRemaining <= 10 Then
                     CurrentState = TransactionKind.LicenceExpiring
-                    AppContext.Current.dol.ShowDialog()
+                    AppContext.Current.NoticeForm.ShowDialog()
                 End If
 
                 ' The range is loaded again, so a failed reload also closes the form. For the same
@@ -492,7 +492,7 @@ Partial Public NotInheritable Class MainForm3
                 ' Example: an end date of yesterday gives -1.
                 If DaysRemaining < 0 Then
                     CurrentState = TransactionKind.LicenceExpired
-                    AppContext.Current.dol.ShowDialog()
+                    AppContext.Current.NoticeForm.ShowDialog()
                 End If
 
             End If
