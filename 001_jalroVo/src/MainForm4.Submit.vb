@@ -9,8 +9,8 @@ Partial Public NotInheritable Class MainForm4
     Private Sub SubmitClick(sender As Object, e As EventArgs) Handles Button12.Click
 
         If Button12.Enabled Then
-            Dim bs As SalesForm2
-            Dim fg As Single
+            Dim sale As SalesForm2
+            Dim lineIndex As Single
             Dim KI, tmpNil As Double
             Dim nilTot As Double
             Dim o As Control
@@ -63,7 +63,7 @@ Partial Public NotInheritable Class MainForm4
                     End If
                 End If
             Next
-            bs = AppContext.Current.ActiveSale
+            sale = AppContext.Current.ActiveSale
 
             If TextBox06.Visible And IsNumeric(TextBox06.Text.Trim) Then
                 ' Format "##0" rounds to a whole number, so 1234.6 is stored as 1235. The box is
@@ -71,17 +71,17 @@ Partial Public NotInheritable Class MainForm4
                 KI = CDbl(Format(CType(TextBox06.Text, Double), "##0"))
                 TextBox06.Text = Format(KI, "##0")
                 TextBox06.Refresh()
-                bs.TaxAmount = KI
+                sale.TaxAmount = KI
             End If
             ' Quantity stays 1 when TextBox10 is hidden or not numeric. A quantity of 999 is
             ' accepted; 1000 and above are rejected.
-            bs.Quantity = 1
+            sale.Quantity = 1
             If TextBox10.Visible And IsNumeric(TextBox10.Text.Trim) Then
                 KI = CDbl(Format(CType(TextBox10.Text, Integer), "##0"))
                 TextBox10.Text = Format(KI, "##0")
                 TextBox10.Refresh()
-                bs.Quantity = CInt(KI)
-                If bs.Quantity > 999 Then
+                sale.Quantity = CInt(KI)
+                If sale.Quantity > 999 Then
                     TimedMessageBox.ShowTimedMessageBox("Banyaknya POax, maks 999", "Validasi Nilai Transaksi", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
                     _activeBox = TextBox10
                     _activeBox.Clear()
@@ -91,9 +91,9 @@ Partial Public NotInheritable Class MainForm4
             End If
             ' Column 2 of every detail row is zeroed first, so a method left blank on this submit
             ' keeps no amount from an earlier one.
-            fg = 0
-            For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                bs.Session.LineItems(fg, 2) = 0
+            lineIndex = 0
+            For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                sale.Session.LineItems(lineIndex, 2) = 0
             Next
             ' When a rate is set and _extraAmount is positive, the amount owed is BaseAmount plus
             ' the converted tax. For example, a base of 100,000 plus tax 5 at rate 15,000 gives
@@ -106,32 +106,32 @@ Partial Public NotInheritable Class MainForm4
             ' compared with the bill in the foreign unit. For example, a base of 150,000 at rate
             ' 15,000 is 10; with an extra of 2, at least 12 must be tendered.
             If AppConfig.SettingText66 = "U" Then
-                bs.CashTendered = 0
+                sale.CashTendered = 0
                 If TextBox05.Visible And IsNumeric(TextBox05.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox05.Text, Double)
+                    sale.CashTendered += CType(TextBox05.Text, Double)
                 End If
                 If TextBox01.Visible And IsNumeric(TextBox01.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox01.Text, Double)
+                    sale.CashTendered += CType(TextBox01.Text, Double)
                 End If
                 If TextBox02.Visible And IsNumeric(TextBox02.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox02.Text, Double)
+                    sale.CashTendered += CType(TextBox02.Text, Double)
                 End If
                 If TextBox03.Visible And IsNumeric(TextBox03.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox03.Text, Double)
+                    sale.CashTendered += CType(TextBox03.Text, Double)
                 End If
                 If TextBox04.Visible And IsNumeric(TextBox04.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox04.Text, Double)
+                    sale.CashTendered += CType(TextBox04.Text, Double)
                 End If
                 If TextBox07.Visible And IsNumeric(TextBox07.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox07.Text, Double)
+                    sale.CashTendered += CType(TextBox07.Text, Double)
                 End If
                 If TextBox08.Visible And IsNumeric(TextBox08.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox08.Text, Double)
+                    sale.CashTendered += CType(TextBox08.Text, Double)
                 End If
                 If TextBox09.Visible And IsNumeric(TextBox09.Text.Trim) Then
-                    bs.CashTendered += CType(TextBox09.Text, Double)
+                    sale.CashTendered += CType(TextBox09.Text, Double)
                 End If
-                If bs.CashTendered < CType(Format(AppContext.Current.ActiveSale.BaseAmount / AppContext.Current.ActiveSale.Session.ExchangeRate, "##0"), Double) + _extraAmount Then
+                If sale.CashTendered < CType(Format(AppContext.Current.ActiveSale.BaseAmount / AppContext.Current.ActiveSale.Session.ExchangeRate, "##0"), Double) + _extraAmount Then
                     TimedMessageBox.ShowTimedMessageBox("Nilai Tagihan harus lebih Besar atau Sama dengan Jumlah Bayar", "Validasi Nilai Transaksi", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
                     TextBox05.Focus()
                     Return
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class MainForm4
             ' The total is rebuilt from the converted amounts. From here each box shows its
             ' converted value, and the amount as typed is kept in column 11 of the row.
             Dim typedText() As String = {TextBox05.Text, TextBox01.Text, TextBox02.Text, TextBox03.Text, TextBox04.Text, TextBox07.Text, TextBox08.Text, TextBox09.Text}
-            bs.CashTendered = 0
+            sale.CashTendered = 0
             If TextBox05.Visible And IsNumeric(TextBox05.Text.Trim) Then
                 tmpNil = CType(TextBox05.Text, Double)
                 ' AccessibleDescription holds the multiplier for this method. For example, 10
@@ -149,15 +149,15 @@ Partial Public NotInheritable Class MainForm4
                 KI = CDbl(Format(CType(TextBox05.Text, Double) * CType(TextBox05.AccessibleDescription, Double), "##0"))
                 TextBox05.Text = Format(KI, "##0")
                 TextBox05.Refresh()
-                bs.CashTendered += KI : fg = 0
+                sale.CashTendered += KI : lineIndex = 0
                 ' Only the first row whose column 0 equals the slot button's Tag is written.
                 ' _hasValidEntry is set only when that row's column 3 is "POK". _lastStatus is
                 ' overwritten by each method, so it ends holding the last one processed.
-                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                    If bs.Session.LineItems(fg, 0) = Button15.Tag Then
-                        bs.Session.LineItems(fg, 2) = KI
-                        bs.Session.LineItems(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.LineItems(fg, 3)
+                For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                    If sale.Session.LineItems(lineIndex, 0) = Button15.Tag Then
+                        sale.Session.LineItems(lineIndex, 2) = KI
+                        sale.Session.LineItems(lineIndex, 11) = tmpNil
+                        _lastStatus = sale.Session.LineItems(lineIndex, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -165,19 +165,19 @@ Partial Public NotInheritable Class MainForm4
                             Exit For
                         End If
                     End If
-                Next fg
+                Next lineIndex
             End If
             If TextBox01.Visible And IsNumeric(TextBox01.Text.Trim) Then
                 tmpNil = CType(TextBox01.Text, Double)
                 KI = CDbl(Format(CType(TextBox01.Text, Double) * CType(TextBox01.AccessibleDescription, Double), "##0"))
                 TextBox01.Text = Format(KI, "##0")
                 TextBox01.Refresh()
-                bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                    If bs.Session.LineItems(fg, 0) = Button16.Tag Then
-                        bs.Session.LineItems(fg, 2) = KI
-                        bs.Session.LineItems(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.LineItems(fg, 3)
+                sale.CashTendered += KI : lineIndex = 0
+                For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                    If sale.Session.LineItems(lineIndex, 0) = Button16.Tag Then
+                        sale.Session.LineItems(lineIndex, 2) = KI
+                        sale.Session.LineItems(lineIndex, 11) = tmpNil
+                        _lastStatus = sale.Session.LineItems(lineIndex, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -185,19 +185,19 @@ Partial Public NotInheritable Class MainForm4
                             Exit For
                         End If
                     End If
-                Next fg
+                Next lineIndex
             End If
             If TextBox02.Visible And IsNumeric(TextBox02.Text.Trim) Then
                 tmpNil = CType(TextBox02.Text, Double)
                 KI = CDbl(Format(CType(TextBox02.Text, Double) * CType(TextBox02.AccessibleDescription, Double), "##0"))
                 TextBox02.Text = Format(KI, "##0")
                 TextBox02.Refresh()
-                bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                    If bs.Session.LineItems(fg, 0) = Button17.Tag Then
-                        bs.Session.LineItems(fg, 2) = KI
-                        bs.Session.LineItems(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.LineItems(fg, 3)
+                sale.CashTendered += KI : lineIndex = 0
+                For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                    If sale.Session.LineItems(lineIndex, 0) = Button17.Tag Then
+                        sale.Session.LineItems(lineIndex, 2) = KI
+                        sale.Session.LineItems(lineIndex, 11) = tmpNil
+                        _lastStatus = sale.Session.LineItems(lineIndex, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -205,19 +205,19 @@ Partial Public NotInheritable Class MainForm4
                             Exit For
                         End If
                     End If
-                Next fg
+                Next lineIndex
             End If
             If TextBox03.Visible And IsNumeric(TextBox03.Text.Trim) Then
                 tmpNil = CType(TextBox03.Text, Double)
                 KI = CDbl(Format(CType(TextBox03.Text, Double) * CType(TextBox03.AccessibleDescription, Double), "##0"))
                 TextBox03.Text = Format(KI, "##0")
                 TextBox03.Refresh()
-                bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                    If bs.Session.LineItems(fg, 0) = Button18.Tag Then
-                        bs.Session.LineItems(fg, 2) = KI
-                        bs.Session.LineItems(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.LineItems(fg, 3)
+                sale.CashTendered += KI : lineIndex = 0
+                For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                    If sale.Session.LineItems(lineIndex, 0) = Button18.Tag Then
+                        sale.Session.LineItems(lineIndex, 2) = KI
+                        sale.Session.LineItems(lineIndex, 11) = tmpNil
+                        _lastStatus = sale.Session.LineItems(lineIndex, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -225,19 +225,19 @@ Partial Public NotInheritable Class MainForm4
                             Exit For
                         End If
                     End If
-                Next fg
+                Next lineIndex
             End If
             If TextBox04.Visible And IsNumeric(TextBox04.Text.Trim) Then
                 tmpNil = CType(TextBox04.Text, Double)
                 KI = CDbl(Format(CType(TextBox04.Text, Double) * CType(TextBox04.AccessibleDescription, Double), "##0"))
                 TextBox04.Text = Format(KI, "##0")
                 TextBox04.Refresh()
-                bs.CashTendered += KI : fg = 0
-                For fg = 0 To bs.Session.LineItems.GetUpperBound(0)
-                    If bs.Session.LineItems(fg, 0) = Button19.Tag Then
-                        bs.Session.LineItems(fg, 2) = KI
-                        bs.Session.LineItems(fg, 11) = tmpNil
-                        _lastStatus = bs.Session.LineItems(fg, 3)
+                sale.CashTendered += KI : lineIndex = 0
+                For lineIndex = 0 To sale.Session.LineItems.GetUpperBound(0)
+                    If sale.Session.LineItems(lineIndex, 0) = Button19.Tag Then
+                        sale.Session.LineItems(lineIndex, 2) = KI
+                        sale.Session.LineItems(lineIndex, 11) = tmpNil
+                        _lastStatus = sale.Session.LineItems(lineIndex, 3)
                         If _lastStatus <> "POK" Then
                             Exit For
                         Else
@@ -245,21 +245,21 @@ Partial Public NotInheritable Class MainForm4
                             Exit For
                         End If
                     End If
-                Next fg
+                Next lineIndex
             End If
             If TextBox07.Visible And IsNumeric(TextBox07.Text.Trim) Then
                 tmpNil = CType(TextBox07.Text, Double)
                 KI = CDbl(Format(CType(TextBox07.Text, Double) * CType(TextBox07.AccessibleDescription, Double), "##0"))
                 TextBox07.Text = Format(KI, "##0")
                 TextBox07.Refresh()
-                bs.CashTendered += KI
+                sale.CashTendered += KI
                 ' The later slots check one fixed row instead of searching. If that row's column 0
                 ' does not match the button's Tag, the amount still counts toward CashTendered but
                 ' no row is written.
-                If bs.Session.LineItems(5, 0) = Button22.Tag Then
-                    bs.Session.LineItems(5, 2) = KI
-                    bs.Session.LineItems(5, 11) = tmpNil
-                    _lastStatus = bs.Session.LineItems(5, 3)
+                If sale.Session.LineItems(5, 0) = Button22.Tag Then
+                    sale.Session.LineItems(5, 2) = KI
+                    sale.Session.LineItems(5, 11) = tmpNil
+                    _lastStatus = sale.Session.LineItems(5, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -272,11 +272,11 @@ Partial Public NotInheritable Class MainForm4
                 KI = CDbl(Format(CType(TextBox08.Text, Double) * CType(TextBox08.AccessibleDescription, Double), "##0"))
                 TextBox08.Text = Format(KI, "##0")
                 TextBox08.Refresh()
-                bs.CashTendered += KI
-                If bs.Session.LineItems(6, 0) = Button23.Tag Then
-                    bs.Session.LineItems(6, 2) = KI
-                    bs.Session.LineItems(6, 11) = tmpNil
-                    _lastStatus = bs.Session.LineItems(6, 3)
+                sale.CashTendered += KI
+                If sale.Session.LineItems(6, 0) = Button23.Tag Then
+                    sale.Session.LineItems(6, 2) = KI
+                    sale.Session.LineItems(6, 11) = tmpNil
+                    _lastStatus = sale.Session.LineItems(6, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -289,11 +289,11 @@ Partial Public NotInheritable Class MainForm4
                 KI = CDbl(Format(CType(TextBox09.Text, Double) * CType(TextBox09.AccessibleDescription, Double), "##0"))
                 TextBox09.Text = Format(KI, "##0")
                 TextBox09.Refresh()
-                bs.CashTendered += KI
-                If bs.Session.LineItems(7, 0) = Button24.Tag Then
-                    bs.Session.LineItems(7, 2) = KI
-                    bs.Session.LineItems(7, 11) = tmpNil
-                    _lastStatus = bs.Session.LineItems(7, 3)
+                sale.CashTendered += KI
+                If sale.Session.LineItems(7, 0) = Button24.Tag Then
+                    sale.Session.LineItems(7, 2) = KI
+                    sale.Session.LineItems(7, 11) = tmpNil
+                    _lastStatus = sale.Session.LineItems(7, 3)
                     If _lastStatus = "POK" Then
                         _hasValidEntry = True
                     End If
@@ -306,13 +306,13 @@ Partial Public NotInheritable Class MainForm4
             If TextBox06.Visible And IsNumeric(TextBox06.Text.Trim) Then
                 KI = CDbl(Format(CType(TextBox06.Text, Double), "##0"))
                 If AppContext.Current.ActiveSale.Session.ExchangeRate <> 0 Then KI = CDbl(Format(KI * Convert.ToDouble(AppContext.Current.ActiveSale.Session.ExchangeRate), "##0"))
-                bs.Session.LineItems(15, 2) = KI * -1
-                bs.Session.LineItems(15, 11) = KI * -1
+                sale.Session.LineItems(15, 2) = KI * -1
+                sale.Session.LineItems(15, 11) = KI * -1
             End If
             ' Free and non-free user transactions may not tender more than BaseAmount, so they
             ' never produce change.
             If AppContext.Current.ActiveTransaction.CurrentState = TransactionKind.UserFree Or AppContext.Current.ActiveTransaction.CurrentState = TransactionKind.UserNonFree Then
-                If bs.CashTendered > Convert.ToDouble(bs.BaseAmount) Then
+                If sale.CashTendered > Convert.ToDouble(sale.BaseAmount) Then
                     TimedMessageBox.ShowTimedMessageBox("Anda tak diperkenankan memasukkan nilai lebih besar dari Total Tagihan !", "Info User FREE or NON FREE", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
                     RestoreTypedAmounts(typedText)
                     _activeBox = TextBox05
@@ -322,10 +322,10 @@ Partial Public NotInheritable Class MainForm4
             End If
             ' The tendered total is rounded to a whole number before it is compared or used for
             ' change.
-            bs.CashTendered = CDbl(Format(bs.CashTendered, "##0"))
+            sale.CashTendered = CDbl(Format(sale.CashTendered, "##0"))
             ' The shortfall check here applies only when the setting is empty. Under "U" the total
             ' was already checked in the foreign unit, and other setting values skip both checks.
-            If bs.CashTendered < nilTot And AppConfig.SettingText66 = "" Then
+            If sale.CashTendered < nilTot And AppConfig.SettingText66 = "" Then
                 RestoreTypedAmounts(typedText)
                 TimedMessageBox.ShowTimedMessageBox("Nilai Tagihan harus lebih Besar atau Sama dengan Jumlah Bayar", "Validasi Nilai Transaksi", MessageBoxButtons.OK, MessageBoxIcon.Error, 0F)
                 TextBox05.Focus()
@@ -334,11 +334,11 @@ Partial Public NotInheritable Class MainForm4
             ' AveragePrice holds the change due, never below zero. With a rate set and a positive
             ' extra, the extra is converted first. For example, 200,000 tendered against a base of
             ' 150,000 and an extra of 2 at rate 15,000 gives 200,000 - 180,000 = 20,000.
-            bs.AveragePrice = bs.CashTendered - (Convert.ToDouble(bs.BaseAmount) + _extraAmount)
+            sale.AveragePrice = sale.CashTendered - (Convert.ToDouble(sale.BaseAmount) + _extraAmount)
             If AppContext.Current.ActiveSale.Session.ExchangeRate <> 0 And _extraAmount > 0 Then
-                bs.AveragePrice = bs.CashTendered - (Convert.ToDouble(bs.BaseAmount) + CDbl(Format(_extraAmount * Convert.ToDouble(AppContext.Current.ActiveSale.Session.ExchangeRate), "##0")))
+                sale.AveragePrice = sale.CashTendered - (Convert.ToDouble(sale.BaseAmount) + CDbl(Format(_extraAmount * Convert.ToDouble(AppContext.Current.ActiveSale.Session.ExchangeRate), "##0")))
             End If
-            If bs.AveragePrice < 0 Then bs.AveragePrice = 0
+            If sale.AveragePrice < 0 Then sale.AveragePrice = 0
             Label02.Text = "Simpan Data Pembayaran"
             Label01.Text = "EDIT SAJA"
 
@@ -392,7 +392,7 @@ Partial Public NotInheritable Class MainForm4
             TextBox09.Enabled = False
             TextBox06.Enabled = False
             TextBox10.Enabled = False
-            bs = Nothing
+            sale = Nothing
             ' The form closes when nothing was tendered, or no method's row had status "POK", or
             ' the session text is "BYSISA", or the validator allows that text. Otherwise the form
             ' stays open with its inputs locked.
