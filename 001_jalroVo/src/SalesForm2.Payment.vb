@@ -14,9 +14,9 @@ Partial Public NotInheritable Class SalesForm2
 
         Focus()
         Session._amount = Format(BaseAmount, CallerInspector.us(-599106999))
-        Dim st As MainForm3
+        Dim mainWindow As MainForm3
 
-        st = AppContext.Current.MainForm3
+        mainWindow = AppContext.Current.MainForm3
         CurrentRow = 0
         ' Any row painted red blocks payment. The first such row is selected so it can be
         ' corrected.
@@ -36,7 +36,7 @@ Partial Public NotInheritable Class SalesForm2
 
         ' With printing enabled, these kinds save and finish here and skip the remark checks,
         ' rounding and approval dialogs below.
-        If (st.CurrentState = TransactionKind.Sale Or st.CurrentState = TransactionKind.Exchange Or st.CurrentState = TransactionKind.AccountSale) And IsPrintEnabled = True Then
+        If (mainWindow.CurrentState = TransactionKind.Sale Or mainWindow.CurrentState = TransactionKind.Exchange Or mainWindow.CurrentState = TransactionKind.AccountSale) And IsPrintEnabled = True Then
             ' Answering No also turns printing off, so the next click takes the normal path.
             If TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067290), CallerInspector.us(-599067320), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then
                 IsPrintEnabled = False
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class SalesForm2
             Exit Sub
         End If
 
-        If st.CurrentState = TransactionKind.AccountSale Then
+        If mainWindow.CurrentState = TransactionKind.AccountSale Then
             ' Charge plus this sale over the limit warns under either plan. Only the first plan
             ' stops the sale; the other continues after the warning.
             If Session.Charge + BaseAmount > Session.Interest AndAlso (Session.Plan = CallerInspector.us(-599070339) Or Session.Plan = CallerInspector.us(-599067351)) Then
@@ -97,12 +97,12 @@ Partial Public NotInheritable Class SalesForm2
                 Session.Deposit = 1
             End If
         End If
-        If st.CurrentState = TransactionKind.AccountPayment AndAlso (AppConfig.SettingText66 = CallerInspector.us(-599123738) Or AppConfig.SettingText66 = CallerInspector.us(-599067155)) Then
+        If mainWindow.CurrentState = TransactionKind.AccountPayment AndAlso (AppConfig.SettingText66 = CallerInspector.us(-599123738) Or AppConfig.SettingText66 = CallerInspector.us(-599067155)) Then
             Session.Remarks = AppConfig.SettingText15
             Session.Deposit = 1
         End If
 
-        If st.CurrentState = TransactionKind.TableOrder And (OrderType = OrderMode.DineIn Or OrderType = OrderMode.TakeAway) AndAlso Session._remarkOne = String.Empty Then
+        If mainWindow.CurrentState = TransactionKind.TableOrder And (OrderType = OrderMode.DineIn Or OrderType = OrderMode.TakeAway) AndAlso Session._remarkOne = String.Empty Then
             TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067164), CallerInspector.us(-599067135), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
             OnOpenDialogClick(ToolButton21, Nothing)
             Exit Sub
@@ -110,7 +110,7 @@ Partial Public NotInheritable Class SalesForm2
         ' Copies the name and quantity of every row with a positive value into Session.Aliases
         ' from index 0. Aliases needs room for each such row, and entries beyond the last one
         ' written are left as they were.
-        If st.CurrentState = TransactionKind.TableOrder And OrderType = OrderMode.PartialPayment Then
+        If mainWindow.CurrentState = TransactionKind.TableOrder And OrderType = OrderMode.PartialPayment Then
             ItemCounter = 0
             CurrentRow = 0
             For CurrentRow = 0 To ResultsGrid.RowCount - 1
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class SalesForm2
                 End If
             Next CurrentRow
         End If
-        If (st.CurrentState = TransactionKind.Sale Or st.CurrentState = TransactionKind.Refund) AndAlso Session._remarkOne = String.Empty Then
+        If (mainWindow.CurrentState = TransactionKind.Sale Or mainWindow.CurrentState = TransactionKind.Refund) AndAlso Session._remarkOne = String.Empty Then
             TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067216), CallerInspector.us(-599067135), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
             OnOpenDialogClick(ToolButton21, Nothing)
             Exit Sub
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class SalesForm2
         ' Rounds the total down to the configured cash unit. Example with unit 10 and last two
         ' digits 37: units = Floor(37 / 10) = 3, roundedPart = 30, Padding = 7, then 0.07 after
         ' the division by 100.
-        If st.CurrentState = TransactionKind.Sale Or st.CurrentState = TransactionKind.Refund Or st.CurrentState = TransactionKind.Exchange Or st.CurrentState = TransactionKind.Invoice Then
+        If mainWindow.CurrentState = TransactionKind.Sale Or mainWindow.CurrentState = TransactionKind.Refund Or mainWindow.CurrentState = TransactionKind.Exchange Or mainWindow.CurrentState = TransactionKind.Invoice Then
             If AppConfig.SettingNumber02 <> 0 Then
                 Dim lastTwo As String
                 Dim lastOne As String
@@ -178,7 +178,7 @@ Partial Public NotInheritable Class SalesForm2
                     System.Windows.Forms.Application.DoEvents()
                 End If
             End If
-            If st.CurrentState = TransactionKind.Refund And AppContext.Current.MainForm3.SessionText141 = CallerInspector.us(-599109261) Then
+            If mainWindow.CurrentState = TransactionKind.Refund And AppContext.Current.MainForm3.SessionText141 = CallerInspector.us(-599109261) Then
                 ' Reset first so an earlier approval cannot carry over. Only a True value after
                 ' the dialog lets the refund continue.
                 DialogAccepted2 = False
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class SalesForm2
 
         ' Every print step must succeed. Any failure closes the form and skips the tender dialog
         ' and the reset of MainForm3 to a ready sale.
-        Select Case st.CurrentState
+        Select Case mainWindow.CurrentState
             Case TransactionKind.Sale
                 If Not ValidateItems(AppContext.Current.MainForm3.SessionText024) Then
                     Close()
@@ -298,7 +298,7 @@ Partial Public NotInheritable Class SalesForm2
                     Exit Sub
                 End If
         End Select
-        st = Nothing
+        mainWindow = Nothing
         ' Shown only after a full success, then MainForm3 is put back to the Sale state.
         AppContext.Current.TenderForm.ShowDialog()
         AppContext.Current.MainForm3.RepeatMenu = True
@@ -376,22 +376,22 @@ Partial Public NotInheritable Class SalesForm2
     End Function
 
     Private Function PrintReceipts() As Boolean
-        Dim st As MainForm3
+        Dim mainWindow As MainForm3
         Dim copy As Byte
         Try
-            st = AppContext.Current.MainForm3
+            mainWindow = AppContext.Current.MainForm3
             ' A printer name equal to this marker means no receipt. The sale goes on.
-            If st.SessionText024 = CallerInspector.us(-599114516) Then
+            If mainWindow.SessionText024 = CallerInspector.us(-599114516) Then
                 Return True
             End If
-            _printerName = st.SessionText024
+            _printerName = mainWindow.SessionText024
             ' Prints only in these three modes. One asks for confirmation, and one lets the user
             ' choose a printer; cancelling either still returns True.
-            If st.SessionText023 = CallerInspector.us(-599067535) Or st.SessionText023 = CallerInspector.us(-599101888) Or st.SessionText023 = CallerInspector.us(-599070339) Then
-                If st.SessionText023 = CallerInspector.us(-599101888) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067543) & Session.AccountCode & CallerInspector.us(-599108112), CallerInspector.us(-599067573), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then
+            If mainWindow.SessionText023 = CallerInspector.us(-599067535) Or mainWindow.SessionText023 = CallerInspector.us(-599101888) Or mainWindow.SessionText023 = CallerInspector.us(-599070339) Then
+                If mainWindow.SessionText023 = CallerInspector.us(-599101888) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067543) & Session.AccountCode & CallerInspector.us(-599108112), CallerInspector.us(-599067573), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then
                     Return True
                 End If
-                If st.SessionText023 = CallerInspector.us(-599070339) Then
+                If mainWindow.SessionText023 = CallerInspector.us(-599070339) Then
                     If PrintSettingsDialog.ShowDialog(Me) = DialogResult.OK Then
                         _printerName = PrintSettingsDialog.PrinterSettings.PrinterName
                     Else
@@ -401,14 +401,14 @@ Partial Public NotInheritable Class SalesForm2
                 Do
                     ' SessionCode002 sets the copy count, and zero prints nothing. Only templates
                     ' with the matching prefix are printed.
-                    For copy = 1 To st.SessionCode002
-                        If Strings.Left(st.SessionText025, 4) = CallerInspector.us(-599067585) AndAlso Not SaleValidator.Print(st.SessionText025, _printerName, st.CurrentState, Session, ResultsGrid) Then
+                    For copy = 1 To mainWindow.SessionCode002
+                        If Strings.Left(mainWindow.SessionText025, 4) = CallerInspector.us(-599067585) AndAlso Not SaleValidator.Print(mainWindow.SessionText025, _printerName, mainWindow.CurrentState, Session, ResultsGrid) Then
                             Return False
                         End If
                     Next copy
-                Loop While st.SessionText022 = CallerInspector.us(-599109261) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067608), CallerInspector.us(-599067621), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.Yes
+                Loop While mainWindow.SessionText022 = CallerInspector.us(-599109261) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067608), CallerInspector.us(-599067621), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.Yes
             End If
-            st = Nothing
+            mainWindow = Nothing
             Return True
         Catch ex As Exception
             Try
@@ -433,19 +433,19 @@ Partial Public NotInheritable Class SalesForm2
     ''' count.
     ''' </summary>
     Private Function PrintInvoices() As Boolean
-        Dim st As MainForm3
+        Dim mainWindow As MainForm3
         Dim copy As Byte
         Try
-            st = AppContext.Current.MainForm3
-            If st.SessionText029 = CallerInspector.us(-599114516) Then
+            mainWindow = AppContext.Current.MainForm3
+            If mainWindow.SessionText029 = CallerInspector.us(-599114516) Then
                 Return True
             End If
-            _printerName = st.SessionText029
-            If st.SessionText028 = CallerInspector.us(-599067535) Or st.SessionText028 = CallerInspector.us(-599101888) Or st.SessionText028 = CallerInspector.us(-599070339) Then
-                If st.SessionText028 = CallerInspector.us(-599101888) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067543) & Session.AccountCode & CallerInspector.us(-599108112), CallerInspector.us(-599067573), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then
+            _printerName = mainWindow.SessionText029
+            If mainWindow.SessionText028 = CallerInspector.us(-599067535) Or mainWindow.SessionText028 = CallerInspector.us(-599101888) Or mainWindow.SessionText028 = CallerInspector.us(-599070339) Then
+                If mainWindow.SessionText028 = CallerInspector.us(-599101888) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067543) & Session.AccountCode & CallerInspector.us(-599108112), CallerInspector.us(-599067573), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.No Then
                     Return True
                 End If
-                If st.SessionText028 = CallerInspector.us(-599070339) Then
+                If mainWindow.SessionText028 = CallerInspector.us(-599070339) Then
                     If PrintSettingsDialog.ShowDialog(Me) = DialogResult.OK Then
                         _printerName = PrintSettingsDialog.PrinterSettings.PrinterName
                     Else
@@ -453,14 +453,14 @@ Partial Public NotInheritable Class SalesForm2
                     End If
                 End If
                 Do
-                    For copy = 1 To st.SessionCode003
-                        If Strings.Left(st.SessionText030, 4) = CallerInspector.us(-599067585) AndAlso Not SaleValidator.Print(st.SessionText030, _printerName, st.CurrentState, Session, ResultsGrid) Then
+                    For copy = 1 To mainWindow.SessionCode003
+                        If Strings.Left(mainWindow.SessionText030, 4) = CallerInspector.us(-599067585) AndAlso Not SaleValidator.Print(mainWindow.SessionText030, _printerName, mainWindow.CurrentState, Session, ResultsGrid) Then
                             Return False
                         End If
                     Next copy
-                Loop While st.SessionText027 = CallerInspector.us(-599109261) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067608), CallerInspector.us(-599067621), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.Yes
+                Loop While mainWindow.SessionText027 = CallerInspector.us(-599109261) AndAlso TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599067608), CallerInspector.us(-599067621), MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = DialogResult.Yes
             End If
-            st = Nothing
+            mainWindow = Nothing
             Return True
         Catch ex As Exception
             Try
@@ -483,9 +483,9 @@ Partial Public NotInheritable Class SalesForm2
     ''' </summary>
     Private Function ValidateItems(ByVal printerName As String) As Boolean
         Dim pass As Byte
-        Dim st As MainForm3
+        Dim mainWindow As MainForm3
         Try
-            st = AppContext.Current.MainForm3
+            mainWindow = AppContext.Current.MainForm3
             For pass = 1 To 1
                 ItemCounter = 0
                 ' Reads rows until the first empty name. Rows holding the skip marker are not
@@ -497,14 +497,14 @@ Partial Public NotInheritable Class SalesForm2
                     End If
                     If Items(CInt(ItemCounter), 0) <> CallerInspector.us(-599114516) Then
                         ' The take-away flag is set only for take-away table orders.
-                        Dim isTakeAway As Boolean = st.CurrentState = TransactionKind.TableOrder AndAlso OrderType = OrderMode.TakeAway
-                        If Not SaleValidator.Print(st.SessionText066, Items(CInt(ItemCounter), 0), Session, ResultsGrid, printerName, isTakeAway) Then
+                        Dim isTakeAway As Boolean = mainWindow.CurrentState = TransactionKind.TableOrder AndAlso OrderType = OrderMode.TakeAway
+                        If Not SaleValidator.Print(mainWindow.SessionText066, Items(CInt(ItemCounter), 0), Session, ResultsGrid, printerName, isTakeAway) Then
                             Return False
                         End If
                     End If
                 Next ItemCounter
             Next pass
-            st = Nothing
+            mainWindow = Nothing
             Return True
         Catch ex As Exception
             Try
