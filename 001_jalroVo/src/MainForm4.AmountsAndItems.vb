@@ -3,24 +3,24 @@ Partial Public NotInheritable Class MainForm4
 
     Private Sub FilterKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox01.KeyPress, TextBox02.KeyPress, TextBox03.KeyPress, TextBox04.KeyPress, TextBox05.KeyPress, TextBox06.KeyPress, TextBox07.KeyPress, TextBox08.KeyPress, TextBox09.KeyPress, TextBox10.KeyPress
         ' Only digits, the dot and backspace get through; any other key is swallowed by setting it
-        ' to Chr(0).
-        If (e.KeyChar <> Chr(48) And e.KeyChar <> Chr(49) And e.KeyChar <> Chr(50) And e.KeyChar <> Chr(51) And e.KeyChar <> Chr(52) And e.KeyChar <> Chr(53) And e.KeyChar <> Chr(54) And e.KeyChar <> Chr(55) And e.KeyChar <> Chr(56) And e.KeyChar <> Chr(57) And e.KeyChar <> Chr(46) And e.KeyChar <> Chr(8)) Then
-            e.KeyChar = Chr(0)
+        ' to ControlChars.NullChar.
+        If (e.KeyChar <> Chr(48) And e.KeyChar <> Chr(49) And e.KeyChar <> Chr(50) And e.KeyChar <> Chr(51) And e.KeyChar <> Chr(52) And e.KeyChar <> Chr(53) And e.KeyChar <> Chr(54) And e.KeyChar <> Chr(55) And e.KeyChar <> Chr(56) And e.KeyChar <> Chr(57) And e.KeyChar <> Chr(46) And e.KeyChar <> ControlChars.Back) Then
+            e.KeyChar = ControlChars.NullChar
         End If
         ' When the whole text is selected, the typed key replaces it instead of being appended.
         If sender.SelectionLength = sender.Text.Length Then
             sender.Clear()
         End If
-        If e.KeyChar <> Chr(8) Then
+        If e.KeyChar <> ControlChars.Back Then
             If (InStr(1, sender.Text, ".", CompareMethod.Text) > 0) Then
                 If e.KeyChar = Chr(46) Then
-                    e.KeyChar = Chr(0)
+                    e.KeyChar = ControlChars.NullChar
                 End If
                 ' Once a dot is present, keys are refused when two digits already follow it.
                 ' "12.3" accepts one more digit; "12.34" (length 5, dot at 3) accepts none.
                 ' Backspace is never blocked.
                 If Len(sender.Text) > (InStr(1, sender.Text, ".", CompareMethod.Text) + 1) Then
-                    e.KeyChar = Chr(0)
+                    e.KeyChar = ControlChars.NullChar
                 End If
 
             End If

@@ -133,7 +133,7 @@ Partial Public NotInheritable Class ReportForm
                                         Str2 = Space(15 - sSize) & Str2
                                         Str3 = Space(20 - sSize2) & Str3
 
-                                        pFormatStringGroups = pFormatStringGroups & Str1 & Str2 & Str3 & Chr(13)
+                                        pFormatStringGroups = pFormatStringGroups & Str1 & Str2 & Str3 & vbCr
                                     End If
                                 Next
 
@@ -239,9 +239,9 @@ Partial Public NotInheritable Class ReportForm
                             ' Each value is wrapped in double quotes to make it a Crystal string
                             ' literal. A value that itself contains a double quote breaks the
                             ' formula.
-                            Me.Report.DataDefinition.FormulaFields.Item("SalesNumber").Text = Chr(34) + AppConfig.SettingText18 + Chr(34)
-                            Me.Report.DataDefinition.FormulaFields.Item("Today").Text = Chr(34) + Amount.ToString + Chr(34)
-                            Me.Report.DataDefinition.FormulaFields.Item("TodaysDate").Text = Chr(34) + Grid.SequenceNumber.ToString + Chr(34)
+                            Me.Report.DataDefinition.FormulaFields.Item("SalesNumber").Text = ControlChars.Quote + AppConfig.SettingText18 + ControlChars.Quote
+                            Me.Report.DataDefinition.FormulaFields.Item("Today").Text = ControlChars.Quote + Amount.ToString + ControlChars.Quote
+                            Me.Report.DataDefinition.FormulaFields.Item("TodaysDate").Text = ControlChars.Quote + Grid.SequenceNumber.ToString + ControlChars.Quote
 
                             CType(Me.Report.ReportDefinition.ReportObjects("SundryList"), CrystalDecisions.CrystalReports.Engine.TextObject).Text = pFormatStringGroups
 

@@ -39,13 +39,13 @@ Partial Public NotInheritable Class ReportForm
 
     Private Sub FilterKeyPress(sender As Object, e As KeyPressEventArgs)
 
-        ' ANY CHARACTER NOT IN THIS LIST IS REPLACED WITH ChrW(0), WHICH CANCELS THE KEYPRESS.
+        ' ANY CHARACTER NOT IN THIS LIST IS REPLACED WITH ControlChars.NullChar, WHICH CANCELS THE KEYPRESS.
         If e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Delete) And e.KeyChar <> ChrW(Keys.Left) And
             e.KeyChar <> ChrW(Keys.Right) And e.KeyChar <> ChrW(Keys.Home) And e.KeyChar <> ChrW(Keys.End) And
             e.KeyChar <> ChrW(Keys.Tab) And e.KeyChar <> ChrW(Keys.Y) And e.KeyChar <> ChrW(Keys.N) And
             e.KeyChar <> "y"c And e.KeyChar <> "."c And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> "-"c And
             Not Char.IsDigit(e.KeyChar) Then
-            e.KeyChar = ChrW(0)
+            e.KeyChar = ControlChars.NullChar
         End If
 
         ' WHEN THE WHOLE TEXT IS SELECTED, IT IS CLEARED FIRST SO THE KEY REPLACES THE SELECTION
@@ -60,13 +60,13 @@ Partial Public NotInheritable Class ReportForm
             'if a . is pressed alrdy for the current value the next one cannot have it
             If InStr(1, sender.text, ".", CompareMethod.Text) > 0 Then
                 If e.KeyChar = "." Then
-                    e.KeyChar = Chr(0)
+                    e.KeyChar = ControlChars.NullChar
                 End If
                 ' LIMITS TO TWO DECIMALS BY LENGTH ONLY, WHEREVER THE CARET IS. WITH "12.5" THE
                 ' DOT IS AT 3 AND LENGTH 4 IS NOT OVER 4, SO ONE MORE KEY IS ALLOWED; AT "12.50"
                 ' IT IS BLOCKED.
                 If Len(sender.text) > InStr(1, sender.text, ".", CompareMethod.Text) + 1 Then
-                    e.KeyChar = Chr(0)
+                    e.KeyChar = ControlChars.NullChar
                 End If
             End If
         End If

@@ -211,7 +211,7 @@ Public NotInheritable Class ReportForm2
         ' is disabled.
         If Button2.Enabled Then
 
-            If TimedMessageBox.ShowTimedMessageBox("End of day timer incomplete." & Chr(13) & Chr(10) & _
+            If TimedMessageBox.ShowTimedMessageBox("End of day timer incomplete." & vbCrLf & _
                                 "Are you sure you want to end the day now?", "EOD Timer - CANCEL", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
 
             Else
@@ -375,7 +375,7 @@ Public NotInheritable Class ReportForm2
 
                 ' Answering No returns True, so PROCEED continues with no cash-out and with the
                 ' printer chosen above.
-                If tcashier.SessionText043 = "MGR1" AndAlso TimedMessageBox.ShowTimedMessageBox("This terminal is not yet closed." & Chr(13) & Chr(10) & _
+                If tcashier.SessionText043 = "MGR1" AndAlso TimedMessageBox.ShowTimedMessageBox("This terminal is not yet closed." & vbCrLf & _
                  "Are you sure you want to continue?", "Cashier CLOSE", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
                     Return True
                 End If
