@@ -36,42 +36,42 @@ Partial Public NotInheritable Class MainForm4
         If IsNumeric(TextBox05.Text) And TextBox05.Visible Then
             ' Each line is rounded to two decimals before it is added, so the total equals the sum
             ' of the shown per-line amounts; 3 entered at rate 0.333 adds 1.00, not 0.999.
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox05.Text) * CDbl(TextBox05.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox05.Text) * CDbl(TextBox05.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox01.Text) And TextBox01.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox01.Text) * CDbl(TextBox01.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox01.Text) * CDbl(TextBox01.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox02.Text) And TextBox02.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox02.Text) * CDbl(TextBox02.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox02.Text) * CDbl(TextBox02.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox03.Text) And TextBox03.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox03.Text) * CDbl(TextBox03.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox03.Text) * CDbl(TextBox03.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox04.Text) And TextBox04.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox04.Text) * CDbl(TextBox04.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox04.Text) * CDbl(TextBox04.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox07.Text) And TextBox07.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox07.Text) * CDbl(TextBox07.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox07.Text) * CDbl(TextBox07.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox08.Text) And TextBox08.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox08.Text) * CDbl(TextBox08.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox08.Text) * CDbl(TextBox08.AccessibleDescription), "###0.00"))
         End If
 
         If IsNumeric(TextBox09.Text) And TextBox09.Visible Then
-            _firstValue += CDbl(Format(CDbl(CDbl(TextBox09.Text) * CDbl(TextBox09.AccessibleDescription)), "###0.00"))
+            _firstValue += CDbl(Format(CDbl(TextBox09.Text) * CDbl(TextBox09.AccessibleDescription), "###0.00"))
         End If
 
         Label04.Text = Format(_firstValue, "###0.00")
         ' A zero rate means no conversion and also keeps the division from running on zero; with
         ' rate 1.25, a total of 50.00 shows as 40.00.
         If AppContext.Current.GetSalesForm().Session.ExchangeRate <> 0 Then
-            Label04.Text = Format((CDbl(_firstValue) / Convert.ToDouble(AppContext.Current.GetSalesForm().Session.ExchangeRate)), "###0.00")
+            Label04.Text = Format((_firstValue / Convert.ToDouble(AppContext.Current.GetSalesForm().Session.ExchangeRate)), "###0.00")
         End If
         Select Case AppContext.Current.GetCheckout().PaymentMode
             Case TransactionKind.AbleCash, TransactionKind.AbleCheck, TransactionKind.AbleCanada, TransactionKind.AbleCredit
