@@ -8,17 +8,17 @@ Partial Public NotInheritable Class ReportForm
     ''' or AL. Returns False when a list fails to print or an error is caught.
     ''' </summary>
     Private Function RunPrintJob(ByVal as_clerkName As String, ByVal by_clerkPIN As String) As Boolean
-        Dim clsSales1 As MainForm3
+        Dim mainWindow As MainForm3
 
         Try
-            clsSales1 = AppContext.Current.GetSalesSession()
-            PrinterName = clsSales1.SessionText039
+            mainWindow = AppContext.Current.GetSalesSession()
+            PrinterName = mainWindow.SessionText039
 
             ' Only these three modes print. Any other value skips printing but still counts as
             ' done.
-            If clsSales1.SessionText038 = "HQ" Or clsSales1.SessionText038 = "LP" Or clsSales1.SessionText038 = "AL" Then      'print on local printer
+            If mainWindow.SessionText038 = "HQ" Or mainWindow.SessionText038 = "LP" Or mainWindow.SessionText038 = "AL" Then      'print on local printer
 
-                If clsSales1.SessionText038 = "LP" Then
+                If mainWindow.SessionText038 = "LP" Then
                     If TimedMessageBox.ShowTimedMessageBox("A Local cashier printer is not connected to this PC" & vbCrLf & _
                                 "Please press 'YES' to continue printing or 'NO' to cancel", "Printing", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
                         ' Answering No counts as a handled outcome, not a failure, so the result
@@ -27,7 +27,7 @@ Partial Public NotInheritable Class ReportForm
                     End If
                 End If
 
-                If clsSales1.SessionText038 = "AL" Then
+                If mainWindow.SessionText038 = "AL" Then
                     ' In AL mode the cashier picks the printer. Cancelling the dialog ends without
                     ' printing and returns True.
                     If PrintDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -41,20 +41,20 @@ Partial Public NotInheritable Class ReportForm
                 ' is only shown in that mode.
                 Do
                     ' Prints SessionCode005 copies. A value of zero prints nothing.
-                    For counter As Byte = 1 To clsSales1.SessionCode005
+                    For counter As Byte = 1 To mainWindow.SessionCode005
 
                         ' Only layouts whose name starts with "LIST" are printed. Others pass
                         ' through silently.
-                        If Strings.Left(clsSales1.SessionText040, 4) = "LIST" Then
+                        If Strings.Left(mainWindow.SessionText040, 4) = "LIST" Then
                             ' Exit Function returns False, which skips the remaining copies and
                             ' the repeat prompt.
-                            If Not PrintRouter.PrintClerkList(clsSales1.SessionText040, PrinterName, Grid, as_clerkName, by_clerkPIN) Then Exit Function
+                            If Not PrintRouter.PrintClerkList(mainWindow.SessionText040, PrinterName, Grid, as_clerkName, by_clerkPIN) Then Exit Function
                         End If
 
                     Next
-                Loop While clsSales1.SessionText037 = "CASH01" AndAlso TimedMessageBox.ShowTimedMessageBox("Do you want to open the cash-draw?", "Cash Drawer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
+                Loop While mainWindow.SessionText037 = "CASH01" AndAlso TimedMessageBox.ShowTimedMessageBox("Do you want to open the cash-draw?", "Cash Drawer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
             End If
-            clsSales1 = Nothing
+            mainWindow = Nothing
             Return True
         Catch ex As Exception
             Try
@@ -73,22 +73,22 @@ Partial Public NotInheritable Class ReportForm
     ''' Same flow as RunPrintJob, but prints through PrintList without the clerk's name or PIN.
     ''' </summary>
     Private Function RunPrintJobDefault() As Boolean
-        Dim clsSales1 As MainForm3
+        Dim mainWindow As MainForm3
 
         Try
-            clsSales1 = AppContext.Current.GetSalesSession()
-            PrinterName = clsSales1.SessionText039
+            mainWindow = AppContext.Current.GetSalesSession()
+            PrinterName = mainWindow.SessionText039
 
-            If clsSales1.SessionText038 = "HQ" Or clsSales1.SessionText038 = "LP" Or clsSales1.SessionText038 = "AL" Then      'print on local printer
+            If mainWindow.SessionText038 = "HQ" Or mainWindow.SessionText038 = "LP" Or mainWindow.SessionText038 = "AL" Then      'print on local printer
 
-                If clsSales1.SessionText038 = "LP" Then
+                If mainWindow.SessionText038 = "LP" Then
                     If TimedMessageBox.ShowTimedMessageBox("A Local cashier printer is not connected to this PC" & vbCrLf & _
                                 "Please press 'YES' to continue printing or 'NO' to cancel", "Printing", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
                         Return True
                     End If
                 End If
 
-                If clsSales1.SessionText038 = "AL" Then
+                If mainWindow.SessionText038 = "AL" Then
                     If PrintDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         PrinterName = PrintDialog.PrinterSettings.PrinterName
                     Else
@@ -97,16 +97,16 @@ Partial Public NotInheritable Class ReportForm
                 End If
 
                 Do
-                    For counter As Byte = 1 To clsSales1.SessionCode005
+                    For counter As Byte = 1 To mainWindow.SessionCode005
 
-                        If Strings.Left(clsSales1.SessionText040, 4) = "LIST" Then
-                            If Not PrintRouter.PrintList(clsSales1.SessionText040, PrinterName, Grid) Then Exit Function
+                        If Strings.Left(mainWindow.SessionText040, 4) = "LIST" Then
+                            If Not PrintRouter.PrintList(mainWindow.SessionText040, PrinterName, Grid) Then Exit Function
                         End If
 
                     Next
-                Loop While clsSales1.SessionText037 = "CASH01" AndAlso TimedMessageBox.ShowTimedMessageBox("Do you want to open the cash-draw?", "Cash Drawer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
+                Loop While mainWindow.SessionText037 = "CASH01" AndAlso TimedMessageBox.ShowTimedMessageBox("Do you want to open the cash-draw?", "Cash Drawer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
             End If
-            clsSales1 = Nothing
+            mainWindow = Nothing
             Return True
         Catch ex As Exception
             Try

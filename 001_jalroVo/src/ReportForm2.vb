@@ -205,7 +205,7 @@ Public NotInheritable Class ReportForm2
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim clsR As MainForm3
+        Dim mainWindow As MainForm3
 
         ' Escape also calls this handler, and this check stops it from cancelling while the button
         ' is disabled.
@@ -215,11 +215,11 @@ Public NotInheritable Class ReportForm2
                                 "Are you sure you want to end the day now?", "EOD Timer - CANCEL", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
 
             Else
-                clsR = AppContext.Current.GetMainForm()
+                mainWindow = AppContext.Current.GetMainForm()
                 ' Leave and TerminatedFeature are set on the main form before closing. Nothing is
                 ' posted on this path.
-                clsR.Leave = True
-                clsR.CurrentState = TransactionKind.TerminatedFeature
+                mainWindow.Leave = True
+                mainWindow.CurrentState = TransactionKind.TerminatedFeature
 
                 'TERMINATE
                 Me.Close()
