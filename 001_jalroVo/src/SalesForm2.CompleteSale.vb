@@ -202,19 +202,19 @@ Partial Public Class SalesForm2
     End Function
     Private Function PrintTickets() As Boolean 'This should always work
         Try
-            Dim PrtPT As MainForm3 = AppContext.Current.MainForm
+            Dim printSettings As MainForm3 = AppContext.Current.MainForm
             Dim i As Byte = 1 'Number of times hell print
             ' Same rules as PrintReceipt2, with SessionText201 as printer, SessionText200 as mode,
             ' SessionCode024 as copies and SessionText199 for the repeat prompt.
-            If PrtPT.SessionText201 = String.Empty Then Return True
-            _printerName = PrtPT.SessionText201
-            If PrtPT.SessionText200 = "Serial" Or PrtPT.SessionText200 = "Yes" Or PrtPT.SessionText200 = "Select" Then
-                If PrtPT.SessionText200 = "Yes" Then
+            If printSettings.SessionText201 = String.Empty Then Return True
+            _printerName = printSettings.SessionText201
+            If printSettings.SessionText200 = "Serial" Or printSettings.SessionText200 = "Yes" Or printSettings.SessionText200 = "Select" Then
+                If printSettings.SessionText200 = "Yes" Then
                     If TimedMessageBox.ShowTimedMessageBox("Will this screen now be printing to Serial? Please confirm to avoid skipping slips." & Session.AccountCode & ". Do you want to set it now?", "Screen Printing Method", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.No Then
                         Return True
                     End If
                 End If
-                If PrtPT.SessionText200 = "Select" Then
+                If printSettings.SessionText200 = "Select" Then
                     If Me.PrintSettingsDialog.ShowDialog(Me) = DialogResult.OK Then
                         _printerName = Me.PrintSettingsDialog.PrinterSettings.PrinterName
                     Else
@@ -222,10 +222,10 @@ Partial Public Class SalesForm2
                     End If
                 End If
                 Do
-                    For i = 1 To PrtPT.SessionCode024
+                    For i = 1 To printSettings.SessionCode024
                         If Not _receiptPrinter.PrintScreen("Print_Screen_Print_Link", _printerName, ResultsGrid, Session) Then Return False
                     Next i
-                Loop While PrtPT.SessionText199 = "Yes" AndAlso TimedMessageBox.ShowTimedMessageBox("Print another Till Slip?", "Select Printer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
+                Loop While printSettings.SessionText199 = "Yes" AndAlso TimedMessageBox.ShowTimedMessageBox("Print another Till Slip?", "Select Printer", MessageBoxButtons.YesNo, MessageBoxIcon.Question, 0) = Windows.Forms.DialogResult.Yes
             End If
             Return True
 

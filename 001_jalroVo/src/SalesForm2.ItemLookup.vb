@@ -10,13 +10,13 @@ Partial Public NotInheritable Class SalesForm2
     Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ResultsGrid.SelectionChanged
         If ResultsGrid.RowCount <> 0 Then
             Try
-                Dim oMenuManagement As CustomerDisplayForm = AppContext.Current.CustomerDisplay
-                If oMenuManagement.ItemsGrid.RowCount <> 0 Then
+                Dim customerDisplay As CustomerDisplayForm = AppContext.Current.CustomerDisplay
+                If customerDisplay.ItemsGrid.RowCount <> 0 Then
                     ' The display grid is selected at the same row index as ResultsGrid. This
                     ' assumes both grids list the rows in the same order.
-                    oMenuManagement.ItemsGrid.CurrentCell = oMenuManagement.ItemsGrid(1, ResultsGrid.CurrentCellAddress.Y)
+                    customerDisplay.ItemsGrid.CurrentCell = customerDisplay.ItemsGrid(1, ResultsGrid.CurrentCellAddress.Y)
                 End If
-                oMenuManagement = Nothing
+                customerDisplay = Nothing
                 ' The image is reloaded only when the path changes, so moving between rows that
                 ' show the same picture does not reload it.
                 If ResultsGrid(CallerInspector.GetString(-599071724), ResultsGrid.CurrentCell.RowIndex).Value <> ImagePath Then
@@ -339,13 +339,13 @@ Partial Public NotInheritable Class SalesForm2
     ''' </summary>
     Private Sub OnRowStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowStateChangedEventArgs) Handles ResultsGrid.RowStateChanged
         If Level <> 0 Then
-            Dim oMenuManagement As CustomerDisplayForm = AppContext.Current.CustomerDisplay
-            oMenuManagement.ItemsGrid.Rows.Clear()
+            Dim customerDisplay As CustomerDisplayForm = AppContext.Current.CustomerDisplay
+            customerDisplay.ItemsGrid.Rows.Clear()
             CurrentRow = 0
             For CurrentRow = 0 To ResultsGrid.Rows.Count - 1
-                oMenuManagement.ItemsGrid.Rows.Add(New Object() {ResultsGrid.Rows(CurrentRow).Cells(0).Value, ResultsGrid.Rows(CurrentRow).Cells(2).Value, ResultsGrid.Rows(CurrentRow).Cells(3).Value, ResultsGrid.Rows(CurrentRow).Cells(4).Value, ResultsGrid.Rows(CurrentRow).Cells(7).Value.ToString & CallerInspector.GetString(-599103827) & ResultsGrid.Rows(CurrentRow).Cells(6).Value.ToString, ResultsGrid.Rows(CurrentRow).Cells(8).Value})
+                customerDisplay.ItemsGrid.Rows.Add(New Object() {ResultsGrid.Rows(CurrentRow).Cells(0).Value, ResultsGrid.Rows(CurrentRow).Cells(2).Value, ResultsGrid.Rows(CurrentRow).Cells(3).Value, ResultsGrid.Rows(CurrentRow).Cells(4).Value, ResultsGrid.Rows(CurrentRow).Cells(7).Value.ToString & CallerInspector.GetString(-599103827) & ResultsGrid.Rows(CurrentRow).Cells(6).Value.ToString, ResultsGrid.Rows(CurrentRow).Cells(8).Value})
             Next
-            oMenuManagement = Nothing
+            customerDisplay = Nothing
         End If
     End Sub
 #End Region
