@@ -92,7 +92,7 @@ Public NotInheritable Class AppContext
     Public Function frmDateSel() As jalroVo.AnswerBoardForm
         Return My.Forms.AnswerBoardForm
     End Function
-    Public Function frmMy() As jalroVo.BackupProgressForm
+    Public Function BackupProgressForm() As jalroVo.BackupProgressForm
         Return My.Forms.BackupProgressForm
     End Function
     Public Function Get_AppInfo() As jalroVo.TillEntryForm

@@ -56,8 +56,8 @@ Partial Public NotInheritable Class SalesJournal
                 ' on a 12-hour clock with an AM/PM marker. DoEvents repaints the form while the
                 ' transactions stay open on the UI thread, and it also processes any pending user
                 ' input at that point.
-                AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupTransit"
-                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupTransit"
+                AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
                 If Not ExportDailyTotals(___tr1) Then
@@ -69,8 +69,8 @@ Partial Public NotInheritable Class SalesJournal
 
 
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupHistoryTrail"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupHistoryTrail"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -84,8 +84,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupHistoryTrail"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupHistoryTrail"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -97,8 +97,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupPosAudit"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupPosAudit"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -110,8 +110,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupMealSessions"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupMealSessions"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -124,8 +124,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDepartments"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDepartments"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -137,8 +137,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDiscounts"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDiscounts"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -151,8 +151,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupForeignCurrency"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupForeignCurrency"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -167,8 +167,8 @@ Partial Public NotInheritable Class SalesJournal
                     Exit Function
 
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitJrnlTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitJrnlTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -190,8 +190,8 @@ Partial Public NotInheritable Class SalesJournal
 
 
                 End If
-                AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitProducts"
-                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitProducts"
+                AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
                 If Not SyncSalesEntries(___tr1) Then
@@ -201,8 +201,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitPayments"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitPayments"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -214,8 +214,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "transitReceipts"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitReceipts"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -230,8 +230,8 @@ Partial Public NotInheritable Class SalesJournal
 
 
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupCashUps"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupCashUps"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -243,8 +243,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDepartmentTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDepartmentTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -256,8 +256,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupDiscountTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDiscountTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -269,8 +269,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupPaymentTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupPaymentTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -282,8 +282,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupVatTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupVatTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -296,8 +296,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "backupProductTotals"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupProductTotals"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -309,8 +309,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Logistical_Data"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Logistical_Data"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -322,8 +322,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Tax_tbl"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Tax_tbl"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
                 End If
 
@@ -337,8 +337,8 @@ Partial Public NotInheritable Class SalesJournal
                     Exit Function
 
                 End If
-                AppContext.Current.frmMy.cbhLastBackupDate.Text = "Manual_Reasons"
-                AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Manual_Reasons"
+                AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
                 If Not ApplyLocalChanges(___tr1) Then
@@ -348,8 +348,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Local_Changes"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Local_Changes"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -361,8 +361,8 @@ Partial Public NotInheritable Class SalesJournal
                     ___ctx.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
-                    AppContext.Current.frmMy.cbhLastBackupDate.Text = "Summary Tables"
-                    AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+                    AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Summary Tables"
+                    AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                     Application.DoEvents()
 
                 End If
@@ -384,8 +384,8 @@ Partial Public NotInheritable Class SalesJournal
             ___ctx.Commit(___tr2, "cbhAudit1")
 
 
-            AppContext.Current.frmMy.cbhLastBackupDate.Text = "Backup Files..."
-            AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+            AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Backup Files..."
+            AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
             Application.DoEvents()
 
             ' The primary connection is closed right after the commits. _secondaryConnection stays
@@ -393,8 +393,8 @@ Partial Public NotInheritable Class SalesJournal
             ___ctx.CloseConnection(_connection)
 
 
-            AppContext.Current.frmMy.cbhLastBackupDate.Text = "Backup File..."
-            AppContext.Current.frmMy.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
+            AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Backup File..."
+            AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
             Application.DoEvents()
 
             ' Replay runs after both commits, so its failure cannot undo the posted data. The
