@@ -829,10 +829,10 @@ Public Class FRMPOS104
     Private Sub txtPaymAmnt1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
         txtPaymAmnt1.KeyPress, txtPaymAmnt2.KeyPress, txtPaymAmnt3.KeyPress, txtPaymAmnt4.KeyPress, txtPaymAmnt5.KeyPress, txtPaymAmnt6.KeyPress, txtPaymAmnt7.KeyPress _
         , txtPaymAmnt8.KeyPress, txtGratuity.KeyPress
-        ' Anything other than digits, dot and backspace is replaced with ChrW(0), which the box
-        ' discards.
+        ' Anything other than digits, dot and backspace is replaced with ControlChars.NullChar,
+        ' which the box discards.
         If e.KeyChar <> "0" And e.KeyChar <> "1" And e.KeyChar <> "2" And e.KeyChar <> "3" And e.KeyChar <> "4" And e.KeyChar <> "5" And e.KeyChar <> "6" And e.KeyChar <> "7" And e.KeyChar <> "8" And e.KeyChar <> "9" _
-       And e.KeyChar <> "." And e.KeyChar <> Microsoft.VisualBasic.ChrW(Keys.Back) Then e.KeyChar = ChrW(0)
+       And e.KeyChar <> "." And e.KeyChar <> Microsoft.VisualBasic.ChrW(Keys.Back) Then e.KeyChar = ControlChars.NullChar
         ' When the whole text is selected the box is emptied first, so typing replaces the amount.
         ' This runs after the filter, so even a refused key clears a fully selected box.
         If sender.selectionlength = sender.text.length Then
@@ -840,10 +840,10 @@ Public Class FRMPOS104
         End If
         If e.KeyChar <> Microsoft.VisualBasic.ChrW(Keys.Back) Then
             If InStr(1, sender.Text, ".", CompareMethod.Text) > 0 Then
-                If e.KeyChar = "." Then e.KeyChar = ChrW(0)
+                If e.KeyChar = "." Then e.KeyChar = ControlChars.NullChar
                 ' This is the same two-decimal rule as the keypad. It counts on the text before
                 ' the key and on the caret sitting at the end.
-                If Len(sender.Text) > InStr(1, sender.Text, ".", CompareMethod.Text) + 1 Then e.KeyChar = ChrW(0)
+                If Len(sender.Text) > InStr(1, sender.Text, ".", CompareMethod.Text) + 1 Then e.KeyChar = ControlChars.NullChar
             End If
         End If
     End Sub

@@ -18,11 +18,11 @@ Public Class FRMPOS108
         Me.Dispose()
     End Sub
     ''' <summary>
-    ''' KeyPreview is set in the designer, so the form sees Enter (key code 13) before the focused
+    ''' KeyPreview is set in the designer, so the form sees Enter before the focused
     ''' button and turns it into a Tab.
     ''' </summary>
     Private Sub FRMPOS108_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             SendKeys.Send("{TAB}")
         End If
     End Sub
