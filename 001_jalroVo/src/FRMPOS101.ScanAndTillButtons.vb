@@ -205,21 +205,21 @@ Partial Public Class FRMPOS101
 				' The entered price is taken as VAT-inclusive or exclusive per sVATIndicator, e.g.
 				' 115.00 at 15% gives 100.00 excl.
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
-					dNettSellIncl = CDbl(Format(CDbl(dSellPrice), "0.00"))
-					dNettSellExcl = CDbl(Format(CDbl(dNettSellIncl / (1 + (dTaxPerct / 100))), "0.00"))
+					dNettSellIncl = CDbl(Format(dSellPrice, "0.00"))
+					dNettSellExcl = CDbl(Format(dNettSellIncl / (1 + (dTaxPerct / 100)), "0.00"))
 				Else
-					dNettSellExcl = CDbl(Format(CDbl(dSellPrice), "0.00"))
-					dNettSellIncl = CDbl(Format(CDbl(dNettSellExcl * (1 + (dTaxPerct / 100))), "0.00"))
+					dNettSellExcl = CDbl(Format(dSellPrice, "0.00"))
+					dNettSellIncl = CDbl(Format(dNettSellExcl * (1 + (dTaxPerct / 100)), "0.00"))
 				End If
 
 				' Cost is set so the margin equals the minimum GP exactly, e.g. 100.00 excl at 30%
 				' gives cost 70.00.
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
-					dCostIncl = CDbl(Format(CDbl(dNettSellIncl * (1 - dNonStockMinGP / 100)), "0.00"))
-					dCostExcl = CDbl(Format(CDbl(dCostIncl / (1 + dTaxPerct / 100)), "0.00"))
+					dCostIncl = CDbl(Format(dNettSellIncl * (1 - dNonStockMinGP / 100), "0.00"))
+					dCostExcl = CDbl(Format(dCostIncl / (1 + dTaxPerct / 100), "0.00"))
 				Else
-					dCostExcl = CDbl(Format(CDbl(dNettSellExcl * (1 - dNonStockMinGP / 100)), "0.00"))
-					dCostIncl = CDbl(Format(CDbl(dCostExcl * (1 + dTaxPerct / 100)), "0.00"))
+					dCostExcl = CDbl(Format(dNettSellExcl * (1 - dNonStockMinGP / 100), "0.00"))
+					dCostIncl = CDbl(Format(dCostExcl * (1 + dTaxPerct / 100), "0.00"))
 				End If
 
 				Dim dNonStockGP As Double
@@ -228,12 +228,12 @@ Partial Public Class FRMPOS101
 				' two-decimal rounding. The 0.2 added below absorbs that difference. The check is
 				' skipped when the cost calc is "A". dSellPrice is above zero here, so the divisor
 				' is non-zero.
-				dNonStockGP = CDbl(Format(CDbl(((dNettSellExcl - dCostExcl) / dNettSellExcl) * 100), "0.00"))
+				dNonStockGP = CDbl(Format(((dNettSellExcl - dCostExcl) / dNettSellExcl) * 100, "0.00"))
 
 				dNonStockGP = dNonStockGP + 0.2
 
 				If dNonStockMinGP > dNonStockGP And sNonStockCostCalc <> "A" Then
-					clsTopMostMessageBox.Show("GP % is less than the minimum specified GP % of " & Format(dNonStockMinGP, "0.00").ToString & " !!!", "ADD/EDIT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+					clsTopMostMessageBox.Show("GP % is less than the minimum specified GP % of " & Format(dNonStockMinGP, "0.00") & " !!!", "ADD/EDIT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 					Exit Sub
 				End If
 
@@ -260,19 +260,19 @@ Partial Public Class FRMPOS101
 				' Minimum GP is applied as a markup on cost, e.g. cost 10.00 at 25% gives a
 				' minimum sell of 12.50 excl.
 				dMinGPSellExcl = dCostExcl * (1 + dMinGPPerct / 100)
-				dMinGPSellExcl = CDbl(Format(CDbl(dMinGPSellExcl), "0.00"))
+				dMinGPSellExcl = CDbl(Format(dMinGPSellExcl, "0.00"))
 
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
 					' These nett values are recalculated again further down before the line is
 					' added.
-					dNettSellIncl = CDbl(Format(CDbl(dSellPrice - dDiscAmount), "0.00"))
-					dNettSellExcl = CDbl(Format(CDbl(dNettSellIncl / (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellIncl = CDbl(Format(dSellPrice - dDiscAmount, "0.00"))
+					dNettSellExcl = CDbl(Format(dNettSellIncl / (1 + dTaxPerct / 100), "0.00"))
 				Else
-					dNettSellExcl = CDbl(Format(CDbl(dSellPrice - dDiscAmount), "0.00"))
-					dNettSellIncl = CDbl(Format(CDbl(dNettSellExcl * (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellExcl = CDbl(Format(dSellPrice - dDiscAmount, "0.00"))
+					dNettSellIncl = CDbl(Format(dNettSellExcl * (1 + dTaxPerct / 100), "0.00"))
 				End If
 
-				If CDbl(Format(CDbl(dNettSellExcl), "0.00")) < dMinGPSellExcl Then
+				If CDbl(Format(dNettSellExcl, "0.00")) < dMinGPSellExcl Then
 					clsTopMostMessageBox.Show("Item below minimum GP % !!! Please contact the system administrator !!!", "STOCK ITEM : " & sStkCode & " - " & sStkDescr, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
 					Exit Sub
 				End If
@@ -302,7 +302,7 @@ Partial Public Class FRMPOS101
 			If bScaleItem = True Then
 				Dim dSaveDiscAmount As Double
 				dSaveDiscAmount = dDiscAmount
-				dDiscAmount = CDbl(Format(CDbl(dDiscAmount * dQty), "0.00"))
+				dDiscAmount = CDbl(Format(dDiscAmount * dQty, "0.00"))
 				dAddTotal = dScalePriceTot - dDiscAmount
 
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
@@ -319,25 +319,25 @@ Partial Public Class FRMPOS101
 				dAddVAT = CDec(Format(dAddVAT, "0.00"))
 
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
-					dNettSellIncl = CDbl(Format(CDbl(dSellPrice - dSaveDiscAmount), "0.00"))
-					dNettSellExcl = CDbl(Format(CDbl(dNettSellIncl / (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellIncl = CDbl(Format(dSellPrice - dSaveDiscAmount, "0.00"))
+					dNettSellExcl = CDbl(Format(dNettSellIncl / (1 + dTaxPerct / 100), "0.00"))
 				Else
-					dNettSellExcl = CDbl(Format(CDbl(dSellPrice - dSaveDiscAmount), "0.00"))
-					dNettSellIncl = CDbl(Format(CDbl(dNettSellExcl * (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellExcl = CDbl(Format(dSellPrice - dSaveDiscAmount, "0.00"))
+					dNettSellIncl = CDbl(Format(dNettSellExcl * (1 + dTaxPerct / 100), "0.00"))
 				End If
 
 			Else
 				dAddTotal = dSellPrice
 				dAddTotal = dAddQty * (dSellPrice - dDiscAmount)
-				dAddTotal = CDbl(Format(CDbl(dAddTotal), "0.00"))
+				dAddTotal = CDbl(Format(dAddTotal, "0.00"))
 
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
 					' VAT is taken from the rounded line total rather than per unit, so it agrees
 					' with the line amount.
-					Dim dVATTot As Double = CDbl(Format(CDbl((dSellPrice - dDiscAmount) * dQty), "0.00"))
+					Dim dVATTot As Double = CDbl(Format((dSellPrice - dDiscAmount) * dQty, "0.00"))
 					dAddVAT = CDec(dVATTot / (100 + dTaxPerct) * dTaxPerct)
 				ElseIf POSTrans.sVATIndicator = "E" Then 'VAT Exclusive
-					Dim dVATTot As Double = CDbl(Format(CDbl((dSellPrice - dDiscAmount) * dQty), "0.00"))
+					Dim dVATTot As Double = CDbl(Format((dSellPrice - dDiscAmount) * dQty, "0.00"))
 					dAddVAT = CDec(dVATTot * (dTaxPerct / 100))
 				Else
 					dAddVAT = CDec(0)
@@ -346,11 +346,11 @@ Partial Public Class FRMPOS101
 				dAddVAT = CDec(Format(dAddVAT, "0.00"))
 
 				If POSTrans.sVATIndicator = "I" Then ' VAT inclusive
-					dNettSellIncl = CDbl(Format(CDbl(dSellPrice - dDiscAmount), "0.00"))
-					dNettSellExcl = CDbl(Format(CDbl(dNettSellIncl / (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellIncl = CDbl(Format(dSellPrice - dDiscAmount, "0.00"))
+					dNettSellExcl = CDbl(Format(dNettSellIncl / (1 + dTaxPerct / 100), "0.00"))
 				Else
-					dNettSellExcl = CDbl(Format(CDbl(dSellPrice - dDiscAmount), "0.00"))
-					dNettSellIncl = CDbl(Format(CDbl(dNettSellExcl * (1 + dTaxPerct / 100)), "0.00"))
+					dNettSellExcl = CDbl(Format(dSellPrice - dDiscAmount, "0.00"))
+					dNettSellIncl = CDbl(Format(dNettSellExcl * (1 + dTaxPerct / 100), "0.00"))
 				End If
 
 			End If
