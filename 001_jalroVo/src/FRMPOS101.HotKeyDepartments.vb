@@ -482,11 +482,9 @@ Partial Public Class FRMPOS101
 
             If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
 
-            Dim msg As DialogResult
             ' The message shows only the exception text, so a bad colour value, a failed query and
             ' a lost connection all look alike to the user.
-            msg = MessageBox.Show("Error: " & ex.Message)
-            msg.ToString()
+            MessageBox.Show("Error: " & ex.Message)
 
             ' Closing the form here ends the screen. Control then leaves the function without a
             ' return statement, so the caller receives False.
