@@ -208,7 +208,7 @@ Partial Public Class FRMPOS112
 
         Catch ex As Exception
             If myDataReader IsNot Nothing AndAlso Not myDataReader.IsClosed Then myDataReader.Close()
-            MessageBox.Show("Error: " & ex.Message).ToString()
+            MessageBox.Show("Error: " & ex.Message)
             Me.Close()
         End Try
 
@@ -273,7 +273,7 @@ Partial Public Class FRMPOS112
             btnTable = sender
 
         Catch ex As Exception
-            MessageBox.Show("Error: " & ex.Message).ToString()
+            MessageBox.Show("Error: " & ex.Message)
             Me.Close()
         End Try
 
@@ -436,7 +436,7 @@ Partial Public Class FRMPOS112
             End Select
 
         Catch ex As Exception
-            MessageBox.Show("Error: " & ex.Message).ToString()
+            MessageBox.Show("Error: " & ex.Message)
             Me.Close()
         End Try
 

@@ -109,7 +109,7 @@ Partial Public Class FRMPOS112
         Catch ex As Exception
             If mySQLdtRead IsNot Nothing AndAlso Not mySQLdtRead.IsClosed Then mySQLdtRead.Close()
             TableConn.Close()
-            MessageBox.Show("Error: " & ex.Message).ToString()
+            MessageBox.Show("Error: " & ex.Message)
             Me.Close()
             Exit Function
         End Try
