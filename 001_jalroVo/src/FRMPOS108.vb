@@ -77,7 +77,7 @@ Public Class FRMPOS108
         ' of matched rows placed.
         Dim iButton As Integer          '...next product button to fill
         ' Starts False and within one call is only ever set to True, never cleared.
-        Dim bgoodone As Boolean
+        Dim bAnyGrouping As Boolean
         Dim sBarcode As String         '...includes barcodes or alternate descriptions
 
         ' Cleared before the scan so that it ends True only if at least one row matched. The close
@@ -96,20 +96,20 @@ Public Class FRMPOS108
                 iOrder = 0          '...reset load order counter
 
                 '...first time in, group criteria = any. Subsequent processing will progressively focus the criteria
-                If .sHKProductsParentLevel = "" And .sHKProductsParentPos = "" Then bgoodone = True
+                If .sHKProductsParentLevel = "" And .sHKProductsParentPos = "" Then bAnyGrouping = True
 
                 ' A row is shown only when all six tests pass. Columns as used here are 0
                 ' department, 1 stock code, 2 load order, 3 and 4 description rows, 5 price, 6
                 ' colour, 7 template line, 8 grouping, 9 level, 10 button type (barcode or
                 ' alternate description), 11 parent level and 12 parent position, so every row
-                ' needs at least 13 columns. The grouping test is waived while bgoodone is True.
+                ' needs at least 13 columns. The grouping test is waived while bAnyGrouping is True.
                 ' That happens only when both parent fields on FRMPOS101 are empty, and since
-                ' bgoodone is never cleared the waiver holds for every row of that pass. The
+                ' bAnyGrouping is never cleared the waiver holds for every row of that pass. The
                 ' parent columns must still compare equal to the parent fields, so top-level rows
                 ' need columns 11 and 12 to match the empty parent fields.
                 If .aHKProducts(i, 0) = sHKDept And
                     .aHKProducts(i, 7) = iTemplateLine And
-                    (.aHKProducts(i, 8) = .iHKProductsGrouping Or bgoodone = True) And
+                    (.aHKProducts(i, 8) = .iHKProductsGrouping Or bAnyGrouping = True) And
                     .aHKProducts(i, 11) = .sHKProductsParentLevel And
                     .aHKProducts(i, 12) = .sHKProductsParentPos And
                     .aHKProducts(i, 9) = .iHKProductsLevel Then
