@@ -79,7 +79,7 @@ Public Class FRMPOS104
             Exit Sub
         End If
 
-        Dim frmm As FRMPOS100
+        Dim oFRMPOS100 As FRMPOS100
         ' bActivate keeps the setup to one run per form instance.
         If bActivate = False Then
             bActivate = True
@@ -98,15 +98,15 @@ Public Class FRMPOS104
             End If
 
 
-            frmm = My.Forms.FRMPOS100
+            oFRMPOS100 = My.Forms.FRMPOS100
             lblHeader.Text = My.Forms.FRMPOS101.lblHeader.Text
 
-            If frmm.iSalesTrans = SalesTrans.DebCashSale Or frmm.iSalesTrans = SalesTrans.DebCashRet Or frmm.iSalesTrans = SalesTrans.DebPaym Then
+            If oFRMPOS100.iSalesTrans = SalesTrans.DebCashSale Or oFRMPOS100.iSalesTrans = SalesTrans.DebCashRet Or oFRMPOS100.iSalesTrans = SalesTrans.DebPaym Then
                 lblHeader.Text = lblHeader.Text
 
             End If
 
-            If frmm.iSalesTrans = SalesTrans.CashSale Or frmm.iSalesTrans = SalesTrans.DebCashSale Then
+            If oFRMPOS100.iSalesTrans = SalesTrans.CashSale Or oFRMPOS100.iSalesTrans = SalesTrans.DebCashSale Then
                 lblTotal.Text = "Total Due : "
                 lblTotalPaid.Text = "Total Receiving"
                 ' The gratuity can only be entered on sales, and only when
@@ -117,15 +117,15 @@ Public Class FRMPOS104
                     txtGratuity.Enabled = True
                     btnGratuity.Visible = True
                 End If
-                If frmm.iSalesTrans = SalesTrans.DebCashSale Then
+                If oFRMPOS100.iSalesTrans = SalesTrans.DebCashSale Then
                     txtHeadCount.Visible = True
                     txtHeadCount.Enabled = True
                     btnHeadCount.Visible = True
                 End If
-            ElseIf frmm.iSalesTrans = SalesTrans.CashRet Or frmm.iSalesTrans = SalesTrans.DebCashRet Then
+            ElseIf oFRMPOS100.iSalesTrans = SalesTrans.CashRet Or oFRMPOS100.iSalesTrans = SalesTrans.DebCashRet Then
                 lblTotal.Text = "Total Refund : "
                 lblTotalPaid.Text = "Total Refunding"
-            ElseIf frmm.iSalesTrans = SalesTrans.DebPaym Then
+            ElseIf oFRMPOS100.iSalesTrans = SalesTrans.DebPaym Then
                 ' An account payment has no total due. The label shows the debtor's balance
                 ' instead, and lblTotalDue is hidden and never filled.
                 lblTotalDue.Visible = False
@@ -135,13 +135,13 @@ Public Class FRMPOS104
                 lblTotalPaid.Text = "Total Receiving"
             End If
 
-            Select Case frmm.iSalesTrans
+            Select Case oFRMPOS100.iSalesTrans
                 Case SalesTrans.CashSale, SalesTrans.DebCashSale
                     lblTotalDue.Text = Format(My.Forms.FRMPOS101.dGrandTotal, "Currency")
                 Case SalesTrans.CashRet, SalesTrans.DebCashRet
                     lblTotalDue.Text = Format(My.Forms.FRMPOS101.dGrandTotal, "Currency")
             End Select
-            frmm = Nothing
+            oFRMPOS100 = Nothing
 
             ' The gratuity box is selected first when it is shown, and Exit Sub leaves it
             ' selected. Without it, the first payment slot is selected, and a visible head count
