@@ -15,31 +15,31 @@ Partial Public NotInheritable Class SalesJournal
     Public Section As String
 #End Region
 
-    Private Function SaveAdjustmentLines(trx As MySqlTransaction, stn As DataGridView, pts As TransactionKind) As Boolean
+    Private Function SaveAdjustmentLines(transaction As MySqlTransaction, grid As DataGridView, kind As TransactionKind) As Boolean
         Try
-            Dim qas As Integer
+            Dim rowIndex As Integer
             Dim typ As String = String.Empty
             Dim vat As String
             Dim tst As Double
-            _command.Transaction = trx
-            For qas = 0 To stn.RowCount - 1
-                Select Case pts
+            _command.Transaction = transaction
+            For rowIndex = 0 To grid.RowCount - 1
+                Select Case kind
                     Case TransactionKind.discount
                         typ = My.Resources.discount
                     Case TransactionKind.overcharge
                         typ = My.Resources.overcharge
                 End Select
-                If stn.Item("qgr", qas).Value = My.Resources.nil Then
+                If grid.Item("qgr", rowIndex).Value = My.Resources.nil Then
                     vat = My.Resources.e
                 Else
                     vat = My.Resources.i
                 End If
-                If stn.Item("qia", qas).Value = "None" Then
-                    tst = CDbl(stn.Item("qgq", qas).Value)
-                ElseIf stn.Item("qm", qas).Value = 0 Then
+                If grid.Item("qia", rowIndex).Value = "None" Then
+                    tst = CDbl(grid.Item("qgq", rowIndex).Value)
+                ElseIf grid.Item("qm", rowIndex).Value = 0 Then
                     tst = 0
                 Else
-                    tst = Format(stn.Item("qgq", qas).Value / stn.Item("qm", qas).Value * 100, My.Resources.pcn)
+                    tst = Format(grid.Item("qgq", rowIndex).Value / grid.Item("qm", rowIndex).Value * 100, My.Resources.pcn)
                 End If
 
                 _command = New MySqlCommand(My.Resources.caf + _saleNumber + My.Resources.opq + AccountCode +
@@ -47,37 +47,37 @@ Partial Public NotInheritable Class SalesJournal
                    My.Resources.opq + TerminalId +
                    My.Resources.opq + Format(BusinessDate, My.Resources.fjo) +
                    My.Resources.opq + Format(Now(), My.Resources.pjm) +
-                   My.Resources.opq + stn.Item("qe", qas).Value +
-                   My.Resources.opq + stn.Item("qgs", qas).Value +
-                    My.Resources.opq + stn.Item("qge", qas).Value +
-                     My.Resources.opr + stn.Item("qgu", qas).Value.ToString +
-                        My.Resources.ops + stn.Item("qgf", qas).Value.ToString +
-                    My.Resources.opt + stn.Item("qgg", qas).Value.ToString +
-                     My.Resources.ops + stn.Item("qh", qas).Value.ToString +
-                      My.Resources.ops + stn.Item("qm", qas).Value.ToString +
-                       My.Resources.ops + stn.Item("qgd", qas).Value.ToString +
-                      My.Resources.opt + stn.Item("qi", qas).Value.ToString +
-                       My.Resources.ops + stn.Item("qgh", qas).Value.ToString +
-                       My.Resources.ops + stn.Item("qgi", qas).Value.ToString +
-                      My.Resources.opu + DiscountMode + My.Resources.opq + stn.Item("qgn", qas).Value +
-                   My.Resources.opr + stn.Item("qgp", qas).Value.ToString() +
-                     My.Resources.ops + stn.Item("qaa", qas).Value.ToString() +
-                     My.Resources.opu + stn.Item("qgj", qas).Value +
+                   My.Resources.opq + grid.Item("qe", rowIndex).Value +
+                   My.Resources.opq + grid.Item("qgs", rowIndex).Value +
+                    My.Resources.opq + grid.Item("qge", rowIndex).Value +
+                     My.Resources.opr + grid.Item("qgu", rowIndex).Value.ToString +
+                        My.Resources.ops + grid.Item("qgf", rowIndex).Value.ToString +
+                    My.Resources.opt + grid.Item("qgg", rowIndex).Value.ToString +
+                     My.Resources.ops + grid.Item("qh", rowIndex).Value.ToString +
+                      My.Resources.ops + grid.Item("qm", rowIndex).Value.ToString +
+                       My.Resources.ops + grid.Item("qgd", rowIndex).Value.ToString +
+                      My.Resources.opt + grid.Item("qi", rowIndex).Value.ToString +
+                       My.Resources.ops + grid.Item("qgh", rowIndex).Value.ToString +
+                       My.Resources.ops + grid.Item("qgi", rowIndex).Value.ToString +
+                      My.Resources.opu + DiscountMode + My.Resources.opq + grid.Item("qgn", rowIndex).Value +
+                   My.Resources.opr + grid.Item("qgp", rowIndex).Value.ToString() +
+                     My.Resources.ops + grid.Item("qaa", rowIndex).Value.ToString() +
+                     My.Resources.opu + grid.Item("qgj", rowIndex).Value +
                         My.Resources.opq + vat +
-                        My.Resources.opq + stn.Item("qgk", qas).Value.ToString() +
-                        My.Resources.opq + stn.Item("qgl", qas).Value.ToString() +
-                        My.Resources.opq + stn.Item("qgm", qas).Value.ToString() +
-                        My.Resources.opq + stn.Item("qgo", qas).Value +
-                        My.Resources.opq + stn.Item("qgt", qas).Value +
-                        My.Resources.opq + stn.Item("qa", qas).Value +
-                        My.Resources.opq + stn.Item("qb", qas).Value +
+                        My.Resources.opq + grid.Item("qgk", rowIndex).Value.ToString() +
+                        My.Resources.opq + grid.Item("qgl", rowIndex).Value.ToString() +
+                        My.Resources.opq + grid.Item("qgm", rowIndex).Value.ToString() +
+                        My.Resources.opq + grid.Item("qgo", rowIndex).Value +
+                        My.Resources.opq + grid.Item("qgt", rowIndex).Value +
+                        My.Resources.opq + grid.Item("qa", rowIndex).Value +
+                        My.Resources.opq + grid.Item("qb", rowIndex).Value +
                         My.Resources.opq + _notes +
-                        My.Resources.opq + stn.Item("qgx", qas).Value +
-                        My.Resources.opq + stn.Item("qia", qas).Value +
+                        My.Resources.opq + grid.Item("qgx", rowIndex).Value +
+                        My.Resources.opq + grid.Item("qia", rowIndex).Value +
                         My.Resources.opr + tst.ToString(CultureInfo.InvariantCulture) +
-                       My.Resources.opu + stn.Item("qgy", qas).Value +
-                        My.Resources.opr + stn.Item("qgz", qas).Value.ToString() +
-                        My.Resources.ops + stn.Item("qha", qas).Value.ToString() +
+                       My.Resources.opu + grid.Item("qgy", rowIndex).Value +
+                        My.Resources.opr + grid.Item("qgz", rowIndex).Value.ToString() +
+                        My.Resources.ops + grid.Item("qha", rowIndex).Value.ToString() +
                         My.Resources.opv _
                         , _connection)
                 If _command.ExecuteNonQuery() = 0 Then TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure(My.Resources.f09, My.Resources.e09).Message, My.Resources.e09, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000) : Exit Function
@@ -92,12 +92,12 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function SaveAdjustmentHeader(trx As MySqlTransaction, tyd As TransactionKind) As Boolean
+    Private Function SaveAdjustmentHeader(transaction As MySqlTransaction, kind As TransactionKind) As Boolean
         Dim typ As String = String.Empty
         Dim amt As Double
         Dim gth As String = String.Empty
         Try
-            Select Case tyd
+            Select Case kind
                 Case TransactionKind.discount
                     typ = My.Resources.discount
                 Case TransactionKind.overcharge
@@ -105,7 +105,7 @@ Partial Public NotInheritable Class SalesJournal
             End Select
             amt = _amount - _discountAmount - ItemsTotal
             amt = Format(amt, My.Resources.pcn)
-            _command.Transaction = trx
+            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.cah & _saleNumber _
                     & My.Resources.opq & AccountCode _
                     & My.Resources.opq & typ _
@@ -157,9 +157,9 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function PostCustomerCharge(trx As MySqlTransaction) As Boolean
+    Private Function PostCustomerCharge(transaction As MySqlTransaction) As Boolean
         Try
-            _command.Transaction = trx
+            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.cai & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             PostCustomerCharge = True
@@ -171,9 +171,9 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function PostCustomerBalance(trx As MySqlTransaction) As Boolean
+    Private Function PostCustomerBalance(transaction As MySqlTransaction) As Boolean
         Try
-            _command.Transaction = trx
+            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.caj & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             PostCustomerBalance = True
@@ -185,9 +185,9 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function RemoveCodeEntry(trx As MySqlTransaction, cot As String) As Boolean
+    Private Function RemoveCodeEntry(transaction As MySqlTransaction, cot As String) As Boolean
         Try
-            _command.Transaction = trx
+            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.cak & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             RemoveCodeEntry = True
@@ -199,9 +199,9 @@ Partial Public NotInheritable Class SalesJournal
             End Try
         End Try
     End Function
-    Private Function InsertCodeEntry(trx As MySqlTransaction, cot As String) As Boolean
+    Private Function InsertCodeEntry(transaction As MySqlTransaction, cot As String) As Boolean
         Try
-            _command.Transaction = trx
+            _command.Transaction = transaction
             _command = New MySqlCommand(My.Resources.cal & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             InsertCodeEntry = True
