@@ -4,7 +4,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' <summary>
     ''' Opened only for the staff lookup, while _connection still has the header reader open.
     ''' </summary>
-    Private day As MySqlConnection
+    Private _staffConnection As MySqlConnection
 
     ''' <summary>
     ''' Fills every ByRef output from the branch header row and the related setting tables. Returns
@@ -85,12 +85,12 @@ Partial Public NotInheritable Class SalesJournal
                             ' A second connection is needed because _reader still holds
                             ' _connection for the header row, and Connector/NET allows only one
                             ' open data reader per connection.
-                            day = New MySqlConnection(AppConfig.ConnectionString)
-                            day.Open()
+                            _staffConnection = New MySqlConnection(AppConfig.ConnectionString)
+                            _staffConnection.Open()
                             ' Both userId and the configured security level must match. A staff
                             ' record at a different level fails the check just as a missing one
                             ' does.
-                            _command = New MySqlCommand("SELECT * FROM mystaffs WHERE RecordId = @RecordId AND SecurityLevel = @SecurityLevel LIMIT 0,1", day)
+                            _command = New MySqlCommand("SELECT * FROM mystaffs WHERE RecordId = @RecordId AND SecurityLevel = @SecurityLevel LIMIT 0,1", _staffConnection)
                             _command.Parameters.AddWithValue("@RecordId", userId)
                             _command.Parameters.AddWithValue("@SecurityLevel", staffSecurityLevel)
                             Dim staffReader = _command.ExecuteReader
@@ -99,7 +99,7 @@ Partial Public NotInheritable Class SalesJournal
                             If staffReader.HasRows = False Then
                                 TimedMessageBox.ShowTimedMessageBox("Alert", "No valid record of staff(s) with the ID of " & staffSecurityLevel, MessageBoxButtons.OK, MessageBoxIcon.Warning, 8000)
                                 staffReader.Close()
-                                day.Close()
+                                _staffConnection.Close()
                                 _reader.Close()
                                 _connection.Close()
                                 Return False
@@ -112,7 +112,7 @@ Partial Public NotInheritable Class SalesJournal
                                 End With
                             Loop
                             staffReader.Close()
-                            day.Close()
+                            _staffConnection.Close()
                         End If
                     End If
                     headerLine1 = .Item("Header1")
@@ -412,7 +412,7 @@ Partial Public NotInheritable Class SalesJournal
             Return True
 
         Catch ex As Exception
-            If day IsNot Nothing Then day.Close()
+            If _staffConnection IsNot Nothing Then _staffConnection.Close()
             CloseReaderAndConnection()
             ' The inner Try/Finally makes the error capture run even if showing the message box
             ' throws. When the message does show, Capture runs twice for the same exception. After
