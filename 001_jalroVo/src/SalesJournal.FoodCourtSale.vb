@@ -8,12 +8,12 @@ Imports jalroVo.AppErrorDiagnostics
 Imports jalroVo.AppTrace
 
 Partial Public NotInheritable Class SalesJournal
-    Private Function SaveSaleLines(ByVal tr As MySqlTransaction, ByVal dgw As DataGridView, ByVal ds As TransactionKind) As Boolean
+    Private Function SaveSaleLines(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView, ByVal kind As TransactionKind) As Boolean
         Try
             Dim itemType As String = String.Empty
-            _command.Transaction = tr
-            For rowIndex = 0 To dgw.RowCount - 1
-                Select Case ds
+            _command.Transaction = transaction
+            For rowIndex = 0 To grid.RowCount - 1
+                Select Case kind
                     Case TransactionKind.FOODITEMS
                         itemType = gi.ef.cad
                     Case TransactionKind.DRINKSITEMS
@@ -25,39 +25,39 @@ Partial Public NotInheritable Class SalesJournal
                 End Select
 
                 Dim lineStatus As String
-                If dgw(q.rj, rowIndex).Value = q.rk Then
+                If grid(q.rj, rowIndex).Value = q.rk Then
                     lineStatus = q.rl
                 Else
                     lineStatus = q.rm
                 End If
 
                 Dim discountPercent As Double
-                If dgw(q.rd, rowIndex).Value = q.rf Then
-                    discountPercent = dgw(q.re, rowIndex).Value
-                ElseIf dgw(q.rg, rowIndex).Value = 0 Then
+                If grid(q.rd, rowIndex).Value = q.rf Then
+                    discountPercent = grid(q.re, rowIndex).Value
+                ElseIf grid(q.rg, rowIndex).Value = 0 Then
                     discountPercent = 0
                 Else
-                    discountPercent = CDbl(Format((dgw(q.re, rowIndex).Value / dgw(q.rg, rowIndex).Value) * 100, "00.00"))
+                    discountPercent = CDbl(Format((grid(q.re, rowIndex).Value / grid(q.rg, rowIndex).Value) * 100, "00.00"))
                 End If
 
-                _command = New MySqlCommand(br.ahb + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + dgw(q.mi, rowIndex).Value + q.tr + dgw(q.ad, rowIndex).Value + q.tr + dgw(q.ah, rowIndex).Value + q.gn + dgw(q.ag, rowIndex).Value.ToString + q.gp + dgw(q.mj, rowIndex).Value.ToString + q.tw + dgw(q.bn, rowIndex).Value.ToString + q.gp + dgw(q.ev, rowIndex).Value.ToString + q.gp + dgw(q.rg, rowIndex).Value.ToString + q.gp + dgw(q.hu, rowIndex).Value.ToString + q.tw + dgw(q.mu, rowIndex).Value.ToString + q.gp + dgw(q.gi, rowIndex).Value.ToString + q.gp + dgw(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + dgw(q.aj, rowIndex).Value + q.gn + dgw(q.jg, rowIndex).Value.ToString + q.gp + dgw(q.ke, rowIndex).Value.ToString + q.go + dgw(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + dgw(q.oh, rowIndex).Value.ToString + q.tr + dgw(q.pe, rowIndex).Value.ToString + q.tr + dgw(q.ow, rowIndex).Value.ToString + q.tr + dgw(q.oy, rowIndex).Value + q.tr + dgw(q.ov, rowIndex).Value + q.tr + dgw(q.qg, rowIndex).Value + q.tr + dgw(q.oj, rowIndex).Value + q.tr + _notes + q.tr + dgw(q.mn, rowIndex).Value + q.tr + dgw(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + dgw(q.tg, rowIndex).Value + q.gn + dgw(q.vc, rowIndex).Value.ToString + q.gp + dgw(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
+                _command = New MySqlCommand(br.ahb + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + grid(q.mi, rowIndex).Value + q.tr + grid(q.ad, rowIndex).Value + q.tr + grid(q.ah, rowIndex).Value + q.gn + grid(q.ag, rowIndex).Value.ToString + q.gp + grid(q.mj, rowIndex).Value.ToString + q.tw + grid(q.bn, rowIndex).Value.ToString + q.gp + grid(q.ev, rowIndex).Value.ToString + q.gp + grid(q.rg, rowIndex).Value.ToString + q.gp + grid(q.hu, rowIndex).Value.ToString + q.tw + grid(q.mu, rowIndex).Value.ToString + q.gp + grid(q.gi, rowIndex).Value.ToString + q.gp + grid(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + grid(q.aj, rowIndex).Value + q.gn + grid(q.jg, rowIndex).Value.ToString + q.gp + grid(q.ke, rowIndex).Value.ToString + q.go + grid(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + grid(q.oh, rowIndex).Value.ToString + q.tr + grid(q.pe, rowIndex).Value.ToString + q.tr + grid(q.ow, rowIndex).Value.ToString + q.tr + grid(q.oy, rowIndex).Value + q.tr + grid(q.ov, rowIndex).Value + q.tr + grid(q.qg, rowIndex).Value + q.tr + grid(q.oj, rowIndex).Value + q.tr + _notes + q.tr + grid(q.mn, rowIndex).Value + q.tr + grid(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + grid(q.tg, rowIndex).Value + q.gn + grid(q.vc, rowIndex).Value.ToString + q.gp + grid(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
 
                 If _command.ExecuteNonQuery = 0 Then
                     TimedMessageBox.ShowTimedMessageBox(CaptureFailure("Saving Room Sales – DataGridView [PlayStationCharges]", "Insert Room Sales Records", "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8496).Message, "Insert Room Sales Records", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)
                     Return False
                 End If
 
-                ItemsTotal += CDbl(Format(dgw(q.bn, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
-                _serviceCharge += CDbl(Format(dgw(q.ev, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
-                TaxTotal += CDbl(Format(dgw(q.gi, rowIndex).Value * dgw(q.mj, rowIndex).Value, "00.00"))
-                If dgw(q.ke, rowIndex).Value = 0 Then
-                    RoundingTotal += dgw(q.ry, rowIndex).Value
+                ItemsTotal += CDbl(Format(grid(q.bn, rowIndex).Value * grid(q.mj, rowIndex).Value, "00.00"))
+                _serviceCharge += CDbl(Format(grid(q.ev, rowIndex).Value * grid(q.mj, rowIndex).Value, "00.00"))
+                TaxTotal += CDbl(Format(grid(q.gi, rowIndex).Value * grid(q.mj, rowIndex).Value, "00.00"))
+                If grid(q.ke, rowIndex).Value = 0 Then
+                    RoundingTotal += grid(q.ry, rowIndex).Value
                 End If
 
             Next
 
             SaveSaleLines = True
-            _itemCount = dgw.RowCount
+            _itemCount = grid.RowCount
 
         Catch ex As Exception
             Try
@@ -69,10 +69,10 @@ Partial Public NotInheritable Class SalesJournal
         End Try
     End Function
 
-    Private Function SaveSummary(ByVal tr As MySqlTransaction, ByVal ds As TransactionKind) As Boolean
+    Private Function SaveSummary(ByVal transaction As MySqlTransaction, ByVal kind As TransactionKind) As Boolean
         Try
             Dim itemType As String = String.Empty
-            Select Case ds
+            Select Case kind
                 Case TransactionKind.FOODITEMS
                     itemType = gi.ef.cad
                 Case TransactionKind.DRINKSITEMS
@@ -85,7 +85,7 @@ Partial Public NotInheritable Class SalesJournal
 
             Dim netTotal As Double = _amount - _discountAmount - ItemsTotal
             netTotal = CDbl(Format(netTotal, "00.00"))
-            _command.Transaction = tr
+            _command.Transaction = transaction
             _command = New MySqlCommand(br.agy & _saleNumber & q.tr & AccountCode & q.tr & itemType & q.tr & TerminalId & q.tr & Format(BusinessDate, "dd-MMM-yyyy") & q.tr & Format(Now, "dd-MMM-yyyy hh:mm:ss tt") & q.tr & AppConfig.SettingText17 & q.tr & AppConfig.SettingNumber01.ToString & q.tr & DiscountMode & q.tr & KeyValue & q.tr & [Operator] & q.tr & Header & q.tr & Footer & q.tr & Reference & q.tr & Comment & q.tr & Attachment & q.tr & Location2 & q.tr & Folder & q.tr & Department & q.tr & _barcode & q.gn & _itemCount.ToString & q.gp & _amount.ToString(CultureInfo.InvariantCulture) & q.gp & ItemsTotal.ToString(CultureInfo.InvariantCulture) & q.gp & _serviceCharge.ToString(CultureInfo.InvariantCulture) & q.tw & netTotal.ToString(CultureInfo.InvariantCulture) & q.gp & TaxTotal.ToString(CultureInfo.InvariantCulture) & q.gp & (BaseAmount + CardIn).ToString(CultureInfo.InvariantCulture) & q.gp & _discountAmount.ToString(CultureInfo.InvariantCulture) & q.gp & RoundingTotal.ToString(CultureInfo.InvariantCulture) & q.gp & (Limit - Offset).ToString(CultureInfo.InvariantCulture) & q.go & AppConfig.SettingText53 & q.tr & Approver & q.tr & Operator2 & q.tr & Creator & q.tr & Checker & q.tr & _remarkOne & q.tr & _remarkTwo & q.tr & _notes & q.ti, _connection)
 
             If _command.ExecuteNonQuery = 0 Then
@@ -104,13 +104,13 @@ Partial Public NotInheritable Class SalesJournal
         End Try
     End Function
 
-    Private Function SavePaymentLines(ByVal tr As MySqlTransaction, ByVal dgw As DataGridView, ByVal ds As TransactionKind) As Boolean
+    Private Function SavePaymentLines(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView, ByVal kind As TransactionKind) As Boolean
         Try
             Dim itemType As String = String.Empty
-            _command.Transaction = tr
+            _command.Transaction = transaction
 
-            For rowIndex = 0 To dgw.RowCount - 1
-                Select Case ds
+            For rowIndex = 0 To grid.RowCount - 1
+                Select Case kind
                     Case TransactionKind.FOODITEMS
                         itemType = gi.ef.cad
                     Case TransactionKind.DRINKSITEMS
@@ -122,22 +122,22 @@ Partial Public NotInheritable Class SalesJournal
                 End Select
 
                 Dim lineStatus As String
-                If dgw(q.rj, rowIndex).Value = q.rk Then
+                If grid(q.rj, rowIndex).Value = q.rk Then
                     lineStatus = q.rl
                 Else
                     lineStatus = q.rm
                 End If
 
                 Dim discountPercent As Double
-                If dgw(q.rd, rowIndex).Value = q.rf Then
-                    discountPercent = dgw(q.re, rowIndex).Value
-                ElseIf dgw(q.rg, rowIndex).Value = 0 Then
+                If grid(q.rd, rowIndex).Value = q.rf Then
+                    discountPercent = grid(q.re, rowIndex).Value
+                ElseIf grid(q.rg, rowIndex).Value = 0 Then
                     discountPercent = 0
                 Else
-                    discountPercent = CDbl(Format((dgw(q.re, rowIndex).Value / dgw(q.rg, rowIndex).Value) * 100, "00.00"))
+                    discountPercent = CDbl(Format((grid(q.re, rowIndex).Value / grid(q.rg, rowIndex).Value) * 100, "00.00"))
                 End If
 
-                _command = New MySqlCommand(br.ahc + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + dgw(q.mi, rowIndex).Value + q.tr + dgw(q.ad, rowIndex).Value + q.tr + dgw(q.ah, rowIndex).Value + q.gn + dgw(q.ag, rowIndex).Value.ToString + q.gp + dgw(q.mj, rowIndex).Value.ToString + q.tw + dgw(q.bn, rowIndex).Value.ToString + q.gp + dgw(q.ev, rowIndex).Value.ToString + q.gp + dgw(q.rg, rowIndex).Value.ToString + q.gp + dgw(q.hu, rowIndex).Value.ToString + q.tw + dgw(q.mu, rowIndex).Value.ToString + q.gp + dgw(q.gi, rowIndex).Value.ToString + q.gp + dgw(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + dgw(q.aj, rowIndex).Value + q.gn + dgw(q.jg, rowIndex).Value.ToString + q.gp + dgw(q.ke, rowIndex).Value.ToString + q.go + dgw(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + dgw(q.oh, rowIndex).Value.ToString + q.tr + dgw(q.pe, rowIndex).Value.ToString + q.tr + dgw(q.ow, rowIndex).Value.ToString + q.tr + dgw(q.oy, rowIndex).Value + q.tr + dgw(q.ov, rowIndex).Value + q.tr + dgw(q.qg, rowIndex).Value + q.tr + dgw(q.oj, rowIndex).Value + q.tr + _notes + q.tr + dgw(q.mn, rowIndex).Value + q.tr + dgw(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + dgw(q.tg, rowIndex).Value + q.gn + dgw(q.vc, rowIndex).Value.ToString + q.gp + dgw(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
+                _command = New MySqlCommand(br.ahc + _saleNumber + q.tr + AccountCode + q.tr + itemType + q.tr + TerminalId + q.tr + Format(BusinessDate, "dd-MMM-yyyy") + q.tr + Format(Now, "dd-MMM-yyyy hh:mm:ss tt") + q.tr + grid(q.mi, rowIndex).Value + q.tr + grid(q.ad, rowIndex).Value + q.tr + grid(q.ah, rowIndex).Value + q.gn + grid(q.ag, rowIndex).Value.ToString + q.gp + grid(q.mj, rowIndex).Value.ToString + q.tw + grid(q.bn, rowIndex).Value.ToString + q.gp + grid(q.ev, rowIndex).Value.ToString + q.gp + grid(q.rg, rowIndex).Value.ToString + q.gp + grid(q.hu, rowIndex).Value.ToString + q.tw + grid(q.mu, rowIndex).Value.ToString + q.gp + grid(q.gi, rowIndex).Value.ToString + q.gp + grid(q.ry, rowIndex).Value.ToString + q.go + DiscountMode + q.tr + grid(q.aj, rowIndex).Value + q.gn + grid(q.jg, rowIndex).Value.ToString + q.gp + grid(q.ke, rowIndex).Value.ToString + q.go + grid(q.md, rowIndex).Value + q.tr + lineStatus + q.tr + grid(q.oh, rowIndex).Value.ToString + q.tr + grid(q.pe, rowIndex).Value.ToString + q.tr + grid(q.ow, rowIndex).Value.ToString + q.tr + grid(q.oy, rowIndex).Value + q.tr + grid(q.ov, rowIndex).Value + q.tr + grid(q.qg, rowIndex).Value + q.tr + grid(q.oj, rowIndex).Value + q.tr + _notes + q.tr + grid(q.mn, rowIndex).Value + q.tr + grid(q.rd, rowIndex).Value + q.gn + discountPercent.ToString(CultureInfo.InvariantCulture) + q.go + grid(q.tg, rowIndex).Value + q.gn + grid(q.vc, rowIndex).Value.ToString + q.gp + grid(q.rh, rowIndex).Value.ToString + CallerInspector.us(-599104783), _connection)
 
                 If _command.ExecuteNonQuery = 0 Then
                     TimedMessageBox.ShowTimedMessageBox(CaptureFailure("Saving Room Sales – DataGridView [PlayStationCharges]", "Insert Room Sales Records", "Saving Room Sales – DataGridView [PlayStationCharges]", "", 8616).Message, "Insert Room Sales Records", MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)

@@ -264,10 +264,10 @@ Partial Public NotInheritable Class SalesJournal
 
 #Region "Process Promos"
 
-    Private Function SaveEntry(ByVal TillsToExport As MySqlTransaction, ByVal myPOSTSaleType As TransactionKind) As Boolean
+    Private Function SaveEntry(ByVal transaction As MySqlTransaction, ByVal kind As TransactionKind) As Boolean
 
         Try
-            Select Case myPOSTSaleType
+            Select Case kind
                 Case TransactionKind.PostCashOrCreditSale
                     _command = New MySqlCommand(CallerInspector.us(-599000106) & _amount.ToString(CultureInfo.InvariantCulture) & CallerInspector.us(-599055230) & DocumentType & CallerInspector.us(-599119509) & AppConfig.SettingNumber01.ToString & CallerInspector.us(-599039220), _connection)
 
@@ -288,7 +288,7 @@ Partial Public NotInheritable Class SalesJournal
 
             End Select
 
-            _command.Transaction = TillsToExport
+            _command.Transaction = transaction
 
             If _command.ExecuteNonQuery = 0 Then
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(CallerInspector.us(-599000546), CallerInspector.us(-599004740), CallerInspector.us(-599000343), CallerInspector.us(-599004355), 2636).Message, CallerInspector.us(-599004740), MessageBoxButtons.OK, MessageBoxIcon.Error, 8000.0F)

@@ -5,7 +5,7 @@ Partial Public NotInheritable Class SalesJournal
 
     Private _workConnection As MySqlConnection
 
-    Private Function ApplyDailyTotals(ByVal ts As MySqlTransaction) As Boolean
+    Private Function ApplyDailyTotals(ByVal transaction As MySqlTransaction) As Boolean
         Dim grossTotal As Double
         Dim lastId As String
         Dim netTotal As Double
@@ -19,7 +19,7 @@ Partial Public NotInheritable Class SalesJournal
         quantityTotal = 0
         lastId = String.Empty
         Try
-            _command.Transaction = ts
+            _command.Transaction = transaction
             _workConnection = New MySqlConnection(AppConfig.ConnectionString)
             _workConnection.Open()
             _command = New MySqlCommand(CallerInspector.us(-599229300) & AppConfig.SettingText01 & CallerInspector.us(-599229653), _workConnection)
@@ -124,7 +124,7 @@ Partial Public NotInheritable Class SalesJournal
         End Try
     End Function
 
-    Private Function ApplyGroupedTotals(ByVal ts As MySqlTransaction) As Boolean
+    Private Function ApplyGroupedTotals(ByVal transaction As MySqlTransaction) As Boolean
         Dim grossTotal As Double
         Dim lastKey, lastId As String
         Dim netTotal As Double
@@ -144,7 +144,7 @@ Partial Public NotInheritable Class SalesJournal
         Dim lastSubId As String = String.Empty
         Dim lastGroupId As String = String.Empty
         Try
-            _command.Transaction = ts
+            _command.Transaction = transaction
             _workConnection = New MySqlConnection(AppConfig.ConnectionString)
             _workConnection.Open()
             _command = New MySqlCommand(CallerInspector.us(-599230363) & AppConfig.SettingText01 & CallerInspector.us(-599230211), _workConnection)
