@@ -7,22 +7,19 @@ Partial Public NotInheritable Class SalesJournal
     ''' Posts one stock-ledger row for the given kind using the public fields set beforehand.
     ''' Returns True only after the insert reports at least one row.
     ''' </summary>
-    Private Function PostEntry(ByVal vtrans As MySqlTransaction, ByVal vSS As TransactionKind) As Boolean
+    Private Function PostEntry(ByVal vtrans As MySqlTransaction, ByVal kind As TransactionKind) As Boolean
 
         Dim MySign As Single
         Dim MyDescription As String = String.Empty
         Dim StockType As String = String.Empty
         Dim vOriginalAmount As Double = 0
-        Dim vMyStockType As TransactionKind
         Dim vNetAmount As Double
 
         Try
-            vMyStockType = vSS
-
             ' Deposits and outside purchases post negative; withdrawals and collections post
             ' positive. Any other kind leaves the sign at 0 and the type empty, so every amount
             ' below is written as 0.
-            Select Case vMyStockType
+            Select Case kind
                 Case TransactionKind.CashDeposit
                     MyDescription = "CASH DEPOSIT"
                     StockType = "D"
