@@ -7,7 +7,6 @@ Partial Public NotInheritable Class SalesJournal
     Private Function SaveGridEntries(ByVal transaction As MySqlTransaction, ByVal kind As TransactionKind, ByVal isFloatTill As Boolean, ByVal grid As DataGridView) As Boolean
         Try
             Dim multiplier As Single
-            Dim result As Boolean
             Dim entryType, description As String
             Dim rowIndex As Integer
             Dim balance As Double
@@ -96,8 +95,7 @@ Partial Public NotInheritable Class SalesJournal
                         firstRow = 0
                     End If
                 Next
-                result = True
-                Return result
+                Return True
             ElseIf isFloatTill = True Then
                 _command = New MySqlCommand(My.Resources.Resource.bx_INSERT_INTO_cashBalItems + DocumentType + My.Resources.Resource.cp_Comma7 + AccountCode + My.Resources.Resource.cp_Comma7 + _
                                                    entryType + My.Resources.Resource.cp_Comma7 + Format(BusinessDate, My.Resources.Resource.cz_DateTime) + My.Resources.Resource.cp_Comma7 + _
@@ -109,8 +107,7 @@ Partial Public NotInheritable Class SalesJournal
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.CaptureFailure(My.Resources.Resource.ec29_VerCol, My.Resources.Resource.ec83_AddNewCashBalItem, My.Resources.Resource.ec84_AddNewCashBalItem, My.Resources.Resource.cd77, 3800).Message, My.Resources.Resource.ec83_AddNewCashBalItem, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
                 Exit Function
             End If
-            result = True
-            Return result
+            Return True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, My.Resources.Resource.ec84_AddNewCashBalItem, My.Resources.Resource.cd77, 3809, String.Empty, String.Empty, String.Empty, -1, False).Message, My.Resources.Resource.ce12_Error + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
