@@ -269,12 +269,12 @@ Partial Public NotInheritable Class SalesJournal
                                  kind = TransactionKind.RefundAll Or kind = TransactionKind.Refund Or
                                  kind = TransactionKind.Withdraw Or kind = TransactionKind.ActivateUsb) Then
 
-                        Dim f1 As OverlayForm = AppContext.Current.CreateOverlayForm()
+                        Dim overlay As OverlayForm = AppContext.Current.CreateOverlayForm()
 
-                        f1._lastMessage = CStr(_reader("islockby"))
-                        f1._displayMode = 30
+                        overlay._lastMessage = CStr(_reader("islockby"))
+                        overlay._displayMode = 30
 
-                        f1.ShowDialog()
+                        overlay.ShowDialog()
 
                         If .Item("doverr") = "Y" Then
 
