@@ -11,7 +11,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' packageproducts. Returns True only after every row is done; each Exit Function returns
     ''' False, the Boolean default.
     ''' </summary>
-    Private Function SaveGridRows2(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView) As Boolean
+    Private Function IssueOrderStock(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView) As Boolean
         Dim rowIndex As Integer
         Dim productCode As String
         Dim quantity As Double
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class SalesJournal
 
             _lookupConnection.Close()
             ' Reached only when every grid row passed all its checks.
-            SaveGridRows2 = True
+            IssueOrderStock = True
 
         Catch ex As Exception
             If _lookupConnection IsNot Nothing Then _lookupConnection.Close()
@@ -282,7 +282,7 @@ Partial Public NotInheritable Class SalesJournal
 
             ApplyGridChanges = True
 
-            ' Counts every grid row, including rows that SaveGridRows2 skips for stock purposes.
+            ' Counts every grid row, including rows that IssueOrderStock skips for stock purposes.
             _itemCount = grid.RowCount
 
         Catch ex As Exception

@@ -528,9 +528,9 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
                 ' IncludeDetails controls both steps together. UpdateSaleRecord runs only after
-                ' SaveGridRows2 has succeeded.
+                ' IssueOrderStock has succeeded.
                 If Me.IncludeDetails Then
-                    If Me.SaveGridRows2(MySQLTrans, dgv) = False Then
+                    If Me.IssueOrderStock(MySQLTrans, dgv) = False Then
                         AppTransactionResources.Rollback(MySQLTrans)
                         AppTransactionResources.Rollback(MySQLTrans2)
                         AppTransactionResources.CloseConnection(Me._connection)
