@@ -160,7 +160,7 @@ Partial Public NotInheritable Class SalesJournal
 #End Region
 
 #Region "Journal Rows"
-    Private Function SaveGridRows2(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView, ByVal kind As TransactionKind) As Boolean
+    Private Function SaveJournalRows(ByVal transaction As MySqlTransaction, ByVal grid As DataGridView, ByVal kind As TransactionKind) As Boolean
         Dim rowIndex As Integer
         Dim transactionLabel As String = String.Empty
 
@@ -178,7 +178,7 @@ Partial Public NotInheritable Class SalesJournal
                     Exit Function
                 End If
             Next
-            SaveGridRows2 = True
+            SaveJournalRows = True
         Catch ex As Exception
             Try
                 TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.Capture(ex, CallerInspector.us(-599248266), CallerInspector.us(-599004355), 14545, String.Empty, String.Empty, String.Empty, -1L, False).Message, CallerInspector.us(-599108233) & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000.0F)

@@ -244,7 +244,7 @@ Partial Public NotInheritable Class SalesJournal
 
                 ' Nothing counts as empty here, so the step needs a non-empty BatchReference and a
                 ' TransferIn.
-                If (Me.BatchReference <> String.Empty And kind = TransactionKind.TransferIn) AndAlso Me.SaveGridRows2(MySQLTrans, dgv, kind) = False Then
+                If (Me.BatchReference <> String.Empty And kind = TransactionKind.TransferIn) AndAlso Me.SaveJournalRows(MySQLTrans, dgv, kind) = False Then
                     AppTransactionResources.Rollback(MySQLTrans)
                     AppTransactionResources.Rollback(MySQLTrans2)
                     AppTransactionResources.CloseConnection(Me._connection)
