@@ -17,15 +17,15 @@ Partial Public NotInheritable Class SalesJournal
 
         ' The context tracks the connections and transactions opened below. It is disposed in the
         ' outer Finally on every exit path, including each early Exit Function.
-        Dim ___ctx As New jalroVo.AppTransactionResources("cj", "cbhBackupSingleTransactionRecovery", 5896)
+        Dim resources As New jalroVo.AppTransactionResources("cj", "cbhBackupSingleTransactionRecovery", 5896)
         Try
         Try
-            _connection = ___ctx.TrackConnection(New MySqlConnection(AppConfig.ConnectionString))
-            ___ctx.OpenConnection(_connection)
+            _connection = resources.TrackConnection(New MySqlConnection(AppConfig.ConnectionString))
+            resources.OpenConnection(_connection)
             ' The second connection takes its connection string from SettingText28. It carries
-            ' ___tr2 and stays open until the replay has finished.
-            _secondaryConnection = ___ctx.TrackConnection(New MySqlConnection(AppConfig.SettingText28))
-            ___ctx.OpenConnection(_secondaryConnection)
+            ' secondaryTransaction and stays open until the replay has finished.
+            _secondaryConnection = resources.TrackConnection(New MySqlConnection(AppConfig.SettingText28))
+            resources.OpenConnection(_secondaryConnection)
 
             ' These statements run before any transaction begins. If one fails, for example for
             ' lack of privilege to set a global variable, control goes to the Catch with nothing
@@ -35,19 +35,19 @@ Partial Public NotInheritable Class SalesJournal
             _command = New MySqlCommand("set global net_write_timeout=10000000;", _secondaryConnection)
             _command.ExecuteNonQuery()
 
-            Dim ___tr1 As MySqlTransaction = ___ctx.TrackTransaction(_connection.BeginTransaction(), "cbhCash1")
-            Dim ___tr2 As MySqlTransaction = ___ctx.TrackTransaction(_secondaryConnection.BeginTransaction(), "cbhAudit1")
+            Dim mainTransaction As MySqlTransaction = resources.TrackTransaction(_connection.BeginTransaction(), "cbhCash1")
+            Dim secondaryTransaction As MySqlTransaction = resources.TrackTransaction(_secondaryConnection.BeginTransaction(), "cbhAudit1")
 
-            ' This runs on ___tr1, so any writes it makes there share ___tr1's commit or rollback.
-            SqlHelper.BackupTransit(_connection, AppConfig.SettingText01, "transit", ___tr1)
+            ' This runs on mainTransaction, so any writes it makes there share mainTransaction's commit or rollback.
+            SqlHelper.BackupTransit(_connection, AppConfig.SettingText01, "transit", mainTransaction)
 
             ' Each step through PostDailySummary follows one pattern. On False, both transactions
             ' are rolled back, both connections are closed, and the function returns False.
-            If Not LoadBatchId(___tr1) Then
-                ___ctx.Rollback(___tr1)
-                ___ctx.Rollback(___tr2)
-                ___ctx.CloseConnection(_connection)
-                ___ctx.CloseConnection(_secondaryConnection)
+            If Not LoadBatchId(mainTransaction) Then
+                resources.Rollback(mainTransaction)
+                resources.Rollback(secondaryTransaction)
+                resources.CloseConnection(_connection)
+                resources.CloseConnection(_secondaryConnection)
                 Exit Function
 
             Else
@@ -60,11 +60,11 @@ Partial Public NotInheritable Class SalesJournal
                 AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
-                If Not ExportDailyTotals(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ExportDailyTotals(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
 
 
@@ -75,13 +75,13 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                ' Steps given ___tr2 write through the secondary connection. A failure in any step
+                ' Steps given secondaryTransaction write through the secondary connection. A failure in any step
                 ' still rolls back both transactions.
-                If Not SaveGroupedTotals(___tr2) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SaveGroupedTotals(secondaryTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupHistoryTrail"
@@ -90,11 +90,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not ApplyDailyTotals(___tr2) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ApplyDailyTotals(secondaryTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupPosAudit"
@@ -103,11 +103,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not ApplyGroupedTotals(___tr2) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ApplyGroupedTotals(secondaryTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupMealSessions"
@@ -117,11 +117,11 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
 
-                If Not SaveDetailedTotals(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SaveDetailedTotals(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDepartments"
@@ -130,11 +130,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not PostDailyTotals(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not PostDailyTotals(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDiscounts"
@@ -144,11 +144,11 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
 
-                If Not SyncHeaderRecords(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncHeaderRecords(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupForeignCurrency"
@@ -158,12 +158,12 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
 
-                If Not SaveEntry(___tr1, TransactionKind.JournalTotals) Then
+                If Not SaveEntry(mainTransaction, TransactionKind.JournalTotals) Then
 
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
 
                 Else
@@ -178,12 +178,12 @@ Partial Public NotInheritable Class SalesJournal
                 ' ran.
                 If Status = "Yes" Then
 
-                    If Not SyncItemRecords(___tr1) Then
+                    If Not SyncItemRecords(mainTransaction) Then
 
-                        ___ctx.Rollback(___tr1)
-                        ___ctx.Rollback(___tr2)
-                        ___ctx.CloseConnection(_connection)
-                        ___ctx.CloseConnection(_secondaryConnection)
+                        resources.Rollback(mainTransaction)
+                        resources.Rollback(secondaryTransaction)
+                        resources.CloseConnection(_connection)
+                        resources.CloseConnection(_secondaryConnection)
                         Exit Function
 
                     End If
@@ -194,11 +194,11 @@ Partial Public NotInheritable Class SalesJournal
                 AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
-                If Not SyncSalesEntries(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncSalesEntries(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitPayments"
@@ -207,11 +207,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncPaymentEntries(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncPaymentEntries(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "transitReceipts"
@@ -220,11 +220,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncDiscountRecords(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncDiscountRecords(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
 
                     Exit Function
 
@@ -236,11 +236,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncTaxRecords(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncTaxRecords(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDepartmentTotals"
@@ -249,11 +249,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SaveDiscountTotals(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SaveDiscountTotals(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupDiscountTotals"
@@ -262,11 +262,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not EnsureDailyRecord(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not EnsureDailyRecord(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupPaymentTotals"
@@ -275,11 +275,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncCashDrawerRecords(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncCashDrawerRecords(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupVatTotals"
@@ -289,11 +289,11 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
 
-                If Not ValidateWeekday(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ValidateWeekday(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "backupProductTotals"
@@ -302,11 +302,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncRefundEntries(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncRefundEntries(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Logistical_Data"
@@ -315,11 +315,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not SyncWeeklySchedule(___tr2) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not SyncWeeklySchedule(secondaryTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Tax_tbl"
@@ -329,11 +329,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 ' The progress label is set after the If, so it is shown only when this step
                 ' succeeds.
-                If Not ApplyTransactionUpdate(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ApplyTransactionUpdate(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
 
                 End If
@@ -341,11 +341,11 @@ Partial Public NotInheritable Class SalesJournal
                 AppContext.Current.BackupProgressForm.cbhLastBackupTime.Text = Format(Now, "dd-MM-yyyy hh:mm:ss tt")
                 Application.DoEvents()
 
-                If Not ApplyLocalChanges(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not ApplyLocalChanges(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Local_Changes"
@@ -354,11 +354,11 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not PostDailySummary(___tr1) Then
-                    ___ctx.Rollback(___tr1)
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not PostDailySummary(mainTransaction) Then
+                    resources.Rollback(mainTransaction)
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
                 Else
                     AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Summary Tables"
@@ -367,10 +367,10 @@ Partial Public NotInheritable Class SalesJournal
 
                 End If
 
-                If Not AdjustStockLevels(___tr2) Then
-                    ___ctx.Rollback(___tr2)
-                    ___ctx.CloseConnection(_connection)
-                    ___ctx.CloseConnection(_secondaryConnection)
+                If Not AdjustStockLevels(secondaryTransaction) Then
+                    resources.Rollback(secondaryTransaction)
+                    resources.CloseConnection(_connection)
+                    resources.CloseConnection(_secondaryConnection)
                     Exit Function
 
                 End If
@@ -379,9 +379,9 @@ Partial Public NotInheritable Class SalesJournal
             End If
 
             ' Nothing is committed before this point, and it is reached only after every step has
-            ' returned True. ___tr1 is committed before ___tr2.
-            ___ctx.Commit(___tr1, "cbhCash1")
-            ___ctx.Commit(___tr2, "cbhAudit1")
+            ' returned True. mainTransaction is committed before secondaryTransaction.
+            resources.Commit(mainTransaction, "cbhCash1")
+            resources.Commit(secondaryTransaction, "cbhAudit1")
 
 
             AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Backup Files..."
@@ -390,7 +390,7 @@ Partial Public NotInheritable Class SalesJournal
 
             ' The primary connection is closed right after the commits. _secondaryConnection stays
             ' open for the replay.
-            ___ctx.CloseConnection(_connection)
+            resources.CloseConnection(_connection)
 
 
             AppContext.Current.BackupProgressForm.cbhLastBackupDate.Text = "Backup File..."
@@ -400,12 +400,12 @@ Partial Public NotInheritable Class SalesJournal
             ' Replay runs after both commits, so its failure cannot undo the posted data. The
             ' function still reports True on that path and skips the optional sync.
             If Not ReplayStockMovements() Then
-                ___ctx.CloseConnection(_secondaryConnection)
+                resources.CloseConnection(_secondaryConnection)
                 Execute = True
                 Exit Try
             End If
 
-            ___ctx.CloseConnection(_secondaryConnection)
+            resources.CloseConnection(_secondaryConnection)
             Execute = True
             ' Sync runs only when SettingText19 is "Yes" and SettingText22 is exactly "Sip" or
             ' "SiP". Under the default binary string comparison, other casings such as "SIP" do
@@ -414,14 +414,14 @@ Partial Public NotInheritable Class SalesJournal
                 ' Execute is already True here, so the result stays True whether or not sync
                 ' succeeds. Both branches close whichever connections are still open.
                 If Not RunSync() Then
-                    If _connection.State = ConnectionState.Open Then ___ctx.CloseConnection(_connection)
-                    If _auditConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_auditConnection)
-                    If _secondaryConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_secondaryConnection)
+                    If _connection.State = ConnectionState.Open Then resources.CloseConnection(_connection)
+                    If _auditConnection.State = ConnectionState.Open Then resources.CloseConnection(_auditConnection)
+                    If _secondaryConnection.State = ConnectionState.Open Then resources.CloseConnection(_secondaryConnection)
                     Exit Try
                 Else
-                    If _connection.State = ConnectionState.Open Then ___ctx.CloseConnection(_connection)
-                    If _auditConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_auditConnection)
-                    If _secondaryConnection.State = ConnectionState.Open Then ___ctx.CloseConnection(_secondaryConnection)
+                    If _connection.State = ConnectionState.Open Then resources.CloseConnection(_connection)
+                    If _auditConnection.State = ConnectionState.Open Then resources.CloseConnection(_auditConnection)
+                    If _secondaryConnection.State = ConnectionState.Open Then resources.CloseConnection(_secondaryConnection)
                 End If
             End If
             Execute = True
@@ -438,13 +438,13 @@ Partial Public NotInheritable Class SalesJournal
 
 
         End Try
-        Catch ___ex As Exception
+        Catch failure As Exception
             ' This is reached only if the inner error handling throws. The exception is recorded
             ' and rethrown, so no value is returned on that path.
-            ___ctx.RecordFailure(___ex)
+            resources.RecordFailure(failure)
             Throw
         Finally
-            ___ctx.Dispose()
+            resources.Dispose()
         End Try
         ' Execute holds whatever was set before leaving. It is False after a failed step or an
         ' exception raised before any assignment, and True once the commits are done.

@@ -7,7 +7,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' early Exit Function returns the default False, and each False path rolls back first.
     ''' </summary>
     Public Function SaveWithGridRows(ByVal grid As System.Windows.Forms.DataGridView, ByVal mode As OrderMode) As Boolean
-        Using bxContext As New AppTransactionResources("sSaveType", "P2Sale153", 9533)
+        Using resources As New AppTransactionResources("sSaveType", "P2Sale153", 9533)
             Try
                 Dim database As New PosDatabase
 
@@ -108,7 +108,7 @@ Partial Public NotInheritable Class SalesJournal
             Catch failure As Exception
                 ' Step failures are handled by the inner Catch. Only an exception escaping that
                 ' handler reaches here, and it is recorded and rethrown to the caller.
-                bxContext.RecordFailure(failure)
+                resources.RecordFailure(failure)
                 Throw
             End Try
         End Using
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class SalesJournal
     ''' (Tran2) gets the grid rows and, on Convert, item entries.
     ''' </summary>
     Public Function SaveAcrossConnections(ByVal grid As System.Windows.Forms.DataGridView, ByVal mode As OrderMode) As Boolean
-        Using bxContext As New AppTransactionResources("sSaveTypeTran", "P2Sale153", 9631)
+        Using resources As New AppTransactionResources("sSaveTypeTran", "P2Sale153", 9631)
             Try
                 Dim database As New PosDatabase
                 Dim result As Byte
@@ -290,7 +290,7 @@ Partial Public NotInheritable Class SalesJournal
                     End Try
                 End Try
             Catch failure As Exception
-                bxContext.RecordFailure(failure)
+                resources.RecordFailure(failure)
                 Throw
             End Try
         End Using
