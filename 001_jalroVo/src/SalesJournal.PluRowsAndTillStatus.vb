@@ -219,10 +219,10 @@ Partial Public NotInheritable Class SalesJournal
                     Dim substrdue, substrnub As String
                     substrdue = ""
                     substrnub = ""
-                    Dim directcommend, optionalcommend As Double
+                    Dim orderLinePrice, orderLineDeduction As Double
                     ' These keep the price and deduction that ProcessOrderLine returned, before
                     ' the first branch below replaces them with the plu record's values.
-                    directcommend = price : optionalcommend = deduction
+                    orderLinePrice = price : orderLineDeduction = deduction
                     ' Non-refundable and open items take price and deduction from the plu record;
                     ' other items keep the values from ProcessOrderLine and derive net and gross
                     ' prices from them.
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class SalesJournal
                     ' are placed into columns by position.
                     grid.Rows.Insert(rowCount - 1, rowCount, productCode, description, quantity, price, deduction, taxValue, taxMode, netAmount, taxAmount, minPrice, maxPrice, netPrice, grossPrice, costPrice, multiplier1, multiplier2, linkedValue1, linkedValue2, printerGroup, taxRate, kitchenText, openStatus, isOpenItem, _
                     subCode1, subCode2, barText, substrdue, modifierPrice1, modifierPrice2, pluId, substrnub, extraCode, categoryCode, orderNote, courseName, courseNumber, itemType, stockCode, stockQuantity, discountText, _
-                    directcommend, optionalcommend, printText, Left(ticketText, 60).Trim, "", 0, record("LinkPLU"), receiptText, weight, customGroup, _
+                    orderLinePrice, orderLineDeduction, printText, Left(ticketText, 60).Trim, "", 0, record("LinkPLU"), receiptText, weight, customGroup, _
                     uniqueId, defaultQuantity, remark, netPrice, grossPrice)
                     If (kind = TransactionKind.GetFoodCourtGrandTotalAddedTax Or kind = TransactionKind.GetFoodCourtSubTotalNoTax) Then
                         grid.Rows(rowCount - 1).DefaultCellStyle.BackColor = Color.Gold
