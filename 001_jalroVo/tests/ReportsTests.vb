@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports jalroVo
 
 ''' <summary>
-''' The back-office outlet and password forms (PriraVik) and the AppContext forms of issue 10, on a fresh scratch
+''' The back-office outlet and password forms (PriraVik) and the table grid ButtonGridForm that AppContext gives, on a fresh scratch
 ''' database t_reports loaded from db/schema.sql. Message boxes are answered OK and their texts kept in Boxes.
 ''' </summary>
 Public Class ReportsTests
