@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class MerchantForm : Inherits Form
     Public ReadOnly MerchantInput As New TextBox With {.Dock = DockStyle.Top}
     Public Sub New()

@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class RestrictionForm : Inherits Form
     Public ReadOnly MessageLabel As New Label With {.Dock = DockStyle.Fill}
     Public Sub New()
