@@ -255,20 +255,20 @@ Public NotInheritable Class RecordPickerForm
             Exit Sub
         End If
         Dim x As Integer
-        Dim goiditem As Boolean
-        Dim itemiddx As String = String.Empty
+        Dim anyTicked As Boolean
+        Dim firstUpdatedTick As String = String.Empty
 
         For x = 0 To ResultsGrid.RowCount - 1
             If ResultsGrid("sel", x).Value = 1 Or ResultsGrid("sel", x).Value = True Then
-                goiditem = True
+                anyTicked = True
 
-                If itemiddx = String.Empty Then
-                    itemiddx = ResultsGrid("dtdtUpdatedTick", x).Value
+                If firstUpdatedTick = String.Empty Then
+                    firstUpdatedTick = ResultsGrid("dtdtUpdatedTick", x).Value
                 End If
 
-                If CStr(itemiddx) <> ResultsGrid("dtdtUpdatedTick", x).Value Then
+                If CStr(firstUpdatedTick) <> ResultsGrid("dtdtUpdatedTick", x).Value Then
                     ResultsGrid("sel", x).Value = 0
-                    TimedMessageBox.ShowTimedMessageBox("'" + itemiddx + "' already Selected. 'Single Item Up Only' filterred.", "Item(s)" + ResultsGrid("dtitmName", x).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 0.0F)
+                    TimedMessageBox.ShowTimedMessageBox("'" + firstUpdatedTick + "' already Selected. 'Single Item Up Only' filterred.", "Item(s)" + ResultsGrid("dtitmName", x).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 0.0F)
                     ResultsGrid.Refresh()
                 End If
             Else
@@ -276,7 +276,7 @@ Public NotInheritable Class RecordPickerForm
             End If
         Next x
 
-        If goiditem = False Then
+        If anyTicked = False Then
             TimedMessageBox.ShowTimedMessageBox("No Items are Selected!", "sel", MessageBoxButtons.OK, MessageBoxIcon.Error, 0.0F)
             Exit Sub
         End If
