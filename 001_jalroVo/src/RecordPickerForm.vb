@@ -266,7 +266,7 @@ Public NotInheritable Class RecordPickerForm
                     firstUpdatedTick = ResultsGrid("dtdtUpdatedTick", x).Value
                 End If
 
-                If CStr(firstUpdatedTick) <> ResultsGrid("dtdtUpdatedTick", x).Value Then
+                If firstUpdatedTick <> ResultsGrid("dtdtUpdatedTick", x).Value Then
                     ResultsGrid("sel", x).Value = 0
                     TimedMessageBox.ShowTimedMessageBox("'" + firstUpdatedTick + "' already Selected. 'Single Item Up Only' filterred.", "Item(s)" + ResultsGrid("dtitmName", x).Value, MessageBoxButtons.OK, MessageBoxIcon.Error, 0.0F)
                     ResultsGrid.Refresh()
