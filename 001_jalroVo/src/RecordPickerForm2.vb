@@ -23,20 +23,20 @@ Partial Public NotInheritable Class RecordPickerForm2
 
     End Sub
 
-    Private Sub Form_Activated(ByVal ACTION As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Form_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         AppConfig.CurrentUser = AppContext.Current.SalesForm2()
     End Sub
 
 
-    Private Sub Form_FormClosed(ByVal ACTION As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         Me.Dispose()
         Exit Sub
 
     End Sub
 
-    Private Sub Form_KeyDown(ByVal ACTION As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.OemQuotes And e.Shift = False Then
             e.SuppressKeyPress = True
@@ -88,7 +88,7 @@ Partial Public NotInheritable Class RecordPickerForm2
     End Sub
 
 
-    Private Sub Form_Shown(ByVal ACTION As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         ' A failed load closes the dialog as soon as it is shown.
         If loadFailed = True Then Me.Close()
@@ -96,7 +96,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
     End Sub
 
-    Private Sub ExitButton_Click(ByVal ACTION As Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+    Private Sub ExitButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitButton.Click
 
         If ExitButton.Enabled = True Then Me.Close()
     End Sub
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class RecordPickerForm2
 
     End Sub
 
-    Private Sub ResultGrid_CellMouseDoubleClick(ByVal ACTION As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles ResultGrid.CellMouseDoubleClick
+    Private Sub ResultGrid_CellMouseDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles ResultGrid.CellMouseDoubleClick
 
         ' With no rows there is no current cell to read from.
         If ResultGrid.RowCount = 0 Then Exit Sub
