@@ -5,7 +5,7 @@ Imports MySql.Data.MySqlClient
 ''' and a dine-in order is opened for that table's id.
 ''' </summary>
 Public NotInheritable Class ProductSelectionForm
-    Private Const PayPalPaymentComplete As String = "{TAB}" ' Enter moves on, as in MenuForm
+    Private Const TabKey As String = "{TAB}" ' Enter moves on, as in MenuForm
 
     Public _exitAfterSelection As Boolean
     Public _isBusy As Boolean
@@ -35,7 +35,7 @@ Public NotInheritable Class ProductSelectionForm
         ' KeyPreview is set in the designer, so the form sees Enter before the focused button
         ' does.
         If e.KeyCode = Keys.Enter Then
-            SendKeys.Send(PayPalPaymentComplete)
+            SendKeys.Send(TabKey)
 
             Exit Sub
         End If
