@@ -55,7 +55,7 @@ Public NotInheritable Class ProductSelectionForm
 
     End Sub
 
-    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
+    Private Sub CloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
         Me.Close()
     End Sub
 
@@ -386,7 +386,7 @@ Public NotInheritable Class ProductSelectionForm
     ''' <summary>
     ''' A click records the pressed button as the selection.
     ''' </summary>
-    Private Sub b1_SaveOldColour(sender As Object, e As EventArgs) Handles MenuButton01.Click, MenuButton02.Click, MenuButton03.Click, MenuButton04.Click, MenuButton05.Click, MenuButton06.Click,
+    Private Sub MenuButton_Click(sender As Object, e As EventArgs) Handles MenuButton01.Click, MenuButton02.Click, MenuButton03.Click, MenuButton04.Click, MenuButton05.Click, MenuButton06.Click,
         MenuButton07.Click, MenuButton08.Click, MenuButton09.Click, MenuButton10.Click, MenuButton11.Click, MenuButton12.Click, MenuButton13.Click, MenuButton14.Click, MenuButton15.Click,
         MenuButton16.Click, MenuButton17.Click, MenuButton18.Click, MenuButton19.Click, MenuButton20.Click, MenuButton21.Click, MenuButton22.Click, MenuButton23.Click, MenuButton24.Click,
         MenuButton25.Click, MenuButton26.Click, MenuButton27.Click, MenuButton28.Click, MenuButton29.Click, MenuButton30.Click
@@ -404,7 +404,7 @@ Public NotInheritable Class ProductSelectionForm
     ''' <summary>
     ''' Puts back the colour saved when the button gained focus.
     ''' </summary>
-    Private Sub b1_lostfoucs(sender As Object, e As EventArgs) Handles MenuButton01.LostFocus, MenuButton02.LostFocus, MenuButton03.LostFocus, MenuButton04.LostFocus, MenuButton05.LostFocus,
+    Private Sub MenuButton_LostFocus(sender As Object, e As EventArgs) Handles MenuButton01.LostFocus, MenuButton02.LostFocus, MenuButton03.LostFocus, MenuButton04.LostFocus, MenuButton05.LostFocus,
         MenuButton06.LostFocus, MenuButton07.LostFocus, MenuButton08.LostFocus, MenuButton09.LostFocus, MenuButton10.LostFocus, MenuButton11.LostFocus, MenuButton12.LostFocus,
         MenuButton13.LostFocus, MenuButton14.LostFocus, MenuButton15.LostFocus, MenuButton16.LostFocus, MenuButton17.LostFocus, MenuButton18.LostFocus, MenuButton19.LostFocus,
         MenuButton20.LostFocus, MenuButton21.LostFocus, MenuButton22.LostFocus, MenuButton23.LostFocus, MenuButton24.LostFocus, MenuButton25.LostFocus, MenuButton26.LostFocus,
@@ -415,7 +415,7 @@ Public NotInheritable Class ProductSelectionForm
     ''' Saves the button's own colour before painting it orange. ConfirmButton_Click tests that
     ''' saved value, so the save must come before the repaint.
     ''' </summary>
-    Private Sub b1_gotfocus(sender As Object, e As EventArgs) Handles MenuButton01.GotFocus, MenuButton02.GotFocus, MenuButton03.GotFocus, MenuButton04.GotFocus, MenuButton05.GotFocus,
+    Private Sub MenuButton_GotFocus(sender As Object, e As EventArgs) Handles MenuButton01.GotFocus, MenuButton02.GotFocus, MenuButton03.GotFocus, MenuButton04.GotFocus, MenuButton05.GotFocus,
         MenuButton06.GotFocus, MenuButton07.GotFocus, MenuButton08.GotFocus, MenuButton09.GotFocus, MenuButton10.GotFocus, MenuButton11.GotFocus, MenuButton12.GotFocus,
         MenuButton13.GotFocus, MenuButton14.GotFocus, MenuButton15.GotFocus, MenuButton16.GotFocus, MenuButton17.GotFocus, MenuButton18.GotFocus, MenuButton19.GotFocus,
         MenuButton20.GotFocus, MenuButton21.GotFocus, MenuButton22.GotFocus, MenuButton23.GotFocus, MenuButton24.GotFocus, MenuButton25.GotFocus, MenuButton26.GotFocus,
