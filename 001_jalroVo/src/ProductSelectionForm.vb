@@ -70,7 +70,7 @@ Public NotInheritable Class ProductSelectionForm
 
         Try
 
-            Dim args As String = String.Empty
+            Dim tableId As String = String.Empty
             Dim name As String = String.Empty
 
             ' Cleared so that, after the loop, it holds the last button made visible, or Nothing
@@ -101,263 +101,263 @@ Public NotInheritable Class ProductSelectionForm
 
                     ' A NULL in tblCol1 or tblCol2 fails the conversion to String and lands in the
                     ' Catch, which closes the form.
-                    args = .Item("tblCol1")
+                    tableId = .Item("tblCol1")
                     name = .Item("tblCol2")
 
                     ' Tables that are busy do not use a slot. For example, if rows A, B and C come
                     ' back and B has an open order, A goes to MenuButton01 and C to MenuButton02.
-                    If IsProductAvailable(args) Then
+                    If IsProductAvailable(tableId) Then
                         Select Case objCount
                             Case 1
                                 ' A blank id still uses up a slot, but that slot's button stays
                                 ' hidden.
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton01.Visible = True
-                                    MenuButton01.Tag = args
+                                    MenuButton01.Tag = tableId
                                     MenuButton01.Text = name
                                     _selectedButton = MenuButton01
                                 End If
 
                             Case 2
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton02.Visible = True
-                                    MenuButton02.Tag = args
+                                    MenuButton02.Tag = tableId
                                     MenuButton02.Text = name
                                     _selectedButton = MenuButton02
                                 End If
 
                             Case 3
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton03.Visible = True
-                                    MenuButton03.Tag = args
+                                    MenuButton03.Tag = tableId
                                     MenuButton03.Text = name
                                     _selectedButton = MenuButton03
                                 End If
 
                             Case 4
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton04.Visible = True
-                                    MenuButton04.Tag = args
+                                    MenuButton04.Tag = tableId
                                     MenuButton04.Text = name
                                     _selectedButton = MenuButton04
                                 End If
 
                             Case 5
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton05.Visible = True
-                                    MenuButton05.Tag = args
+                                    MenuButton05.Tag = tableId
                                     MenuButton05.Text = name
                                     _selectedButton = MenuButton05
                                 End If
 
                             Case 6
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton06.Visible = True
-                                    MenuButton06.Tag = args
+                                    MenuButton06.Tag = tableId
                                     MenuButton06.Text = name
                                     _selectedButton = MenuButton06
                                 End If
 
                             Case 7
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton07.Visible = True
-                                    MenuButton07.Tag = args
+                                    MenuButton07.Tag = tableId
                                     MenuButton07.Text = name
                                     _selectedButton = MenuButton07
                                 End If
 
                             Case 8
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton08.Visible = True
-                                    MenuButton08.Tag = args
+                                    MenuButton08.Tag = tableId
                                     MenuButton08.Text = name
                                     _selectedButton = MenuButton08
                                 End If
 
                             Case 9
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton09.Visible = True
-                                    MenuButton09.Tag = args
+                                    MenuButton09.Tag = tableId
                                     MenuButton09.Text = name
                                     _selectedButton = MenuButton09
                                 End If
 
                             Case 10
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton10.Visible = True
-                                    MenuButton10.Tag = args
+                                    MenuButton10.Tag = tableId
                                     MenuButton10.Text = name
                                     _selectedButton = MenuButton10
                                 End If
 
                             Case 11
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton11.Visible = True
-                                    MenuButton11.Tag = args
+                                    MenuButton11.Tag = tableId
                                     MenuButton11.Text = name
                                     _selectedButton = MenuButton11
                                 End If
 
                             Case 12
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton12.Visible = True
-                                    MenuButton12.Tag = args
+                                    MenuButton12.Tag = tableId
                                     MenuButton12.Text = name
                                     _selectedButton = MenuButton12
                                 End If
 
                             Case 13
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton13.Visible = True
-                                    MenuButton13.Tag = args
+                                    MenuButton13.Tag = tableId
                                     MenuButton13.Text = name
                                     _selectedButton = MenuButton13
                                 End If
 
                             Case 14
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton14.Visible = True
-                                    MenuButton14.Tag = args
+                                    MenuButton14.Tag = tableId
                                     MenuButton14.Text = name
                                     _selectedButton = MenuButton14
                                 End If
 
                             Case 15
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton15.Visible = True
-                                    MenuButton15.Tag = args
+                                    MenuButton15.Tag = tableId
                                     MenuButton15.Text = name
                                     _selectedButton = MenuButton15
                                 End If
 
                             Case 16
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton16.Visible = True
-                                    MenuButton16.Tag = args
+                                    MenuButton16.Tag = tableId
                                     MenuButton16.Text = name
                                     _selectedButton = MenuButton16
                                 End If
 
                             Case 17
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton17.Visible = True
-                                    MenuButton17.Tag = args
+                                    MenuButton17.Tag = tableId
                                     MenuButton17.Text = name
                                     _selectedButton = MenuButton17
                                 End If
 
                             Case 18
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton18.Visible = True
-                                    MenuButton18.Tag = args
+                                    MenuButton18.Tag = tableId
                                     MenuButton18.Text = name
                                     _selectedButton = MenuButton18
                                 End If
 
                             Case 19
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton19.Visible = True
-                                    MenuButton19.Tag = args
+                                    MenuButton19.Tag = tableId
                                     MenuButton19.Text = name
                                     _selectedButton = MenuButton19
                                 End If
 
                             Case 20
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton20.Visible = True
-                                    MenuButton20.Tag = args
+                                    MenuButton20.Tag = tableId
                                     MenuButton20.Text = name
                                     _selectedButton = MenuButton20
                                 End If
 
                             Case 21
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton21.Visible = True
-                                    MenuButton21.Tag = args
+                                    MenuButton21.Tag = tableId
                                     MenuButton21.Text = name
                                     _selectedButton = MenuButton21
                                 End If
 
                             Case 22
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton22.Visible = True
-                                    MenuButton22.Tag = args
+                                    MenuButton22.Tag = tableId
                                     MenuButton22.Text = name
                                     _selectedButton = MenuButton22
                                 End If
 
                             Case 23
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton23.Visible = True
-                                    MenuButton23.Tag = args
+                                    MenuButton23.Tag = tableId
                                     MenuButton23.Text = name
                                     _selectedButton = MenuButton23
                                 End If
 
                             Case 24
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton24.Visible = True
-                                    MenuButton24.Tag = args
+                                    MenuButton24.Tag = tableId
                                     MenuButton24.Text = name
                                     _selectedButton = MenuButton24
                                 End If
 
                             Case 25
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton25.Visible = True
-                                    MenuButton25.Tag = args
+                                    MenuButton25.Tag = tableId
                                     MenuButton25.Text = name
                                     _selectedButton = MenuButton25
                                 End If
 
                             Case 26
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton26.Visible = True
-                                    MenuButton26.Tag = args
+                                    MenuButton26.Tag = tableId
                                     MenuButton26.Text = name
                                     _selectedButton = MenuButton26
                                 End If
 
                             Case 27
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton27.Visible = True
-                                    MenuButton27.Tag = args
+                                    MenuButton27.Tag = tableId
                                     MenuButton27.Text = name
                                     _selectedButton = MenuButton27
                                 End If
 
                             Case 28
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton28.Visible = True
-                                    MenuButton28.Tag = args
+                                    MenuButton28.Tag = tableId
                                     MenuButton28.Text = name
                                     _selectedButton = MenuButton28
                                 End If
 
                             Case 29
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton29.Visible = True
-                                    MenuButton29.Tag = args
+                                    MenuButton29.Tag = tableId
                                     MenuButton29.Text = name
                                     _selectedButton = MenuButton29
                                 End If
 
                             Case 30
-                                If args <> String.Empty Then
+                                If tableId <> String.Empty Then
                                     MenuButton30.Visible = True
-                                    MenuButton30.Tag = args
+                                    MenuButton30.Tag = tableId
                                     MenuButton30.Text = name
                                     _selectedButton = MenuButton30
                                 End If
 
                         End Select
 
-                        If args <> String.Empty Then
+                        If tableId <> String.Empty Then
                             _selectedButton.AccessibleDescription = name
                             ' Availability is checked a second time. If the table was taken after
                             ' the first check, the whole form closes rather than showing a stale
                             ' list.
-                            If IsProductAvailable(args) = False Then
+                            If IsProductAvailable(tableId) = False Then
                                 cButtonDataReader.Close()
                                 Me.Close()
                                 Exit Function
@@ -440,7 +440,7 @@ Public NotInheritable Class ProductSelectionForm
     ''' to it through tblCol3. An unknown id returns False because the return value is never set. On
     ''' an exception it shows the message, closes the form and returns False.
     ''' </summary>
-    Public Function IsProductAvailable(ByVal argsSupplied As String) As Boolean
+    Public Function IsProductAvailable(ByVal tableId As String) As Boolean
 
         Dim cButtonDataReader As MySqlDataReader
         Dim cButtonCommand As New MySqlCommand
@@ -455,7 +455,7 @@ Public NotInheritable Class ProductSelectionForm
             tillSettingsConn = New MySqlConnection(AppConfig.ConnectionString2)
             tillSettingsConn.Open()
             cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "TableMap" & " where tblCol1 = @tableId", tillSettingsConn)
-            cButtonCommand.Parameters.AddWithValue("@tableId", argsSupplied)
+            cButtonCommand.Parameters.AddWithValue("@tableId", tableId)
             cButtonDataReader = cButtonCommand.ExecuteReader()
 
             ' The table must exist in the map before its orders are looked at.
@@ -469,7 +469,7 @@ Public NotInheritable Class ProductSelectionForm
             If tableSettingsConnEstablished Then
 
                 cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "Orders" & " where tblCol3 = @tableId", tillSettingsConn)
-                cButtonCommand.Parameters.AddWithValue("@tableId", argsSupplied)
+                cButtonCommand.Parameters.AddWithValue("@tableId", tableId)
                 cButtonDataReader = cButtonCommand.ExecuteReader()
 
                 ' Any matching order row, whatever its state, marks the table as taken.
