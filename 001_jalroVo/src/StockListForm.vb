@@ -14,11 +14,11 @@ Public NotInheritable Class StockListForm
     Dim globflag As Boolean
     Private bs As New BindingSource
 
-    Private Sub vche_frm_txt_tilldate_valuechanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub StockListForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         AppConfig.ParentForm = AppContext.Current.GetActiveForm()
     End Sub
 
-    Private Sub vche_frm_Closing(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosed
+    Private Sub StockListForm_FormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosed
         ' The connection can still be open here if the load failed after opening it.
         If conn.State = ConnectionState.Open Then
             conn.Close()
@@ -26,7 +26,7 @@ Public NotInheritable Class StockListForm
         Me.Dispose()
     End Sub
 
-    Private Sub vche_frm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub StockListForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' The unshifted quote key is suppressed so it never reaches the focused control.
         If e.KeyCode = Keys.OemQuotes And e.Shift = False Then
             e.SuppressKeyPress = True
@@ -57,11 +57,11 @@ Public NotInheritable Class StockListForm
         End If
     End Sub
 
-    Private Sub vche_frm_txt_tilldate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub StockListForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
-    Private Sub vche_frm_txt_tilldate_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub StockListForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' globflag is set only when UpdateButtonState fails.
         If globflag = True Then
             Me.Close()
