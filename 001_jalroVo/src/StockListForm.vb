@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 Public NotInheritable Class StockListForm
     Dim mfirstload As Boolean = False
     Dim mbusy As Boolean
-    Dim vprinting As Boolean
+    Dim isSearching As Boolean
     Dim conn As New MySqlConnection
     Dim da As New MySqlDataAdapter
     Dim dt1 As New DataSet
@@ -43,7 +43,7 @@ Public NotInheritable Class StockListForm
                 SendKeys.Send("{TAB}")
             End If
             If e.KeyCode = Keys.F9 Then
-                vprint()
+                SearchByCode()
             End If
 
             If e.KeyCode = Keys.Escape Then
@@ -192,10 +192,10 @@ Public NotInheritable Class StockListForm
     Private Sub ItemsGrid_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ItemsGrid.Scroll
     End Sub
 
-    Private Sub vprint()
+    Private Sub SearchByCode()
         ' This flag stops a second F9 from starting a search while one is still running.
-        If vprinting = False Then
-            vprinting = True
+        If isSearching = False Then
+            isSearching = True
             Dim i As Integer = 0
             For i = 0 To ItemsGrid.RowCount - 1
                 ' The match is exact against the trimmed code, and the first hit wins. The search
@@ -204,11 +204,11 @@ Public NotInheritable Class StockListForm
                     ItemsGrid.CurrentCell = ItemsGrid.Item(1, i)
                     SearchBox.Text = String.Empty
                     ItemsGrid.Focus()
-                    vprinting = False
+                    isSearching = False
                     Exit Sub
                 End If
             Next
-            vprinting = False
+            isSearching = False
         End If
     End Sub
 
