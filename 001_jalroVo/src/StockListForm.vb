@@ -11,7 +11,7 @@ Public NotInheritable Class StockListForm
     Dim records As MySqlCommand = New MySqlCommand()
     Dim contime As Date
     Dim defmyid As Integer
-    Dim globflag As Boolean
+    Dim updateFailed As Boolean
     Private bs As New BindingSource
 
     Private Sub StockListForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
@@ -62,8 +62,8 @@ Public NotInheritable Class StockListForm
     End Sub
 
     Private Sub StockListForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        ' globflag is set only when UpdateButtonState fails.
-        If globflag = True Then
+        ' updateFailed is set only when UpdateButtonState fails.
+        If updateFailed = True Then
             Me.Close()
         End If
         ' This guard makes the load run only once per form instance.
@@ -176,7 +176,7 @@ Public NotInheritable Class StockListForm
 
         Catch ex As Exception
             Try
-                globflag = True
+                updateFailed = True
                 TimedMessageBox.ShowTimedMessageBox(AppErrorDiagnostics.Capture(ex, "UpdateButtonState", "StockListForm", 183, String.Empty, String.Empty, String.Empty, -1L, False).Message, "Error : " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
             Finally
                 AppErrorDiagnostics.Capture(ex, "UpdateButtonState", "StockListForm", 185, String.Empty, String.Empty, String.Empty, -1L, False)
