@@ -14,11 +14,11 @@ Public NotInheritable Class PriceEntryForm
     Private itmPrice As Double
     Private uomcode As String
     Private itmcost As Double
-    Private itmunncst As Double
-    Private dblTemp1 As Double
-    Private dblTemp2 As Double
-    Private dblTemp3 As Double
-    Private dblTemp4 As Double
+    Private avgCost As Double
+    Private priceLevel1 As Double
+    Private priceLevel2 As Double
+    Private priceLevel3 As Double
+    Private priceLevel4 As Double
     Private itmNetPrice As Double
     Private itmGrossPrice As Double
     Private itmMaxDisc As Double
@@ -257,13 +257,13 @@ Public NotInheritable Class PriceEntryForm
             Me.itmref2 = CStr(.ResultsGrid("RefCode2", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmqty = CDbl(.ResultsGrid("Qty", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmcost = CDbl(.ResultsGrid("UnitCost", .ResultsGrid.CurrentCell.RowIndex).Value)
-            Me.itmunncst = CDbl(.ResultsGrid("AvgCost", .ResultsGrid.CurrentCell.RowIndex).Value)
+            Me.avgCost = CDbl(.ResultsGrid("AvgCost", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmPrice = CDbl(.ResultsGrid("Price", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmMaxDisc = CDbl(.ResultsGrid("MaxDiscount", .ResultsGrid.CurrentCell.RowIndex).Value)
-            Me.dblTemp1 = CDbl(.ResultsGrid("PriceLevel1", .ResultsGrid.CurrentCell.RowIndex).Value)
-            Me.dblTemp2 = CDbl(.ResultsGrid("PriceLevel2", .ResultsGrid.CurrentCell.RowIndex).Value)
-            Me.dblTemp3 = CDbl(.ResultsGrid("PriceLevel3", .ResultsGrid.CurrentCell.RowIndex).Value)
-            Me.dblTemp4 = CDbl(.ResultsGrid("PriceLevel4", .ResultsGrid.CurrentCell.RowIndex).Value)
+            Me.priceLevel1 = CDbl(.ResultsGrid("PriceLevel1", .ResultsGrid.CurrentCell.RowIndex).Value)
+            Me.priceLevel2 = CDbl(.ResultsGrid("PriceLevel2", .ResultsGrid.CurrentCell.RowIndex).Value)
+            Me.priceLevel3 = CDbl(.ResultsGrid("PriceLevel3", .ResultsGrid.CurrentCell.RowIndex).Value)
+            Me.priceLevel4 = CDbl(.ResultsGrid("PriceLevel4", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmgstcode = CStr(.ResultsGrid("TaxCode", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.taxrte = CDbl(.ResultsGrid("TaxRate", .ResultsGrid.CurrentCell.RowIndex).Value)
             Me.itmnote = CStr(.ResultsGrid("Remark", .ResultsGrid.CurrentCell.RowIndex).Value)
