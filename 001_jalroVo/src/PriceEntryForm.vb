@@ -82,7 +82,7 @@ Public NotInheritable Class PriceEntryForm
     Private oldDiscAmount As Double
     Private rawAmount As Double
     Private enterValue As Double
-    Private boolTxnMthd As Boolean
+    Private isLineLoaded As Boolean
     Private valueChanged As Boolean
     Private priceChanged As Boolean
     Private intTemp1 As Integer
@@ -186,7 +186,7 @@ Public NotInheritable Class PriceEntryForm
     End Sub
 
     Private Sub focus_validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles PriceInput.Validating, DiscountInput.Validating, UnitPriceInput.Validating, TypeCombo.Validating
-        If Me.boolTxnMthd Then
+        If Me.isLineLoaded Then
             If sender.Name <> Me.TypeCombo.Name AndAlso Me.enterValue <> sender.Value Then
                 Me.valueChanged = False
                 Me.priceChanged = False
@@ -216,12 +216,12 @@ Public NotInheritable Class PriceEntryForm
 
     ''' <summary>
     ''' This overwrites quantity, price and discount from the inputs. It returns True whenever
-    ''' boolTxnMthd is set.
+    ''' isLineLoaded is set.
     ''' </summary>
     Private Function protectsetvalue(ByVal sender As Object) As Boolean
         Dim flg As Boolean
 
-        If Me.boolTxnMthd Then
+        If Me.isLineLoaded Then
             Me.itmqty = CDbl(Me.PriceInput.Text)
             Me.itmPrice = CDbl(Me.UnitPriceInput.Text)
             ' In this form "Incl" makes DiscountInput an amount per unit, and "Excl" makes it a
@@ -335,7 +335,7 @@ Public NotInheritable Class PriceEntryForm
         Dim flg As Boolean = True
         ' The Validating checks and protectsetvalue do nothing until this is set, so they stay off
         ' while the fields are filled.
-        Me.boolTxnMthd = True
+        Me.isLineLoaded = True
 
         ' This primes quantity, price and discount from the filled inputs.
         If Not protectsetvalue(Me.UnitPriceInput) Then Me.Close()
