@@ -10,6 +10,7 @@ using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
 using Microsoft.Win32.SafeHandles;
+using NativeIo = Galledex.NativeUpdater.NativeInstaller.NativeIo;
 
 namespace Galledex.NativeUpdater
 {
@@ -175,11 +176,10 @@ namespace Galledex.NativeUpdater
 
         private static SafeFileHandle Pin(string path, bool allowMissing)
         {
-            // 0x80 opens for reading attributes only, and 0x3 shares read and write. 0x3 as
-            // disposition opens only an existing entry. 0x02200000 adds backup semantics, which is
-            // needed to open a directory, and open-reparse-point, so a link is opened itself
-            // instead of being followed.
-            SafeFileHandle handle = CreateFile(path, 0x80, 0x3, IntPtr.Zero, 0x3, 0x02200000, IntPtr.Zero);
+            // The handle reads attributes only and shares read and write. OpenExisting opens only
+            // an existing entry. BackupSemantics is needed to open a directory, and ReparsePoint
+            // opens a link itself instead of following it.
+            SafeFileHandle handle = CreateFile(path, NativeIo.ReadAttributes, NativeIo.ShareReadWrite, IntPtr.Zero, NativeIo.OpenExisting, NativeIo.ReparsePoint | NativeIo.BackupSemantics, IntPtr.Zero);
             if (handle.IsInvalid)
             {
                 int error = Marshal.GetLastWin32Error(); handle.Dispose();
@@ -192,10 +192,10 @@ namespace Galledex.NativeUpdater
             // Failure reads the last Win32 error, so it is built before Dispose can overwrite that
             // error. The 8 is the size of AttributeTag: two uints. Class 9 is
             // FileAttributeTagInfo.
-            if (!GetFileInformationByHandleEx(handle, 9, out tag, 8)) { IOException f = Failure("Cannot inspect destination folder", path); handle.Dispose(); throw f; }
+            if (!GetFileInformationByHandleEx(handle, NativeIo.AttributeTagClass, out tag, 8)) { IOException f = Failure("Cannot inspect destination folder", path); handle.Dispose(); throw f; }
             // Only the directory bit may be set; the reparse bit 0x400 must be clear. A file, or a
             // directory that is a symlink or junction, is rejected.
-            if ((tag.Attributes & (0x10 | 0x400)) != 0x10) { handle.Dispose(); throw new IOException("Folder paths must contain only ordinary directories, without links or junctions: " + path); }
+            if ((tag.Attributes & (NativeIo.Directory | NativeIo.Reparse)) != NativeIo.Directory) { handle.Dispose(); throw new IOException("Folder paths must contain only ordinary directories, without links or junctions: " + path); }
             return handle;
         }
         private static IOException Failure(string message, string path) { return new IOException(message + ": " + path + ". " + new Win32Exception(Marshal.GetLastWin32Error()).Message); }

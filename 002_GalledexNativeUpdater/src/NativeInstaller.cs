@@ -33,7 +33,7 @@ namespace Galledex.NativeUpdater
             [MarshalAs(UnmanagedType.ByValTStr, SizeConst = 260)] public string ExeFile;
         }
 
-        private static class NativeIo
+        internal static class NativeIo
         {
             internal const uint ReadOnly = 0x00000001;
             internal const uint Directory = 0x00000010;
