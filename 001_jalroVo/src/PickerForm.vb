@@ -65,17 +65,17 @@ Public NotInheritable Class PickerForm
         Dim Waiter, UserID, FirstName, LastName, BackgroundColor, EmpNumber As String
         Dim ImageIndex, Layout As Integer
 
-        Dim CV As SalesForm2 = AppContext.Current.GetSalesForm()
+        Dim salesForm As SalesForm2 = AppContext.Current.GetSalesForm()
         ' RefreshPending starts False and turns True on the first matching row. Whether it is
         ' still False after the loop decides if the picker stays open.
-        CV.RefreshPending = False
+        salesForm.RefreshPending = False
         Dim UserCount As Single
         Dim ButtonCount As Integer
         Dim ShowAll As Boolean
 
         ' The loop walks every row in the first dimension of Grid. The second dimension must reach
         ' index 12, since columns 0 to 12 are read.
-        For UserCount = 0 To CV.Grid.GetUpperBound(0)
+        For UserCount = 0 To salesForm.Grid.GetUpperBound(0)
             'initialize
             UserID = String.Empty
             ' BackgroundColor and Layout are not reset here. They are only read after being
@@ -90,31 +90,31 @@ Public NotInheritable Class PickerForm
             ' StatusMessage, and it then waives the column 8 test. It is never reset inside the
             ' loop, but neither message changes during the loop, so the result is the same on
             ' every row.
-            If CV.ErrorMessage = String.Empty And CV.StatusMessage = String.Empty Then ShowAll = True
+            If salesForm.ErrorMessage = String.Empty And salesForm.StatusMessage = String.Empty Then ShowAll = True
             ' A row is listed only when column 0 equals SelectedTrnDate, column 7 equals
             ' SelectedAutoInc, column 9 equals PageSize, column 11 equals ErrorMessage, column 12
             ' equals StatusMessage, and column 8 equals RowCount unless ShowAll is set. And does
             ' not short-circuit, so all six columns are read on every row even after one test
             ' fails.
-            If CV.Grid(UserCount, 0) = SelectedTrnDate _
-                And CV.Grid(UserCount, 7) = SelectedAutoInc _
-                And (CV.Grid(UserCount, 8) = CV.RowCount Or ShowAll) _
-                And CV.Grid(UserCount, 11) = CV.ErrorMessage And CV.Grid(UserCount, 12) = CV.StatusMessage _
-                And CV.Grid(UserCount, 9) = CV.PageSize Then
-                UserID = CV.Grid(UserCount, 1)
-                FirstName = CV.Grid(UserCount, 3)
-                LastName = CV.Grid(UserCount, 4)
-                EmpNumber = CV.Grid(UserCount, 5)
-                BackgroundColor = CV.Grid(UserCount, 6)
-                Waiter = CV.Grid(UserCount, 10)
+            If salesForm.Grid(UserCount, 0) = SelectedTrnDate _
+                And salesForm.Grid(UserCount, 7) = SelectedAutoInc _
+                And (salesForm.Grid(UserCount, 8) = salesForm.RowCount Or ShowAll) _
+                And salesForm.Grid(UserCount, 11) = salesForm.ErrorMessage And salesForm.Grid(UserCount, 12) = salesForm.StatusMessage _
+                And salesForm.Grid(UserCount, 9) = salesForm.PageSize Then
+                UserID = salesForm.Grid(UserCount, 1)
+                FirstName = salesForm.Grid(UserCount, 3)
+                LastName = salesForm.Grid(UserCount, 4)
+                EmpNumber = salesForm.Grid(UserCount, 5)
+                BackgroundColor = salesForm.Grid(UserCount, 6)
+                Waiter = salesForm.Grid(UserCount, 10)
                 ' CInt throws on non-numeric text, so columns 8 and 2 must hold numbers in every
                 ' matching row.
-                Layout = CInt(CV.Grid(UserCount, 8))
-                ImageIndex = CInt(CV.Grid(UserCount, 2))
+                Layout = CInt(salesForm.Grid(UserCount, 8))
+                ImageIndex = CInt(salesForm.Grid(UserCount, 2))
 
                 ' Any matching row keeps the picker open, even one with an empty UserID that shows
                 ' no button.
-                CV.RefreshPending = True
+                salesForm.RefreshPending = True
                 ' The limit is tested before the count goes up, so slots 1 to 36 fill and the 37th
                 ' matching row ends the loop. Any later rows are dropped without notice.
                 ' RefreshPending has already been set by that 37th row.
@@ -542,10 +542,10 @@ Public NotInheritable Class PickerForm
         Next
         ' When no row matched, the picker closes itself from Shown, so an empty grid is never left
         ' on screen.
-        If CV.RefreshPending = False Then
+        If salesForm.RefreshPending = False Then
             Close()
         Else
-            CV = Nothing
+            salesForm = Nothing
         End If
     End Function
 
@@ -590,23 +590,23 @@ Public NotInheritable Class PickerForm
         ' AccessibleDescription the layout number and AccessibleName the Waiter value. These
         ' members are read late-bound from sender, so this handler relies on sender being one of
         ' the slot buttons.
-        Dim CV As SalesForm2 = AppContext.Current.GetSalesForm()
-        CV.RowCount = CInt(sender.AccessibleDescription)
+        Dim salesForm As SalesForm2 = AppContext.Current.GetSalesForm()
+        salesForm.RowCount = CInt(sender.AccessibleDescription)
         ' CByte accepts only 0 to 255. A layout outside that range throws OverflowException here,
         ' after RowCount has already been written.
-        CV.Mode = CByte(sender.AccessibleDescription)
+        salesForm.Mode = CByte(sender.AccessibleDescription)
         ' These writes feed the filter in LoadWaiters, which compares column 8 with RowCount,
         ' column 11 with ErrorMessage and column 12 with StatusMessage. After a pick, the next
         ' picker lists only rows whose column 8 equals the chosen layout, whose column 11 equals
         ' PageSize and whose column 12 equals the chosen Waiter value. ShowAll stays False unless
         ' PageSize and the Waiter value are both empty.
-        CV.ErrorMessage = CV.PageSize
-        CV.StatusMessage = sender.AccessibleName
-        CV.DefaultNote = sender.AccessibleName
-        CV.Mode2 = OrderMode.Waiter
+        salesForm.ErrorMessage = salesForm.PageSize
+        salesForm.StatusMessage = sender.AccessibleName
+        salesForm.DefaultNote = sender.AccessibleName
+        salesForm.Mode2 = OrderMode.Waiter
         ' Tag holds the UserID from column 1. It is only set on slots with a non-empty UserID, and
         ' only those slots are made visible and can be clicked.
-        CV.Category = sender.Tag
+        salesForm.Category = sender.Tag
         ' This path leaves RefreshPending True, as LoadWaiters set it, while the cancel button
         ' sets it False. That flag is what tells a pick from a cancel. If the form is shown with
         ' ShowDialog, Close with a DialogResult of None reports Cancel in both cases.
