@@ -69,13 +69,13 @@ Public NotInheritable Class PickerForm
         ' RefreshPending starts False and turns True on the first matching row. Whether it is
         ' still False after the loop decides if the picker stays open.
         salesForm.RefreshPending = False
-        Dim UserCount As Single
+        Dim rowIndex As Single
         Dim ButtonCount As Integer
         Dim ShowAll As Boolean
 
         ' The loop walks every row in the first dimension of Grid. The second dimension must reach
         ' index 12, since columns 0 to 12 are read.
-        For UserCount = 0 To salesForm.Grid.GetUpperBound(0)
+        For rowIndex = 0 To salesForm.Grid.GetUpperBound(0)
             'initialize
             UserID = String.Empty
             ' BackgroundColor and Layout are not reset here. They are only read after being
@@ -96,21 +96,21 @@ Public NotInheritable Class PickerForm
             ' equals StatusMessage, and column 8 equals RowCount unless ShowAll is set. And does
             ' not short-circuit, so all six columns are read on every row even after one test
             ' fails.
-            If salesForm.Grid(UserCount, 0) = SelectedTrnDate _
-                And salesForm.Grid(UserCount, 7) = SelectedAutoInc _
-                And (salesForm.Grid(UserCount, 8) = salesForm.RowCount Or ShowAll) _
-                And salesForm.Grid(UserCount, 11) = salesForm.ErrorMessage And salesForm.Grid(UserCount, 12) = salesForm.StatusMessage _
-                And salesForm.Grid(UserCount, 9) = salesForm.PageSize Then
-                UserID = salesForm.Grid(UserCount, 1)
-                FirstName = salesForm.Grid(UserCount, 3)
-                LastName = salesForm.Grid(UserCount, 4)
-                EmpNumber = salesForm.Grid(UserCount, 5)
-                BackgroundColor = salesForm.Grid(UserCount, 6)
-                Waiter = salesForm.Grid(UserCount, 10)
+            If salesForm.Grid(rowIndex, 0) = SelectedTrnDate _
+                And salesForm.Grid(rowIndex, 7) = SelectedAutoInc _
+                And (salesForm.Grid(rowIndex, 8) = salesForm.RowCount Or ShowAll) _
+                And salesForm.Grid(rowIndex, 11) = salesForm.ErrorMessage And salesForm.Grid(rowIndex, 12) = salesForm.StatusMessage _
+                And salesForm.Grid(rowIndex, 9) = salesForm.PageSize Then
+                UserID = salesForm.Grid(rowIndex, 1)
+                FirstName = salesForm.Grid(rowIndex, 3)
+                LastName = salesForm.Grid(rowIndex, 4)
+                EmpNumber = salesForm.Grid(rowIndex, 5)
+                BackgroundColor = salesForm.Grid(rowIndex, 6)
+                Waiter = salesForm.Grid(rowIndex, 10)
                 ' CInt throws on non-numeric text, so columns 8 and 2 must hold numbers in every
                 ' matching row.
-                Layout = CInt(salesForm.Grid(UserCount, 8))
-                ImageIndex = CInt(salesForm.Grid(UserCount, 2))
+                Layout = CInt(salesForm.Grid(rowIndex, 8))
+                ImageIndex = CInt(salesForm.Grid(rowIndex, 2))
 
                 ' Any matching row keeps the picker open, even one with an empty UserID that shows
                 ' no button.
