@@ -77,21 +77,21 @@ Public NotInheritable Class MenuForm
         Dim k As Single
         Dim slotNo As Integer
 
-        Dim myMod As SalesForm2 = AppContext.Current.SalesForm2
+        Dim salesForm As SalesForm2 = AppContext.Current.SalesForm2
 
         ' If Headers has no rows, the upper bound is -1 and the loop body never runs. Every slot
         ' then keeps its designer state, which is hidden with the text "~".
-        For k = 0 To myMod.Headers.GetUpperBound(0)
+        For k = 0 To salesForm.Headers.GetUpperBound(0)
 
             Btn = String.Empty
             Title1 = String.Empty
             Title2 = String.Empty
             PwrType = String.Empty
 
-            Btn = myMod.Headers(k, 0)
-            Title1 = myMod.Headers(k, 1)
-            Title2 = myMod.Headers(k, 2)
-            PwrType = myMod.Headers(k, 3)
+            Btn = salesForm.Headers(k, 0)
+            Title1 = salesForm.Headers(k, 1)
+            Title2 = salesForm.Headers(k, 2)
+            PwrType = salesForm.Headers(k, 3)
 
             ' The check comes before the increment, so the loop stops on the 37th row (k = 36).
             ' With 40 rows, rows 0 to 35 fill slots and rows 36 to 39 are ignored.
@@ -287,7 +287,7 @@ Public NotInheritable Class MenuForm
 
         Next
 
-        myMod = Nothing
+        salesForm = Nothing
     End Function
 
     ''' <summary>
@@ -297,7 +297,7 @@ Public NotInheritable Class MenuForm
     Private Sub AreaBtn_Click(sender As Object, e As EventArgs) Handles Slot00Button.Click, Slot01Button.Click, Slot02Button.Click, Slot03Button.Click, Slot04Button.Click, Slot05Button.Click, Slot06Button.Click, Slot07Button.Click, Slot08Button.Click, Slot09Button.Click, Slot10Button.Click, Slot11Button.Click, Slot12Button.Click, Slot13Button.Click, Slot14Button.Click, Slot15Button.Click, Slot16Button.Click, Slot17Button.Click, Slot18Button.Click, Slot19Button.Click, Slot20Button.Click, Slot21Button.Click, Slot22Button.Click, Slot23Button.Click, Slot24Button.Click, Slot25Button.Click, Slot26Button.Click, Slot27Button.Click, Slot28Button.Click, Slot29Button.Click, Slot30Button.Click, Slot31Button.Click, Slot32Button.Click, Slot33Button.Click, Slot34Button.Click, Slot35Button.Click
         Dim mcon As New MySqlConnection
         Dim myReader As MySqlDataReader
-        Dim myMod As SalesForm2
+        Dim salesForm As SalesForm2
         Dim mcmd As New MySqlCommand
 
         ' Cleared on every click, and later bound to @pwr.
@@ -370,16 +370,16 @@ Public NotInheritable Class MenuForm
         End If
 
 
-        myMod = AppContext.Current.SalesForm2
+        salesForm = AppContext.Current.SalesForm2
         ' The area code is Headers column 0. The area name is both title lines, with the newline
         ' between them.
-        myMod.Session.AreaCode = sender.Tag
-        myMod.Session.AreaName = sender.Text
+        salesForm.Session.AreaCode = sender.Tag
+        salesForm.Session.AreaName = sender.Text
         ' The sales screen label shows Headers column 3, which comes from AccessibleName rather
         ' than from the button text.
-        myMod.ToolButton21.Font = FontFactory.SetFont(Me, myMod.ToolButton21, "Microsoft Sans Serif", 11, FontStyle.Bold, GraphicsUnit.Point, 0) : myMod.ToolButton21.Text = "Area : " & sender.AccessibleName
+        salesForm.ToolButton21.Font = FontFactory.SetFont(Me, salesForm.ToolButton21, "Microsoft Sans Serif", 11, FontStyle.Bold, GraphicsUnit.Point, 0) : salesForm.ToolButton21.Text = "Area : " & sender.AccessibleName
 
-        myMod = Nothing
+        salesForm = Nothing
         ' Closing here raises FormClosed, which disposes the form.
         Me.Close()
 
