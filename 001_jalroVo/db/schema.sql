@@ -132,8 +132,6 @@ CREATE TABLE cafeteriaAvailableExceptionDayTable (centralCode VARCHAR(30) DEFAUL
 CREATE TABLE tbl_restuarant (id INT AUTO_INCREMENT, restuarant VARCHAR(100) DEFAULT '', restuarant_status VARCHAR(20) DEFAULT '', created_by VARCHAR(60) DEFAULT '', created_at DATETIME, PRIMARY KEY (id));
 CREATE TABLE tbl_user (id INT AUTO_INCREMENT, fname VARCHAR(60) DEFAULT '', mname VARCHAR(60) DEFAULT '', lname VARCHAR(60) DEFAULT '', password VARCHAR(100) DEFAULT '', is_password_change VARCHAR(10) DEFAULT 'false', modified_by VARCHAR(60) DEFAULT '', modified_at DATETIME, PRIMARY KEY (id));
 
--- (sections below this line are kept when the part above is regenerated)
-
 -- sales/journal family (PosDatabase, SalesJournal)
 -- Tables and columns of the plain SQL in SalesJournal*.vb that the server accepts as written (checked statement by
 -- statement). Left out: tables whose names are built at run time (typf_<site>, LoadGridRows/ReadRecordFields), the
