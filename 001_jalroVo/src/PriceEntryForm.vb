@@ -131,7 +131,7 @@ Public NotInheritable Class PriceEntryForm
         If e.KeyCode = Keys.Escape Then CancelButton_Click(Me.CancelButton, Nothing)
         ' Focusing OK first makes the field being left run its Validating handler before the
         ' commit.
-        If e.KeyCode = Keys.F11 Then Me.OkButton.Focus() : btnDATE_Click(Me.OkButton, Nothing)
+        If e.KeyCode = Keys.F11 Then Me.OkButton.Focus() : OkButton_Click(Me.OkButton, Nothing)
 
     End Sub
 
@@ -363,7 +363,7 @@ Public NotInheritable Class PriceEntryForm
         sender.SelectAll()
     End Sub
 
-    Private Sub btnDATE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
+    Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' Item codes that sort between these two strings take a shortcut. Descriptive fields are
         ' cleared and the line is written without the quantity, discount, cost and margin checks
         ' or the tax recalculation below.
