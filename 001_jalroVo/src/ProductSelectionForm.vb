@@ -446,7 +446,7 @@ Public NotInheritable Class ProductSelectionForm
         Dim cButtonCommand As New MySqlCommand
 
         Dim tillSettingsConn As New MySqlConnection
-        Dim tableSettingsConnEstablished As Boolean = False
+        Dim isInTableMap As Boolean = False
 
         Try
             ' Uses a second connection of its own. LoadAreaButtons calls this while its reader is
@@ -462,11 +462,11 @@ Public NotInheritable Class ProductSelectionForm
             If cButtonDataReader.HasRows Then
                 cButtonDataReader.Close()
                 IsProductAvailable = True
-                tableSettingsConnEstablished = True
+                isInTableMap = True
             End If
 
             cButtonDataReader.Close()
-            If tableSettingsConnEstablished Then
+            If isInTableMap Then
 
                 cButtonCommand = New MySqlCommand("select * from tbl" & AppContext.Current.Session.Session._saleNumber & "Orders" & " where tblCol3 = @tableId", tillSettingsConn)
                 cButtonCommand.Parameters.AddWithValue("@tableId", tableId)
