@@ -25,7 +25,4 @@ Public Module FontFactory
         Dim d = TryCast(o, IDisposable)
         If d IsNot Nothing Then d.Dispose()
     End Sub
-    Public Sub cmc(Of T)(o As T)
-        ReleaseObject(o)
-    End Sub
 End Module

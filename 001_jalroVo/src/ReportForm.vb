@@ -58,7 +58,7 @@ Partial Public NotInheritable Class ReportForm
         If disposing Then
             ' Runs only when disposing is True, never from a finalizer, where other managed
             ' objects may already have been collected.
-            FontFactory.cmc(Report)
+            FontFactory.ReleaseObject(Report)
         End If
         ' _components is Nothing when the designer created no components, so it is checked before
         ' use.

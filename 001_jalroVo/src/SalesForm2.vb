@@ -68,7 +68,7 @@ Partial Public NotInheritable Class SalesForm2
             ' Runs only on an explicit Dispose, not from the finalizer, because managed objects
             ' such as the report source may already be collected by then. It comes before the base
             ' call so the report is released while the form is still intact.
-            FontFactory.cmc(Of CrystalDecisions.CrystalReports.Engine.ReportDocument)(ReportSource)
+            FontFactory.ReleaseObject(Of CrystalDecisions.CrystalReports.Engine.ReportDocument)(ReportSource)
         End If
         ' _components is declared without a value, so it can still be Nothing here.
         If disposing AndAlso _components IsNot Nothing Then
