@@ -311,7 +311,7 @@ Partial Public Class ButtonGridForm
                         ' Only layouts whose name starts with "Text" are printed here. A failed
                         ' print closes the form.
                         If Microsoft.VisualBasic.Left(.SessionText177, 4) = "Text" Then
-                            If Not Service.aoi(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.SalesForm2().Session, AppContext.Current.SalesForm2().ResultsGrid) Then
+                            If Not Service.PrintReceipt(.SessionText177, rawPrinterName, .CurrentState, AppContext.Current.SalesForm2().Session, AppContext.Current.SalesForm2().ResultsGrid) Then
                                 Me.Close()
                                 Exit Sub
                             End If

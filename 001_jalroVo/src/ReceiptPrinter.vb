@@ -68,9 +68,6 @@ Public Class ReceiptPrinter
         status = Send(printerName, kind.ToString(), journal, grid)
         Return status
     End Function
-    Public Function aoi(printerKind As String, printerName As String, kind As TransactionKind, journal As SalesJournal, grid As DataGridView) As Boolean
-        Return Send(printerName, kind.ToString(), journal, grid)
-    End Function
     Public Function CustomOrderLoadedEx(printerKind As String, printerName As String, grid As DataGridView) As Boolean
         Return Send(printerName, printerKind, Nothing, grid)
     End Function
