@@ -6,7 +6,7 @@ Public NotInheritable Class SqlHelper
     End Sub
 
     ''' <summary>Escapes a value for SQL text; Nothing and DBNull give ifNull.</summary>
-    Public Shared Function cep(value As Object, Optional ifNull As String = "") As String
+    Public Shared Function EscapeSqlValue(value As Object, Optional ifNull As String = "") As String
         Return If(value Is Nothing OrElse IsDBNull(value), ifNull, MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value)))
     End Function
 
