@@ -3,7 +3,7 @@ Partial Public NotInheritable Class SalesForm2
 
     ''' <summary>
     ''' Shows one category button per row of the top-category query, in Cell order, and stores each
-    ''' row's codes in OrderSettings.dbm and dbn. It then fills Items and Footers from the province
+    ''' row's codes in OrderSettings.TopCategoryProvinces and TopCategoryCities. It then fills Items and Footers from the province
     ''' and city queries. Returns True when all readers finish or the first query has no rows.
     ''' Returns False after an error, by which time the screen has already been asked to close.
     ''' </summary>
@@ -28,7 +28,7 @@ Partial Public NotInheritable Class SalesForm2
             ' the statement valid for that clause to follow.
             dbReader = dbCommand.ExecuteReader
             ' With no top-category rows the method returns True at once. No button is shown and
-            ' dbm and dbn keep their old contents. The province and city queries are not run, so
+            ' TopCategoryProvinces and TopCategoryCities keep their old contents. The province and city queries are not run, so
             ' Items, Footers and ItemCounter are left as they were.
             If Not dbReader.HasRows Then
                 '---Currently No Sub Categories
@@ -57,18 +57,18 @@ Partial Public NotInheritable Class SalesForm2
                 '##################################################################
 
                 '---Load Top Level Cat Codes Into Array
-                OrderSettings.dbm(cellIndex - 1, 0) = CStr(dbReader.Item(My.Resources.STR_Cell))
-                ' Column 1 of dbm takes the province name, while dbn below takes the city in the
+                OrderSettings.TopCategoryProvinces(cellIndex - 1, 0) = CStr(dbReader.Item(My.Resources.STR_Cell))
+                ' Column 1 of TopCategoryProvinces takes the province name, while TopCategoryCities below takes the city in the
                 ' same position; Cell and CellID sit alongside in both.
-                OrderSettings.dbm(cellIndex - 1, 1) = CStr(dbReader.Item(My.Resources.STR_ProvinceName))
-                OrderSettings.dbm(cellIndex - 1, 2) = CStr(dbReader.Item(My.Resources.STR_CellID))
+                OrderSettings.TopCategoryProvinces(cellIndex - 1, 1) = CStr(dbReader.Item(My.Resources.STR_ProvinceName))
+                OrderSettings.TopCategoryProvinces(cellIndex - 1, 2) = CStr(dbReader.Item(My.Resources.STR_CellID))
 
                 ' Both arrays are written for every row before the empty-Cell test, so a row with
                 ' an empty Cell still uses a slot. CStr raises InvalidCastException on a database
                 ' null, which ends the whole load through the error handler.
-                OrderSettings.dbn(cellIndex - 1, 0) = CStr(dbReader.Item(My.Resources.STR_Cell))
-                OrderSettings.dbn(cellIndex - 1, 1) = CStr(dbReader.Item(My.Resources.STR_City))
-                OrderSettings.dbn(cellIndex - 1, 2) = CStr(dbReader.Item(My.Resources.STR_CellID))
+                OrderSettings.TopCategoryCities(cellIndex - 1, 0) = CStr(dbReader.Item(My.Resources.STR_Cell))
+                OrderSettings.TopCategoryCities(cellIndex - 1, 1) = CStr(dbReader.Item(My.Resources.STR_City))
+                OrderSettings.TopCategoryCities(cellIndex - 1, 2) = CStr(dbReader.Item(My.Resources.STR_CellID))
 
                 ' Each case sets the same five properties on a different button. A button whose
                 ' row has an empty Cell is left as it was, not hidden, so visibility set earlier
