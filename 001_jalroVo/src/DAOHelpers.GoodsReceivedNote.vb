@@ -216,13 +216,13 @@ Public NotInheritable Class SqlHelper
     Public Shared Sub RecordGoodsReceivedNoteIdentificationReference(con As MySql.Data.MySqlClient.MySqlConnection,
                                                        linkedCon As MySql.Data.MySqlClient.MySqlConnection,
                                                        headerTable As String,
-                                                       grnTable As String, itmsTable As String,
-                                                       GnrDl As Date,
-                                                    tilID As String,
+                                                       grnTable As String, itemsTable As String,
+                                                       grnRecordedDate As Date,
+                                                    goodsReceivedNoteID As String,
                                                     transaction As MySql.Data.MySqlClient.MySqlTransaction,
                                                     transaction2 As MySql.Data.MySqlClient.MySqlTransaction)
 
-        tilID = NormaliseGoodsReceivedNoteID(tilID)
+        goodsReceivedNoteID = NormaliseGoodsReceivedNoteID(goodsReceivedNoteID)
 
         If grnTable <> "goodreceivenotes" AndAlso grnTable <> "purchaseorders" Then
             Throw New ArgumentException("Table is required is 'goodreceivenotes' or 'purchaseorders' but supplied as : ")
@@ -230,7 +230,7 @@ Public NotInheritable Class SqlHelper
 
         Dim itemCount As Object
         Using cmd As New MySql.Data.MySqlClient.MySqlCommand("", con, transaction)
-            AddNoteParameters(cmd, headerTable, grnTable, itmsTable, GnrDl, tilID)
+            AddNoteParameters(cmd, headerTable, grnTable, itemsTable, grnRecordedDate, goodsReceivedNoteID)
             itemCount = cmd.ExecuteScalar
         End Using
 
@@ -240,7 +240,7 @@ Public NotInheritable Class SqlHelper
         End If
 
         Using cmd As New MySql.Data.MySqlClient.MySqlCommand("", con, transaction)
-            cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", tilID)
+            cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", goodsReceivedNoteID)
             ' Both sides are compared as Int64, so an Integer count and a Long count still compare
             ' equal.
             If Convert.ToInt64(cmd.ExecuteScalar) <> Convert.ToInt64(itemCount) Then
@@ -248,17 +248,17 @@ Public NotInheritable Class SqlHelper
             End If
         End Using
 
-        CheckNotLinked(con, transaction, New String() {"goodsreceivenotes", "goodsreceivenoteitems", "purchaseorders", "purchaseorderitems", "", ""}, headerTable, grnTable, itmsTable, GnrDl, tilID)
+        CheckNotLinked(con, transaction, New String() {"goodsreceivenotes", "goodsreceivenoteitems", "purchaseorders", "purchaseorderitems", "", ""}, headerTable, grnTable, itemsTable, grnRecordedDate, goodsReceivedNoteID)
         ' The second check runs on linkedCon inside transaction2, not the main transaction.
-        CheckNotLinked(linkedCon, transaction2, New String() {"", ""}, headerTable, grnTable, itmsTable, GnrDl, tilID)
+        CheckNotLinked(linkedCon, transaction2, New String() {"", ""}, headerTable, grnTable, itemsTable, grnRecordedDate, goodsReceivedNoteID)
     End Sub
 
-    Private Shared Sub AddNoteParameters(cmd As MySql.Data.MySqlClient.MySqlCommand, headerTable As String, grnTable As String, itmsTable As String, GnrDl As Date, tilID As String)
+    Private Shared Sub AddNoteParameters(cmd As MySql.Data.MySqlClient.MySqlCommand, headerTable As String, grnTable As String, itemsTable As String, grnRecordedDate As Date, goodsReceivedNoteID As String)
         cmd.Parameters.AddWithValue("@GoodsReceivedNoteTable", headerTable)
         cmd.Parameters.AddWithValue("", grnTable)
-        cmd.Parameters.AddWithValue("", itmsTable)
-        cmd.Parameters.AddWithValue("@GoodsReceivedNoteRecordedDate", GnrDl.Date)
-        cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", tilID)
+        cmd.Parameters.AddWithValue("", itemsTable)
+        cmd.Parameters.AddWithValue("@GoodsReceivedNoteRecordedDate", grnRecordedDate.Date)
+        cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", goodsReceivedNoteID)
     End Sub
 
     ''' <summary>
@@ -269,8 +269,8 @@ Public NotInheritable Class SqlHelper
     Private Shared Sub CheckNotLinked(con As MySql.Data.MySqlClient.MySqlConnection,
                                       transaction As MySql.Data.MySqlClient.MySqlTransaction,
                                       tables As String(), headerTable As String,
-                                      grnTable As String, itmsTable As String,
-                                      GnrDl As Date, tilID As String)
+                                      grnTable As String, itemsTable As String,
+                                      grnRecordedDate As Date, goodsReceivedNoteID As String)
 
         Dim statements As New List(Of String)
         Dim joinSubSelect As String
@@ -285,7 +285,7 @@ Public NotInheritable Class SqlHelper
         Next
 
         Using cmdMain As New MySql.Data.MySqlClient.MySqlCommand(String.Join(" UNION ALL ", statements.ToArray()) & ";", con, transaction)
-            AddNoteParameters(cmdMain, headerTable, grnTable, itmsTable, GnrDl, tilID)
+            AddNoteParameters(cmdMain, headerTable, grnTable, itemsTable, grnRecordedDate, goodsReceivedNoteID)
             Dim linkedNote = cmdMain.ExecuteScalar
             If linkedNote IsNot Nothing Then
                 Throw New InvalidOperationException("" & Convert.ToString(linkedNote) & "")
@@ -298,11 +298,11 @@ Public NotInheritable Class SqlHelper
     ''' Runs outside any transaction. The ID is normalised first, so a malformed ID throws before
     ''' the count.
     ''' </summary>
-    Public Shared Sub CheckGoodsReceivedNoteIDUnused(con As MySql.Data.MySqlClient.MySqlConnection, tilID As String)
+    Public Shared Sub CheckGoodsReceivedNoteIDUnused(con As MySql.Data.MySqlClient.MySqlConnection, goodsReceivedNoteID As String)
 
         Using cmd As New MySql.Data.MySqlClient.MySqlCommand("SELECT COUNT(ID) FROM goodsreceivenotes WHERE GoodsReceivedNoteID = @GoodsReceivedNoteID", con)
 
-            cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", NormaliseGoodsReceivedNoteID(tilID))
+            cmd.Parameters.AddWithValue("@GoodsReceivedNoteID", NormaliseGoodsReceivedNoteID(goodsReceivedNoteID))
             If System.Convert.ToInt32(cmd.ExecuteScalar) <> 0 Then
                 Throw New InvalidOperationException("Programming Error - A goods received note with the same reference already exists.")
             End If
