@@ -9,16 +9,16 @@ Partial Public Class ESCPOSFunct
             ' ESC @ resets the printer before anything else, so modes left over from an earlier
             ' slip do not carry into this one. ESC ! 0 at the end of the line returns to normal
             ' print.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(28) & "*-- CASH-UP COINAGE ANALYSIS SLIP --*" & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(28) & "*-- CASH-UP COINAGE ANALYSIS SLIP --*" & EscCmd & "!" & Chr(0) & vbLf)
 
             StrmWrter.WriteLine("")
 
             ' ESC E 1 turns bold on. It stays on through the till and company name lines until ESC
             ' ! 0 clears it.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName)
             StrmWrter.WriteLine("TILL: " & giTillNo.ToString & vbLf)
 
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
@@ -63,7 +63,7 @@ Partial Public Class ESCPOSFunct
         Dim bActiveGroup As Byte = 0
         Dim dGroupTotal As Double = 0
         Try
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
             StrmWrter.WriteLine("------------------------------------------")
 
             StrmWrter.WriteLine("COINAGE               COUNT          TOTAL")
@@ -87,7 +87,7 @@ Partial Public Class ESCPOSFunct
                 ' advanced so its rows do not count toward the next group.
                 If bOldGroup <> bActiveGroup And dGroupTotal <> 0 Then
                     bOldGroup = bActiveGroup
-                    StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                    StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
                     ' Right-aligns the subtotal to the 42-column width. For example, "1,250.00" is
                     ' 8 characters, so 11 + 23 + 8 = 42.
@@ -127,21 +127,21 @@ Partial Public Class ESCPOSFunct
 
             ' The last group's subtotal is always printed, even when it is zero or the grid has no
             ' rows.
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
             StrmWrter.WriteLine("           " & Space(31 - Len(Format(dGroupTotal, "Standard"))) & Format(dGroupTotal, "Standard") & vbLf & vbCrLf)
 
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
             ' ESC @ clears the bold left on by the separator line. ESC ! 24 then sets double
             ' height with emphasis.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dTotalCoins, "Standard"))) & Format(dTotalCoins, "Standard"))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dTotalCoins, "Standard"))) & Format(dTotalCoins, "Standard"))
 
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
             StrmWrter.Write(vbLf)
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "   CLOSING FLOAT" & Space(20 - Len(Format(dClosingFloat, "Standard"))) & Format(dClosingFloat, "Standard") _
-                & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "   CLOSING FLOAT" & Space(20 - Len(Format(dClosingFloat, "Standard"))) & Format(dClosingFloat, "Standard") _
+                & EscCmd & "!" & Chr(0) & vbLf)
 
             StrmWrter.WriteLine()
             StrmWrter.WriteLine()
@@ -158,7 +158,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("EXTRA         : _______________________" & vbLf)
 
             ' ESC M 1 selects the smaller font B for the credit line.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.example" & EscCmd & "!" & Chr(0))
 
 
             ' Feeds iUserSlipLinesCutOff + 1 blank lines so the last printed line clears the
@@ -181,13 +181,13 @@ Partial Public Class ESCPOSFunct
         Try
             ' The space after "!" is the ESC ! mode byte (32, double width), not part of the
             ' title.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "! *-  TILL DRAWINGS  -*" & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "! *-  TILL DRAWINGS  -*" & EscCmd & "!" & Chr(0) & vbLf)
 
 
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName)
             StrmWrter.WriteLine("TILL: " & giTillNo.ToString & vbLf)
 
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
@@ -206,7 +206,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine(Format(Now, "dd MMMM, yyyy   h:mm tt") & vbLf)
 
             ' Bold set here stays on through the footer's expense and total lines until ESC ! 0.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TILL DRAWINGS NO: " & POSTrans.sTillDrawNo & vbLf)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TILL DRAWINGS NO: " & POSTrans.sTillDrawNo & vbLf)
 
             Return True
         Catch ex As Exception
@@ -218,7 +218,7 @@ Partial Public Class ESCPOSFunct
     Private Function PrintTillDrawFooterStandardForm(StrmWrter As StreamWriter, POSTrans As POSFunct) As Boolean
         Try
 
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
 
 
             StrmWrter.WriteLine(POSTrans.sDrawExpCode & "/" & POSTrans.sDrawExpDescr & vbLf)
@@ -226,13 +226,13 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine("CASH DRAWINGS TOTAL" & Space(20 - Len(Format(POSTrans.dDrawTotalIncl, "Standard"))) & Format(POSTrans.dDrawTotalIncl, "Standard"))
 
-            StrmWrter.WriteLine(Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "!" & Chr(0) & vbLf)
 
             StrmWrter.WriteLine("DATE     : ____________________________" & vbLf & vbCrLf)
             StrmWrter.WriteLine("NAME     : ____________________________" & vbLf & vbCrLf)
             StrmWrter.WriteLine("SIGNATURE: ___________________________" & vbLf)
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.example" & EscCmd & "!" & Chr(0))
 
 
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
@@ -254,13 +254,13 @@ Partial Public Class ESCPOSFunct
 
             ' ESC ! 0 comes first so the closing rule prints in normal mode whatever the body left
             ' set.
-            StrmWrter.WriteLine(Chr(27) & "!" & Chr(0) & "==========================================" & vbLf)
+            StrmWrter.WriteLine(EscCmd & "!" & Chr(0) & "==========================================" & vbLf)
 
             StrmWrter.WriteLine("      --- END OF DAY COMPLETED ---")
             StrmWrter.WriteLine(Space(7) & Format(Now, "dd MMMM, yyyy   h:mm tt"))
             StrmWrter.WriteLine()
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.example" & EscCmd & "!" & Chr(0))
 
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
                 StrmWrter.WriteLine("")
@@ -279,12 +279,12 @@ Partial Public Class ESCPOSFunct
         Try
             ' As in the till drawings header, the space after "!" is the mode byte that selects
             ' double width.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "! *--  END OF DAY --*" & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "! *--  END OF DAY --*" & EscCmd & "!" & Chr(0) & vbLf)
 
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName & EscCmd & "!" & Chr(0))
             ' WriteLine adds its own line end after vbLf, which gives two line feeds here.
             StrmWrter.WriteLine(vbLf)
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)

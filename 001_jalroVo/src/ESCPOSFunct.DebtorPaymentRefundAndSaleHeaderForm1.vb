@@ -16,7 +16,7 @@ Partial Public Class ESCPOSFunct
             Select Case FRMPOS100.sUserSlipLogo.Substring(0, 1)
 
                 Case "F"
-                    StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintLogo(FRMPOS100.sUserSlipLogo) + Chr(27) + "a" + "0")
+                    StrmWrter.WriteLine(EscCmd + "a" + "1" + ESCPrintLogo(FRMPOS100.sUserSlipLogo) + EscCmd + "a" + "0")
                 Case "B"
                     If File.Exists(FRMPOS100.sUserTillSlipLogoPath) Then
                         ' The bitmap goes straight to the named printer through RawPrinterHelper
@@ -34,12 +34,12 @@ Partial Public Class ESCPOSFunct
                 Case SalesTrans.DebPaym
                     ' ESC @ resets the printer. ESC ! 24 turns on double height and emphasis until
                     ' ESC ! 0 clears them.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "ACCOUNT PAYMENT" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT PAYMENT" & EscCmd & "!" & Chr(0) & Chr(10))
 
             End Select
 
-            StrmWrter.WriteLine(Chr(27) + "!" + Chr(24))
-            StrmWrter.WriteLine(GlbConst.gsSYSCoName + Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd + "!" + Chr(24))
+            StrmWrter.WriteLine(GlbConst.gsSYSCoName + EscCmd & "!" & Chr(0))
 
             If GlbConst.gsSYSCoAddress1.Trim <> "" Then StrmWrter.WriteLine(GlbConst.gsSYSCoAddress1)
             If GlbConst.gsSYSCoAddress2.Trim <> "" Then StrmWrter.WriteLine(GlbConst.gsSYSCoAddress2)
@@ -51,17 +51,17 @@ Partial Public Class ESCPOSFunct
             ' The date comes from the transaction but the time is the current clock, so a reprint
             ' shows the time it was reprinted.
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now, "h:mm tt"))
-            StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "TRANS NO: " + POSTrans.sTransNo + Chr(27) + "!" + Chr(0))
+            StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "TRANS NO: " + POSTrans.sTransNo + EscCmd + "!" + Chr(0))
 
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "DEBTOR : " + POSTrans.sDebAccCode + Chr(27) + "!" + Chr(0))
-            StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "NAME   : " + POSTrans.sDebAccName + Chr(27) + "!" + Chr(0))
+            StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "DEBTOR : " + POSTrans.sDebAccCode + EscCmd + "!" + Chr(0))
+            StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "NAME   : " + POSTrans.sDebAccName + EscCmd + "!" + Chr(0))
             StrmWrter.WriteLine("CELL       : " + POSTrans.sDebCell)
             StrmWrter.WriteLine("TEL        : " + POSTrans.sDebTel)
             StrmWrter.WriteLine("CLIENT REF : " + POSTrans.sDebRef + Chr(10))
 
             ' The trailing ESC E 1 leaves bold on, so the footer's first line prints bold.
-            StrmWrter.WriteLine("------------------------------------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("------------------------------------------" & EscCmd & "E" & Chr(1))
             Return True
 
         Catch ex As Exception
@@ -86,19 +86,19 @@ Partial Public Class ESCPOSFunct
                     ' Right-aligns the amount in 17 columns. For example, "1,234.50" is 8
                     ' characters, so 9 spaces come first. An amount longer than 17 characters
                     ' makes Space throw.
-                    StrmWrter.WriteLine(Chr(27) & "!" & Chr(24) & "                 PAYMENT" & Space(17 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "!" & Chr(24) & "                 PAYMENT" & Space(17 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & EscCmd & "!" & Chr(0))
 
             End Select
 
             ' Bold stays on for the tendered and change lines and is cleared by the ESC ! 0 at the
             ' end of the change line.
-            StrmWrter.WriteLine(Chr(27) + "E" + Chr(1))
+            StrmWrter.WriteLine(EscCmd + "E" + Chr(1))
             Select Case SalesType
 
                 Case SalesTrans.DebPaym
                     StrmWrter.WriteLine("                TENDERED" & Space(17 - Len(Format(POSTrans.dTendered, "Standard"))) & Format(POSTrans.dTendered, "Standard"))
             End Select
-            StrmWrter.WriteLine("                  CHANGE" & Space(17 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine("                  CHANGE" & Space(17 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & EscCmd & "!" & Chr(0))
             StrmWrter.WriteLine("")
 
             For dI = 0 To POSTrans.aPaymType.GetUpperBound(0)
@@ -118,8 +118,8 @@ Partial Public Class ESCPOSFunct
             Next
 
             If POSTrans.sPrintDebBal = "Y" Then
-                StrmWrter.WriteLine(Chr(27) + "E" + Chr(1))
-                StrmWrter.WriteLine("ACCOUNT BALANCE : " & Format(POSTrans.dDebLatestBal, "Standard") & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd + "E" + Chr(1))
+                StrmWrter.WriteLine("ACCOUNT BALANCE : " & Format(POSTrans.dDebLatestBal, "Standard") & EscCmd & "!" & Chr(0))
             End If
 
             StrmWrter.WriteLine()
@@ -127,7 +127,7 @@ Partial Public Class ESCPOSFunct
 
             ' Centres a Code 128 barcode of the transaction number, then returns to left
             ' alignment.
-            StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) + Chr(27) + "a" + "0")
+            StrmWrter.WriteLine(EscCmd + "a" + "1" + ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) + EscCmd + "a" + "0")
 
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("CASHIER: " + GlbConst.gsUserName + Chr(10))
@@ -135,7 +135,7 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine()
             ' ESC M 1 selects the smaller font B for the software line.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) + "M" + Chr(1) + "Software: www.possoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd + "M" + Chr(1) + "Software: www.possoftware.example" & EscCmd & "!" & Chr(0))
 
 
             ' Feeds iUserSlipLinesCutOff + 1 blank lines, because 0 To N is inclusive, so the text
@@ -171,7 +171,7 @@ Partial Public Class ESCPOSFunct
 
             Select Case Strings.Left(FRMPOS100.sUserSlipLogo, 1)
                 Case "F"
-                    StrmWrter.WriteLine(Chr(27) + "a" + "1" + ESCPrintLogo(FRMPOS100.sUserSlipLogo) + Chr(27) + "a" + "0")
+                    StrmWrter.WriteLine(EscCmd + "a" + "1" + ESCPrintLogo(FRMPOS100.sUserSlipLogo) + EscCmd + "a" + "0")
                 Case "B"
                     If File.Exists(FRMPOS100.sUserTillSlipLogoPath) Then
                         img = Bitmap.FromFile(FRMPOS100.sUserTillSlipLogoPath, True)
@@ -182,22 +182,22 @@ Partial Public Class ESCPOSFunct
             End Select
 
             ' The take-away or eat-in banner prints first, after a printer reset.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & Chr(27) & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & "!" & Chr(0) & Chr(10))
 
             Select Case SalesType
 
                 Case SalesTrans.CashSale, SalesTrans.DebCashSale
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "CASH SALE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH SALE" & EscCmd & "!" & Chr(0) & Chr(10))
 
                 Case SalesTrans.DebAccSale
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "ACCOUNT SALE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT SALE" & EscCmd & "!" & Chr(0) & Chr(10))
 
 
                 Case SalesTrans.CashRet
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "CASH RETURN" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH RETURN" & EscCmd & "!" & Chr(0) & Chr(10))
 
                 Case SalesTrans.DebSalesOrd
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "PROFORMA INVOICE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "PROFORMA INVOICE" & EscCmd & "!" & Chr(0) & Chr(10))
 
             End Select
 
@@ -205,22 +205,22 @@ Partial Public Class ESCPOSFunct
             ' appears only when VAT is charged.
             If SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebAccSale Then
                 If GlbConst.gsChargeVAT = "Y" Then
-                    StrmWrter.WriteLine(Chr(27) + "@" + Chr(27) + "E" + Chr(1) + "* TAX INVOICE *")
-                    StrmWrter.WriteLine("VAT NO: " + GlbConst.gsSYSCOTaxNo + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "@" + EscCmd + "E" + Chr(1) + "* TAX INVOICE *")
+                    StrmWrter.WriteLine("VAT NO: " + GlbConst.gsSYSCOTaxNo + EscCmd + "!" + Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) + "@" + Chr(27) + "E" + Chr(1) + "* INVOICE *" + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "@" + EscCmd + "E" + Chr(1) + "* INVOICE *" + EscCmd + "!" + Chr(0))
                 End If
             ElseIf SalesType = SalesTrans.CashRet Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccRet Then
                 If GlbConst.gsChargeVAT = "Y" Then
-                    StrmWrter.WriteLine(Chr(27) + "@" + Chr(27) + "E" + Chr(1) + "* TAX CREDIT NOTE *")
-                    StrmWrter.WriteLine("VAT NO: " + GlbConst.gsSYSCOTaxNo + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "@" + EscCmd + "E" + Chr(1) + "* TAX CREDIT NOTE *")
+                    StrmWrter.WriteLine("VAT NO: " + GlbConst.gsSYSCOTaxNo + EscCmd + "!" + Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) + "@" + Chr(27) + "E" + Chr(1) + "* CREDIT NOTE *" + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "@" + EscCmd + "E" + Chr(1) + "* CREDIT NOTE *" + EscCmd + "!" + Chr(0))
                 End If
             End If
 
-            StrmWrter.WriteLine(Chr(27) + "!" + Chr(24))
-            StrmWrter.WriteLine(GlbConst.gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd + "!" + Chr(24))
+            StrmWrter.WriteLine(GlbConst.gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If GlbConst.gsSYSCoAddress1.Trim <> "" Then StrmWrter.WriteLine(GlbConst.gsSYSCoAddress1)
             If GlbConst.gsSYSCoAddress2.Trim <> "" Then StrmWrter.WriteLine(GlbConst.gsSYSCoAddress2)
@@ -232,7 +232,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
 
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now, "h:mm tt"))
-            StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "TRANS NO: " + POSTrans.sTransNo + Chr(27) + "!" + Chr(0))
+            StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "TRANS NO: " + POSTrans.sTransNo + EscCmd + "!" + Chr(0))
 
             ' The customer block prints only for debtor transaction types.
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccSale Or SalesType = SalesTrans.DebAccRet Or SalesType = SalesTrans.DebQuote Or SalesType = SalesTrans.DebSalesOrd Then
@@ -241,12 +241,12 @@ Partial Public Class ESCPOSFunct
                 ' For a telephone order the account name is the caller. Otherwise the account name
                 ' is printed as the table.
                 If POSTrans.sDebRetReason = "TELORDFC" Then
-                    StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "TEL ORD : " + POSTrans.sDebAccName + Chr(27) + "!" + Chr(0))
-                    StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "REF     : " + POSTrans.sDebRef + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "TEL ORD : " + POSTrans.sDebAccName + EscCmd + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "REF     : " + POSTrans.sDebRef + EscCmd + "!" + Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "TABLE   : " + POSTrans.sDebAccName + Chr(27) + "!" + Chr(0))
+                    StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "TABLE   : " + POSTrans.sDebAccName + EscCmd + "!" + Chr(0))
                 End If
-                If POSTrans.sDebRef2 <> "" Then StrmWrter.WriteLine(Chr(27) + "E" + Chr(1) + "ORDER: " + POSTrans.sDebRef2 + Chr(27) + "!" + Chr(0))
+                If POSTrans.sDebRef2 <> "" Then StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "ORDER: " + POSTrans.sDebRef2 + EscCmd + "!" + Chr(0))
 
                 ' The contact numbers and street address print only for the delivery method "DEL".
                 If POSTrans.sDebDelMethod = "DEL" Then
@@ -263,7 +263,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
 
             ' Whether the staff line prints depends on sRepCode, but the line shows sRepName.
-            If POSTrans.sRepCode <> "" Then StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "STAFF:     " & POSTrans.sRepName & Chr(27) & "!" & Chr(0))
+            If POSTrans.sRepCode <> "" Then StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "STAFF:     " & POSTrans.sRepName & EscCmd & "!" & Chr(0))
 
             ' The column headings are laid out for the 42-character slip width used by the
             ' dividers.

@@ -164,7 +164,7 @@ SkipGettingUser:
             fArrayElement = 0
             StrmWrter.WriteLine("==========================================" & vbLf)
             ' ESC E 1 turns emphasis on. Later lines turn it off again with ESC ! 0.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USERS TRANSACTIONS SUMMARY:" & vbLf)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USERS TRANSACTIONS SUMMARY:" & vbLf)
             '************** Here we print all the sale totals **************
             For fArrayElement = 0 To arSaleArray.GetUpperBound(0)
                 ' Empty slots mark unused array entries. A blank USERC also never gets this far,
@@ -174,8 +174,8 @@ SkipGettingUser:
                     sTempUserName = arSaleArray(fArrayElement, 1)
                     ' The header is bold only up to the ESC ! 0 at its end, so the detail lines
                     ' print in normal weight.
-                    StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & " USER: " _
-                      & sTempUserCode & " - " & sTempUserName & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & " USER: " _
+                      & sTempUserCode & " - " & sTempUserName & EscCmd & "!" & Chr(0))
                     cmHistRep = New MySqlCommand("SELECT TTYPE,TOTAL,TAXIND,VATAMNT FROM DTRANS" _
                      & " WHERE CO = @CO" _
                      & " AND USERC = @USERC" _
@@ -375,7 +375,7 @@ SkipGettingUser:
                     ' Nett is the plain sum of payments, drawings, allocations and the variance.
                     ' The LESS lines are added, not subtracted, so the sign each amount carries in
                     ' DTRANS decides the result.
-                    StrmWrter.WriteLine("  NETT PAYMENTS" & Space(23 - Len(Format(dPaymentsTotal + dTDTotal + dSSTotal + dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentsTotal + dTDTotal + dSSTotal + dPaymentTypeVarTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine("  NETT PAYMENTS" & Space(23 - Len(Format(dPaymentsTotal + dTDTotal + dSSTotal + dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentsTotal + dTDTotal + dSSTotal + dPaymentTypeVarTotal, "Standard") & EscCmd & "!" & Chr(0))
                     StrmWrter.WriteLine(vbLf)
                     ' Only the per-user totals are cleared here. The SubTotal variables keep
                     ' growing across all users and become the grand totals printed below.
@@ -400,7 +400,7 @@ SkipGettingUser:
             Next
             ' Leaves emphasis on for the grand total lines. It stays on until the ESC ! 0 at the
             ' end of the till drawings line.
-            StrmWrter.WriteLine("_________________________________________" & vbLf & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("_________________________________________" & vbLf & EscCmd & "E" & Chr(1))
             '***************************************************************
             'write grand totals summary lines to print from here
             dCashSalesSubTotal = Format(dCashSalesSubTotal, "Standard")
@@ -470,7 +470,7 @@ SkipGettingUser:
                 StrmWrter.WriteLine("  LESS: DEB PAYM ALLOC" & Space(16 - Len(Format(dPaymentAllocationsSubTotal, "Standard"))) & Format(dPaymentAllocationsSubTotal, "Standard"))
                 StrmWrter.WriteLine()
             End If
-            StrmWrter.WriteLine("  LESS: TILL DRAWINGS" & Space(17 - Len(Format(dTillDrawingsSubTotal, "Standard"))) & Format(dTillDrawingsSubTotal, "Standard") & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine("  LESS: TILL DRAWINGS" & Space(17 - Len(Format(dTillDrawingsSubTotal, "Standard"))) & Format(dTillDrawingsSubTotal, "Standard") & EscCmd & "!" & Chr(0))
             ' Lists each till drawing for all users, because the query does not filter on USERC.
             If Not dTillDrawingsSubTotal = 0 Then
                 'a till drawing has taken place so show who
@@ -490,10 +490,10 @@ SkipGettingUser:
                 Loop
                 drHistRep.Close()
             End If
-            StrmWrter.WriteLine(Space(27) & "-----------" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(Space(27) & "-----------" & EscCmd & "!" & Chr(0))
             ' Prints the grand nett total in bold, built with the same formula as the per-user
             ' nett line.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "  NETT PAYMENTS" & Space(23 - Len(Format(dPaymentsSubTotal + dTillDrawingsSubTotal + dPaymentAllocationsSubTotal + dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentsSubTotal + dTillDrawingsSubTotal + dPaymentAllocationsSubTotal + dPaymentTypeVarTotal, "Standard") & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "  NETT PAYMENTS" & Space(23 - Len(Format(dPaymentsSubTotal + dTillDrawingsSubTotal + dPaymentAllocationsSubTotal + dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentsSubTotal + dTillDrawingsSubTotal + dPaymentAllocationsSubTotal + dPaymentTypeVarTotal, "Standard") & EscCmd & "!" & Chr(0) & vbLf)
             'load list array
             fArrayElement = 0
             ' Maps EMPCODE to "first surname" so void lines can show a staff name instead of a
@@ -516,7 +516,7 @@ SkipGettingUser:
             Loop
             drTrans.Close()
 
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TABLES ITEMS VOIDS:" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TABLES ITEMS VOIDS:" & EscCmd & "!" & Chr(0))
             cmHistRep = New MySqlCommand("SELECT TRANSNO,TTYPE,NAME,DATE,TIME,CODE,DESCR1,QTY,ORIGVAL,ADJVAL,REPC" _
                                          & " FROM USERAUDIT" _
                                          & " WHERE CO = @CO" _
@@ -620,12 +620,12 @@ SkipGettingUser:
             ' ESC @ resets the printer, and ESC ! 24 then sets emphasized double-height print for
             ' the head counts. Each count is right-aligned in 9 columns after a 26-character
             ' label.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "COUNTER SALES HEAD COUNT: " & Space(9 - Len(iCSHeadCount.ToString)) & iCSHeadCount.ToString)
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TABLE SALES HEAD COUNT:   " & Space(9 - Len(iDSHeadCount.ToString)) & iDSHeadCount.ToString)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "COUNTER SALES HEAD COUNT: " & Space(9 - Len(iCSHeadCount.ToString)) & iCSHeadCount.ToString)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TABLE SALES HEAD COUNT:   " & Space(9 - Len(iDSHeadCount.ToString)) & iDSHeadCount.ToString)
             StrmWrter.WriteLine()
             ' ESC @ resets the printer again, and ESC M 1 selects the smaller font for the footer.
             ' ESC ! 0 then returns to normal print.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.example" & EscCmd & "!" & Chr(0))
             ' Writes iUserSlipLinesCutOff + 1 blank lines, because the range is inclusive, before
             ' the cut command.
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff

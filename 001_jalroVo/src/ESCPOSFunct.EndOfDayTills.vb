@@ -128,7 +128,7 @@ ExitWhile:
             StrmWrter.WriteLine("==========================================" & vbLf)
             ' ESC E 1 turns emphasized print on, and it stays on until the ESC @ before the first
             ' till heading.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TILLS CASH-UP TOTALS:" & vbLf)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TILLS CASH-UP TOTALS:" & vbLf)
 
             ' Walks all 51 slots. Slots never filled hold Nothing, which compares equal to "", so
             ' they are skipped.
@@ -145,7 +145,7 @@ ExitWhile:
                     dFloatVariance = TillFloats(iTillCnt, 3)
                     ' ESC @ resets the printer and ESC ! 24 selects double-height emphasized
                     ' print. ESC ! 0 at the end returns to normal print.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TILL NO: " & gFromTill & " / " & gTILLNAME & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TILL NO: " & gFromTill & " / " & gTILLNAME & EscCmd & "!" & Chr(0))
                     StrmWrter.WriteLine("     COUNTER : " & gTILLVOIDS)
                     StrmWrter.WriteLine("     CASH-UPS: " & gTILLCASHUPS)
                     StrmWrter.WriteLine()
@@ -186,7 +186,7 @@ ExitWhile:
                             End If
                             MyCashupNoLast = MyCashupNo
                             StrmWrter.WriteLine(Space(2) & "***********************************")
-                            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "  CASH-UP NO: " & MyCashupNo.ToString & Space(3) & Format(MyRdr("DATE"), "dd/MM/yyyy") & Space(1) & MyRdr("TIME").ToString & Chr(27) & "!" & Chr(0))
+                            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "  CASH-UP NO: " & MyCashupNo.ToString & Space(3) & Format(MyRdr("DATE"), "dd/MM/yyyy") & Space(1) & MyRdr("TIME").ToString & EscCmd & "!" & Chr(0))
                             StrmWrter.WriteLine()
                             StrmWrter.WriteLine("     CLOSING FLOAT: " & Space(14 - Len(Format((MyRdr("CFLOAT")), "Standard"))) & Format((MyRdr("CFLOAT")), "Standard").ToString)
                             StrmWrter.WriteLine("     OPENING FLOAT: " & Space(14 - Len(Format((MyRdr("OFLOAT")), "Standard"))) & Format((MyRdr("OFLOAT")), "Standard").ToString)
@@ -284,12 +284,12 @@ ExitWhile:
                         StrmWrter.WriteLine()
                         ' The label plus its padding ends every amount at column 41, for example
                         ' 15 + 26 for this label.
-                        StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TILL USER TOTAL" & Space(26 - Len(Format(dTILLTOTAL2, "Standard"))) & Format(dTILLTOTAL2, "Standard"))
-                        StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "SYSTEM    TOTAL" & Space(26 - Len(Format(dSYSTOTAL2, "Standard"))) & Format(dSYSTOTAL2, "Standard"))
-                        StrmWrter.WriteLine(Space(27) & "---------------" & Chr(27) & "E" & Chr(1))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TILL USER TOTAL" & Space(26 - Len(Format(dTILLTOTAL2, "Standard"))) & Format(dTILLTOTAL2, "Standard"))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "SYSTEM    TOTAL" & Space(26 - Len(Format(dSYSTOTAL2, "Standard"))) & Format(dSYSTOTAL2, "Standard"))
+                        StrmWrter.WriteLine(Space(27) & "---------------" & EscCmd & "E" & Chr(1))
                         dPaymentTypeVarTotal = (dTILLTOTAL2 - dSYSTOTAL2)
-                        StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "SHORT/OVER" & Space(31 - Len(Format(dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentTypeVarTotal, "Standard") & Chr(27) & "!" & Chr(0))
-                        StrmWrter.WriteLine("........................................." & vbLf & Chr(27) & "E" & Chr(1))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "SHORT/OVER" & Space(31 - Len(Format(dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentTypeVarTotal, "Standard") & EscCmd & "!" & Chr(0))
+                        StrmWrter.WriteLine("........................................." & vbLf & EscCmd & "E" & Chr(1))
 
                         ' Cleared so that the next till's first cash-up does not print this till's
                         ' totals line again.
@@ -303,7 +303,7 @@ ExitWhile:
                 End If
             Next
 
-            StrmWrter.WriteLine("_________________________________________" & vbLf & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("_________________________________________" & vbLf & EscCmd & "E" & Chr(1))
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine("   TOTALS USER        SYSTEM    SHORT/OVER")
             StrmWrter.WriteLine("------------------------------------------")
@@ -341,13 +341,13 @@ ExitWhile:
                 End If
             Next
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TOTAL  TILLS" & Space(29 - Len(Format(dTILLTOTAL2, "Standard"))) & Format(dTILLTOTAL2, "Standard"))
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TOTAL SYSTEM" & Space(29 - Len(Format(dSYSTOTAL2, "Standard"))) & Format(dSYSTOTAL2, "Standard"))
-            StrmWrter.WriteLine(Space(27) & "---------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TOTAL  TILLS" & Space(29 - Len(Format(dTILLTOTAL2, "Standard"))) & Format(dTILLTOTAL2, "Standard"))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TOTAL SYSTEM" & Space(29 - Len(Format(dSYSTOTAL2, "Standard"))) & Format(dSYSTOTAL2, "Standard"))
+            StrmWrter.WriteLine(Space(27) & "---------------" & EscCmd & "E" & Chr(1))
             ' Recomputed as user total minus system total, so it can differ from the sum of the
             ' SHORT/OVER column above when the stored CASHUPVAR values do not match.
             dPaymentTypeVarTotal = (dTILLTOTAL2 - dSYSTOTAL2)
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "SHORT/OVER" & Space(31 - Len(Format(dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentTypeVarTotal, "Standard") & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "SHORT/OVER" & Space(31 - Len(Format(dPaymentTypeVarTotal, "Standard"))) & Format(dPaymentTypeVarTotal, "Standard") & EscCmd & "!" & Chr(0))
 
             DBTrans.Close()
             DBTrans2.Close()

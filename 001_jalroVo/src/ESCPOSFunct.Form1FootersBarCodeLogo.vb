@@ -10,7 +10,7 @@ Partial Public Class ESCPOSFunct
     Private Function PrintSaleFooterForm1(StrmWrter As StreamWriter, SalesType As SalesTrans, POSTrans As POSFunct, SalesFormType As String) As Boolean
         Try
 
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
 
             'Document Discount/ Rounding Down
             If POSTrans.dDocDiscTotal + POSTrans.dDocRoundingDownTotal > 0 Then
@@ -49,7 +49,7 @@ Partial Public Class ESCPOSFunct
                 Else
                     StrmWrter.WriteLine(" # NON VAT")
                 End If
-                StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
             End If
 
             If SalesType = SalesTrans.CashRet Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccRet Then
@@ -87,13 +87,13 @@ Partial Public Class ESCPOSFunct
                 Else
                     StrmWrter.WriteLine(" # NON VAT")
                 End If
-                StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
             End If
 
             If SalesFormType = "Slip Paper Form 3" Or SalesFormType = "Slip Paper Form 4" Then
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(Chr(27) & "a1" & ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) & Chr(27) & "a0")
+                StrmWrter.WriteLine(EscCmd & "a1" & ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) & EscCmd & "a0")
             End If
 
             StrmWrter.WriteLine("")
@@ -131,12 +131,12 @@ Partial Public Class ESCPOSFunct
 
             If SalesType = SalesTrans.CashRet Then
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====" & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====" & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("NAME           : ______________________" & vbLf)
                 StrmWrter.WriteLine("CONTACT NUMBER : ______________________" & vbLf)
                 StrmWrter.WriteLine("SIGNATURE      : ______________________" & vbLf)
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====" & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====" & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("DATE PURCHASED   : ____________________" & vbLf)
                 StrmWrter.WriteLine("CASH SLIP NUMBER : ____________________" & vbLf)
@@ -146,9 +146,9 @@ Partial Public Class ESCPOSFunct
 
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebSalesOrd Then
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "ORDER NO : " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0) & vbLf)
+                StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "ORDER NO : " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0) & vbLf)
             End If
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & "M" & Chr(1) & "Software: www.possoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & "M" & Chr(1) & "Software: www.possoftware.example" & EscCmd & "!" & Chr(0))
 
             iSlipLines = 0
             While iSlipLines <= FRMPOS100.iUserSlipLinesCutOff
@@ -171,7 +171,7 @@ Partial Public Class ESCPOSFunct
             Dim sStartOfCmd As String = Strings.Left(FRMPOS100.sUserSlipLogo, 1)
             Select Case sStartOfCmd
                 Case ("F")
-                    StrmWrter.WriteLine(Chr(27) & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & Chr(27) & "a0")
+                    StrmWrter.WriteLine(EscCmd & "a1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & EscCmd & "a0")
                 Case ("B")
                     If File.Exists(FRMPOS100.sUserTillSlipLogoPath) = True Then
                         img = Image.FromFile(FRMPOS100.sUserTillSlipLogoPath, True)
@@ -185,11 +185,11 @@ Partial Public Class ESCPOSFunct
 
             Select Case SalesType
                 Case SalesTrans.DebPaym
-                    StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "ACCOUNT PAYMENT" & Chr(27) & Chr(33) & Chr(0) & vbLf)
+                    StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "ACCOUNT PAYMENT" & EscCmd & Chr(33) & Chr(0) & vbLf)
             End Select
 
-            StrmWrter.WriteLine(Chr(27) & Chr(33) & Chr(24))
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(33) & Chr(24))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & Chr(33) & Chr(0))
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
             End If
@@ -208,17 +208,17 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now, "h:mm tt"))
 
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0))
             StrmWrter.WriteLine("")
 
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "DEBTOR : " & POSTrans.sDebAccCode & Chr(27) & Chr(33) & Chr(0))
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "NAME   : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "DEBTOR : " & POSTrans.sDebAccCode & EscCmd & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "NAME   : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
             StrmWrter.WriteLine("CELL       : " & POSTrans.sDebCell)
             StrmWrter.WriteLine("TEL        : " & POSTrans.sDebTel)
             StrmWrter.WriteLine("CLIENT REF : " & POSTrans.sDebRef & vbLf)
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("CASHIER: " & gsUserName)
-            StrmWrter.WriteLine("------------------------------------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("------------------------------------------" & EscCmd & "E" & Chr(1))
             Return True
 
         Catch ex As Exception
@@ -231,9 +231,9 @@ Partial Public Class ESCPOSFunct
         Try
 
             If SalesType = SalesTrans.DebPaym Then
-                StrmWrter.WriteLine(Chr(27) & Chr(33) & Chr(24) & "                  PAYMENT" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(33) & Chr(24) & "                  PAYMENT" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & EscCmd & Chr(33) & Chr(0))
             End If
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1))
 
             Dim dECount, dArrayPos As Single
             Dim dPTypeDescr As String
@@ -260,18 +260,18 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
 
             If (POSTrans.sPrintDebBal = "Y") Then
-                StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1))
-                StrmWrter.WriteLine("ACCOUNT BALANCE : " & Format(POSTrans.dDebLatestBal, "Standard") & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1))
+                StrmWrter.WriteLine("ACCOUNT BALANCE : " & Format(POSTrans.dDebLatestBal, "Standard") & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine()
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine(Chr(27) & Chr(97) & Chr(49) & ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) & Chr(27) & Chr(97) & Chr(48))
-            StrmWrter.WriteLine(Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(97) & Chr(49) & ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) & EscCmd & Chr(97) & Chr(48))
+            StrmWrter.WriteLine(EscCmd & "!" & Chr(0))
             If FRMPOS100.sDebPaymentMessg <> "" Then
                 StrmWrter.WriteLine(FRMPOS100.sDebPaymentMessg)
             End If
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & "M" & Chr(1) & "Software: www.possoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & "M" & Chr(1) & "Software: www.possoftware.example" & EscCmd & "!" & Chr(0))
 
             iSlipLines = 0
             While iSlipLines <= FRMPOS100.iUserSlipLinesCutOff
@@ -318,7 +318,7 @@ Partial Public Class ESCPOSFunct
                 Return sSlipLogo
         End Select
 
-        sSlipLogo = Chr(27) & Chr(&HA)
+        sSlipLogo = EscCmd & Chr(&HA)
         sSlipLogo &= Chr(&H1D) &
             Chr(40) &
             Chr(76) &

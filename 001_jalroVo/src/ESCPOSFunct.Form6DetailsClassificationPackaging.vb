@@ -228,10 +228,10 @@ Partial Public Class ESCPOSFunct
 
             ' ESC @ resets the printer and ESC ! 32 selects double width. ESC ! 0 restores normal
             ' print and also clears the bold set by ESC E 1.
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(32) & "CLASSIFICATION 2 SALES SUMMARY" & Chr(27) & Chr(33) & Chr(0) & vbLf)
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "USER: " & GlbConst.gsUserName & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(32) & "CLASSIFICATION 2 SALES SUMMARY" & EscCmd & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "USER: " & GlbConst.gsUserName & EscCmd & Chr(33) & Chr(0))
             StrmWrter.WriteLine(vbLf)
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & GlbConst.gsSYSCoName & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & GlbConst.gsSYSCoName & EscCmd & Chr(33) & Chr(0))
             If GlbConst.gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine((GlbConst.gsSYSCoAddress1))
             End If
@@ -281,7 +281,7 @@ Partial Public Class ESCPOSFunct
                         'Print Classification Header
                         dSubQty = 0
                         dSubTotal = 0
-                        StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "CLASSIFICATION: " & sClassC2Descr & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "CLASSIFICATION: " & sClassC2Descr & EscCmd & Chr(33) & Chr(0))
                         StrmWrter.WriteLine("")
                         StrmWrter.WriteLine("------------------------------------------")
                         StrmWrter.WriteLine("ITEM                         QTY     TOTAL")
@@ -386,7 +386,7 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "TOTAL PATRONS " & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "TOTAL PATRONS " & EscCmd & Chr(33) & Chr(0))
 
             ' The outer reader is closed before cmySQLConn is reused for the patron counts.
             drd1.Close()
@@ -401,7 +401,7 @@ Partial Public Class ESCPOSFunct
 
             Do While drd1.Read
                 With drd1
-                    StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "EAT IN        : " & ((!CUST)).ToString & Chr(27) & Chr(33) & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "EAT IN        : " & ((!CUST)).ToString & EscCmd & Chr(33) & Chr(0))
                 End With
             Loop
             drd1.Close()
@@ -412,7 +412,7 @@ Partial Public Class ESCPOSFunct
 
             Do While drd1.Read
                 With drd1
-                    StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "TAKE AWAY     : " & ((!CUST).ToString) & Chr(27) & Chr(33) & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "TAKE AWAY     : " & ((!CUST).ToString) & EscCmd & Chr(33) & Chr(0))
                 End With
             Loop
             drd1.Close()
@@ -423,7 +423,7 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine()
             ' ESC M 1 selects the smaller font B for the footer line.
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(77) & Chr(1) & "Software: www.possoftware.example" & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(77) & Chr(1) & "Software: www.possoftware.example" & EscCmd & Chr(33) & Chr(0))
 
             ' The loop runs 0 To the cut-off, so it writes one more blank line than the setting.
             ' For example, 3 gives 4 lines.
@@ -470,27 +470,27 @@ Partial Public Class ESCPOSFunct
         Try
 
             'Print Slip Header
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & Chr(27) & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & Chr(33) & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
             ' The date comes from the transaction, while the time is when the slip is printed.
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now(), "h:mm tt"))
-            StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0))
 
             StrmWrter.WriteLine("")
             ' A TELORDFC reason switches the header to telephone order and reference instead of
             ' table.
             If POSTrans.sDebRetReason = "TELORDFC" Then
-                StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
-                StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "REF       : " & POSTrans.sDebRef & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "REF       : " & POSTrans.sDebRef & EscCmd & Chr(33) & Chr(0))
             Else
-                StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
             End If
             If POSTrans.sDebRef2 <> "" Then
-                StrmWrter.WriteLine(Chr(27) & Chr(69) & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(69) & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine("")
             If POSTrans.sRepCode <> "" Then
-                StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "STAFF:     " & POSTrans.sRepName & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "STAFF:     " & POSTrans.sRepName & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine("DESCRIPTION                            QTY")
@@ -551,9 +551,9 @@ Partial Public Class ESCPOSFunct
                         ' Mode 24 is emphasized double height but normal width, so the 35-column
                         ' description plus quantity still fits the slip width.
                         sDescr1 = sDescr1 & Space(35 - iLen)
-                        StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & sDescr1 & sQty & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & sDescr1 & sQty & EscCmd & Chr(33) & Chr(0))
                         If sDescr2 <> "" Then
-                            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & sDescr2 & Chr(27) & Chr(33) & Chr(0))
+                            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & sDescr2 & EscCmd & Chr(33) & Chr(0))
                         End If
                         StrmWrter.WriteLine(".........................................")
 
@@ -567,10 +567,10 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
 
 
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "     ORDER NO : " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "     ORDER NO : " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
 
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(77) & Chr(1) & "Software: www.possoftware.example" & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(77) & Chr(1) & "Software: www.possoftware.example" & EscCmd & Chr(33) & Chr(0))
 
             ' The packaging slip always feeds three blank lines before the cut, regardless of the
             ' user cut-off setting.

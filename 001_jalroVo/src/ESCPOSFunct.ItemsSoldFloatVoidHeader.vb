@@ -39,12 +39,12 @@ Partial Public Class ESCPOSFunct
         Try
             ' The space after ESC ! is used as the print-mode byte, not as text, so it must stay.
             ' ESC ! 0 at the end returns to normal print.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & " DAILY ITEMS SOLD" & Chr(27) & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " DAILY ITEMS SOLD" & EscCmd & "!" & Chr(0) & Chr(10))
             ' ESC E 1 turns bold on. The ESC ! 0 that follows also clears it.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName & EscCmd & "!" & Chr(0))
             'Line break
             StrmWrter.WriteLine(Chr(10))
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & gsSYSCoName & EscCmd & "!" & Chr(0))
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
             End If
@@ -95,7 +95,7 @@ Partial Public Class ESCPOSFunct
 
                         ' ESC @ resets the printer before the department heading, so no mode from
                         ' earlier lines carries over.
-                        StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "DEPT: " & sDeptDescr & Chr(27) & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "DEPT: " & sDeptDescr & EscCmd & "!" & Chr(0))
                         StrmWrter.WriteLine("")
                         StrmWrter.WriteLine("------------------------------------------")
                         StrmWrter.WriteLine("ITEM                         QTY     TOTAL")
@@ -211,7 +211,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("")
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TOTAL PATRONS " & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TOTAL PATRONS " & EscCmd & "!" & Chr(0))
             ' The department reader must close before ConSold can run the count queries.
             RdrSold.Close()
 
@@ -222,7 +222,7 @@ Partial Public Class ESCPOSFunct
             RdrSold = CmdSold.ExecuteReader
             Do While RdrSold.Read
                 With RdrSold
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "EAT IN        : " & .Item("CUST").ToString & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "EAT IN        : " & .Item("CUST").ToString & EscCmd & "!" & Chr(0))
                 End With
             Loop
             RdrSold.Close()
@@ -233,7 +233,7 @@ Partial Public Class ESCPOSFunct
             RdrSold = CmdSold.ExecuteReader
             Do While RdrSold.Read
                 With RdrSold
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TAKE AWAY     : " & .Item("CUST").ToString & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TAKE AWAY     : " & .Item("CUST").ToString & EscCmd & "!" & Chr(0))
                 End With
             Loop
             RdrSold.Close()
@@ -245,7 +245,7 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine()
             ' ESC M 1 selects the smaller font for the footer line.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.tillsoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
 
             ' This prints iUserSlipLinesCutOff + 1 blank lines, because the loop starts at 0.
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
@@ -299,7 +299,7 @@ Partial Public Class ESCPOSFunct
         Dim dSubTotal As Double = 0.0
 
         Try
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine("COINAGE               COUNT          TOTAL")
             StrmWrter.WriteLine("------------------------------------------")
@@ -320,7 +320,7 @@ Partial Public Class ESCPOSFunct
                 ' subtotals.
                 If iCurGroup <> iDESCGRP And dSubTotal <> 0.0 Then
                     iCurGroup = iDESCGRP
-                    StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                    StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
                     ' The subtotal ends at column 42 (11 + 31). For example, 1234.5 formats as
                     ' "1,234.50" and is padded with 23 spaces.
                     StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & Chr(10) & Chr(13) & Chr(10))
@@ -352,14 +352,14 @@ Partial Public Class ESCPOSFunct
                 End If
             Next
             ' The last group's subtotal always prints here, even when it is zero.
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
             StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & Chr(10) & Chr(13) & Chr(10))
 
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
             ' ESC @ clears bold before the grand total line. The label (14) plus padding to 28
             ' keeps the figure within 42 columns.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dCoinageTotal, "Standard"))) & Format(dCoinageTotal, "Standard"))
-            StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dCoinageTotal, "Standard"))) & Format(dCoinageTotal, "Standard"))
+            StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
             StrmWrter.Write(Chr(10))
             StrmWrter.WriteLine()
@@ -373,7 +373,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("SHORTFALL     : _______________________" & Chr(10))
             StrmWrter.WriteLine("EXTRA         : _______________________" & Chr(10))
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.tillsoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
 
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
                 StrmWrter.WriteLine("") 'Line up the rear of the slip
@@ -396,12 +396,12 @@ Partial Public Class ESCPOSFunct
     Private Function PrintFloatHeaderStandardForm(ByVal StrmWrter As System.IO.StreamWriter) As Boolean
 
         Try
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(28) & "*-- FLOAT COINAGE ANALYSIS SLIP --*" & Chr(27) & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(28) & "*-- FLOAT COINAGE ANALYSIS SLIP --*" & EscCmd & "!" & Chr(0) & Chr(10))
             StrmWrter.WriteLine("")
             ' Bold stays on through the TILL and company name lines until ESC ! 0.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName)
             StrmWrter.WriteLine("TILL: " & giTillNo.ToString & Chr(10))
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
@@ -430,23 +430,23 @@ Partial Public Class ESCPOSFunct
 
         Try
             If Void = True Then
-                StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "VOID SLIP VOUCHER" & Chr(27) & "!" & Chr(0) & Chr(10))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "VOID SLIP VOUCHER" & EscCmd & "!" & Chr(0) & Chr(10))
             Else
-                StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "DELETE ORDER SLIP VOUCHER" & Chr(27) & "!" & Chr(0) & Chr(10))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "DELETE ORDER SLIP VOUCHER" & EscCmd & "!" & Chr(0) & Chr(10))
             End If
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TRANSACTION NUMBER : " & POSTrans.sSalesOrdTransNo & Chr(27) & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TRANSACTION NUMBER : " & POSTrans.sSalesOrdTransNo & EscCmd & "!" & Chr(0) & Chr(10))
 
             Select Case SalesType
                 Case SalesTrans.CashSale
                     ' Every sales type other than CashSale prints the table or telephonic heading.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TAKEAWAY / EAT-IN" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TAKEAWAY / EAT-IN" & EscCmd & "!" & Chr(0) & Chr(10))
                 Case Else
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "TABLE / TELEPHONIC" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TABLE / TELEPHONIC" & EscCmd & "!" & Chr(0) & Chr(10))
             End Select
 
             ' Sets the print mode for the company name on the next line.
-            StrmWrter.WriteLine(Chr(27) & "!" & Chr(24))
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "!" & Chr(24))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
             End If
@@ -463,8 +463,8 @@ Partial Public Class ESCPOSFunct
             ' The debtor block prints only for debtor sales types.
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccSale Or SalesType = SalesTrans.DebAccRet Or SalesType = SalesTrans.DebQuote Or SalesType = SalesTrans.DebSalesOrd Then
                 StrmWrter.WriteLine("")
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "DEBTOR : " & POSTrans.sDebAccCode & Chr(27) & "!" & Chr(0))
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "NAME   : " & POSTrans.sDebAccName & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "DEBTOR : " & POSTrans.sDebAccCode & EscCmd & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "NAME   : " & POSTrans.sDebAccName & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine("CELL           : " & POSTrans.sDebCell)
                 StrmWrter.WriteLine("TEL            : " & POSTrans.sDebTel)
                 ' Reference lines print only when they are not empty.
@@ -486,7 +486,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("SIGNATURE: ____________________________" & Chr(10))
 
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.tillsoftware.example" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
 
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
                 StrmWrter.WriteLine("") 'Line up the rear of the slip

@@ -18,26 +18,26 @@ Partial Public Class ESCPOSFunct
                                              ByVal PrinterName As String) As Boolean
         Try
             'HEADER
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & Chr(27) & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & Chr(33) & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
             ' The date comes from the transaction, but the time is the moment of printing.
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now, "h:mm tt"))
             ' ESC ! 0 also turns off the emphasis set by ESC E 1, so the next line prints
             ' normally.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0))
             StrmWrter.WriteLine("")
             If POSTrans.sDebRetReason = "TELORDFC" Then
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "REF       : " & POSTrans.sDebRef & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "REF       : " & POSTrans.sDebRef & EscCmd & Chr(33) & Chr(0))
             Else
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
             End If
             If POSTrans.sDebRef2 <> "" Then
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine("")
             If POSTrans.sRepCode <> "" Then
-                StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "STAFF:     " & POSTrans.sRepName & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "STAFF:     " & POSTrans.sRepName & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine("DESCRIPTION                            QTY")
@@ -94,9 +94,9 @@ Partial Public Class ESCPOSFunct
                         ' Each line starts with ESC @ to reset any mode left by earlier lines. ESC
                         ' ! 24 then selects emphasized double-height text, and ESC ! 0 returns to
                         ' normal.
-                        StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & sDescr1 & sQty & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & sDescr1 & sQty & EscCmd & Chr(33) & Chr(0))
                         If sDescr2 <> "" Then
-                            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & sDescr2 & Chr(27) & Chr(33) & Chr(0))
+                            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & sDescr2 & EscCmd & Chr(33) & Chr(0))
                         End If
                         StrmWrter.WriteLine(".........................................")
                     End If
@@ -105,10 +105,10 @@ Partial Public Class ESCPOSFunct
             Next iRow
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & "     ORDER NO : " & POSTrans.sTransNo & Chr(27) & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & "     ORDER NO : " & POSTrans.sTransNo & EscCmd & Chr(33) & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
             ' ESC M 1 selects the smaller font for the footer.
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(77) & Chr(1) & "Software: www.galledex.example" & Chr(27) & Chr(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(77) & Chr(1) & "Software: www.galledex.example" & EscCmd & Chr(33) & Chr(0))
             iSlipLines = 0
             ' The check comes after the increment, so this writes three blank lines to feed the
             ' footer out before the cut.
@@ -135,16 +135,16 @@ Partial Public Class ESCPOSFunct
                                              ByVal grdSale As Windows.Forms.DataGridView, _
                                              ByVal PrinterName As String) As Boolean
         Try
-            StrmWrter.WriteLine(Chr(27) & Chr(64) & Chr(27) & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & Chr(27) & Chr(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & Chr(64) & EscCmd & Chr(33) & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & Chr(33) & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
             If POSTrans.sDebRetReason = "TELORDFC" Then
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "REF       : " & POSTrans.sDebRef & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TEL ORDER : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "REF       : " & POSTrans.sDebRef & EscCmd & Chr(33) & Chr(0))
             Else
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TABLE     : " & POSTrans.sDebAccName & EscCmd & Chr(33) & Chr(0))
             End If
             If POSTrans.sDebRef2 <> "" Then
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & Chr(27) & Chr(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & EscCmd & Chr(33) & Chr(0))
             End If
             StrmWrter.WriteLine("")
             If POSTrans.sRepCode <> "" Then

@@ -76,7 +76,7 @@ Partial Public Class ESCPOSFunct
                     If sRepCode <> "" And gsSalesReps = "L" Then
                         ' ESC E 1 turns emphasis on. ESC ! 0 resets the print mode, which turns
                         ' emphasis off again for the next row.
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & EscCmd & Chr(33) & Chr(0))
                     End If
                 End If
                 ' Matrix rows get no blank line, so the next row prints directly beneath them.
@@ -156,7 +156,7 @@ Partial Public Class ESCPOSFunct
                 If sStockCode <> "" And Qty <> "" And TotalPrice <> "" Then
                     StrmWrter.WriteLine(sStockCode & Qty & TotalPrice)
                     If sRepCode <> "" And gsSalesReps = "L" Then
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & EscCmd & Chr(33) & Chr(0))
                     End If
                 End If
                 If bIsMatrix = False Then
@@ -277,10 +277,10 @@ Partial Public Class ESCPOSFunct
                     ' Only the exact text "0" hides this line. An empty BOXES value still prints
                     ' it.
                     If sBoxes <> "0" Then
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "BOXES : " & sBoxes & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "BOXES : " & sBoxes & EscCmd & Chr(33) & Chr(0))
                     End If
                     If sRepCode <> "" And gsSalesReps = "L" Then
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & Chr(27) & Chr(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "SALES REP : " & sRepCode & "/" & sRepName & EscCmd & Chr(33) & Chr(0))
                     End If
                 End If
                 If bIsMatrix = False Then
@@ -385,23 +385,23 @@ Partial Public Class ESCPOSFunct
             ' ESC @ resets the printer and clears any mode left from earlier output. ESC ! takes
             ' the next byte as its mode, so the title's leading space is consumed as that byte.
             ' ESC ! 0 then returns to normal mode.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & " *- TILL CASH-UP  -*" & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " *- TILL CASH-UP  -*" & EscCmd & "!" & Chr(0) & vbLf)
 
             If CashUpNo <> 0 Then
                 ' Emphasis turned on here stays on for the following lines until the ESC ! 0 at
                 ' the end of the company name line.
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "CASH-UP NUMBER : " & CashUpNo.ToString)
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "CASH-UP NUMBER : " & CashUpNo.ToString)
             End If
 
             If CashUpNo2 <> 0 Then
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "CASH-UP NUMBER : " & CashUpNo2.ToString)
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "CASH-UP NUMBER : " & CashUpNo2.ToString)
             End If
 
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName)
             StrmWrter.WriteLine("TILL: " & giTillNo.ToString & vbLf)
 
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
             ' Blank address lines are skipped rather than printed empty.
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)

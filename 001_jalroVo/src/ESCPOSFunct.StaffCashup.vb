@@ -59,16 +59,16 @@ Partial Public Class ESCPOSFunct
                 Case "ALLSTAFF"
                     ' ESC @ resets the printer. ESC ! 0 at the end of the line returns to normal
                     ' print mode, so later lines start plain.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & "   ALL STAFF CASH-UP" & Chr(27) & "!" & Chr(0) & vbLf)
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & "   ALL STAFF CASH-UP" & EscCmd & "!" & Chr(0) & vbLf)
                 Case ""
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & " COUNTER SALES CASH-UP" & Chr(27) & "!" & Chr(0) & vbLf)
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " COUNTER SALES CASH-UP" & EscCmd & "!" & Chr(0) & vbLf)
                 Case Else
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & " " & StaffName & " CASH-UP" & Chr(27) & "!" & Chr(0) & vbLf)
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " " & StaffName & " CASH-UP" & EscCmd & "!" & Chr(0) & vbLf)
             End Select
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "USER: " & gsUserName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName & EscCmd & "!" & Chr(0))
             StrmWrter.WriteLine(vbLf)
 
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & gsSYSCoName & Chr(27) & "!" & Chr(0)) 'Header
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & gsSYSCoName & EscCmd & "!" & Chr(0)) 'Header
             If gsSYSCoAddress1.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress1) 'Header
             If gsSYSCoAddress2.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress2) 'Header
             If gsSYSCoAddress3.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress3) 'Header
@@ -147,7 +147,7 @@ Partial Public Class ESCPOSFunct
             ' The index is reused to walk sArray from its first row.
             i = 0
             StrmWrter.WriteLine("==========================================")
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "OPEN TABLES" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "OPEN TABLES" & EscCmd & "!" & Chr(0))
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine("TABLE      STAFF               ORDER      ")
             StrmWrter.WriteLine("------------------------------------------")
@@ -196,7 +196,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("==========================================" & vbLf)
             '------------------------------------------------------------------------------
             StrmWrter.WriteLine("==========================================")
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "SALES" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "SALES" & EscCmd & "!" & Chr(0))
             StrmWrter.WriteLine("*****************************************")
 
             Dim vP As Single = sArray.GetUpperBound(0)
@@ -225,7 +225,7 @@ Partial Public Class ESCPOSFunct
                     sStaffName = "COUNTER SALES"
                 End If
 
-                StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "STAFF: " & sStaffName & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "STAFF: " & sStaffName & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine("")
 
                 'GET REP'S TRANSACTIONS
@@ -388,7 +388,7 @@ Partial Public Class ESCPOSFunct
 
             StrmWrter.WriteLine("")
             StrmWrter.WriteLine("_________________________________________")
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "STAFF TOTALS" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "STAFF TOTALS" & EscCmd & "!" & Chr(0))
 
             t = 0
             For t = 0 To Tototh.GetUpperBound(0)
@@ -416,14 +416,14 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine(Space(23) & "---------------")
             ' The 14-character label plus 24 minus the amount length ends the amount at column 38.
             ' This lines it up with the tender lines, which are 8 plus 30 wide.
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "CASH-UP TOTAL:" & Space(24 - Len(Format(dGrandTotal, "Standard"))) & Format(dGrandTotal, "Standard") & Chr(27) & "!" & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "CASH-UP TOTAL:" & Space(24 - Len(Format(dGrandTotal, "Standard"))) & Format(dGrandTotal, "Standard") & EscCmd & "!" & Chr(0) & vbLf)
             StrmWrter.WriteLine("_________________________________________")
 
             tmpConn.Close()
             tmpConnD.Close()
 
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.co.za" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.co.za" & EscCmd & "!" & Chr(0))
             ' The loop runs from 0 to the cut-off inclusive, so a cut-off of 5 feeds 6 blank lines
             ' before the cut.
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff : StrmWrter.WriteLine("") : Next iSlipLines 'ADD THESE BLANK LINES AT BOTTOM OF SLIP TO ALLOW POSIBILITY OF AUTO CUT-OFF

@@ -40,7 +40,7 @@ Partial Public Class ESCPOSFunct
         Dim iCounter As Byte
 
         Try
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
             If grdCoinage.RowCount <> 0 Then
                 StrmWrter.WriteLine("------------------------------------------")
                 StrmWrter.WriteLine("COINAGE               COUNT          TOTAL")
@@ -61,7 +61,7 @@ Partial Public Class ESCPOSFunct
                     ' line.
                     If iLoopGroup <> iCurrGroup And dTotalGroup <> 0 Then
                         iLoopGroup = iCurrGroup
-                        StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                        StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
                         StrmWrter.WriteLine("           " & Space(31 - Len(Format(dTotalGroup, "Standard"))) & Format(dTotalGroup, "Standard") & vbLf & vbCrLf)
 
                         dTotalGroup = 0
@@ -97,15 +97,15 @@ Partial Public Class ESCPOSFunct
 
                 ' The last group's subtotal is printed here because there is no further group
                 ' change inside the loop to trigger it.
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
                 StrmWrter.WriteLine("           " & Space(31 - Len(Format(dTotalGroup, "Standard"))) & Format(dTotalGroup, "Standard") & vbLf & vbCrLf)
 
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
                 ' ESC @ resets the printer, which also ends the bold mode set by ESC E 1. ESC ! 24
                 ' selects bold double-height text for the grand total, and ESC ! 0 returns to
                 ' normal text.
-                StrmWrter.WriteLine(Chr(27) + "@" & Chr(27) + "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dGrandTotal, "Standard"))) & Format(dGrandTotal, "Standard") & Chr(27) + "!" & Chr(0))
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) & "E" & Chr(1))
+                StrmWrter.WriteLine(EscCmd + "@" & EscCmd + "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dGrandTotal, "Standard"))) & Format(dGrandTotal, "Standard") & EscCmd + "!" & Chr(0))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
                 StrmWrter.Write(vbLf)
             End If
@@ -154,21 +154,21 @@ Partial Public Class ESCPOSFunct
 
             Next
 
-            StrmWrter.WriteLine("------------------------------------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("------------------------------------------" & EscCmd & "E" & Chr(1))
             StrmWrter.WriteLine(" TILL USER TOTAL" & Space(26 - Len(Format(dTillUsrTOTAL, "Standard"))) & Format(dTillUsrTOTAL, "Standard"))
             StrmWrter.WriteLine(" SYSTEM    TOTAL" & Space(26 - Len(Format(dSYSTOTAL, "Standard"))) & Format(dSYSTOTAL, "Standard"))
 
-            StrmWrter.WriteLine(Space(27) & "---------------" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine(Space(27) & "---------------" & EscCmd & "E" & Chr(1))
             dSHORTOVER = dTillUsrTOTAL - dSYSTOTAL
-            StrmWrter.WriteLine(Chr(27) + "@" & Chr(27) + "!" & Chr(24) & "SHORT/OVER" & Space(32 - Len(Format(dSHORTOVER, "Standard"))) & Format(dSHORTOVER, "Standard") & Chr(27) + "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd + "@" & EscCmd + "!" & Chr(24) & "SHORT/OVER" & Space(32 - Len(Format(dSHORTOVER, "Standard"))) & Format(dSHORTOVER, "Standard") & EscCmd + "!" & Chr(0))
             StrmWrter.Write(vbLf)
 
-            StrmWrter.WriteLine("   CASH-UP FLOAT" & Space(20 - Len(Format(dClosingFloat, "Standard"))) & Format(dClosingFloat, "Standard") & Chr(27) + "!" & Chr(0))
-            StrmWrter.WriteLine("   OPENING FLOAT" & Space(20 - Len(Format(dOpeningFloat, "Standard"))) & Format(dOpeningFloat, "Standard") & Chr(27) + "!" & Chr(0))
+            StrmWrter.WriteLine("   CASH-UP FLOAT" & Space(20 - Len(Format(dClosingFloat, "Standard"))) & Format(dClosingFloat, "Standard") & EscCmd + "!" & Chr(0))
+            StrmWrter.WriteLine("   OPENING FLOAT" & Space(20 - Len(Format(dOpeningFloat, "Standard"))) & Format(dOpeningFloat, "Standard") & EscCmd + "!" & Chr(0))
             ' The variance is closing minus opening and is printed only when the two floats
             ' differ.
             If dOpeningFloat <> dClosingFloat Then
-                StrmWrter.WriteLine("   FLOAT VARIANCE" & Space(19 - Len(Format(dClosingFloat - dOpeningFloat, "Standard"))) & Format(dClosingFloat - dOpeningFloat, "Standard") & Chr(27) + "!" & Chr(0))
+                StrmWrter.WriteLine("   FLOAT VARIANCE" & Space(19 - Len(Format(dClosingFloat - dOpeningFloat, "Standard"))) & Format(dClosingFloat - dOpeningFloat, "Standard") & EscCmd + "!" & Chr(0))
             End If
             StrmWrter.Write(vbLf)
 

@@ -81,7 +81,7 @@ Partial Public Class ESCPOSFunct
 
 
             ' ESC E 1 turns on emphasized printing for the lines that follow.
-            StrmWrter.WriteLine("==========================================" & Chr(27) + Chr(69) + Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd + Chr(69) + Chr(1))
             If grdCoinage.RowCount <> 0 Then
                 StrmWrter.WriteLine("------------------------------------------")
                 StrmWrter.WriteLine("COINAGE               COUNT          TOTAL")
@@ -99,7 +99,7 @@ Partial Public Class ESCPOSFunct
                     ' all zero prints no subtotal block.
                     If p <> dCoinageGroup And dSubTotal <> 0 Then
                         dCoinageGroup = p
-                        StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) + Chr(69) + Chr(1))
+                        StrmWrter.WriteLine(Space(30) & "------------" & EscCmd + Chr(69) + Chr(1))
                         StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & vbLf & vbCr & vbLf)
                         dSubTotal = 0
                     ElseIf p <> dCoinageGroup And dSubTotal = 0 Then
@@ -124,19 +124,19 @@ Partial Public Class ESCPOSFunct
                         StrmWrter.WriteLine(c & s & mess)
                     End If
                 Next i
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) + Chr(69) + Chr(1))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd + Chr(69) + Chr(1))
                 ' The last group's subtotal is printed here unconditionally, even when it is zero.
                 StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & vbLf & vbCr & vbLf)
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) + Chr(69) + Chr(1))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd + Chr(69) + Chr(1))
                 ' ESC @ resets the printer and ESC ! 24 selects emphasized, double-height text.
                 ' Double height keeps the character width, so 13 + 28 characters still fit the
                 ' line. ESC ! 0 restores normal text.
-                StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "COINAGE TOTAL" & Space(28 - Len(Format((dCashTotal), "Standard"))) & Format((dCashTotal), "Standard") & ChrW(27) + ChrW(33) & Chr(0))
-                StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "LESS: FLOAT  " & Space(28 - Len(Format((POSTrans.dCoinageFloat), "Standard"))) & Format((POSTrans.dCoinageFloat), "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "COINAGE TOTAL" & Space(28 - Len(Format((dCashTotal), "Standard"))) & Format((dCashTotal), "Standard") & EscCmd + ChrW(33) & Chr(0))
+                StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "LESS: FLOAT  " & Space(28 - Len(Format((POSTrans.dCoinageFloat), "Standard"))) & Format((POSTrans.dCoinageFloat), "Standard") & EscCmd + ChrW(33) & Chr(0))
                 ' The amount to bank is the counted coinage less the coinage float, e.g. 1,500.00
                 ' - 500.00 = 1,000.00.
-                StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "TO BANK      " & Space(28 - Len(Format((dCashTotal - POSTrans.dCoinageFloat), "Standard"))) & Format((dCashTotal - POSTrans.dCoinageFloat), "Standard") & ChrW(27) + ChrW(33) & Chr(0))
-                StrmWrter.WriteLine(Space(30) & "------------" & Chr(27) + Chr(69) + Chr(1))
+                StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "TO BANK      " & Space(28 - Len(Format((dCashTotal - POSTrans.dCoinageFloat), "Standard"))) & Format((dCashTotal - POSTrans.dCoinageFloat), "Standard") & EscCmd + ChrW(33) & Chr(0))
+                StrmWrter.WriteLine(Space(30) & "------------" & EscCmd + Chr(69) + Chr(1))
                 StrmWrter.Write(vbLf)
             End If
 
@@ -178,27 +178,27 @@ Partial Public Class ESCPOSFunct
                 End If
             Next
 
-            StrmWrter.WriteLine("------------------------------------------" & Chr(27) + Chr(69) + Chr(1))
+            StrmWrter.WriteLine("------------------------------------------" & EscCmd + Chr(69) + Chr(1))
             StrmWrter.WriteLine(" TILL USER TOTAL" & Space(26 - Len(Format((dUserTotalReceived), "Standard"))) & Format(dUserTotalReceived, "Standard"))
             StrmWrter.WriteLine(" SYSTEM    TOTAL" & Space(26 - Len(Format((dTillUserTotal), "Standard"))) & Format(dTillUserTotal, "Standard"))
-            StrmWrter.WriteLine(Space(27) & "---------------" & Chr(27) + Chr(69) + Chr(1))
+            StrmWrter.WriteLine(Space(27) & "---------------" & EscCmd + Chr(69) + Chr(1))
             dUserVarianceTotal = dUserTotalReceived - dTillUserTotal
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "SHORT(-)/OVER(+)" & Space(26 - Len(Format((dUserVarianceTotal), "Standard"))) & Format(dUserVarianceTotal, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "SHORT(-)/OVER(+)" & Space(26 - Len(Format((dUserVarianceTotal), "Standard"))) & Format(dUserVarianceTotal, "Standard") & EscCmd + ChrW(33) & Chr(0))
             StrmWrter.Write(vbLf)
-            StrmWrter.WriteLine("   CASH-UP FLOAT" & Space(20 - Len(Format((dClosingFloat), "Standard"))) & Format(dClosingFloat, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
-            StrmWrter.WriteLine("   OPENING FLOAT" & Space(20 - Len(Format((dOpeningFloat), "Standard"))) & Format(dOpeningFloat, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine("   CASH-UP FLOAT" & Space(20 - Len(Format((dClosingFloat), "Standard"))) & Format(dClosingFloat, "Standard") & EscCmd + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine("   OPENING FLOAT" & Space(20 - Len(Format((dOpeningFloat), "Standard"))) & Format(dOpeningFloat, "Standard") & EscCmd + ChrW(33) & Chr(0))
             ' The float variance line appears only when the floats differ, and is shown as the
             ' closing float less the opening float.
             If dOpeningFloat <> dClosingFloat Then
-                StrmWrter.WriteLine("   FLOAT VARIANCE" & Space(19 - Len(Format((dClosingFloat - dOpeningFloat), "Standard"))) & Format(dClosingFloat - dOpeningFloat, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+                StrmWrter.WriteLine("   FLOAT VARIANCE" & Space(19 - Len(Format((dClosingFloat - dOpeningFloat), "Standard"))) & Format(dClosingFloat - dOpeningFloat, "Standard") & EscCmd + ChrW(33) & Chr(0))
             End If
 
             StrmWrter.Write(vbLf)
             StrmWrter.Write(vbLf)
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "              TILLS SUMMARY" + ChrW(27) + ChrW(33) & Chr(0))
-            StrmWrter.WriteLine(Chr(27) + Chr(69) + Chr(1) & "TILL USER TOTAL" & Space(26 - Len(Format((dUserTotalReceived), "Standard"))) & Format(dUserTotalReceived, "Standard") + ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "              TILLS SUMMARY" + EscCmd + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(69) + Chr(1) & "TILL USER TOTAL" & Space(26 - Len(Format((dUserTotalReceived), "Standard"))) & Format(dUserTotalReceived, "Standard") + EscCmd + ChrW(33) & Chr(0))
             StrmWrter.Write(vbLf)
-            StrmWrter.WriteLine(Chr(27) + Chr(69) + Chr(1) & "ADD : TILL DRAWINGS " + ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(69) + Chr(1) & "ADD : TILL DRAWINGS " + EscCmd + ChrW(33) & Chr(0))
 
             con1 = New MySqlConnection(gsmySQLConnectString)
             con1.Open()
@@ -213,39 +213,39 @@ Partial Public Class ESCPOSFunct
                     ' space.
                     dTillName = Microsoft.VisualBasic.Left(.Item("DESCR1"), 25).Trim
                     dTillDrawings = dTillDrawings + Math.Abs(rs1.Item("TOTAL"))
-                    StrmWrter.WriteLine(">>" & dTillName & Space(26 - Len(dTillName)) & Format(Math.Abs(rs1.Item("TOTAL")), "Standard") + ChrW(27) + ChrW(33) & Chr(0))
+                    StrmWrter.WriteLine(">>" & dTillName & Space(26 - Len(dTillName)) & Format(Math.Abs(rs1.Item("TOTAL")), "Standard") + EscCmd + ChrW(33) & Chr(0))
                 End With
             Loop
             rs1.Close()
             con1.Close()
 
-            StrmWrter.WriteLine(Chr(27) + Chr(69) + Chr(1) & "TILL DRAWINGS TOTAL " & Space(21 - Len(Format((dTillDrawings), "Standard"))) & Format(dTillDrawings, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(69) + Chr(1) & "TILL DRAWINGS TOTAL " & Space(21 - Len(Format((dTillDrawings), "Standard"))) & Format(dTillDrawings, "Standard") & EscCmd + ChrW(33) & Chr(0))
 
-            StrmWrter.WriteLine(Space(26) & "---------------" & Chr(27) + Chr(69) + Chr(1))
+            StrmWrter.WriteLine(Space(26) & "---------------" & EscCmd + Chr(69) + Chr(1))
             ' This is the takings plus the drawings, the same figure carried into the sales
             ' summary.
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & Space(41 - Len(Format((dUserTotalReceived + dTillDrawings), "Standard"))) & Format(dUserTotalReceived + dTillDrawings, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & Space(41 - Len(Format((dUserTotalReceived + dTillDrawings), "Standard"))) & Format(dUserTotalReceived + dTillDrawings, "Standard") & EscCmd + ChrW(33) & Chr(0))
 
             StrmWrter.Write(vbLf)
             StrmWrter.Write(vbLf)
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "              SALES SUMMARY" + ChrW(27) + ChrW(33) & Chr(0))
-            StrmWrter.WriteLine(Chr(27) + Chr(69) + Chr(1) & "TOTAL USER AMOUNT RECVD." & Space(17 - Len(Format((dUserTotalReceived + dTillDrawings), "Standard"))) & Format(dUserTotalReceived + dTillDrawings, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
-            StrmWrter.WriteLine(Chr(27) + Chr(69) + Chr(1) & "LESS: STOCK SOLD" & Space(25 - Len(Format((dStockSold), "Standard"))) & Format(dStockSold, "Standard") + ChrW(27) + ChrW(33) & Chr(0))
-            StrmWrter.WriteLine(Space(26) & "---------------" & Chr(27) + Chr(69) + Chr(1))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "              SALES SUMMARY" + EscCmd + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(69) + Chr(1) & "TOTAL USER AMOUNT RECVD." & Space(17 - Len(Format((dUserTotalReceived + dTillDrawings), "Standard"))) & Format(dUserTotalReceived + dTillDrawings, "Standard") & EscCmd + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(69) + Chr(1) & "LESS: STOCK SOLD" & Space(25 - Len(Format((dStockSold), "Standard"))) & Format(dStockSold, "Standard") + EscCmd + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(Space(26) & "---------------" & EscCmd + Chr(69) + Chr(1))
             ' The variance is received plus drawings less stock sold. For example, 10,000.00 +
             ' 250.00 - 10,100.00 = 150.00 over.
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "VARIANCE SHORT(-)/OVER(+)" & Space(16 - Len(Format((dUserTotalReceived + dTillDrawings - dStockSold), "Standard"))) & Format(dUserTotalReceived + dTillDrawings - dStockSold, "Standard") & ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "VARIANCE SHORT(-)/OVER(+)" & Space(16 - Len(Format((dUserTotalReceived + dTillDrawings - dStockSold), "Standard"))) & Format(dUserTotalReceived + dTillDrawings - dStockSold, "Standard") & EscCmd + ChrW(33) & Chr(0))
 
             StrmWrter.Write(vbLf)
             StrmWrter.Write(vbLf)
 
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "STOCK COUNT SHORT(-)/OVER(+)" & Space(13 - Len(Format((StockShortOverValue), "Standard"))) & Format(StockShortOverValue, "Standard") + ChrW(27) + ChrW(33) & Chr(0))
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "STOCK COUNT SHORT(-)/OVER(+)" & Space(13 - Len(Format((StockShortOverValue), "Standard"))) & Format(StockShortOverValue, "Standard") + EscCmd + ChrW(33) & Chr(0))
 
             StrmWrter.Write(vbLf)
             StrmWrter.Write(vbLf)
 
 
-            StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "           DAILY ITEMS SOLD" + ChrW(27) + ChrW(33) & Chr(0) & vbLf)
+            StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "           DAILY ITEMS SOLD" + EscCmd + ChrW(33) & Chr(0) & vbLf)
 
             ' Two connections are needed because rs2 stays open while each department's item query
             ' runs, and a MySQL connection can have only one open reader at a time.
@@ -280,7 +280,7 @@ Partial Public Class ESCPOSFunct
                         dDeptGrpQty = 0
                         dDeptGrpTotal = 0
 
-                        StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "DEPT: " & strDeptDesc + ChrW(27) + ChrW(33) & Chr(0))
+                        StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "DEPT: " & strDeptDesc + EscCmd + ChrW(33) & Chr(0))
                         StrmWrter.WriteLine("------------------------------------------")
                         StrmWrter.WriteLine("ITEM                         QTY     TOTAL")
                         StrmWrter.WriteLine("------------------------------------------")
@@ -382,7 +382,7 @@ Partial Public Class ESCPOSFunct
             rs2 = cmd2.ExecuteReader
             Do While rs2.Read
                 With rs2
-                    StrmWrter.WriteLine(Chr(27) + Chr(64) + ChrW(27) + ChrW(33) + ChrW(24) & "TAKE AWAY CUSTOMERS     : " & .Item("CUST").ToString + ChrW(27) + ChrW(33) & Chr(0))
+                    StrmWrter.WriteLine(EscCmd + Chr(64) + EscCmd + ChrW(33) + ChrW(24) & "TAKE AWAY CUSTOMERS     : " & .Item("CUST").ToString + EscCmd + ChrW(33) & Chr(0))
                 End With
             Loop
             rs2.Close()

@@ -130,7 +130,7 @@ Partial Public Class ESCPOSFunct
             ' as its own print job, not through StrmWrter, and skips it when the file is missing.
             Select Case Strings.Left(FRMPOS100.sUserSlipLogo, 1)
                 Case "F"
-                    StrmWrter.WriteLine(Chr(27) & "a" & "1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & Chr(27) & "a" & "0")
+                    StrmWrter.WriteLine(EscCmd & "a" & "1" & ESCPrintLogo(FRMPOS100.sUserSlipLogo) & EscCmd & "a" & "0")
                 Case "B"
                     If File.Exists(FRMPOS100.sUserTillSlipLogoPath) Then
                         img = Drawing.Bitmap.FromFile(FRMPOS100.sUserTillSlipLogoPath, True)
@@ -140,37 +140,37 @@ Partial Public Class ESCPOSFunct
 
             ' ESC @ resets the printer, which clears any mode set earlier, so each line re-selects
             ' its own mode. ESC ! 24 is emphasized plus double height; ESC ! 0 returns to normal.
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & Chr(27) & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & "!" & Chr(0) & Chr(10))
             Select Case SalesType
                 Case SalesTrans.CashSale, SalesTrans.DebCashSale
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "CASH SALE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH SALE" & EscCmd & "!" & Chr(0) & Chr(10))
                 Case SalesTrans.DebAccSale
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "ACCOUNT SALE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT SALE" & EscCmd & "!" & Chr(0) & Chr(10))
                 Case SalesTrans.CashRet
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "CASH RETURN" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH RETURN" & EscCmd & "!" & Chr(0) & Chr(10))
                 Case SalesTrans.DebSalesOrd
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "PROFORMA INVOICE" & Chr(27) & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "PROFORMA INVOICE" & EscCmd & "!" & Chr(0) & Chr(10))
             End Select
             If SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebAccSale Then
                 If gsChargeVAT = "Y" Then
                     ' The bold set here is only cleared by the ESC ! 0 at the end of the VAT NO
                     ' line, so both lines print bold.
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "E" & Chr(1) & "* TAX INVOICE *")
-                    StrmWrter.WriteLine("VAT NO: " & gsSYSCOTaxNo & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "E" & Chr(1) & "* TAX INVOICE *")
+                    StrmWrter.WriteLine("VAT NO: " & gsSYSCOTaxNo & EscCmd & "!" & Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "E" & Chr(1) & "* INVOICE *" & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "E" & Chr(1) & "* INVOICE *" & EscCmd & "!" & Chr(0))
                 End If
             ElseIf SalesType = SalesTrans.CashRet Or SalesType = SalesTrans.DebCashRet Or SalesType = SalesTrans.DebAccRet Then
                 If gsChargeVAT = "Y" Then
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "E" & Chr(1) & "* TAX CREDIT NOTE *")
-                    StrmWrter.WriteLine("VAT NO: " & gsSYSCOTaxNo & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "E" & Chr(1) & "* TAX CREDIT NOTE *")
+                    StrmWrter.WriteLine("VAT NO: " & gsSYSCOTaxNo & EscCmd & "!" & Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "E" & Chr(1) & "* CREDIT NOTE *" & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "E" & Chr(1) & "* CREDIT NOTE *" & EscCmd & "!" & Chr(0))
                 End If
             End If
 
-            StrmWrter.WriteLine(Chr(27) & "!" & Chr(24))
-            StrmWrter.WriteLine(gsSYSCoName & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "!" & Chr(24))
+            StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
             If gsSYSCoAddress1.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress1)
             If gsSYSCoAddress2.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress2)
             If gsSYSCoAddress3.Trim <> "" Then StrmWrter.WriteLine(gsSYSCoAddress3)
@@ -180,7 +180,7 @@ Partial Public Class ESCPOSFunct
             ' The date comes from the transaction, but the time is the moment of printing, so a
             ' reprint shows the reprint time.
             StrmWrter.WriteLine(Format(POSTrans.dTransDate, "dd MMMM, yyyy") & Space(3) & Format(Now(), "h:mm tt"))
-            StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TRANS NO: " & POSTrans.sTransNo & EscCmd & "!" & Chr(0))
 
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebCashRet _
                 Or SalesType = SalesTrans.DebAccSale Or SalesType = SalesTrans.DebAccRet _
@@ -192,14 +192,14 @@ Partial Public Class ESCPOSFunct
                 Select Case POSTrans.sDebRetReason
 
                     Case "TELORDFC"
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TEL ORD : " & POSTrans.sDebAccName & Chr(27) & "!" & Chr(0))
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "REF     : " & POSTrans.sDebRef & Chr(27) & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TEL ORD : " & POSTrans.sDebAccName & EscCmd & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "REF     : " & POSTrans.sDebRef & EscCmd & "!" & Chr(0))
                     Case Else
-                        StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "TABLE   : " & POSTrans.sDebAccName & Chr(27) & "!" & Chr(0))
+                        StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "TABLE   : " & POSTrans.sDebAccName & EscCmd & "!" & Chr(0))
 
                 End Select
                 If POSTrans.sDebRef2 <> "" Then
-                    StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "ORDER: " & POSTrans.sDebRef2 & EscCmd & "!" & Chr(0))
                 End If
                 If POSTrans.sDebDelMethod = "DEL" Then
                     StrmWrter.WriteLine()
@@ -214,7 +214,7 @@ Partial Public Class ESCPOSFunct
                 End If
             End If
 
-            If POSTrans.sRepCode <> "" Then StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "STAFF:     " & POSTrans.sRepName & Chr(27) & "!" & Chr(0))
+            If POSTrans.sRepCode <> "" Then StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "STAFF:     " & POSTrans.sRepName & EscCmd & "!" & Chr(0))
 
             If DisplayHeadings Then
                 ' The dashes set the 42-column slip width that the padded footer fields assume.
@@ -243,7 +243,7 @@ Partial Public Class ESCPOSFunct
         Try
 
             ' Ends with ESC E 1, so the totals that follow print bold until the next reset.
-            StrmWrter.WriteLine("==========================================" & Chr(27) & "E" & Chr(1))
+            StrmWrter.WriteLine("==========================================" & EscCmd & "E" & Chr(1))
 
             If POSTrans.dDocDiscTotal + POSTrans.dDocRoundingDownTotal > 0 Then
                 ' Values are right-aligned in a 16-character field. For example, 5.00 discount
@@ -258,18 +258,18 @@ Partial Public Class ESCPOSFunct
             If SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.DebAccSale _
                 Or SalesType = SalesTrans.DebQuote Or SalesType = SalesTrans.DebSalesOrd Then
                 If POSTrans.dVATTotal > 0 Then
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & " VAT" & Space(12 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard") & "    TOTAL" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & " VAT" & Space(12 - Len(Format(POSTrans.dVATTotal, "Standard"))) & Format(POSTrans.dVATTotal, "Standard") & "    TOTAL" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & EscCmd & "!" & Chr(0))
                 Else
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "                    TOTAL" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "                    TOTAL" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard") & EscCmd & "!" & Chr(0))
                 End If
                 If POSTrans.dTendered > 0 Then
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & " # NON VAT       TENDERED" & Space(16 - Len(Format(POSTrans.dTendered, "Standard"))) & Format(POSTrans.dTendered, "Standard") & Chr(27) & "!" & Chr(0))
-                    StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & " # NON VAT       TENDERED" & Space(16 - Len(Format(POSTrans.dTendered, "Standard"))) & Format(POSTrans.dTendered, "Standard") & EscCmd & "!" & Chr(0))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & Space(19) & "CHANGE" & Space(16 - Len(Format(POSTrans.dChange, "Standard"))) & Format(POSTrans.dChange, "Standard") & EscCmd & "!" & Chr(0))
                     StrmWrter.WriteLine("")
-                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
                 Else
                     StrmWrter.WriteLine(" # NON VAT")
-                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
                 End If
                 StrmWrter.WriteLine("")
                 For x = 0 To POSTrans.aPaymType.GetUpperBound(0)
@@ -308,10 +308,10 @@ Partial Public Class ESCPOSFunct
                 If POSTrans.dTendered > 0 Then
                     StrmWrter.WriteLine(" # NON VAT       REFUNDED" & Space(16 - Len(Format(POSTrans.dGrandTotal, "Standard"))) & Format(POSTrans.dGrandTotal, "Standard"))
                     StrmWrter.WriteLine("")
-                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
                 Else
                     StrmWrter.WriteLine(" # NON VAT")
-                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & Chr(27) & "!" & Chr(0))
+                    StrmWrter.WriteLine(Space(16) & "NO. ITEMS" & Space(16 - Len(Format(dItemTotal, "Standard"))) & Format(dItemTotal, "Standard") & EscCmd & "!" & Chr(0))
                 End If
                 StrmWrter.WriteLine("")
                 For x = 0 To POSTrans.aPaymType.GetUpperBound(0)
@@ -359,12 +359,12 @@ Partial Public Class ESCPOSFunct
 
             If SalesType = SalesTrans.CashRet Then
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====" & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY CUSTOMER =====" & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("NAME           : ______________________" & vbLf)
                 StrmWrter.WriteLine("CONTACT NUMBER : ______________________" & vbLf)
                 StrmWrter.WriteLine("SIGNATURE      : ______________________" & vbLf)
-                StrmWrter.WriteLine(Chr(27) & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====" & Chr(27) & "!" & Chr(0))
+                StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "===== TO BE FILLED IN BY STORE =====" & EscCmd & "!" & Chr(0))
                 StrmWrter.WriteLine()
                 StrmWrter.WriteLine("DATE PURCHASED   : ____________________" & vbLf)
                 StrmWrter.WriteLine("CASH SLIP NUMBER : ____________________" & vbLf)
@@ -374,10 +374,10 @@ Partial Public Class ESCPOSFunct
 
             If SalesType = SalesTrans.DebCashSale Or SalesType = SalesTrans.CashSale Or SalesType = SalesTrans.DebSalesOrd Then
                 StrmWrter.WriteLine()
-                StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "!" & Chr(24) & "ORDER NO : " & POSTrans.sTransNo & Chr(27) & "!" & Chr(0) & vbLf)
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ORDER NO : " & POSTrans.sTransNo & EscCmd & "!" & Chr(0) & vbLf)
             End If
 
-            StrmWrter.WriteLine(Chr(27) & "@" & Chr(27) & "M" & Chr(1) & "Software: www.galledex.co.za" & Chr(27) & "!" & Chr(0))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.galledex.co.za" & EscCmd & "!" & Chr(0))
             ' Prints iUserSlipLinesCutOff + 1 blank lines before the cut. Because the counter is a
             ' Byte, the cutoff must stay between 0 and 254, or the loop overflows.
             For iSlipLines = 0 To FRMPOS100.iUserSlipLinesCutOff
