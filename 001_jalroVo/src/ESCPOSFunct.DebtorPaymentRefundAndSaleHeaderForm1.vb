@@ -34,7 +34,7 @@ Partial Public Class ESCPOSFunct
                 Case SalesTrans.DebPaym
                     ' ESC @ resets the printer. ESC ! 24 turns on double height and emphasis until
                     ' ESC ! 0 clears them.
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT PAYMENT" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT PAYMENT" & EscCmd & "!" & Chr(0) & vbLf)
 
             End Select
 
@@ -58,7 +58,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine(EscCmd + "E" + Chr(1) + "NAME   : " + POSTrans.sDebAccName + EscCmd + "!" + Chr(0))
             StrmWrter.WriteLine("CELL       : " + POSTrans.sDebCell)
             StrmWrter.WriteLine("TEL        : " + POSTrans.sDebTel)
-            StrmWrter.WriteLine("CLIENT REF : " + POSTrans.sDebRef + Chr(10))
+            StrmWrter.WriteLine("CLIENT REF : " + POSTrans.sDebRef + vbLf)
 
             ' The trailing ESC E 1 leaves bold on, so the footer's first line prints bold.
             StrmWrter.WriteLine("------------------------------------------" & EscCmd & "E" & Chr(1))
@@ -130,7 +130,7 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine(EscCmd + "a" + "1" + ESCPrintBarCode(POSTrans.sTransNo, 80, 2, 0, 2) + EscCmd + "a" + "0")
 
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine("CASHIER: " + GlbConst.gsUserName + Chr(10))
+            StrmWrter.WriteLine("CASHIER: " + GlbConst.gsUserName + vbLf)
             If FRMPOS100.sDebPaymentMessg <> "" Then StrmWrter.WriteLine(FRMPOS100.sDebPaymentMessg)
 
             StrmWrter.WriteLine()
@@ -182,22 +182,22 @@ Partial Public Class ESCPOSFunct
             End Select
 
             ' The take-away or eat-in banner prints first, after a printer reset.
-            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & POSTrans.sTakeAwayEatIn & EscCmd & "!" & Chr(0) & vbLf)
 
             Select Case SalesType
 
                 Case SalesTrans.CashSale, SalesTrans.DebCashSale
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH SALE" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH SALE" & EscCmd & "!" & Chr(0) & vbLf)
 
                 Case SalesTrans.DebAccSale
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT SALE" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "ACCOUNT SALE" & EscCmd & "!" & Chr(0) & vbLf)
 
 
                 Case SalesTrans.CashRet
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH RETURN" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "CASH RETURN" & EscCmd & "!" & Chr(0) & vbLf)
 
                 Case SalesTrans.DebSalesOrd
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "PROFORMA INVOICE" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "PROFORMA INVOICE" & EscCmd & "!" & Chr(0) & vbLf)
 
             End Select
 

@@ -39,11 +39,11 @@ Partial Public Class ESCPOSFunct
         Try
             ' The space after ESC ! is used as the print-mode byte, not as text, so it must stay.
             ' ESC ! 0 at the end returns to normal print.
-            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " DAILY ITEMS SOLD" & EscCmd & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & " DAILY ITEMS SOLD" & EscCmd & "!" & Chr(0) & vbLf)
             ' ESC E 1 turns bold on. The ESC ! 0 that follows also clears it.
             StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName & EscCmd & "!" & Chr(0))
             'Line break
-            StrmWrter.WriteLine(Chr(10))
+            StrmWrter.WriteLine(vbLf)
             StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & gsSYSCoName & EscCmd & "!" & Chr(0))
             If gsSYSCoAddress1.Trim <> "" Then
                 StrmWrter.WriteLine(gsSYSCoAddress1)
@@ -55,7 +55,7 @@ Partial Public Class ESCPOSFunct
                 StrmWrter.WriteLine(gsSYSCoAddress3)
             End If
             StrmWrter.WriteLine("")
-            StrmWrter.WriteLine(Format(Now, "dd MMMM, yyyy" & Chr(32) & " " & Chr(32) & "h:mm tt") & Chr(10))
+            StrmWrter.WriteLine(Format(Now, "dd MMMM, yyyy" & Chr(32) & " " & Chr(32) & "h:mm tt") & vbLf)
             ' Two connections are needed because the outer reader stays open while each
             ' department's item query runs, and a MySQL connection can hold only one open reader
             ' at a time.
@@ -323,7 +323,7 @@ Partial Public Class ESCPOSFunct
                     StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
                     ' The subtotal ends at column 42 (11 + 31). For example, 1234.5 formats as
                     ' "1,234.50" and is padded with 23 spaces.
-                    StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & Chr(10) & Chr(13) & Chr(10))
+                    StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & vbLf & vbCr & vbLf)
 
                     dSubTotal = 0.0
                 ElseIf iCurGroup <> iDESCGRP And dSubTotal = 0.0 Then
@@ -353,7 +353,7 @@ Partial Public Class ESCPOSFunct
             Next
             ' The last group's subtotal always prints here, even when it is zero.
             StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
-            StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & Chr(10) & Chr(13) & Chr(10))
+            StrmWrter.WriteLine("           " & Space(31 - Len(Format(dSubTotal, "Standard"))) & Format(dSubTotal, "Standard") & vbLf & vbCr & vbLf)
 
             StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
             ' ESC @ clears bold before the grand total line. The label (14) plus padding to 28
@@ -361,17 +361,17 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "COINAGE  TOTAL" & Space(28 - Len(Format(dCoinageTotal, "Standard"))) & Format(dCoinageTotal, "Standard"))
             StrmWrter.WriteLine(Space(30) & "------------" & EscCmd & "E" & Chr(1))
 
-            StrmWrter.Write(Chr(10))
+            StrmWrter.Write(vbLf)
             StrmWrter.WriteLine()
             StrmWrter.WriteLine()
-            StrmWrter.WriteLine("DATE          : _______________________" & Chr(10))
-            StrmWrter.WriteLine("NAME          : _______________________" & Chr(10))
-            StrmWrter.WriteLine("SIGNATURE     : _______________________" & Chr(10) & Chr(13) & Chr(10))
-            StrmWrter.WriteLine("VERIFIED   BY : _______________________" & Chr(10))
-            StrmWrter.WriteLine("SIGNATURE     : _______________________" & Chr(10))
-            StrmWrter.WriteLine("SYSTEM TOTAL  : _______________________" & Chr(10) & Chr(13) & Chr(10))
-            StrmWrter.WriteLine("SHORTFALL     : _______________________" & Chr(10))
-            StrmWrter.WriteLine("EXTRA         : _______________________" & Chr(10))
+            StrmWrter.WriteLine("DATE          : _______________________" & vbLf)
+            StrmWrter.WriteLine("NAME          : _______________________" & vbLf)
+            StrmWrter.WriteLine("SIGNATURE     : _______________________" & vbLf & vbCr & vbLf)
+            StrmWrter.WriteLine("VERIFIED   BY : _______________________" & vbLf)
+            StrmWrter.WriteLine("SIGNATURE     : _______________________" & vbLf)
+            StrmWrter.WriteLine("SYSTEM TOTAL  : _______________________" & vbLf & vbCr & vbLf)
+            StrmWrter.WriteLine("SHORTFALL     : _______________________" & vbLf)
+            StrmWrter.WriteLine("EXTRA         : _______________________" & vbLf)
 
             StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
 
@@ -396,11 +396,11 @@ Partial Public Class ESCPOSFunct
     Private Function PrintFloatHeaderStandardForm(ByVal StrmWrter As System.IO.StreamWriter) As Boolean
 
         Try
-            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(28) & "*-- FLOAT COINAGE ANALYSIS SLIP --*" & EscCmd & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(28) & "*-- FLOAT COINAGE ANALYSIS SLIP --*" & EscCmd & "!" & Chr(0) & vbLf)
             StrmWrter.WriteLine("")
             ' Bold stays on through the TILL and company name lines until ESC ! 0.
             StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "USER: " & gsUserName)
-            StrmWrter.WriteLine("TILL: " & giTillNo.ToString & Chr(10))
+            StrmWrter.WriteLine("TILL: " & giTillNo.ToString & vbLf)
             StrmWrter.WriteLine(gsSYSCoName & EscCmd & "!" & Chr(0))
 
             If gsSYSCoAddress1.Trim <> "" Then
@@ -430,18 +430,18 @@ Partial Public Class ESCPOSFunct
 
         Try
             If Void = True Then
-                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "VOID SLIP VOUCHER" & EscCmd & "!" & Chr(0) & Chr(10))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "VOID SLIP VOUCHER" & EscCmd & "!" & Chr(0) & vbLf)
             Else
-                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "DELETE ORDER SLIP VOUCHER" & EscCmd & "!" & Chr(0) & Chr(10))
+                StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "DELETE ORDER SLIP VOUCHER" & EscCmd & "!" & Chr(0) & vbLf)
             End If
-            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TRANSACTION NUMBER : " & POSTrans.sSalesOrdTransNo & EscCmd & "!" & Chr(0) & Chr(10))
+            StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TRANSACTION NUMBER : " & POSTrans.sSalesOrdTransNo & EscCmd & "!" & Chr(0) & vbLf)
 
             Select Case SalesType
                 Case SalesTrans.CashSale
                     ' Every sales type other than CashSale prints the table or telephonic heading.
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TAKEAWAY / EAT-IN" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TAKEAWAY / EAT-IN" & EscCmd & "!" & Chr(0) & vbLf)
                 Case Else
-                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TABLE / TELEPHONIC" & EscCmd & "!" & Chr(0) & Chr(10))
+                    StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "!" & Chr(24) & "TABLE / TELEPHONIC" & EscCmd & "!" & Chr(0) & vbLf)
             End Select
 
             ' Sets the print mode for the company name on the next line.
@@ -469,10 +469,10 @@ Partial Public Class ESCPOSFunct
                 StrmWrter.WriteLine("TEL            : " & POSTrans.sDebTel)
                 ' Reference lines print only when they are not empty.
                 If Not POSTrans.sDebRef2 = "" Then
-                    StrmWrter.WriteLine("OUR REF        : " & POSTrans.sDebRef2 & Chr(10))
+                    StrmWrter.WriteLine("OUR REF        : " & POSTrans.sDebRef2 & vbLf)
                 End If
                 If Not POSTrans.sDebRef = "" Then
-                    StrmWrter.WriteLine("CLIENT REF     : " & POSTrans.sDebRef & Chr(10))
+                    StrmWrter.WriteLine("CLIENT REF     : " & POSTrans.sDebRef & vbLf)
                 End If
             End If
             StrmWrter.WriteLine("")
@@ -481,9 +481,9 @@ Partial Public Class ESCPOSFunct
             StrmWrter.WriteLine("------------------------------------------")
             StrmWrter.WriteLine()
 
-            StrmWrter.WriteLine("DATE     : ____________________________" & Chr(10) & Chr(13) & Chr(10))
-            StrmWrter.WriteLine("NAME     : ____________________________" & Chr(10) & Chr(13) & Chr(10))
-            StrmWrter.WriteLine("SIGNATURE: ____________________________" & Chr(10))
+            StrmWrter.WriteLine("DATE     : ____________________________" & vbLf & vbCr & vbLf)
+            StrmWrter.WriteLine("NAME     : ____________________________" & vbLf & vbCr & vbLf)
+            StrmWrter.WriteLine("SIGNATURE: ____________________________" & vbLf)
 
 
             StrmWrter.WriteLine(EscCmd & "@" & EscCmd & "M" & Chr(1) & "Software: www.tillsoftware.example" & EscCmd & "!" & Chr(0))
