@@ -288,11 +288,11 @@ Partial Public Class ESCPOSFunct
 
     Private Function ESCPrintBarCode(BarCode As String, Height As Byte, Width As Byte, Font As Byte, Position As Byte) As String
 
-        Dim sTxt As String = Chr(29) & "h" & Chr(Height)
-        sTxt &= Chr(29) & "w" & Chr(Width)
-        sTxt &= Chr(29) & "f" & Chr(Font)
-        sTxt &= Chr(29) & "H" & Chr(Position)
-        sTxt &= Chr(29) & "k" & Chr(4) & BarCode & Chr(0)
+        Dim sTxt As String = EscBarCodeCmd & "h" & Chr(Height)
+        sTxt &= EscBarCodeCmd & "w" & Chr(Width)
+        sTxt &= EscBarCodeCmd & "f" & Chr(Font)
+        sTxt &= EscBarCodeCmd & "H" & Chr(Position)
+        sTxt &= EscBarCodeCmd & "k" & Chr(4) & BarCode & Chr(0)
         sTxt &= vbLf
 
         Return sTxt
