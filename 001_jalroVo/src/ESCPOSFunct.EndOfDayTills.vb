@@ -152,13 +152,13 @@ ExitWhile:
                     ' Each amount is right-aligned in a 14-character column. For example, 1,234.56
                     ' is 8 characters, so 6 spaces go before it. Space throws on a negative count,
                     ' so an amount longer than 14 characters ends in the Catch.
-                    StrmWrter.WriteLine("     DEFAULT FLOAT: " & Space(14 - Len(Format(dDefaultFloat, "Standard"))) & Format(dDefaultFloat, "Standard").ToString)
-                    StrmWrter.WriteLine("     CLOSING FLOAT: " & Space(14 - Len(Format(dCloseFloat, "Standard"))) & Format(dCloseFloat, "Standard").ToString)
-                    StrmWrter.WriteLine("     OPENING FLOAT: " & Space(14 - Len(Format(dOpenFloat, "Standard"))) & Format(dOpenFloat, "Standard").ToString)
+                    StrmWrter.WriteLine("     DEFAULT FLOAT: " & Space(14 - Len(Format(dDefaultFloat, "Standard"))) & Format(dDefaultFloat, "Standard"))
+                    StrmWrter.WriteLine("     CLOSING FLOAT: " & Space(14 - Len(Format(dCloseFloat, "Standard"))) & Format(dCloseFloat, "Standard"))
+                    StrmWrter.WriteLine("     OPENING FLOAT: " & Space(14 - Len(Format(dOpenFloat, "Standard"))) & Format(dOpenFloat, "Standard"))
                     If dFloatVariance <> 0 Then
                         ' This label is two characters longer than the others, so padding to 12
                         ' ends the amount in the same column.
-                        StrmWrter.WriteLine("     *FLOAT VARIANCE:*" & Space(12 - Len(Format(dFloatVariance, "Standard"))) & Format(dFloatVariance, "Standard").ToString)
+                        StrmWrter.WriteLine("     *FLOAT VARIANCE:*" & Space(12 - Len(Format(dFloatVariance, "Standard"))) & Format(dFloatVariance, "Standard"))
                     End If
                     StrmWrter.WriteLine()
 
@@ -188,10 +188,10 @@ ExitWhile:
                             StrmWrter.WriteLine(Space(2) & "***********************************")
                             StrmWrter.WriteLine(EscCmd & "E" & Chr(1) & "  CASH-UP NO: " & MyCashupNo.ToString & Space(3) & Format(MyRdr("DATE"), "dd/MM/yyyy") & Space(1) & MyRdr("TIME").ToString & EscCmd & "!" & Chr(0))
                             StrmWrter.WriteLine()
-                            StrmWrter.WriteLine("     CLOSING FLOAT: " & Space(14 - Len(Format((MyRdr("CFLOAT")), "Standard"))) & Format((MyRdr("CFLOAT")), "Standard").ToString)
-                            StrmWrter.WriteLine("     OPENING FLOAT: " & Space(14 - Len(Format((MyRdr("OFLOAT")), "Standard"))) & Format((MyRdr("OFLOAT")), "Standard").ToString)
+                            StrmWrter.WriteLine("     CLOSING FLOAT: " & Space(14 - Len(Format((MyRdr("CFLOAT")), "Standard"))) & Format((MyRdr("CFLOAT")), "Standard"))
+                            StrmWrter.WriteLine("     OPENING FLOAT: " & Space(14 - Len(Format((MyRdr("OFLOAT")), "Standard"))) & Format((MyRdr("OFLOAT")), "Standard"))
                             If (MyRdr("FLOATVAR")) <> 0 Then
-                                StrmWrter.WriteLine("     *FLOAT VARIANCE:*" & Space(12 - Len(Format((MyRdr("FLOATVAR")), "Standard"))) & Format((MyRdr("FLOATVAR")), "Standard").ToString)
+                                StrmWrter.WriteLine("     *FLOAT VARIANCE:*" & Space(12 - Len(Format((MyRdr("FLOATVAR")), "Standard"))) & Format((MyRdr("FLOATVAR")), "Standard"))
                             End If
                             StrmWrter.WriteLine()
                             ' Reset only after the previous cash-up's totals were printed above.

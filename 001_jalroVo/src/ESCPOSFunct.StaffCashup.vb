@@ -261,7 +261,7 @@ Partial Public Class ESCPOSFunct
                             sRcptType = .Item("TTYPE")
                             ' The TIME value is read as text and parsed as a DateTime so it can be
                             ' reprinted as HH:mm.
-                            StrmWrter.WriteLine(Format(.Item("DATE"), "dd/MM/yyyy").ToString & Space(1) & Format(CType(sTimeStr, System.DateTime), "HH:mm") & Space(4) & sHeader & sRcpt)
+                            StrmWrter.WriteLine(Format(.Item("DATE"), "dd/MM/yyyy") & Space(1) & Format(CType(sTimeStr, System.DateTime), "HH:mm") & Space(4) & sHeader & sRcpt)
 
                             Select Case sRcptType
                                 Case "CS", "CR"
