@@ -7,8 +7,8 @@ Public NotInheritable Class TimedMessageBox
                 ownerForm.ShowInTaskbar = False
                 ownerForm.StartPosition = FormStartPosition.Manual
                 ownerForm.Size = New Size(1, 1)
-                Dim screenBounds As Object = SystemInformation.VirtualScreen
-                ownerForm.Location = New Point(CInt(CallByName(screenBounds, "Left", CallType.Get) + 10), CInt(CallByName(screenBounds, "Top", CallType.Get) + 10))
+                Dim screenBounds As Rectangle = SystemInformation.VirtualScreen
+                ownerForm.Location = New Point(screenBounds.Left + 10, screenBounds.Top + 10)
                 ownerForm.TopMost = True
                 ownerForm.Show()
                 If timeoutMs > 0.0F Then
