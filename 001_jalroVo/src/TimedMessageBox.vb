@@ -12,7 +12,7 @@ Public NotInheritable Class TimedMessageBox
                 ownerForm.TopMost = True
                 ownerForm.Show()
                 If timeoutMs > 0.0F Then
-                    tickTimer.Interval = CInt(Math.Min(2147483647.0, Math.Max(1.0, CDbl(timeoutMs))))
+                    tickTimer.Interval = CInt(Math.Min(Integer.MaxValue, Math.Max(1.0, CDbl(timeoutMs))))
                     AddHandler tickTimer.Tick, Sub(sender As Object, e As EventArgs)
                                                    tickTimer.Stop()
                                                    For Each f As Form In ownerForm.OwnedForms : f.Close() : Next ' Mono's message box is an owned form
