@@ -90,7 +90,7 @@ Public NotInheritable Class ReceiptReport
         Dim CumNumberofSales As Integer
         Dim NumCount As Integer
         Dim NumStr As String
-        Dim bprdt As String = String.Empty
+        Dim ItemDescription As String = String.Empty
 
         LineCount = 80
         CumNumberofSales = 0
@@ -171,16 +171,16 @@ Public NotInheritable Class ReceiptReport
                         NumCount = NumCount + 23
                         NumStr = NumCount.ToString
 
-                        bprdt = Trim(Strings.Left(dgv("description", pndx).Value, 22))
+                        ItemDescription = Trim(Strings.Left(dgv("description", pndx).Value, 22))
 
                         If dgv("stockvalue", pndx).Value = 0 Then
 
-                            pOutputWriter.WriteLine("  " & NumStr & " - " & bprdt)
+                            pOutputWriter.WriteLine("  " & NumStr & " - " & ItemDescription)
 
                         Else
                             ' The description is at most 22 characters after Left and Trim, so the
                             ' padding width is never negative and quantities line up.
-                            pOutputWriter.WriteLine("  " & NumStr & " - " & bprdt & Strings.Space(22 - Len(bprdt)) & "              " & CStr(dgv("stockvalue", pndx).Value))
+                            pOutputWriter.WriteLine("  " & NumStr & " - " & ItemDescription & Strings.Space(22 - Len(ItemDescription)) & "              " & CStr(dgv("stockvalue", pndx).Value))
 
                         End If
                     End If
