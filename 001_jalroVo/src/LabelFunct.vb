@@ -74,7 +74,7 @@ Public Class LabelFunct
     ''' the grid until the next "M" row.
     ''' </summary>
     Private Function Label40x30OneToViewLabel(StrmWrter As StreamWriter, grdTrans As DataGridView, ByVal POSTrans As POSFunct) As Boolean
-        Dim sBarCode As String = ""
+        Dim sModifierDescr As String = ""
         Dim sKey As String
         Dim bLastItemMain As Boolean
 
@@ -154,15 +154,15 @@ RepeatItem:
                     iLineCount = iLineCount + 23
 
                     sKey = iLineCount.ToString
-                    sBarCode = Trim(Left(grdTrans("DESCR1", iLine).Value, 22))
+                    sModifierDescr = Trim(Left(grdTrans("DESCR1", iLine).Value, 22))
 
                     'check if modifier has value.
                     If grdTrans("QTY", iLine).Value = 0 Then
-                        StrmWrter.WriteLine("A185," & sKey & ",0,2,1,1,N,""" & sBarCode & """")
+                        StrmWrter.WriteLine("A185," & sKey & ",0,2,1,1,N,""" & sModifierDescr & """")
                     Else
                         ' Pads the description to 22 characters before the quantity. Left(...,22)
                         ' keeps the Space count from going negative.
-                        StrmWrter.WriteLine("A185," & sKey & ",0,2,1,1,N,""" & sBarCode & Space(22 - Len(sBarCode)) & "x" & grdTrans("QTY", iLine).Value & """")
+                        StrmWrter.WriteLine("A185," & sKey & ",0,2,1,1,N,""" & sModifierDescr & Space(22 - Len(sModifierDescr)) & "x" & grdTrans("QTY", iLine).Value & """")
                     End If
                 End If
 
