@@ -349,7 +349,7 @@ Public NotInheritable Class AppErrorDiagnostics
     Private Shared Function ShortText(value As String, maximum As Integer) As String
         ' Line breaks become spaces so each field stays on one line. The limit applies after
         ' redaction: 401 characters become 400 plus "...".
-        Dim cleaned = Sanitize(If(value, String.Empty)).Replace(ChrW(13), " "c).Replace(ChrW(10), " "c)
+        Dim cleaned = Sanitize(If(value, String.Empty)).Replace(ControlChars.Cr, " "c).Replace(ControlChars.Lf, " "c)
         If cleaned.Length <= maximum Then Return cleaned
         Return cleaned.Substring(0, maximum) & "..."
     End Function
