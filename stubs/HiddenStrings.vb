@@ -1,5 +1,5 @@
 ' Stand-ins for the program's hidden strings: the obfuscator's string readers (CallerInspector, ClsSecurityManager)
-' and its constant holders (q, gi.ef, br, amm, wy, amz, amp, amr and the bare names of SalesJournal.16/.24).
+' and its constant holders (q, gi.ef, br, amm, wy, amz, amp, amr and the bare names of SalesJournal.TillEntryPosting.vb and SalesJournal.BankEntries.vb).
 ' The real values are encrypted or stripped in the given code. Nothing here decodes anything: every member
 ' returns String.Empty, so the classes compile and their screens open. SQL, column and file names that come
 ' through them are therefore empty, and the jobs that rest on them cannot run.

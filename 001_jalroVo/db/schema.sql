@@ -135,7 +135,7 @@ CREATE TABLE tbl_user (id INT AUTO_INCREMENT, fname VARCHAR(60) DEFAULT '', mnam
 -- sales/journal family (PosDatabase, SalesJournal)
 -- Tables and columns of the plain SQL in SalesJournal*.vb that the server accepts as written (checked statement by
 -- statement). Left out: tables whose names are built at run time (typf_<site>, LoadGridRows/ReadRecordFields), the
--- `calronia` database of SalesJournal.24.vb, and statements the server rejects as given (mismatched quotes or value counts).
+-- `calronia` database of SalesJournal.BankEntries.vb, and statements the server rejects as given (mismatched quotes or value counts).
 CREATE TABLE tse_transfer_details (notes VARCHAR(30) DEFAULT '', orig_amt DECIMAL(15,4) DEFAULT 0, osamt DECIMAL(15,4) DEFAULT 0, tamt DECIMAL(15,4) DEFAULT 0, usera VARCHAR(30) DEFAULT '', the_date DATE, last_update DATE, parent_id VARCHAR(30) DEFAULT '', amount DECIMAL(15,4) DEFAULT 0, amount1 DECIMAL(15,4) DEFAULT 0, amount2 DECIMAL(15,4) DEFAULT 0);
 CREATE TABLE lst_batchnumbers (Batch VARCHAR(30) DEFAULT '', Master VARCHAR(30) DEFAULT '', Slave VARCHAR(30) DEFAULT '', Stock_ID VARCHAR(30) DEFAULT '', Available DECIMAL(15,4) DEFAULT 0, Used DECIMAL(15,4) DEFAULT 0, Extension VARCHAR(30) DEFAULT '');
 CREATE TABLE tbl_customercreditjournal (Customer_ID VARCHAR(30) DEFAULT '', Credit_Amount DECIMAL(15,4) DEFAULT 0, Invoice_ID VARCHAR(30) DEFAULT '', Sales_ID VARCHAR(30) DEFAULT '', Debit_Amount DECIMAL(15,4) DEFAULT 0, Final_Credit_Balance DECIMAL(15,4) DEFAULT 0);

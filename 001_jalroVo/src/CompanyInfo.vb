@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class CompanyInfo
     Public starting_Card_Values As String
 End Class

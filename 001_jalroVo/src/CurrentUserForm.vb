@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class CurrentUserForm : Inherits Form
     Public Kind As TransactionKind
     Public StockValueTotal As Double

@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class EntrySession
     Public EnteredAmount As Double
 End Class

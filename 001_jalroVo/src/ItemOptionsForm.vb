@@ -1,4 +1,4 @@
-' Written from its callers (salesforms helper): only the members they use.
+' Written from its callers: only the members they use.
 Public Class ItemOptionsForm : Inherits Form
     Public OptionIndex As Integer
 End Class

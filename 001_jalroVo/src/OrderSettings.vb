@@ -1,5 +1,5 @@
 ''' <summary>
-''' The settings of the order being taken, one set for the program: the sales form (SalesForm2.10), the item, table
+''' The settings of the order being taken, one set for the program: the sales form (SalesForm2.MenuData.vb), the item, table
 ''' and search dialogs read and write them through their forms' OrderSettings member. TopCategoryProvinces and TopCategoryCities hold the top
 ''' category buttons (cell, province or city, cell id).
 ''' </summary>
