@@ -4,7 +4,7 @@ Public NotInheritable Class AmountInputForm
     Dim _ActiveControl As Control
     Dim _AllowBackSpace As Boolean
 
-    Private Sub AFR_settleAmt1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub AmountInputForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' The form is disposed on close, so each use needs a new instance.
         Dispose()
     End Sub
@@ -38,14 +38,14 @@ Public NotInheritable Class AmountInputForm
     Private Sub AmountInput_Leave(sender As Object, e As System.EventArgs) Handles AmountInput.Leave
         If Not IsNumeric(sender.text) Then sender.text = "0.00"
     End Sub
-    Private Sub AFR_settleAmt1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub AmountInputForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         With AppContext.Current.GetSalesForm()
             Me.Left = .DetailPanel.Left - 2
             Me.Top = .Height - Me.Height
             Me.Width = .Width - 10
         End With
     End Sub
-    Private Sub AFR_settleAmt1_Shown(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
+    Private Sub AmountInputForm_Shown(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
         If _closeImmediately = True Then
             Me.Close()
         End If

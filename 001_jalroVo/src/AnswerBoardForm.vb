@@ -18,7 +18,7 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
     ''' The form disposes itself once closed. A caller must not touch its controls after Show or
     ''' ShowDialog returns, and the result lives on the sale instead.
     ''' </summary>
-    Private Sub SetUpReaderFrm_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub AnswerBoardForm_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Dispose()
     End Sub
 
@@ -26,14 +26,14 @@ Public NotInheritable Class AnswerBoardForm : Inherits Form
     ''' KeyPreview is on, so this sees Enter before the focused button does. Suppressing Enter and
     ''' sending Tab moves focus to the next control instead of pressing the focused choice.
     ''' </summary>
-    Private Sub SetUpReaderFrm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub AnswerBoardForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
 
-    Private Sub SetUpReaderFrm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub AnswerBoardForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         ' When this is set before showing, the form closes as soon as it first appears.
         If ExitAfterShow = True Then

@@ -21,19 +21,19 @@ Public NotInheritable Class BackupForm
 
     Dim MyActiveControl As Control
 
-    Private Sub ntTill_Activated(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub BackupForm_Activated(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
     End Sub
 
-    Private Sub ntTill_Closed(ByVal Sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub BackupForm_Closed(ByVal Sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         MyBase.Dispose()
     End Sub
 
-    Private Sub ntTillLogin_Closing(ByVal Sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub BackupForm_Closing(ByVal Sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
     End Sub
 
-    Private Sub NTTills_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub BackupForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         MyActiveControl = Me.ActiveControl
 
@@ -74,7 +74,7 @@ Public NotInheritable Class BackupForm
     Private strServer As String
     Private intPort As Integer
 
-    Private Sub NTTills_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub BackupForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         ' Runs the loading below only once for the life of the form.
         If Not blnRan Then

@@ -23,17 +23,17 @@ Public NotInheritable Class CheckoutForm
         InitializeComponent()
     End Sub
 
-    Private Sub RIFJob_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Private Sub CheckoutForm_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
         AppConfig.CurrentUser = AppContext.Current.ActiveReportForm()
     End Sub
-    Private Sub RIFJob_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub CheckoutForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         If myConnectionFoodCourt.State = ConnectionState.Open Then
             myConnectionFoodCourt.Close()
         End If
         MyBase.Dispose()
     End Sub
 
-    Private Sub RIFJob_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub CheckoutForm_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         ' The unshifted quote key acts as Tab.
         If e.KeyCode = Keys.OemQuotes And e.Shift = False Then
             e.SuppressKeyPress = True
@@ -53,7 +53,7 @@ Public NotInheritable Class CheckoutForm
         End If
 
         If e.KeyCode = Keys.Escape Then
-            Me.btnNxtBill_Click(Me.CancelButton, Nothing)
+            Me.CancelButton_Click(Me.CancelButton, Nothing)
         End If
 
         If e.KeyCode = Keys.F8 Then
@@ -66,10 +66,10 @@ Public NotInheritable Class CheckoutForm
         End If
     End Sub
 
-    Private Sub Form4_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub CheckoutForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
     End Sub
 
-    Private Sub RIFJob_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+    Private Sub CheckoutForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         Dim cmd As New MySqlCommand
         If CloseRequested = True Then
             Me.Close()
@@ -127,7 +127,7 @@ Public NotInheritable Class CheckoutForm
         End If
     End Sub
 
-    Private Sub btnNxtBill_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
+    Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         Dim valueInsert As Double = Me.TenderedAmountBox.Value
         ' The tendered value reaches the main form before the check below, so it is stored even
         ' when the check rejects it.
@@ -203,7 +203,7 @@ Public NotInheritable Class CheckoutForm
         End If
     End Sub
 
-    Private Sub DataGridView1_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) _
+    Private Sub ItemsGrid_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) _
         Handles ItemsGrid.CellValueChanged
         RowIndex = 0
         ' The total is zeroed before the LineFlag check, so a change before loading ends leaves it

@@ -40,11 +40,11 @@ Public NotInheritable Class ItemEditForm
 
 #Region " Form Events "
 
-    Private Sub frmEditMerchant_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub ItemEditForm_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 
-    Private Sub frmEditMerchant_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub ItemEditForm_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         CodeInput.CausesValidation = False
 
@@ -64,7 +64,7 @@ Public NotInheritable Class ItemEditForm
 
     End Sub
 
-    Private Sub frmEditMerchant_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub ItemEditForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If (e.KeyCode = Keys.OemQuotes) And (Not e.Shift) Then
             e.SuppressKeyPress = True
@@ -97,10 +97,10 @@ Public NotInheritable Class ItemEditForm
 
     End Sub
 
-    Private Sub frmEditMerchant_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ItemEditForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
     End Sub
 
-    Private Sub frmEditMerchant_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub ItemEditForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         If (HasFatalError) Then
             Me.Close()
@@ -371,13 +371,13 @@ Public NotInheritable Class ItemEditForm
 
 #End Region
 
-    Private Sub frmEditMerchant_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles CodeInput.PreviewKeyDown
+    Private Sub CodeInput_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles CodeInput.PreviewKeyDown
         If (e.KeyCode = Keys.Escape) Or (Me.ActiveControl Is CancelButton) Then
             CodeInput.CausesValidation = False
         End If
     End Sub
 
-    Private Sub txtEditUsername_Validating(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodeInput.Validated
+    Private Sub CodeInput_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodeInput.Validated
 
         If (CodeInput.Text.Trim = String.Empty) Then
             TimedMessageBox.ShowTimedMessageBox("Court ID is required.", "Prompt", MessageBoxButtons.OK, MessageBoxIcon.Stop, 0)
