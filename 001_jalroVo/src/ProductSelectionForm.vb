@@ -22,10 +22,10 @@ Public NotInheritable Class ProductSelectionForm
 
     End Sub
 
-    Private Sub frmOrderTableLayout_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub ProductSelectionForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         AppConfig.CurrentUser = AppContext.Current.Session
     End Sub
-    Private Sub frmOrderTableLayout_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub ProductSelectionForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Releases the form and its controls as soon as it closes, so an instance cannot be shown
         ' a second time.
         Me.Dispose()
@@ -42,7 +42,7 @@ Public NotInheritable Class ProductSelectionForm
 
     End Sub
 
-    Private Sub frmOrderTableLayout_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub ProductSelectionForm_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
         ' When the caller has flagged an exit after selection, the form closes here only once an
         ' order has been placed; otherwise the buttons load below.

@@ -75,7 +75,7 @@ Public NotInheritable Class ReportForm2
     ''' <summary>
     ''' KeyPreview is set in the designer, so these keys reach the form before the focused control.
     ''' </summary>
-    Private Sub Process_Sales_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub ReportForm2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         If e.KeyCode = Keys.Enter Then
             ' Suppressing the key stops Enter from also reaching the focused control. Enter then

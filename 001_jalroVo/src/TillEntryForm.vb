@@ -20,14 +20,14 @@ Public Class TillEntryForm
     ''' <summary>
     ''' The shared parent form is pointed at the main POS form each time this form is activated.
     ''' </summary>
-    Private Sub frmReportOptions_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub TillEntryForm_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         AppConfig.ParentForm = AppContext.Current.PosMainForm
     End Sub
-    Private Sub frmReportOptions_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub TillEntryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Disposes the form as soon as it closes, so it cannot be shown again.
         MyBase.Dispose()
     End Sub
-    Private Sub frmReportOptions_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub TillEntryForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         oObject = Me.ActiveControl
         ' Up and Down move focus like Tab and Shift+Tab, except in a ComboBox after Space has been
         ' pressed.
@@ -40,7 +40,7 @@ Public Class TillEntryForm
         If e.KeyCode = Keys.F2 Then txtReportOption.Focus()
         If e.KeyCode = Keys.F3 Then txtWorker.Focus()
     End Sub
-    Private Sub frmReportOptions_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub TillEntryForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         If ExitOnLoad Then Me.Close() : Return
         If (bFormLoaded = False) Then
             bFormLoaded = True
