@@ -29,12 +29,12 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
 
         Dim dredit As MySqlDataReader
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098369) & str_Field & CallerInspector.GetString(-599098866) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098369) & str_Field & CallerInspector.GetString(-599098866) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         dredit = cmd.ExecuteReader
         While dredit.Read
             oValue = dredit.Item(CallerInspector.GetString(-599099610))
@@ -44,7 +44,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599098688))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599099076) & str_Table & CallerInspector.GetString(-599099091) & str_Table & CallerInspector.GetString(-599099108) & str_Table & CallerInspector.GetString(-599099126) & str_Table & CallerInspector.GetString(-599098885) & str_Table & CallerInspector.GetString(-599098901) & str_Table & CallerInspector.GetString(-599098906) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599098937) & str_Table & CallerInspector.GetString(-599098954) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599099329) & str_Table & CallerInspector.GetString(-599099371) & str_Table & CallerInspector.GetString(-599099143) & str_Table & CallerInspector.GetString(-599099160) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & str_INo & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & str_Value & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & str_Any & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599099076) & str_Table & CallerInspector.GetString(-599099091) & str_Table & CallerInspector.GetString(-599099108) & str_Table & CallerInspector.GetString(-599099126) & str_Table & CallerInspector.GetString(-599098885) & str_Table & CallerInspector.GetString(-599098901) & str_Table & CallerInspector.GetString(-599098906) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599098937) & str_Table & CallerInspector.GetString(-599098954) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599099329) & str_Table & CallerInspector.GetString(-599099371) & str_Table & CallerInspector.GetString(-599099143) & str_Table & CallerInspector.GetString(-599099160) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599111691))
 
@@ -90,12 +90,12 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599112611) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599112611) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
 
         Dim dredit As MySqlDataReader
-        cmd = New MySqlCommand(CallerInspector.GetString(-599112698) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599112707) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599112698) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599112707) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         dredit = cmd.ExecuteReader
         While dredit.Read
             oValue = dredit.Item(CallerInspector.GetString(-599112747))
@@ -105,7 +105,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599112766))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599112777) & str_INo & CallerInspector.GetString(-599113447) & str_Value & CallerInspector.GetString(-599113220) & str_Any & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599112777) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599113447) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599113220) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599113282))
 
@@ -143,12 +143,12 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599112611) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599112611) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
 
         Dim dredit As MySqlDataReader
-        cmd = New MySqlCommand(CallerInspector.GetString(-599113722) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599109640) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599113722) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599109640) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         dredit = cmd.ExecuteReader
         While dredit.Read
             oValue = dredit.Item(CallerInspector.GetString(-599109680))
@@ -158,7 +158,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599109695))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599109711) & str_INo & CallerInspector.GetString(-599110357) & str_Value & CallerInspector.GetString(-599110387) & str_Any & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599109711) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599110357) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599110387) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599110199))
 
@@ -195,10 +195,10 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599110609) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599110609) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
-        cmd = New MySqlCommand(CallerInspector.GetString(-599110798) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599100291), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599110798) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599100291), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599110902))
 
@@ -223,16 +223,16 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
 
         Dim dredit As MySqlDataReader
         Select Case str_Field
             Case CallerInspector.GetString(-599110723)
-                cmd = New MySqlCommand(CallerInspector.GetString(-599110738) & str_Field & CallerInspector.GetString(-599098866) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599110738) & str_Field & CallerInspector.GetString(-599098866) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
             Case Else
-                cmd = New MySqlCommand(CallerInspector.GetString(-599111165) & str_Field & CallerInspector.GetString(-599098866) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599111165) & str_Field & CallerInspector.GetString(-599098866) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         End Select
         dredit = cmd.ExecuteReader
         Dim oValue As Single
@@ -246,11 +246,11 @@ Public NotInheritable Class ReportDataService
         'For TOTALS
         Select Case str_Table
             Case CallerInspector.GetString(-599111334)
-                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599111345) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599111403) & str_Table & CallerInspector.GetString(-599111237) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & str_INo & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & str_Value & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & str_Any & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111571) & oValue.ToString(), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599111345) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599111403) & str_Table & CallerInspector.GetString(-599111237) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111571) & oValue.ToString(), C)
                 sda.SelectCommand = cmd
                 sda.Fill(ds, CallerInspector.GetString(-599111593))
             Case Else
-                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599111623) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & str_INo & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & str_Value & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & str_Any & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111434) & oValue.ToString(), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599111623) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111434) & oValue.ToString(), C)
                 sda.SelectCommand = cmd
                 sda.Fill(ds, CallerInspector.GetString(-599111593))
         End Select
@@ -282,10 +282,10 @@ Public NotInheritable Class ReportDataService
         If dir.Exists = False Then dir.Create()
 
         'For ITEMS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & str_INo & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098218) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098624))
-        cmd = New MySqlCommand(CallerInspector.GetString(-599107768) & str_Field & CallerInspector.GetString(-599098866) & str_INo & CallerInspector.GetString(-599098638) & str_Value & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & str_Any & CallerInspector.GetString(-599098608), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599107768) & str_Field & CallerInspector.GetString(-599098866) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599098688))
 
