@@ -122,7 +122,7 @@ Partial Public NotInheritable Class SalesJournal
                                         CallerInspector.us(-599014720) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014745) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599015044) + cost_total.ToString(CultureInfo.InvariantCulture) +
                                         CallerInspector.us(-599015085) + qty.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599015106) + populatedGrid_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599015147) + vat_inc.ToString(CultureInfo.InvariantCulture) +
                                         CallerInspector.us(-599014936) + orig_variation_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014976) + variation_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599015016) + populatedGrid_variation_stock.ToString(CultureInfo.InvariantCulture) +
-                                        CallerInspector.us(-599015299) + pure_vat.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599055230) + SiteCode + CallerInspector.us(-598999623) + itemNo + CallerInspector.us(-599098608), _secondaryConnection)
+                                        CallerInspector.us(-599015299) + pure_vat.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599055230) + EscapeSqlValue(SiteCode) + CallerInspector.us(-598999623) + EscapeSqlValue(itemNo) + CallerInspector.us(-599098608), _secondaryConnection)
 
                     Case TransactionKind.Eat_in_Table_Service_Ex_Vat, TransactionKind.Eat_in_Table_Service_Inc_Vat,
                          TransactionKind.Eat_in_Table_Service_Account
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class SalesJournal
                                         CallerInspector.us(-599011982) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012023) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012050) + cost_total.ToString(CultureInfo.InvariantCulture) +
                                         CallerInspector.us(-599012091) + qty.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011872) + populatedGrid_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011898) + vat_inc.ToString(CultureInfo.InvariantCulture) +
                                         CallerInspector.us(-599011940) + orig_variation_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012236) + variation_stock.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012275) + populatedGrid_variation_stock.ToString(CultureInfo.InvariantCulture) +
-                                        CallerInspector.us(-599012306) + pure_vat.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599055230) + SiteCode + CallerInspector.us(-598999623) + itemNo + CallerInspector.us(-599098608), _secondaryConnection)
+                                        CallerInspector.us(-599012306) + pure_vat.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599055230) + EscapeSqlValue(SiteCode) + CallerInspector.us(-598999623) + EscapeSqlValue(itemNo) + CallerInspector.us(-599098608), _secondaryConnection)
 
                 End Select
 
@@ -153,7 +153,7 @@ Partial Public NotInheritable Class SalesJournal
 
                 If grid.Item(CallerInspector.us(-599071989), rowIndex).Value = CallerInspector.us(-599125433) Or grid.Item(CallerInspector.us(-599071989), rowIndex).Value = CallerInspector.us(-599125422) Then
 
-                    _command = New MySqlCommand(CallerInspector.us(-599012214) + optionprice.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012361) + SiteCode + CallerInspector.us(-599012397) + itemNo + CallerInspector.us(-599100291), _secondaryConnection)
+                    _command = New MySqlCommand(CallerInspector.us(-599012214) + optionprice.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012361) + EscapeSqlValue(SiteCode) + CallerInspector.us(-599012397) + EscapeSqlValue(itemNo) + CallerInspector.us(-599100291), _secondaryConnection)
                     _command.ExecuteNonQuery()
                 End If
 
@@ -171,7 +171,7 @@ Partial Public NotInheritable Class SalesJournal
                                  CallerInspector.us(-599014434) + product_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014474) + product_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014528) + product_total.ToString(CultureInfo.InvariantCulture) +
                                  CallerInspector.us(-599014824) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014850) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014892) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014678) + cost_total.ToString(CultureInfo.InvariantCulture) +
                                  CallerInspector.us(-599014720) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599014745) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599015044) + cost_total.ToString(CultureInfo.InvariantCulture) +
-                                 CallerInspector.us(-599055230) + SiteCode + CallerInspector.us(-598999623) + itemNo + CallerInspector.us(-599012479) + optionKey + CallerInspector.us(-599098608), _secondaryConnection)
+                                 CallerInspector.us(-599055230) + EscapeSqlValue(SiteCode) + CallerInspector.us(-598999623) + EscapeSqlValue(itemNo) + CallerInspector.us(-599012479) + EscapeSqlValue(optionKey) + CallerInspector.us(-599098608), _secondaryConnection)
 
                         Case TransactionKind.Eat_in_Table_Service_Ex_Vat, TransactionKind.Eat_in_Table_Service_Inc_Vat,
                              TransactionKind.Eat_in_Table_Service_Account
@@ -183,7 +183,7 @@ Partial Public NotInheritable Class SalesJournal
                                  CallerInspector.us(-599011456) + product_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011752) + product_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011790) + product_total.ToString(CultureInfo.InvariantCulture) +
                                  CallerInspector.us(-599011830) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011616) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011642) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599011684) + cost_total.ToString(CultureInfo.InvariantCulture) +
                                  CallerInspector.us(-599011982) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012023) + cost_total.ToString(CultureInfo.InvariantCulture) + CallerInspector.us(-599012050) + cost_total.ToString(CultureInfo.InvariantCulture) +
-                                 CallerInspector.us(-599055230) + SiteCode + CallerInspector.us(-598999623) + itemNo + CallerInspector.us(-599012479) + optionKey + CallerInspector.us(-599098608), _secondaryConnection)
+                                 CallerInspector.us(-599055230) + EscapeSqlValue(SiteCode) + CallerInspector.us(-598999623) + EscapeSqlValue(itemNo) + CallerInspector.us(-599012479) + EscapeSqlValue(optionKey) + CallerInspector.us(-599098608), _secondaryConnection)
 
                     End Select
 
