@@ -42,14 +42,14 @@ Partial Public NotInheritable Class SalesJournal
                     tst = Format(grid.Item("qgq", rowIndex).Value / grid.Item("qm", rowIndex).Value * 100, My.Resources.pcn)
                 End If
 
-                _command = New MySqlCommand(My.Resources.caf + _saleNumber + My.Resources.opq + AccountCode +
+                _command = New MySqlCommand(My.Resources.caf + EscapeSqlValue(_saleNumber) + My.Resources.opq + EscapeSqlValue(AccountCode) +
                    My.Resources.opq + typ +
-                   My.Resources.opq + TerminalId +
+                   My.Resources.opq + EscapeSqlValue(TerminalId) +
                    My.Resources.opq + Format(BusinessDate, My.Resources.fjo) +
                    My.Resources.opq + Format(Now(), My.Resources.pjm) +
-                   My.Resources.opq + grid.Item("qe", rowIndex).Value +
-                   My.Resources.opq + grid.Item("qgs", rowIndex).Value +
-                    My.Resources.opq + grid.Item("qge", rowIndex).Value +
+                   My.Resources.opq + EscapeSqlValue(grid.Item("qe", rowIndex).Value) +
+                   My.Resources.opq + EscapeSqlValue(grid.Item("qgs", rowIndex).Value) +
+                    My.Resources.opq + EscapeSqlValue(grid.Item("qge", rowIndex).Value) +
                      My.Resources.opr + grid.Item("qgu", rowIndex).Value.ToString +
                         My.Resources.ops + grid.Item("qgf", rowIndex).Value.ToString +
                     My.Resources.opt + grid.Item("qgg", rowIndex).Value.ToString +
@@ -59,23 +59,23 @@ Partial Public NotInheritable Class SalesJournal
                       My.Resources.opt + grid.Item("qi", rowIndex).Value.ToString +
                        My.Resources.ops + grid.Item("qgh", rowIndex).Value.ToString +
                        My.Resources.ops + grid.Item("qgi", rowIndex).Value.ToString +
-                      My.Resources.opu + DiscountMode + My.Resources.opq + grid.Item("qgn", rowIndex).Value +
+                      My.Resources.opu + EscapeSqlValue(DiscountMode) + My.Resources.opq + EscapeSqlValue(grid.Item("qgn", rowIndex).Value) +
                    My.Resources.opr + grid.Item("qgp", rowIndex).Value.ToString() +
                      My.Resources.ops + grid.Item("qaa", rowIndex).Value.ToString() +
-                     My.Resources.opu + grid.Item("qgj", rowIndex).Value +
+                     My.Resources.opu + EscapeSqlValue(grid.Item("qgj", rowIndex).Value) +
                         My.Resources.opq + vat +
-                        My.Resources.opq + grid.Item("qgk", rowIndex).Value.ToString() +
-                        My.Resources.opq + grid.Item("qgl", rowIndex).Value.ToString() +
-                        My.Resources.opq + grid.Item("qgm", rowIndex).Value.ToString() +
-                        My.Resources.opq + grid.Item("qgo", rowIndex).Value +
-                        My.Resources.opq + grid.Item("qgt", rowIndex).Value +
-                        My.Resources.opq + grid.Item("qa", rowIndex).Value +
-                        My.Resources.opq + grid.Item("qb", rowIndex).Value +
-                        My.Resources.opq + _notes +
-                        My.Resources.opq + grid.Item("qgx", rowIndex).Value +
-                        My.Resources.opq + grid.Item("qia", rowIndex).Value +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgk", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgl", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgm", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgo", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgt", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qa", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qb", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(_notes) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qgx", rowIndex).Value) +
+                        My.Resources.opq + EscapeSqlValue(grid.Item("qia", rowIndex).Value) +
                         My.Resources.opr + tst.ToString(CultureInfo.InvariantCulture) +
-                       My.Resources.opu + grid.Item("qgy", rowIndex).Value +
+                       My.Resources.opu + EscapeSqlValue(grid.Item("qgy", rowIndex).Value) +
                         My.Resources.opr + grid.Item("qgz", rowIndex).Value.ToString() +
                         My.Resources.ops + grid.Item("qha", rowIndex).Value.ToString() +
                         My.Resources.opv _
@@ -106,26 +106,26 @@ Partial Public NotInheritable Class SalesJournal
             amt = _amount - _discountAmount - ItemsTotal
             amt = Format(amt, My.Resources.pcn)
             _command.Transaction = transaction
-            _command = New MySqlCommand(My.Resources.cah & _saleNumber _
-                    & My.Resources.opq & AccountCode _
+            _command = New MySqlCommand(My.Resources.cah & EscapeSqlValue(_saleNumber) _
+                    & My.Resources.opq & EscapeSqlValue(AccountCode) _
                     & My.Resources.opq & typ _
-                    & My.Resources.opq & TerminalId _
+                    & My.Resources.opq & EscapeSqlValue(TerminalId) _
                     & My.Resources.opq & Format(BusinessDate, My.Resources.fjo) _
                     & My.Resources.opq & Format(Now(), My.Resources.pjm) _
-                    & My.Resources.opq & AppConfig.SettingText17 _
+                    & My.Resources.opq & EscapeSqlValue(AppConfig.SettingText17) _
                     & My.Resources.opq & AppConfig.SettingNumber01.ToString() _
-                    & My.Resources.opq & DiscountMode _
-                    & My.Resources.opq & KeyValue _
-                    & My.Resources.opq & [Operator] _
-                    & My.Resources.opq & Header _
-                    & My.Resources.opq & Footer _
-                    & My.Resources.opq & Section _
-                    & My.Resources.opq & Comment _
-                    & My.Resources.opq & Attachment _
-                    & My.Resources.opq & Location2 _
-                    & My.Resources.opq & Folder _
-                    & My.Resources.opq & Department _
-                    & My.Resources.opq & _barcode _
+                    & My.Resources.opq & EscapeSqlValue(DiscountMode) _
+                    & My.Resources.opq & EscapeSqlValue(KeyValue) _
+                    & My.Resources.opq & EscapeSqlValue([Operator]) _
+                    & My.Resources.opq & EscapeSqlValue(Header) _
+                    & My.Resources.opq & EscapeSqlValue(Footer) _
+                    & My.Resources.opq & EscapeSqlValue(Section) _
+                    & My.Resources.opq & EscapeSqlValue(Comment) _
+                    & My.Resources.opq & EscapeSqlValue(Attachment) _
+                    & My.Resources.opq & EscapeSqlValue(Location2) _
+                    & My.Resources.opq & EscapeSqlValue(Folder) _
+                    & My.Resources.opq & EscapeSqlValue(Department) _
+                    & My.Resources.opq & EscapeSqlValue(_barcode) _
                     & My.Resources.opr & _itemCount.ToString() _
                     & My.Resources.ops & _amount.ToString(CultureInfo.InvariantCulture) _
                     & My.Resources.ops & ItemsTotal.ToString(CultureInfo.InvariantCulture) _
@@ -137,14 +137,14 @@ Partial Public NotInheritable Class SalesJournal
                     & My.Resources.ops & RoundingTotal.ToString(CultureInfo.InvariantCulture) _
                     & My.Resources.ops & (Limit - Offset).ToString(CultureInfo.InvariantCulture) _
                     & My.Resources.opu & gth _
-                    & My.Resources.opq & AppConfig.SettingText53 _
-                    & My.Resources.opq & Approver _
-                    & My.Resources.opq & Operator2 _
-                    & My.Resources.opq & Creator _
-                    & My.Resources.opq & Checker _
-                    & My.Resources.opq & _remarkOne _
-                    & My.Resources.opq & _remarkTwo _
-                   & My.Resources.opq & _notes _
+                    & My.Resources.opq & EscapeSqlValue(AppConfig.SettingText53) _
+                    & My.Resources.opq & EscapeSqlValue(Approver) _
+                    & My.Resources.opq & EscapeSqlValue(Operator2) _
+                    & My.Resources.opq & EscapeSqlValue(Creator) _
+                    & My.Resources.opq & EscapeSqlValue(Checker) _
+                    & My.Resources.opq & EscapeSqlValue(_remarkOne) _
+                    & My.Resources.opq & EscapeSqlValue(_remarkTwo) _
+                   & My.Resources.opq & EscapeSqlValue(_notes) _
                  & My.Resources.bk, _connection)
             If _command.ExecuteNonQuery() = 0 Then TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure(My.Resources.f08, My.Resources.e08).Message, My.Resources.e08, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000) : Exit Function
             SaveAdjustmentHeader = True
@@ -160,7 +160,7 @@ Partial Public NotInheritable Class SalesJournal
     Private Function PostCustomerCharge(transaction As MySqlTransaction) As Boolean
         Try
             _command.Transaction = transaction
-            _command = New MySqlCommand(My.Resources.cai & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
+            _command = New MySqlCommand(My.Resources.cai & EscapeSqlValue(_saleNumber) & My.Resources.opk & EscapeSqlValue(CustomerCode) & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             PostCustomerCharge = True
         Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public NotInheritable Class SalesJournal
     Private Function PostCustomerBalance(transaction As MySqlTransaction) As Boolean
         Try
             _command.Transaction = transaction
-            _command = New MySqlCommand(My.Resources.caj & _saleNumber & My.Resources.opk & CustomerCode & My.Resources.ay, _connection)
+            _command = New MySqlCommand(My.Resources.caj & EscapeSqlValue(_saleNumber) & My.Resources.opk & EscapeSqlValue(CustomerCode) & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             PostCustomerBalance = True
         Catch ex As Exception
@@ -188,7 +188,7 @@ Partial Public NotInheritable Class SalesJournal
     Private Function RemoveCodeEntry(transaction As MySqlTransaction, cot As String) As Boolean
         Try
             _command.Transaction = transaction
-            _command = New MySqlCommand(My.Resources.cak & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
+            _command = New MySqlCommand(My.Resources.cak & EscapeSqlValue(DocumentType) & My.Resources.opk & EscapeSqlValue(cot) & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             RemoveCodeEntry = True
         Catch ex As Exception
@@ -202,7 +202,7 @@ Partial Public NotInheritable Class SalesJournal
     Private Function InsertCodeEntry(transaction As MySqlTransaction, cot As String) As Boolean
         Try
             _command.Transaction = transaction
-            _command = New MySqlCommand(My.Resources.cal & DocumentType & My.Resources.opk & cot & My.Resources.ay, _connection)
+            _command = New MySqlCommand(My.Resources.cal & EscapeSqlValue(DocumentType) & My.Resources.opk & EscapeSqlValue(cot) & My.Resources.ay, _connection)
             _command.ExecuteNonQuery()
             InsertCodeEntry = True
         Catch ex As Exception
@@ -220,7 +220,7 @@ Partial Public NotInheritable Class SalesJournal
 
             _connection = New MySqlConnection(AppConfig.ConnectionString)
             _connection.Open()
-            _command = New MySqlCommand(My.Resources.cam & cot & My.Resources.opk & share & My.Resources.ali, _connection)
+            _command = New MySqlCommand(My.Resources.cam & EscapeSqlValue(cot) & My.Resources.opk & EscapeSqlValue(share) & My.Resources.ali, _connection)
             _reader = _command.ExecuteReader
             If _reader.HasRows Then
                 While _reader.Read
