@@ -78,19 +78,19 @@ Partial Public NotInheritable Class SalesForm2
                     If ResultsGrid(CallerInspector.us(-599106642), rowIndex).Value = CallerInspector.us(-599106959) Then
                         IsCleared = True
                         Scale = ResultsGrid(0, rowIndex).Value
-                        RemovedAmount = Math.Round(ResultsGrid(CallerInspector.us(-599107040), rowIndex).Value)
-                        TotalAmount = Math.Round(ResultsGrid(CallerInspector.us(-599071423), rowIndex).Value)
+                        RemovedAmount = ResultsGrid(CallerInspector.us(-599107040), rowIndex).Value
+                        TotalAmount = ResultsGrid(CallerInspector.us(-599071423), rowIndex).Value
                         ' Removal uses Scale - 1. This relies on column 0 holding a 1-based line
                         ' number equal to the row's position plus one, which the renumbering loop
                         ' below restores after every removal.
                         ResultsGrid.Rows.RemoveAt(Scale - 1)
-                        ' The removed line's amounts are rounded to whole units with Math.Round,
-                        ' which uses banker's rounding, before being folded into BaseAmount and
-                        ' AmountPaid. Discount2 keeps AmountPaid from before the change so the dcg
-                        ' branch can add just the change in AmountPaid to BaseAmount.
-                        BaseAmount = BaseAmount + RemovedAmount
+                        ' The removed line's amount and tax are taken off BaseAmount and AmountPaid
+                        ' as they stand, undoing what its insert added. Discount2 keeps AmountPaid
+                        ' from before the change so the dcg branch can add just the change in
+                        ' AmountPaid to BaseAmount.
+                        BaseAmount = BaseAmount - RemovedAmount
                         Discount2 = AmountPaid
-                        AmountPaid = AmountPaid + TotalAmount
+                        AmountPaid = AmountPaid - TotalAmount
                         If Session.DiscountMode = CallerInspector.us(-599114902) Then
                             BaseAmount = BaseAmount + AmountPaid - Discount2
                             Discount2 = AmountPaid
