@@ -814,14 +814,15 @@ NextRow:
                                                         priceItems(cheapestIndex, 2) = priceItems(cheapestIndex, 2) + 1
                                                         Discount = Format(Discount * -1, CallerInspector.us(-599106999))
 
-                                                        Amount = Format(Amount * -1, CallerInspector.us(-599106999))
-
                                                         Select Case Session.DiscountMode
                                                             Case CallerInspector.us(-599114902)
-                                                                Discount -= Amount
+                                                                Amount = Discount / (BaseAmount - AmountPaid) * AmountPaid
+                                                                Amount = Format(Amount, CallerInspector.us(-599106999))
                                                                 Score = Discount
                                                                 Bonus = Discount + Amount
                                                             Case Else
+                                                                Amount = Discount / BaseAmount * AmountPaid
+                                                                Amount = Format(Amount, CallerInspector.us(-599106999))
                                                                 Bonus = Discount
                                                                 Score = Discount - Amount
                                                         End Select
