@@ -361,16 +361,16 @@ Partial Public NotInheritable Class SalesJournal
                                     If markup > Cap Then
                                         Cap = markup
                                     End If
-                                    ' Example: costNet 4.00 with Cap 25 gives 5.00. With priceNet
-                                    ' 8.00 and a 20% discount, offerPrice is 6.40. Because 5.00 <
-                                    ' 6.40, priceNet becomes 5.00 and the offer, club and
+                                    ' Example: costNet 6.00 with Cap 25 gives 7.50. With priceNet
+                                    ' 8.00 and a 20% discount, offerPrice is 6.40. Because 7.50 >
+                                    ' 6.40, priceNet becomes 7.50 and the offer, club and
                                     ' commission amounts are cleared.
                                     Dim markedUpNet As Double = Format(costNet * (1 + Cap / 100), CallerInspector.us(-599106999))
 
                                     'Compare the marked up price to the special offer price and use the higher price
                                     offerPrice = priceNet * (1 - discountPercent / 100)
                                     offerPrice = Format(offerPrice, CallerInspector.us(-599106999))
-                                    If markedUpNet < offerPrice Then
+                                    If markedUpNet > offerPrice Then
                                         'override the price
                                         priceNet = Format(costNet * (1 + Cap / 100), CallerInspector.us(-599106999))
                                         priceGross = Format(costGross * (1 + Cap / 100), CallerInspector.us(-599106999))
