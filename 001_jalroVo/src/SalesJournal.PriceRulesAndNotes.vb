@@ -78,7 +78,9 @@ Partial Public NotInheritable Class SalesJournal
         Try
 
             ReadSpecOff = New MySqlCommand(CallerInspector.us(-599000030) & MySqlHelper.EscapeString(ItemCode) & CallerInspector.us(-598999623) & MySqlHelper.EscapeString(CustCode) & CallerInspector.us(-598999892) & Auditor & CallerInspector.us(-599000194) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599079772) & Format$(BusinessDate, CallerInspector.us(-599122830)) & CallerInspector.us(-599100291), DWConnect).ExecuteReader
-            If Not ReadSpecOff.HasRows Then
+            ' In the markup pricing mode an item with no offer rows still goes on to the final prices
+            ' and the markup below; the empty reader reads no row.
+            If Not ReadSpecOff.HasRows AndAlso PricingMode <> CallerInspector.us(-599067535) Then
                 ReadSpecOff.Close()
                 Return True
             End If
