@@ -237,7 +237,7 @@ Partial Public NotInheritable Class ButtonGridForm
             End If
             dr1.Close()
             If GotResults = False Then
-                Dim hoursCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".availabilityHours where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
+                Dim hoursCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".availabilityHours where centralCode = @centralCode and DAYNAME(CURDATE())=weekDay", tmpConnection)
                 hoursCommand.Parameters.AddWithValue("@centralCode", codeValue)
                 Dim dr As MySqlDataReader = hoursCommand.ExecuteReader
                 If dr.HasRows = True Then
@@ -264,8 +264,8 @@ Partial Public NotInheritable Class ButtonGridForm
             End If
 
 
-            If GotResults = True Then
-                Dim exceptionCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".cafeteriaAvailableExceptionDayTable where centralCode = @centralCode and DAYNAME(STR_TO_DATE(DAY(CURDATE()),'%d'))=weekDay", tmpConnection)
+            If GotResults = False Then
+                Dim exceptionCommand As New MySqlCommand("select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".cafeteriaAvailableExceptionDayTable where centralCode = @centralCode and DAYNAME(CURDATE())=weekDay", tmpConnection)
                 exceptionCommand.Parameters.AddWithValue("@centralCode", codeValue)
                 Dim dr5 As MySqlDataReader = exceptionCommand.ExecuteReader
                 If dr5.HasRows = True Then

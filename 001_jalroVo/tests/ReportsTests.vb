@@ -90,4 +90,19 @@ Public Class ReportsTests
         Assert.False(grid.Controls.Find("ActionButton34", True)(0).Visible)
         grid.Close()
     End Sub
+
+    <Fact>
+    Public Sub TableStatusReadsTodaysHoursAndExceptionDays()
+        Dim today = Date.Today.DayOfWeek.ToString()
+        Sql("INSERT INTO expired VALUES ('E1'); INSERT INTO availabilityHours VALUES ('E2','" & today & "','08:00','17:00')", "INSERT INTO cafeteriaAvailableExceptionDayTable VALUES ('E1','" & today & "'), ('E3','" & today & "')")
+        AppContext.Current.SalesForm2.Session._saleNumber = "t_reports"
+        Dim status = Function(code As String)
+                         Dim b As New Button
+                         Assert.True(AppContext.Current.ButtonGridForm.RefreshTableStatus(code, b, code))
+                         Return String.Join("|", b.Text, b.Enabled, b.BackColor.Name)
+                     End Function
+        Assert.Equal("E1|True|Crimson", status("E1"))
+        Assert.Equal("E2 (08:00 - 17:00|True|LightGreen", status("E2"))
+        Assert.Equal("E3 (Non-Standard)|True|BurlyWood", status("E3"))
+    End Sub
 End Class
