@@ -251,7 +251,7 @@ Partial Public NotInheritable Class SalesJournal
 
     Public Function TryLoadFirstValue(ByVal firstKey As String, ByVal secondKey As String, ByRef loadedValue As Double, ByRef hasFailed As Boolean) As Boolean
         Try
-            _command = New MySqlCommand(CallerInspector.us(-599243053) & firstKey & CallerInspector.us(-599098582) & secondKey & CallerInspector.us(-599098608), _connection)
+            _command = New MySqlCommand(CallerInspector.us(-599243053) & EscapeSqlValue(firstKey) & CallerInspector.us(-599098582) & EscapeSqlValue(secondKey) & CallerInspector.us(-599098608), _connection)
             _reader = _command.ExecuteReader
             If Not _reader.HasRows Then
                 TimedMessageBox.ShowTimedMessageBox(CallerInspector.us(-599028912), CallerInspector.us(-599056705), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, 8000)
