@@ -165,8 +165,8 @@ Partial Public NotInheritable Class SalesJournal
                     TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure(CallerInspector.us(-599257778), CallerInspector.us(-599257840), CallerInspector.us(-599261054), CallerInspector.us(-599004355), 15269).Message, CallerInspector.us(-599257840), MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000)
                     Exit Function
                 End If
-                jalroVo.AppTransactionResources.Commit(sourceTransaction, CallerInspector.us(-599007331))
                 jalroVo.AppTransactionResources.Commit(targetTransaction, CallerInspector.us(-599241023))
+                jalroVo.AppTransactionResources.Commit(sourceTransaction, CallerInspector.us(-599007331))
                 jalroVo.AppTransactionResources.CloseConnection(_connection)
                 jalroVo.AppTransactionResources.CloseConnection(_targetConnection)
                 Return True

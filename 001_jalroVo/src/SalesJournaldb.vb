@@ -144,8 +144,8 @@ Partial Public NotInheritable Class SalesJournal
                         Return False
                     End If
 
-                    AppTransactionResources.Commit(localTransaction, CallerInspector.us(-599007331))
                     AppTransactionResources.Commit(remoteTransaction, CallerInspector.us(-599241023))
+                    AppTransactionResources.Commit(localTransaction, CallerInspector.us(-599007331))
 
                     AppTransactionResources.CloseConnection(_connection)
                     AppTransactionResources.CloseConnection(_remoteConnection)
@@ -209,8 +209,8 @@ Partial Public NotInheritable Class SalesJournal
                         Return False
                     End If
 
-                    AppTransactionResources.Commit(localTransaction, CallerInspector.us(-599007331))
                     AppTransactionResources.Commit(remoteTransaction, CallerInspector.us(-599241023))
+                    AppTransactionResources.Commit(localTransaction, CallerInspector.us(-599007331))
 
                     AppTransactionResources.CloseConnection(_connection)
                     AppTransactionResources.CloseConnection(_remoteConnection)
