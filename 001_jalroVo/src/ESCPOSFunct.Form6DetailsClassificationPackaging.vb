@@ -269,7 +269,7 @@ Partial Public Class ESCPOSFunct
                     If Not IsDBNull(!CLASSC2) Then
                         sClassC2 = !CLASSC2
                     Else
-                        sClassC2 = !CLASSC2
+                        sClassC2 = ""
                     End If
                     If sClassC2 <> sClassC2TMP Then
                         sClassC2TMP = sClassC2

@@ -121,7 +121,7 @@ Public Class TillDialogsTests
     Public Sub CashUpWithTheStockCountAndCoinageCalculatorIsSavedAndPrinted()
         Sql("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES ('CASH',130,1,'01')",
             "INSERT INTO COINAGEM (CO,COINC,CNAME,VALUE,GRP) VALUES ('01','N100','R100 NOTES',100,'1'),('01','C5','R5 COINS',5,'2')",
-            "INSERT INTO STKMAST (CO,STCODE,CLASSC2,CATC,MATRIXITEM,ONHAND) VALUES ('01','A1','DRINKS','DRINKS','N',10)", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5)",
+            "INSERT INTO STKMAST (CO,STCODE,CLASSC2,CATC,MATRIXITEM,ONHAND) VALUES ('01','A1','DRINKS','DRINKS','N',10)", "INSERT INTO DTRANS (CO,TTYPE,CODE,DESCR1,QTY,TOTAL) VALUES ('01','CS','A1','COLA 330ML',3,34.5),('01','CS','OPEN1','OPEN ITEM',1,5)",
             "INSERT INTO USERSTKCATSTKCOUNT (USERC,CATC) VALUES ('U1','DRINKS')")
         With Till.FRMPOS100
             .iSalesTrans = SalesTrans.CashUp : .sUserCashUp = "Y" : .sUserEndOfDay = "Y" : .sUserCashUpCoinageCalculator = "Y" : .sUserManageFloats = "N"
