@@ -366,7 +366,7 @@ Public NotInheritable Class PriceEntryForm
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' Item codes that sort between these two strings take a shortcut. Descriptive fields are
         ' cleared and the line is written without the quantity, discount, cost and margin checks
-        ' or the tax recalculation below.
+        ' or the tax recalculation below, so it keeps the amount, tax and prices it was loaded with.
         If Me.itmcode >= "ADDCASH1" And Me.itmcode <= "NGOFF" Then
             Me.lineRef = ""
             Me.isModified = False
@@ -396,6 +396,11 @@ Public NotInheritable Class PriceEntryForm
             Me.dblTemp12 = 0
             Me.strTemp1 = ""
             Me.dblTemp7 = 0
+            Me.newAmount = Me.oldAmount
+            Me.newTaxAmt = Me.oldTaxAmt
+            Me.taxamt = Me.oldTaxAmt
+            Me.itmNetPrice = Me.listNetPrice
+            Me.itmGrossPrice = CDbl(SalesForm2.ResultsGrid("GrossPrice", SalesForm2.ResultsGrid.CurrentCell.RowIndex).Value)
             update_order_item()
             Exit Sub
         End If
