@@ -1,4 +1,5 @@
 Imports MySql.Data.MySqlClient
+Imports System.Globalization
 
 Partial Public Class POSFunct
     'POS TRANSACTION VARIABLES
@@ -143,25 +144,25 @@ Partial Public Class POSFunct
                             End If
                             ' LASTSOLD takes the PC's current date, not dTransDate. LIMIT 1 means
                             ' at most one STKMAST row changes for the company and code.
-                            mySQLCmd = New MySqlCommand("UPDATE STKMAST SET ONHAND = (ONHAND - '" & dSoldQty.ToString & "'), " & _
-                            "DISPATCHQTY = (DISPATCHQTY + '" & dDispatchQty.ToString & "'), " & _
+                            mySQLCmd = New MySqlCommand("UPDATE STKMAST SET ONHAND = (ONHAND - '" & dSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "DISPATCHQTY = (DISPATCHQTY + '" & dDispatchQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
                             "LASTSOLD = '" & Format(Today, "yyyy-MM-dd") & "', " & _
-                            "DQTYSOLD = (DQTYSOLD + '" & dTotalSoldQty.ToString & "'), WQTYSOLD = (WQTYSOLD + '" & dTotalSoldQty.ToString & "'), MQTYSOLD = (MQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                            "QQTYSOLD = (QQTYSOLD +  '" & dTotalSoldQty.ToString & "'), YQTYSOLD = (YQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                            "7DQTYSOLD = (7DQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                            "TQTYSOLD = (TQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                            "DSALESEXCL = (DSALESEXCL +  '" & dTotSaleVal.ToString & "'), WSALESEXCL = (WSALESEXCL +  '" & dTotSaleVal.ToString & "'), MSALESEXCL = (MSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                            "QSALESEXCL = (QSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                            "YSALESEXCL = (YSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                            "7DSALESEXCL = (7DSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                            "TSALESEXCL = (TSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                            "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostVal.ToString & "'), WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostVal.ToString & "'), MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostVal.ToString & "'), " & _
-                            "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostVal.ToString & "'), " & _
-                            "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostVal.ToString & "'), " & _
-                            "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostVal.ToString & "'), " & _
-                            "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostVal.ToString & "'), " & _
-                            "BRQTY = (BRQTY + '" & dTotalSoldQty.ToString & "'), BRTOTEXCL = (BRTOTEXCL + '" & dBRSalesExcl.ToString & "'), BRTOTINCL = (BRTOTINCL + '" & dBRSalesIncl.ToString & "'), BRCOSTEXCL = (BRCOSTEXCL +  '" & dBRCostExcl.ToString & "'), " & _
-                            "BRCOSTINCL = (BRCOSTINCL +  '" & dBRCostIncl.ToString & "'), BRPROFIT = (BRPROFIT + '" & dBRProfit.ToString & "'), BRTOTEXEMPT = (BRTOTEXEMPT +  '" & dBRTotExempt.ToString & "') " & _
+                            "DQTYSOLD = (DQTYSOLD + '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), WQTYSOLD = (WQTYSOLD + '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), MQTYSOLD = (MQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QQTYSOLD = (QQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), YQTYSOLD = (YQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DQTYSOLD = (7DQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TQTYSOLD = (TQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "DSALESEXCL = (DSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), WSALESEXCL = (WSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), MSALESEXCL = (MSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QSALESEXCL = (QSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "YSALESEXCL = (YSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DSALESEXCL = (7DSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TSALESEXCL = (TSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "BRQTY = (BRQTY + '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), BRTOTEXCL = (BRTOTEXCL + '" & dBRSalesExcl.ToString(CultureInfo.InvariantCulture) & "'), BRTOTINCL = (BRTOTINCL + '" & dBRSalesIncl.ToString(CultureInfo.InvariantCulture) & "'), BRCOSTEXCL = (BRCOSTEXCL +  '" & dBRCostExcl.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "BRCOSTINCL = (BRCOSTINCL +  '" & dBRCostIncl.ToString(CultureInfo.InvariantCulture) & "'), BRPROFIT = (BRPROFIT + '" & dBRProfit.ToString(CultureInfo.InvariantCulture) & "'), BRTOTEXEMPT = (BRTOTEXEMPT +  '" & dBRTotExempt.ToString(CultureInfo.InvariantCulture) & "') " & _
                             "WHERE CO = @CO AND STCODE = @STCODE LIMIT 1", mySQLStockconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                             mySQLCmd.Parameters.AddWithValue("@STCODE", sSoldCode)
@@ -176,23 +177,23 @@ Partial Public Class POSFunct
                             End If
 
                             'Update STK BALANCES for Cash Sales
-                            mySQLCmd = New MySqlCommand("UPDATE STKMAST SET ONHAND = (ONHAND + '" & dSoldQty.ToString & "') , " & _
-                            "DQTYSOLD = (DQTYSOLD - '" & dTotalSoldQty.ToString & "'), WQTYSOLD = (WQTYSOLD - '" & dTotalSoldQty.ToString & "'), MQTYSOLD = (MQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                            "QQTYSOLD = (QQTYSOLD -  '" & dTotalSoldQty.ToString & "'), YQTYSOLD = (YQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                            "7DQTYSOLD = (7DQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                            "TQTYSOLD = (TQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                            "DSALESEXCL = (DSALESEXCL -  '" & dTotSaleVal.ToString & "'), WSALESEXCL = (WSALESEXCL -  '" & dTotSaleVal.ToString & "'), MSALESEXCL = (MSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                            "QSALESEXCL = (QSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                            "YSALESEXCL = (YSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                            "7DSALESEXCL = (7DSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                            "TSALESEXCL = (TSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                            "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostVal.ToString & "'), WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostVal.ToString & "'), MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostVal.ToString & "'), " & _
-                            "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostVal.ToString & "'), " & _
-                            "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostVal.ToString & "'), " & _
-                            "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostVal.ToString & "'), " & _
-                            "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostVal.ToString & "'), " & _
-                            "BRQTY = (BRQTY - '" & dTotalSoldQty.ToString & "'), BRTOTEXCL = (BRTOTEXCL -  '" & dBRSalesExcl.ToString & "'), BRTOTINCL = (BRTOTINCL -  '" & dBRSalesIncl.ToString & "'), BRCOSTEXCL = (BRCOSTEXCL -  '" & dBRCostExcl.ToString & "'), " & _
-                            "BRCOSTINCL = (BRCOSTINCL - '" & dBRCostIncl.ToString & "'), BRPROFIT = (BRPROFIT - '" & dBRProfit.ToString & "'), BRTOTEXEMPT = (BRTOTEXEMPT - '" & dBRTotExempt.ToString & "') " & _
+                            mySQLCmd = New MySqlCommand("UPDATE STKMAST SET ONHAND = (ONHAND + '" & dSoldQty.ToString(CultureInfo.InvariantCulture) & "') , " & _
+                            "DQTYSOLD = (DQTYSOLD - '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), WQTYSOLD = (WQTYSOLD - '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), MQTYSOLD = (MQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QQTYSOLD = (QQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), YQTYSOLD = (YQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DQTYSOLD = (7DQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TQTYSOLD = (TQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "DSALESEXCL = (DSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), WSALESEXCL = (WSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), MSALESEXCL = (MSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QSALESEXCL = (QSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "YSALESEXCL = (YSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DSALESEXCL = (7DSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TSALESEXCL = (TSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "BRQTY = (BRQTY - '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), BRTOTEXCL = (BRTOTEXCL -  '" & dBRSalesExcl.ToString(CultureInfo.InvariantCulture) & "'), BRTOTINCL = (BRTOTINCL -  '" & dBRSalesIncl.ToString(CultureInfo.InvariantCulture) & "'), BRCOSTEXCL = (BRCOSTEXCL -  '" & dBRCostExcl.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                            "BRCOSTINCL = (BRCOSTINCL - '" & dBRCostIncl.ToString(CultureInfo.InvariantCulture) & "'), BRPROFIT = (BRPROFIT - '" & dBRProfit.ToString(CultureInfo.InvariantCulture) & "'), BRTOTEXEMPT = (BRTOTEXEMPT - '" & dBRTotExempt.ToString(CultureInfo.InvariantCulture) & "') " & _
                             "WHERE CO = @CO AND STCODE = @STCODE LIMIT 1", mySQLStockconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                             mySQLCmd.Parameters.AddWithValue("@STCODE", sSoldCode)
@@ -211,7 +212,7 @@ Partial Public Class POSFunct
                         ' sold gives -6. The result is not checked, so a kit with no links moves
                         ' nothing and posting carries on.
                         mySQLCmd = New MySqlCommand("UPDATE STKMAST AS T1 LEFT OUTER JOIN STKKITLINKDT AS T2 ON T1.CO = T2.CO AND T1.STCODE = T2.LINKCODE SET " & _
-                        "T1.ONHAND = (T1.ONHAND + ROUND((T2.UNITS * " & dSoldQtySIM.ToString & "),3)) WHERE T1.CO = @CO AND T2.STCODE = @STCODE", mySQLStockconn)
+                        "T1.ONHAND = (T1.ONHAND + ROUND((T2.UNITS * " & dSoldQtySIM.ToString(CultureInfo.InvariantCulture) & "),3)) WHERE T1.CO = @CO AND T2.STCODE = @STCODE", mySQLStockconn)
                         mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                         mySQLCmd.Parameters.AddWithValue("@STCODE", sSoldCode)
                         mySQLCmd.ExecuteNonQuery()
@@ -223,22 +224,22 @@ Partial Public Class POSFunct
                         Select Case SalesType
                             'Sales
                             Case SalesTrans.CashSale, SalesTrans.DebCashSale, SalesTrans.DebAccSale
-                                mySQLCmd = New MySqlCommand("UPDATE STKMASTMATRIX SET ONHAND = (ONHAND - '" & dSoldQty.ToString & "'), " & _
+                                mySQLCmd = New MySqlCommand("UPDATE STKMASTMATRIX SET ONHAND = (ONHAND - '" & dSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
                                 "LASTSOLD = '" & Format(Today, "yyyy-MM-dd") & "', " & _
-                                "DQTYSOLD = (DQTYSOLD + '" & dTotalSoldQty.ToString & "'), WQTYSOLD = (WQTYSOLD + '" & dTotalSoldQty.ToString & "'), MQTYSOLD = (MQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                                "QQTYSOLD = (QQTYSOLD +  '" & dTotalSoldQty.ToString & "'), YQTYSOLD = (YQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                                "7DQTYSOLD = (7DQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                                "TQTYSOLD = (TQTYSOLD +  '" & dTotalSoldQty.ToString & "'), " & _
-                                "DSALESEXCL = (DSALESEXCL +  '" & dTotSaleVal.ToString & "'), WSALESEXCL = (WSALESEXCL +  '" & dTotSaleVal.ToString & "'), MSALESEXCL = (MSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                                "QSALESEXCL = (QSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                                "YSALESEXCL = (YSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                                "7DSALESEXCL = (7DSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                                "TSALESEXCL = (TSALESEXCL +  '" & dTotSaleVal.ToString & "'), " & _
-                                "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostVal.ToString & "'), WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostVal.ToString & "'), MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostVal.ToString & "'), " & _
-                                "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostVal.ToString & "'), " & _
-                                "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostVal.ToString & "'), " & _
-                                "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostVal.ToString & "'), " & _
-                                "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostVal.ToString & "') " & _
+                                "DQTYSOLD = (DQTYSOLD + '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), WQTYSOLD = (WQTYSOLD + '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), MQTYSOLD = (MQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QQTYSOLD = (QQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), YQTYSOLD = (YQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DQTYSOLD = (7DQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TQTYSOLD = (TQTYSOLD +  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "DSALESEXCL = (DSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), WSALESEXCL = (WSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), MSALESEXCL = (MSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QSALESEXCL = (QSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "YSALESEXCL = (YSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DSALESEXCL = (7DSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TSALESEXCL = (TSALESEXCL +  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "DCOSTEXCL = (DCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), WCOSTEXCL = (WCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), MCOSTEXCL = (MCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QCOSTEXCL = (QCOSTEXCL +  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "YCOSTEXCL = (YCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DCOSTEXCL = (7DCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TCOSTEXCL = (TCOSTEXCL + '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "') " & _
                                 "WHERE CO = @CO AND STCODE = @STCODE AND BARCODE = @BARCODE LIMIT 1", mySQLStockconn)
                                 mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                                 mySQLCmd.Parameters.AddWithValue("@STCODE", sSoldCode)
@@ -247,21 +248,21 @@ Partial Public Class POSFunct
                                 mySQLCmd.Parameters.AddWithValue("@BARCODE", sBarCode)
 
                             Case SalesTrans.CashRet, SalesTrans.DebCashRet, SalesTrans.DebAccRet
-                                mySQLCmd = New MySqlCommand("UPDATE STKMASTMATRIX SET ONHAND = (ONHAND + '" & dSoldQty.ToString & "') , " & _
-                                "DQTYSOLD = (DQTYSOLD - '" & dTotalSoldQty.ToString & "'), WQTYSOLD = (WQTYSOLD - '" & dTotalSoldQty.ToString & "'), MQTYSOLD = (MQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                                "QQTYSOLD = (QQTYSOLD -  '" & dTotalSoldQty.ToString & "'), YQTYSOLD = (YQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                                "7DQTYSOLD = (7DQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                                "TQTYSOLD = (TQTYSOLD -  '" & dTotalSoldQty.ToString & "'), " & _
-                                "DSALESEXCL = (DSALESEXCL -  '" & dTotSaleVal.ToString & "'), WSALESEXCL = (WSALESEXCL -  '" & dTotSaleVal.ToString & "'), MSALESEXCL = (MSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                                "QSALESEXCL = (QSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                                "YSALESEXCL = (YSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                                "7DSALESEXCL = (7DSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                                "TSALESEXCL = (TSALESEXCL -  '" & dTotSaleVal.ToString & "'), " & _
-                                "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostVal.ToString & "'), WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostVal.ToString & "'), MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostVal.ToString & "'), " & _
-                                "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostVal.ToString & "'), " & _
-                                "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostVal.ToString & "'), " & _
-                                "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostVal.ToString & "'), " & _
-                                "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostVal.ToString & "') " & _
+                                mySQLCmd = New MySqlCommand("UPDATE STKMASTMATRIX SET ONHAND = (ONHAND + '" & dSoldQty.ToString(CultureInfo.InvariantCulture) & "') , " & _
+                                "DQTYSOLD = (DQTYSOLD - '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), WQTYSOLD = (WQTYSOLD - '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), MQTYSOLD = (MQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QQTYSOLD = (QQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), YQTYSOLD = (YQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DQTYSOLD = (7DQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TQTYSOLD = (TQTYSOLD -  '" & dTotalSoldQty.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "DSALESEXCL = (DSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), WSALESEXCL = (WSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), MSALESEXCL = (MSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QSALESEXCL = (QSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "YSALESEXCL = (YSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DSALESEXCL = (7DSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TSALESEXCL = (TSALESEXCL -  '" & dTotSaleVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "DCOSTEXCL = (DCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), WCOSTEXCL = (WCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), MCOSTEXCL = (MCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "QCOSTEXCL = (QCOSTEXCL -  '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "YCOSTEXCL = (YCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "7DCOSTEXCL = (7DCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "'), " & _
+                                "TCOSTEXCL = (TCOSTEXCL - '" & dTotCostVal.ToString(CultureInfo.InvariantCulture) & "') " & _
                                 "WHERE CO = @CO AND STCODE = @STCODE AND BARCODE = @BARCODE LIMIT 1", mySQLStockconn)
                                 mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                                 mySQLCmd.Parameters.AddWithValue("@STCODE", sSoldCode)
@@ -340,11 +341,11 @@ Partial Public Class POSFunct
                         mySQLCmd.Parameters.AddWithValue("@CODE", grdSale.Item("CODE", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@DESCR1", grdSale.Item("DESCR1", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@TAXIND", sVATIndicator)
-                        ' Quantity, original and adjusted values are stored as the text of the
-                        ' grid cells, not as the rounded quantity.
-                        mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iRow).Value.ToString)
-                        mySQLCmd.Parameters.AddWithValue("@ORIGVAL", grdSale.Item("ORIGDISC", iRow).Value.ToString)
-                        mySQLCmd.Parameters.AddWithValue("@ADJVAL", grdSale.Item("DISCAMNT", iRow).Value.ToString)
+                        ' Quantity, original and adjusted values are stored as the grid cells hold
+                        ' them, not as the rounded quantity.
+                        mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iRow).Value)
+                        mySQLCmd.Parameters.AddWithValue("@ORIGVAL", grdSale.Item("ORIGDISC", iRow).Value)
+                        mySQLCmd.Parameters.AddWithValue("@ADJVAL", grdSale.Item("DISCAMNT", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@DEPC", grdSale.Item("DEPC", iRow).Value.ToString)
                         mySQLCmd.Parameters.AddWithValue("@ONPROMO", grdSale.Item("ONPROMO", iRow).Value.ToString)
                         mySQLCmd.Parameters.AddWithValue("@REPC", grdSale.Item("REPC", iRow).Value)
@@ -419,9 +420,9 @@ Partial Public Class POSFunct
                         mySQLCmd.Parameters.AddWithValue("@CODE", grdSale.Item("CODE", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@DESCR1", grdSale.Item("DESCR1", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@TAXIND", sVATIndicator)
-                        mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iRow).Value.ToString)
-                        mySQLCmd.Parameters.AddWithValue("@ORIGVAL", grdSale.Item("ORIGSPRICE", iRow).Value.ToString)
-                        mySQLCmd.Parameters.AddWithValue("@ADJVAL", grdSale.Item("UPRICE", iRow).Value.ToString)
+                        mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iRow).Value)
+                        mySQLCmd.Parameters.AddWithValue("@ORIGVAL", grdSale.Item("ORIGSPRICE", iRow).Value)
+                        mySQLCmd.Parameters.AddWithValue("@ADJVAL", grdSale.Item("UPRICE", iRow).Value)
                         mySQLCmd.Parameters.AddWithValue("@DEPC", grdSale.Item("DEPC", iRow).Value.ToString)
                         mySQLCmd.Parameters.AddWithValue("@ONPROMO", grdSale.Item("ONPROMO", iRow).Value.ToString)
                         mySQLCmd.Parameters.AddWithValue("@REPC", grdSale.Item("REPC", iRow).Value)
