@@ -128,8 +128,9 @@ Partial Public Class POSFunct
             mySQLStockdtRead2 = mySQLStockCmd2.ExecuteReader
 
             ' With no rows the function returns True and leaves SellPriceExcl, SellPriceIncl and
-            ' the promotion outputs as the caller passed them.
-            If mySQLStockdtRead2.HasRows = False Then
+            ' the promotion outputs as the caller passed them, except for an "A" debtor, who
+            ' still gets the markup below.
+            If mySQLStockdtRead2.HasRows = False AndAlso sDebPricingStruct <> "A" Then
                 mySQLStockdtRead2.Close()
                 PromotionDebtorPricing = True
                 Exit Function

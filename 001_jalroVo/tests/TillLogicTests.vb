@@ -110,6 +110,17 @@ Public Class TillLogicTests
     End Sub
 
     <Fact>
+    Public Sub DebtorPricing_MarkupDebtorOnAnItemWithNoPromotion_GetsTheMarkup()
+        Dim pos As New POSFunct With {.sDebPricingStruct = "A", .dDebPricingPerct = 10, .sVATIndicator = "E", .dTransDate = Today}
+        Dim excl As Double = 10, incl As Double = 11.5, maxDisc, discAmnt, discPerct, promoMax, promoSold, debPerct As Double, onPromo, debPricing As Boolean, flag As Integer
+        Using c As New MySqlConnection(Cs)
+            c.Open()
+            Assert.True(pos.PromotionDebtorPricing("CO1", "ITEM1", 10, 11.5, c, excl, incl, maxDisc, discAmnt, discPerct, onPromo, promoMax, promoSold, flag, debPricing, "N", 0, debPerct, 15, SalesTrans.DebAccSale))
+        End Using
+        Assert.Equal({11.0, 12.65}, {excl, incl})
+    End Sub
+
+    <Fact>
     Public Sub CashUpSlipForm1_BeforeAnySale_IsPrintedWithNoStockSold()
         Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1)")
         Dim pay(0, 2) As String : pay(0, 0) = "CASH" : pay(0, 1) = "0" : pay(0, 2) = "0"
