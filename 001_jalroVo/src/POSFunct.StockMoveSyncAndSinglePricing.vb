@@ -34,6 +34,8 @@ Partial Public Class POSFunct
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                mySQLconn.Close()
+                mySQLconn2.Close()
                 STKMOVEHeadOfficesyncronize = True
                 Exit Function
             End If

@@ -121,6 +121,16 @@ Public Class TillLogicTests
     End Sub
 
     <Fact>
+    Public Sub HeadOfficeStockMoveSync_WithNothingToSend_ClosesItsConnections()
+        GlbConst.gsSYSCoBranchHODBPath = Cs
+        Dim pos As New POSFunct, bf = BindingFlags.NonPublic Or BindingFlags.Instance
+        Assert.True(GetType(POSFunct).GetMethod("STKMOVEHeadOfficesyncronize", bf).Invoke(pos, Nothing))
+        For Each fld In {"mySQLconn", "mySQLconn2"}
+            Assert.Equal(ConnectionState.Closed, DirectCast(GetType(POSFunct).GetField(fld, bf).GetValue(pos), MySqlConnection).State)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub CashUpSlipForm1_BeforeAnySale_IsPrintedWithNoStockSold()
         Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1)")
         Dim pay(0, 2) As String : pay(0, 0) = "CASH" : pay(0, 1) = "0" : pay(0, 2) = "0"
