@@ -87,16 +87,18 @@ Partial Public Class POSFunct
                 Exit Function
             End If
 
-            ' The branch commit comes first. If the head-office commit then fails, the branch rows
-            ' are already marked as sent.
-            MyTrans.Commit()
+            ' The head-office commit comes first. If the branch commit then fails, the branch rows
+            ' stay unsent and go again on the next run.
             MyTrans2.Commit()
+            MyTrans.Commit()
             mySQLconn.Close()
             mySQLconn2.Close()
             STKMOVEHeadOfficesyncronize = True
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            mySQLconn.Close()
+            mySQLconn2.Close()
 
         End Try
     End Function
