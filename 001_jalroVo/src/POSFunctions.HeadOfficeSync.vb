@@ -111,6 +111,8 @@ Partial Public Class POSFunct
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                mySQLconn.Close()
+                mySQLconn2.Close()
 
                 Return True
             End If
@@ -218,8 +220,8 @@ Partial Public Class POSFunct
                 Exit Function
             End If
 
-            sqlInTrans.Commit()
             sqlOutTrans.Commit()
+            sqlInTrans.Commit()
             mySQLconn.Close()
             mySQLconn2.Close()
 
@@ -257,6 +259,8 @@ Partial Public Class POSFunct
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                mySQLconn.Close()
+                mySQLconn2.Close()
                 Return True
             End If
 
@@ -300,8 +304,8 @@ Partial Public Class POSFunct
                 Exit Function
             End If
 
-            sqlInTrans.Commit()
             sqlOutTrans.Commit()
+            sqlInTrans.Commit()
             mySQLconn.Close()
             mySQLconn2.Close()
 
@@ -346,6 +350,9 @@ Partial Public Class POSFunct
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
                 mySQLdtRead.Close()
+                mySQLconn.Close()
+                mySQLconn2.Close()
+                mySQLconn3.Close()
                 Return True
             End If
 
@@ -404,8 +411,8 @@ Partial Public Class POSFunct
                 Exit Function
             End If
 
-            sqlInTrans.Commit()
             sqlOutTrans.Commit()
+            sqlInTrans.Commit()
             mySQLconn.Close()
             mySQLconn2.Close()
             mySQLconn3.Close()
@@ -458,8 +465,8 @@ Partial Public Class POSFunct
                 Next
                 cmd.CommandText = "UPDATE " & Table & " SET SYNC = 'Y' WHERE CO = @CO AND SYNC = 'N'"
                 cmd.ExecuteNonQuery()
-                trBr.Commit()
                 trHO.Commit()
+                trBr.Commit()
             End Using
             Return True
         Catch ex As Exception
