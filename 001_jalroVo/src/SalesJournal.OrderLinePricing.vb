@@ -39,8 +39,7 @@ Partial Public NotInheritable Class SalesJournal
         ' Stays False on every early exit. It is set True only after the price code has been
         ' built.
         Dim result As Boolean
-        ' Declared outside the row loop, so once one row matches a rank the check passes for every
-        ' later row.
+        ' Cleared for each row before its scope is checked against the ranks.
         Dim scopeFound As Boolean
         Dim minimumPrice As Double
         Dim netAmount As Double
@@ -131,6 +130,7 @@ Partial Public NotInheritable Class SalesJournal
                                 Dim rankUpper As Integer
 
                                 rankUpper = Ranks.GetUpperBound(0)
+                                scopeFound = False
 
                                 For rankIndex = 0 To rankUpper
                                     If scopeLevel = Ranks(rankIndex, 0) Then
@@ -496,6 +496,7 @@ Partial Public NotInheritable Class SalesJournal
                 End If
 
             Catch myex As Exception
+                If _reader IsNot Nothing AndAlso Not _reader.IsClosed Then _reader.Close()
                 SetIsOpen(True)
 
                 Try
