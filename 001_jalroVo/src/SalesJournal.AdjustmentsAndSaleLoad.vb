@@ -50,18 +50,18 @@ Partial Public NotInheritable Class SalesJournal
                    My.Resources.opq + EscapeSqlValue(grid.Item("qe", rowIndex).Value) +
                    My.Resources.opq + EscapeSqlValue(grid.Item("qgs", rowIndex).Value) +
                     My.Resources.opq + EscapeSqlValue(grid.Item("qge", rowIndex).Value) +
-                     My.Resources.opr + grid.Item("qgu", rowIndex).Value.ToString +
-                        My.Resources.ops + grid.Item("qgf", rowIndex).Value.ToString +
-                    My.Resources.opt + grid.Item("qgg", rowIndex).Value.ToString +
-                     My.Resources.ops + grid.Item("qh", rowIndex).Value.ToString +
-                      My.Resources.ops + grid.Item("qm", rowIndex).Value.ToString +
-                       My.Resources.ops + grid.Item("qgd", rowIndex).Value.ToString +
-                      My.Resources.opt + grid.Item("qi", rowIndex).Value.ToString +
-                       My.Resources.ops + grid.Item("qgh", rowIndex).Value.ToString +
-                       My.Resources.ops + grid.Item("qgi", rowIndex).Value.ToString +
+                     My.Resources.opr + Convert.ToString(grid.Item("qgu", rowIndex).Value, CultureInfo.InvariantCulture) +
+                        My.Resources.ops + Convert.ToString(grid.Item("qgf", rowIndex).Value, CultureInfo.InvariantCulture) +
+                    My.Resources.opt + Convert.ToString(grid.Item("qgg", rowIndex).Value, CultureInfo.InvariantCulture) +
+                     My.Resources.ops + Convert.ToString(grid.Item("qh", rowIndex).Value, CultureInfo.InvariantCulture) +
+                      My.Resources.ops + Convert.ToString(grid.Item("qm", rowIndex).Value, CultureInfo.InvariantCulture) +
+                       My.Resources.ops + Convert.ToString(grid.Item("qgd", rowIndex).Value, CultureInfo.InvariantCulture) +
+                      My.Resources.opt + Convert.ToString(grid.Item("qi", rowIndex).Value, CultureInfo.InvariantCulture) +
+                       My.Resources.ops + Convert.ToString(grid.Item("qgh", rowIndex).Value, CultureInfo.InvariantCulture) +
+                       My.Resources.ops + Convert.ToString(grid.Item("qgi", rowIndex).Value, CultureInfo.InvariantCulture) +
                       My.Resources.opu + EscapeSqlValue(DiscountMode) + My.Resources.opq + EscapeSqlValue(grid.Item("qgn", rowIndex).Value) +
-                   My.Resources.opr + grid.Item("qgp", rowIndex).Value.ToString() +
-                     My.Resources.ops + grid.Item("qaa", rowIndex).Value.ToString() +
+                   My.Resources.opr + Convert.ToString(grid.Item("qgp", rowIndex).Value, CultureInfo.InvariantCulture) +
+                     My.Resources.ops + Convert.ToString(grid.Item("qaa", rowIndex).Value, CultureInfo.InvariantCulture) +
                      My.Resources.opu + EscapeSqlValue(grid.Item("qgj", rowIndex).Value) +
                         My.Resources.opq + vat +
                         My.Resources.opq + EscapeSqlValue(grid.Item("qgk", rowIndex).Value) +
@@ -76,8 +76,8 @@ Partial Public NotInheritable Class SalesJournal
                         My.Resources.opq + EscapeSqlValue(grid.Item("qia", rowIndex).Value) +
                         My.Resources.opr + tst.ToString(CultureInfo.InvariantCulture) +
                        My.Resources.opu + EscapeSqlValue(grid.Item("qgy", rowIndex).Value) +
-                        My.Resources.opr + grid.Item("qgz", rowIndex).Value.ToString() +
-                        My.Resources.ops + grid.Item("qha", rowIndex).Value.ToString() +
+                        My.Resources.opr + Convert.ToString(grid.Item("qgz", rowIndex).Value, CultureInfo.InvariantCulture) +
+                        My.Resources.ops + Convert.ToString(grid.Item("qha", rowIndex).Value, CultureInfo.InvariantCulture) +
                         My.Resources.opv _
                         , _connection)
                 If _command.ExecuteNonQuery() = 0 Then TimedMessageBox.ShowTimedMessageBox(jalroVo.AppErrorDiagnostics.CaptureFailure(My.Resources.f09, My.Resources.e09).Message, My.Resources.e09, MessageBoxButtons.OK, MessageBoxIcon.Hand, 8000) : Exit Function
