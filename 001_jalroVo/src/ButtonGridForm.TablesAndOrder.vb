@@ -13,6 +13,7 @@ Partial Public NotInheritable Class ButtonGridForm
     Private Function LoadTables() As Boolean
 
         Dim tempQuery As New MySqlCommand
+        Dim dr1 As MySqlDataReader = Nothing
         Try
             Dim tmpEateryCode As String = String.Empty
             Dim tmpEateryName As String = String.Empty
@@ -20,7 +21,7 @@ Partial Public NotInheritable Class ButtonGridForm
             Dim foundButton As Button = Nothing
 
             Dim found As Boolean = False
-            Dim dr1 As MySqlDataReader = New MySqlCommand("Select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".databaseDefinitionTable where status = ''", AppContext.Current.SalesForm2.Connection).ExecuteReader
+            dr1 = New MySqlCommand("Select * from " & AppContext.Current.SalesForm2.Session._saleNumber & ".databaseDefinitionTable where status = ''", AppContext.Current.SalesForm2.Connection).ExecuteReader
             If dr1.HasRows = True Then
 
                 Dim count As Integer = 0
@@ -105,6 +106,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             SelectedButton.AccessibleDescription = tmpEateryName
                             If RefreshTableStatus(tmpEateryCode, SelectedButton, tmpEateryName) = False Then
 
+                                dr1.Close()
                                 Me.Close()
                                 Exit Function
                             End If
@@ -122,6 +124,7 @@ Partial Public NotInheritable Class ButtonGridForm
                 LoadTables = True
             End If
         Catch myerror As Exception
+            If dr1 IsNot Nothing Then dr1.Close()
             Try
                 MessageBox.Show(AppErrorDiagnostics.Capture(myerror, "empty", "Error!", 2269, String.Empty, String.Empty, String.Empty, -1L, False).Message).ToString()
                 Me.Close()

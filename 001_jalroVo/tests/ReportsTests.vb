@@ -89,6 +89,15 @@ Public Class ReportsTests
         Assert.True(grid.Controls.Find("ActionButton32", True)(0).Visible)
         Assert.False(grid.Controls.Find("ActionButton34", True)(0).Visible)
         grid.Close()
+        ' Hours without times, then an eatery without a name, stop the grid; the shared connection stays usable.
+        For Each fault In {"INSERT INTO availabilityHours VALUES ('E2','" & Date.Today.DayOfWeek.ToString() & "',NULL,NULL)", "UPDATE databaseDefinitionTable SET foodCourtDbName = NULL"}
+            Sql(fault)
+            Answering(Sub()
+                          AppContext.Current.ButtonGridForm.Show()
+                          Application.DoEvents()
+                      End Sub)
+            Assert.Equal("1", New MySqlCommand("SELECT 1", AppContext.Current.SalesForm2.Connection).ExecuteScalar().ToString())
+        Next
     End Sub
 
     <Fact>
