@@ -175,6 +175,10 @@ Partial Public NotInheritable Class ButtonGridForm
                             Finally
                                 jalroVo.AppErrorDiagnostics.Capture(ex, "frmSales_ReversalDisplay.vb", "frmSales_ReversalDisplay.Reversal_Acknowledged_Click", 3299, String.Empty, String.Empty, String.Empty, -1L, False)
                             End Try
+                            _dataReader.Close()
+                            AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
+                            Me.Close()
+                            Exit Sub
                         End Try
                     End If
                 End If
