@@ -298,6 +298,7 @@ Partial Public NotInheritable Class ButtonGridForm
 
             RefreshTableStatus = True
         Catch myerror As Exception
+            tmpConnection.Close()
             Try
                 MessageBox.Show(AppErrorDiagnostics.Capture(myerror, "CommonCashCollection", "Error!", 2461, String.Empty, String.Empty, String.Empty, -1L, False).Message).ToString()
                 Me.Close()
