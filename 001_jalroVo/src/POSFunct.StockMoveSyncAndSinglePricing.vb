@@ -237,6 +237,7 @@ NextPromoSingleRec:
 
         Catch ex As Exception
             clsTopMostMessageBox.Show("Error: " + ex.Message, "Error Number: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error, 8000)
+            If mySQLStockDtRead IsNot Nothing AndAlso Not mySQLStockDtRead.IsClosed Then mySQLStockDtRead.Close()
             Exit Function
         End Try
 

@@ -121,6 +121,18 @@ Public Class TillLogicTests
     End Sub
 
     <Fact>
+    Public Sub SinglePricing_APromotionThatFailsToRead_LeavesTheCallersConnectionUsable()
+        ' A promotion with no start time: reading its STIME fails.
+        Sql("INSERT INTO STKPROMOM (CO,PROMOCODE,STATUS,SDATE,EDATE) VALUES('CO1','P1','A',CURDATE(),CURDATE()); INSERT INTO STKPROMODEAL (CO,PROMOCODE,STCODE,DTYPE) VALUES('CO1','P1','ITEM1','1')")
+        Dim excl, incl, maxDisc, discAmnt, discPerct, promoMax, promoSold, stdPerct, initExcl, initIncl As Double, onPromo As Boolean, flag As Integer, maxStd As String = "N", below As String = "N"
+        Using c As New MySqlConnection(Cs), answer = Drive(New List(Of String), DialogResult.OK, Nothing)
+            c.Open()
+            Assert.False(New POSFunct With {.dTransDate = Today}.PromotionSinglePricing("CO1", "ITEM1", 10, 11.5, 5, c, excl, incl, maxDisc, discAmnt, discPerct, onPromo, promoMax, promoSold, flag, maxStd, stdPerct, initExcl, initIncl, below, 15, SalesTrans.CashSale))
+            Assert.Equal("1", Convert.ToString(New MySqlCommand("SELECT COUNT(*) FROM STKPROMOM", c).ExecuteScalar()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub HeadOfficeStockMoveSync_WithNothingToSend_ClosesItsConnections()
         GlbConst.gsSYSCoBranchHODBPath = Cs
         Dim pos As New POSFunct, bf = BindingFlags.NonPublic Or BindingFlags.Instance
