@@ -29,7 +29,7 @@ Partial Public Class POSFunct
             Dim MyTrans2 As MySqlTransaction
             MyTrans2 = mySQLconn2.BeginTransaction()
 
-            mySQLCmd = New MySqlCommand("SELECT CO,STCODE,DATE,COSTEXCL,COSTINCL,NETTSELLEXCL,NETTSELLINCL,OBAL,LEFTOVER,IBT,GRV,GRN,DAMAGE,SHORT,SOLD,RET,CBAL,LASTSOLD,CASHUPNO FROM STKMOVE WHERE CO = @CO AND SYNC = 'N'", mySQLconn)
+            mySQLCmd = New MySqlCommand("SELECT CO,STCODE,DATE,COSTEXCL,COSTINCL,NETTSELLEXCL,NETTSELLINCL,OBAL,LEFTOVER,IBT,GRV,GRN,DAMAGE,SHORT,SOLD,RET,CBAL,LASTSOLD,CASHUPNO FROM STKMOVE WHERE CO = @CO AND SYNC = 'N' FOR UPDATE", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", GlbConst.gsSYSCo)
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
@@ -77,8 +77,8 @@ Partial Public Class POSFunct
             ' The reader must be closed before the UPDATE can run on the same connection.
             mySQLdtRead.Close()
 
-            ' This marks every unsent row for the company, so it must cover exactly the rows the
-            ' loop copied.
+            ' This marks every unsent row for the company. The SELECT above locked them, so no
+            ' other till can add one meanwhile and it covers exactly the rows the loop copied.
             mySQLCmd = New MySqlCommand("UPDATE STKMOVE SET SYNC = 'Y' WHERE CO = @CO AND SYNC = 'N'", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", GlbConst.gsSYSCo)
             If mySQLCmd.ExecuteNonQuery Then

@@ -106,7 +106,7 @@ Partial Public Class POSFunct
             ' 60.
             Dim dNetSales As Double = 0
 
-            mySQLCmd = New MySqlCommand("SELECT CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,BO,PAYMV,CASHUPVAR,HEADCOUNT,INVCOUNT,NONBANKING FROM ANNTRANS WHERE CO = @CO AND SYNC = 'N'", mySQLconn)
+            mySQLCmd = New MySqlCommand("SELECT CO,DATE,EODDATE,EODNO,USERC,TILLNO,TTYPE,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,TOTEXEMPT,TOTEXPORT,TOTDISC,ACCPERIOD,BO,PAYMV,CASHUPVAR,HEADCOUNT,INVCOUNT,NONBANKING FROM ANNTRANS WHERE CO = @CO AND SYNC = 'N' FOR UPDATE", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
@@ -254,7 +254,7 @@ Partial Public Class POSFunct
             Dim sqlInTrans As MySqlTransaction = mySQLconn.BeginTransaction
             Dim sqlOutTrans As MySqlTransaction = mySQLconn2.BeginTransaction
 
-            mySQLCmd = New MySqlCommand("SELECT USERC,PAYMC,PAYMV,TILLNO,CO,DATE,TIME,CASHUPVAR,VOIDS,CASHUPS,CASHUPNO,OFLOAT,CFLOAT,FLOATVAR FROM ANNTILLV WHERE CO = @CO AND SYNC = 'N'", mySQLconn)
+            mySQLCmd = New MySqlCommand("SELECT USERC,PAYMC,PAYMV,TILLNO,CO,DATE,TIME,CASHUPVAR,VOIDS,CASHUPS,CASHUPNO,OFLOAT,CFLOAT,FLOATVAR FROM ANNTILLV WHERE CO = @CO AND SYNC = 'N' FOR UPDATE", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", gsSYSCo)
             mySQLdtRead = mySQLCmd.ExecuteReader
             If mySQLdtRead.HasRows = False Then
@@ -449,7 +449,7 @@ Partial Public Class POSFunct
                 cnBr.Open()
                 cnHO.Open()
                 Dim trBr As MySqlTransaction = cnBr.BeginTransaction(), trHO As MySqlTransaction = cnHO.BeginTransaction()
-                Dim cmd As New MySqlCommand("SELECT " & Cols & " FROM " & Table & " WHERE CO = @CO AND SYNC = 'N'", cnBr, trBr)
+                Dim cmd As New MySqlCommand("SELECT " & Cols & " FROM " & Table & " WHERE CO = @CO AND SYNC = 'N' FOR UPDATE", cnBr, trBr)
                 cmd.Parameters.AddWithValue("@CO", gsSYSCo)
                 Dim dt As New DataTable
                 dt.Load(cmd.ExecuteReader())

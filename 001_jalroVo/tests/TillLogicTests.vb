@@ -142,6 +142,29 @@ Public Class TillLogicTests
         Next
     End Sub
 
+    <Theory>
+    <InlineData("ANNTRANS", "TTYPE", "DATE,EODDATE")>
+    <InlineData("ANNTILLV", "USERC", "DATE,TIME")>
+    <InlineData("STKMOVE", "STCODE", "DATE,LASTSOLD")>
+    <InlineData("STKDEPTSALES", "DEPC", "DATE")>
+    Public Sub HeadOfficeSync_ARowAnotherTillAddsMeanwhile_IsSentBeforeItIsFlaggedSent(table As String, col As String, dates As String)
+        Dim branch = Cs : FreshDb("t_tilllogic_ho") : GlbConst.gsSYSCoBranchHODBPath = Cs : Cs = branch
+        Dim ins = "INSERT INTO " & table & " (CO," & dates & "," & col & ") SELECT 'CO1'," & Text.RegularExpressions.Regex.Replace(dates, "\w+", "NOW()") & ","
+        Sql(ins & "'A'")
+        ' Another till's row B is being written while the sync reads; it commits a second later.
+        Using other As New MySqlConnection(Cs)
+            other.Open()
+            Dim tr = other.BeginTransaction()
+            Call New MySqlCommand(ins & "'B'", other).ExecuteNonQuery()
+            Dim commit = Threading.Tasks.Task.Delay(1000).ContinueWith(Sub(t) tr.Commit())
+            Assert.True(GetType(POSFunct).GetMethod(table & "HeadOfficesyncronize", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New POSFunct, Nothing))
+            commit.Wait()
+        End Using
+        ' Both rows reach head office, and only then are they flagged sent.
+        Dim rows = "(SELECT GROUP_CONCAT(" & col & " ORDER BY " & col & ") FROM "
+        Assert.Equal("A,B|A,B", Scalar("SELECT CONCAT_WS('|'," & rows & "t_tilllogic_ho." & table & ")," & rows & table & " WHERE SYNC = 'Y'))"))
+    End Sub
+
     <Fact>
     Public Sub CashUpSlipForm1_BeforeAnySale_IsPrintedWithNoStockSold()
         Sql("INSERT INTO TILLM (CO,TILLNO) VALUES('CO1',1)")
