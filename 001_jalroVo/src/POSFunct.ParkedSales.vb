@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Globalization
 Imports MySql.Data.MySqlClient
 Imports MySql.Data
 Imports System.Drawing.Imaging
@@ -141,23 +142,22 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@STCODE", Convert.ToString(grdSale.Item("CODE", iCnt).Value))
                 mySQLCmd.Parameters.AddWithValue("@DESCR1", Convert.ToString(grdSale.Item("DESCR1", iCnt).Value))
                 mySQLCmd.Parameters.AddWithValue("@DESCR2", Convert.ToString(grdSale.Item("DESCR2", iCnt).Value))
-                ' ToString on an empty cell throws, and the catch then returns False. LINE, QTY,
-                ' the cost and price columns, SIZEC, COLC, DEPC, SQMBOX and BOXES must therefore
-                ' hold values. The columns read through Convert.ToString store an empty string
-                ' instead.
+                ' ToString on an empty cell throws, and the catch then returns False. LINE, SIZEC,
+                ' COLC and DEPC must therefore hold values. The columns read through
+                ' Convert.ToString send an empty string instead.
                 mySQLCmd.Parameters.AddWithValue("@LINENO", grdSale.Item("LINE", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", grdSale.Item("COSTEXCL", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@COSTINCL", grdSale.Item("COSTINCL", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@SPRICE", grdSale.Item("UPRICE", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", grdSale.Item("NETTSELLEXCL", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", grdSale.Item("NETTSELLINCL", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@DISCAMNT", grdSale.Item("DISCAMNT", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@TOTAL", grdSale.Item("TOTAL", iCnt).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@QTY", Convert.ToString(grdSale.Item("QTY", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", Convert.ToString(grdSale.Item("COSTEXCL", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@COSTINCL", Convert.ToString(grdSale.Item("COSTINCL", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@SPRICE", Convert.ToString(grdSale.Item("UPRICE", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", Convert.ToString(grdSale.Item("NETTSELLEXCL", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", Convert.ToString(grdSale.Item("NETTSELLINCL", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@DISCAMNT", Convert.ToString(grdSale.Item("DISCAMNT", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@TOTAL", Convert.ToString(grdSale.Item("TOTAL", iCnt).Value, CultureInfo.InvariantCulture))
                 mySQLCmd.Parameters.AddWithValue("@TAXIND", If(sVATIndicator, ""))
                 mySQLCmd.Parameters.AddWithValue("@TAXC", Convert.ToString(grdSale.Item("TAXCODE", iCnt).Value))
-                mySQLCmd.Parameters.AddWithValue("@TAXPCT", grdSale.Item("TAXPERCT", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@VATAMNT", grdSale.Item("VATVAL", iCnt).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@TAXPCT", Convert.ToString(grdSale.Item("TAXPERCT", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@VATAMNT", Convert.ToString(grdSale.Item("VATVAL", iCnt).Value, CultureInfo.InvariantCulture))
                 mySQLCmd.Parameters.AddWithValue("@SERVITM", Convert.ToString(grdSale.Item("SERVITEM", iCnt).Value))
                 mySQLCmd.Parameters.AddWithValue("@MATRIX", sMatrix)
                 mySQLCmd.Parameters.AddWithValue("@SIZEC", grdSale.Item("SIZEC", iCnt).Value.ToString)
@@ -169,10 +169,10 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@REPN", Convert.ToString(grdSale.Item("REPN", iCnt).Value))
                 mySQLCmd.Parameters.AddWithValue("@PRINTBOLD", Convert.ToString(grdSale.Item("BOLD", iCnt).Value))
                 mySQLCmd.Parameters.AddWithValue("@DISCTYPE", Convert.ToString(grdSale.Item("DISCTYPE", iCnt).Value))
-                mySQLCmd.Parameters.AddWithValue("@DISCPERCT", sLineDiscPerct.ToString)
+                mySQLCmd.Parameters.AddWithValue("@DISCPERCT", sLineDiscPerct.ToString(CultureInfo.InvariantCulture))
                 mySQLCmd.Parameters.AddWithValue("@TILEITEM", Convert.ToString(grdSale.Item("TILEITEM", iCnt).Value))
-                mySQLCmd.Parameters.AddWithValue("@SQMBOX", grdSale.Item("SQMBOX", iCnt).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@BOXES", grdSale.Item("BOXES", iCnt).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@SQMBOX", Convert.ToString(grdSale.Item("SQMBOX", iCnt).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@BOXES", Convert.ToString(grdSale.Item("BOXES", iCnt).Value, CultureInfo.InvariantCulture))
                 ' A row count of zero aborts and returns False. Rows inserted for earlier grid
                 ' lines stay in the open transaction, so the caller decides whether they are kept.
                 If mySQLCmd.ExecuteNonQuery = 0 Then
@@ -280,17 +280,17 @@ Partial Public Class POSFunct
             ' The line count is the grid row count recorded by the line insert, not the number of
             ' rows this header inserts.
             mySQLCmd.Parameters.AddWithValue("@INVLINES", iTotInvLines.ToString)
-            mySQLCmd.Parameters.AddWithValue("@TOTINCL", dGrandTotal.ToString)
-            mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dTotCostExcl.ToString)
-            mySQLCmd.Parameters.AddWithValue("@COSTINCL", dTotCostIncl.ToString)
-            mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit.ToString)
-            mySQLCmd.Parameters.AddWithValue("@VATTOT", dVATTotal.ToString)
+            mySQLCmd.Parameters.AddWithValue("@TOTINCL", dGrandTotal.ToString(CultureInfo.InvariantCulture))
+            mySQLCmd.Parameters.AddWithValue("@COSTEXCL", dTotCostExcl.ToString(CultureInfo.InvariantCulture))
+            mySQLCmd.Parameters.AddWithValue("@COSTINCL", dTotCostIncl.ToString(CultureInfo.InvariantCulture))
+            mySQLCmd.Parameters.AddWithValue("@PROFIT", dProfit.ToString(CultureInfo.InvariantCulture))
+            mySQLCmd.Parameters.AddWithValue("@VATTOT", dVATTotal.ToString(CultureInfo.InvariantCulture))
             mySQLCmd.Parameters.AddWithValue("@ACCPERIOD", If(GlbConst.gsSystemAccPeriod, ""))
             mySQLCmd.Parameters.AddWithValue("@REF1", If(sRef1, ""))
-            mySQLCmd.Parameters.AddWithValue("@LINEDISCVAL", dLineDiscTotal.ToString)
+            mySQLCmd.Parameters.AddWithValue("@LINEDISCVAL", dLineDiscTotal.ToString(CultureInfo.InvariantCulture))
             ' The stored document discount is the document discount plus the rounding-down amount.
             ' For example, 2.00 + 0.05 is stored as 2.05.
-            mySQLCmd.Parameters.AddWithValue("@DOCDISCVAL", (dDocDiscTotal + dDocRoundingDownTotal).ToString)
+            mySQLCmd.Parameters.AddWithValue("@DOCDISCVAL", (dDocDiscTotal + dDocRoundingDownTotal).ToString(CultureInfo.InvariantCulture))
             mySQLCmd.Parameters.AddWithValue("@REPC", If(sRepCode, ""))
             mySQLCmd.Parameters.AddWithValue("@REPN", If(sRepName, ""))
             If mySQLCmd.ExecuteNonQuery = 0 Then

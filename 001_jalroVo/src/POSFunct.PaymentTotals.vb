@@ -1,4 +1,5 @@
 Imports MySql.Data.MySqlClient
+Imports System.Globalization
 
 Partial Public Class POSFunct
 
@@ -214,8 +215,8 @@ Partial Public Class POSFunct
                             ' come from different moments.
                             AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
                             AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2))
-                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
+                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sPOSCo)
                         Case SalesTrans.CashRet
@@ -226,8 +227,8 @@ Partial Public Class POSFunct
                             AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                             AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
                             AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2))
-                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
+                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sPOSCo)
                     End Select
@@ -249,7 +250,7 @@ Partial Public Class POSFunct
                     AddPaymSQLParam(mySQLCmd, "@TTYPE", sTTypeSadex)
                     AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                     AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
-                    AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString)
+                    AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString(CultureInfo.InvariantCulture))
                     AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                     AddPaymSQLParam(mySQLCmd, "@CO", sPOSCo)
 

@@ -438,13 +438,13 @@ ExitFunct:
                         Select Case SalesType
                             Case SalesTrans.CashSale
                                 mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV + @PAYMV) WHERE PAYMC = @PAYMC AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                                mySQLCmd.Parameters.AddWithValue("@PAYMV", aPaymType(iCnt, 2).ToString)
+                                mySQLCmd.Parameters.AddWithValue("@PAYMV", CDbl(aPaymType(iCnt, 2)))
                                 mySQLCmd.Parameters.AddWithValue("@PAYMC", aPaymType(iCnt, 0))
                                 mySQLCmd.Parameters.AddWithValue("@TILLNO", GlbConst.giTillNo.ToString)
                                 mySQLCmd.Parameters.AddWithValue("@CO", sPOSCo)
                             Case SalesTrans.CashRet
                                 mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV - @PAYMV) WHERE PAYMC = @PAYMC AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                                mySQLCmd.Parameters.AddWithValue("@PAYMV", aPaymType(iCnt, 2).ToString)
+                                mySQLCmd.Parameters.AddWithValue("@PAYMV", CDbl(aPaymType(iCnt, 2)))
                                 mySQLCmd.Parameters.AddWithValue("@PAYMC", aPaymType(iCnt, 0))
                                 mySQLCmd.Parameters.AddWithValue("@TILLNO", GlbConst.giTillNo.ToString)
                                 mySQLCmd.Parameters.AddWithValue("@CO", sPOSCo)
@@ -456,7 +456,7 @@ ExitFunct:
                             Case SalesTrans.CashSale
                                 mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES(@PAYMC,@PAYMV,@TILLNO,@CO)", mySQLconn)
                                 mySQLCmd.Parameters.AddWithValue("@PAYMC", aPaymType(iCnt, 0))
-                                mySQLCmd.Parameters.AddWithValue("@PAYMV", aPaymType(iCnt, 2).ToString)
+                                mySQLCmd.Parameters.AddWithValue("@PAYMV", CDbl(aPaymType(iCnt, 2)))
                                 mySQLCmd.Parameters.AddWithValue("@TILLNO", GlbConst.giTillNo.ToString)
                                 mySQLCmd.Parameters.AddWithValue("@CO", sPOSCo)
                             Case SalesTrans.CashRet

@@ -1,4 +1,5 @@
 Imports MySql.Data.MySqlClient
+Imports System.Globalization
 Imports DPUruNet
 Imports System.Drawing.Imaging
 Imports CrystalDecisions.CrystalReports.Engine
@@ -368,18 +369,18 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@DESCR1", Convert.ToString(grdSale.Item("DESCR1", MyPOSInvRow).Value))
                 mySQLCmd.Parameters.AddWithValue("@DESCR2", Convert.ToString(grdSale.Item("DESCR2", MyPOSInvRow).Value))
                 mySQLCmd.Parameters.AddWithValue("@LINENO", grdSale.Item("LINE", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", grdSale.Item("COSTEXCL", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@COSTINCL", grdSale.Item("COSTINCL", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@SPRICE", grdSale.Item("UPRICE", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", grdSale.Item("NETTSELLEXCL", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", grdSale.Item("NETTSELLINCL", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@DISCAMNT", grdSale.Item("DISCAMNT", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@TOTAL", grdSale.Item("TOTAL", MyPOSInvRow).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@QTY", Convert.ToString(grdSale.Item("QTY", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@COSTEXCL", Convert.ToString(grdSale.Item("COSTEXCL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@COSTINCL", Convert.ToString(grdSale.Item("COSTINCL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@SPRICE", Convert.ToString(grdSale.Item("UPRICE", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", Convert.ToString(grdSale.Item("NETTSELLEXCL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", Convert.ToString(grdSale.Item("NETTSELLINCL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@DISCAMNT", Convert.ToString(grdSale.Item("DISCAMNT", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@TOTAL", Convert.ToString(grdSale.Item("TOTAL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
                 mySQLCmd.Parameters.AddWithValue("@TAXIND", sVATIndicator)
                 mySQLCmd.Parameters.AddWithValue("@TAXC", Convert.ToString(grdSale.Item("TAXCODE", MyPOSInvRow).Value))
-                mySQLCmd.Parameters.AddWithValue("@TAXPCT", grdSale.Item("TAXPERCT", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@VATAMNT", grdSale.Item("VATVAL", MyPOSInvRow).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@TAXPCT", Convert.ToString(grdSale.Item("TAXPERCT", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@VATAMNT", Convert.ToString(grdSale.Item("VATVAL", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
                 mySQLCmd.Parameters.AddWithValue("@SERVITM", Convert.ToString(grdSale.Item("SERVITEM", MyPOSInvRow).Value))
                 mySQLCmd.Parameters.AddWithValue("@MATRIX", sMatrix)
                 mySQLCmd.Parameters.AddWithValue("@SIZEC", grdSale.Item("SIZEC", MyPOSInvRow).Value.ToString)
@@ -393,8 +394,8 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@DISCTYPE", Convert.ToString(grdSale.Item("DISCTYPE", MyPOSInvRow).Value))
                 mySQLCmd.Parameters.AddWithValue("@DISCPERCT", sDisc)
                 mySQLCmd.Parameters.AddWithValue("@TILEITEM", Convert.ToString(grdSale.Item("TILEITEM", MyPOSInvRow).Value))
-                mySQLCmd.Parameters.AddWithValue("@SQMBOX", grdSale.Item("SQMBOX", MyPOSInvRow).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@BOXES", grdSale.Item("BOXES", MyPOSInvRow).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@SQMBOX", Convert.ToString(grdSale.Item("SQMBOX", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@BOXES", Convert.ToString(grdSale.Item("BOXES", MyPOSInvRow).Value, CultureInfo.InvariantCulture))
 
 
                 ' Rows saved before a failed insert have already been added to the running totals.
