@@ -1,3 +1,5 @@
+Imports System.Globalization
+
 Partial Public Class POSFunct
 
     ''' <summary>
@@ -25,7 +27,7 @@ Partial Public Class POSFunct
             mySQLCmd.Transaction = SQLTrans
             ' DOCDISCVAL holds the document discount plus the rounding-down amount, e.g. 5 + 0.20
             ' = 5.20. The header amounts are written without a sign, unlike the DTRANS lines.
-            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO POSINVHD (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,TAXIND,INVLINES,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,ACCPERIOD,REF1,LINEDISCVAL,DOCDISCVAL,REPC,REPN) VALUES(@CO,@TRANSNO,@TTYPE,'" & Format(dTransDate, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@USERC,'" & giTillNo.ToString & "',@TAXIND," & iTotInvLines.ToString & "," & dGrandTotal.ToString & "," & dTotCostExcl.ToString & "," & dTotCostIncl.ToString & "," & dCOSIP.ToString & "," & dVATTotal.ToString & ",@ACCPERIOD,@REF1," & dLineDiscTotal.ToString & "," & (dDocDiscTotal + dDocRoundingDownTotal).ToString & ",@REPC,@REPN)", mySQLconn)
+            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO POSINVHD (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,TAXIND,INVLINES,TOTINCL,COSTEXCL,COSTINCL,PROFIT,VATTOT,ACCPERIOD,REF1,LINEDISCVAL,DOCDISCVAL,REPC,REPN) VALUES(@CO,@TRANSNO,@TTYPE,'" & Format(dTransDate, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@USERC,'" & giTillNo.ToString & "',@TAXIND," & iTotInvLines.ToString & "," & dGrandTotal.ToString(CultureInfo.InvariantCulture) & "," & dTotCostExcl.ToString(CultureInfo.InvariantCulture) & "," & dTotCostIncl.ToString(CultureInfo.InvariantCulture) & "," & dCOSIP.ToString(CultureInfo.InvariantCulture) & "," & dVATTotal.ToString(CultureInfo.InvariantCulture) & ",@ACCPERIOD,@REF1," & dLineDiscTotal.ToString(CultureInfo.InvariantCulture) & "," & (dDocDiscTotal + dDocRoundingDownTotal).ToString(CultureInfo.InvariantCulture) & ",@REPC,@REPN)", mySQLconn)
             mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
             mySQLCmd.Parameters.AddWithValue("@TTYPE", If(sTrType, ""))
@@ -132,7 +134,7 @@ Partial Public Class POSFunct
 
                             ' Every amount is multiplied by svatind, so a return of 2 units is
                             ' stored as -2. REPC2 receives the same value as REPC.
-                            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,ACCPERIOD,CODE,DESCR1,DESCR2,LINENO,QTY,COSTEXCL,COSTINCL,SPRICE,NETTSPRICEEX,NETTSPRICEIN,DISCAMNT,TOTAL,PROFIT,TAXIND,TAXC,TAXPCT,VATAMNT,SERVITM,MATRIX,SIZEC,COLC,DEPC,ONPROMO,ITEMCOMM,REPC,REPN,REPC2,STKWH,HEADCOUNT) VALUES(@CO,@TRANSNO,@TTYPE,'" + Format(dTransDate, "yyyy-MM-dd") + "','" + Format(Now, "HH:mm:ss") + "',@USERC,'" + giTillNo.ToString + "',@ACCPERIOD,@CODE,@DESCR1,@DESCR2,@LINENO," + (grdSale("QTY", iRow).Value * svatind).ToString + ", " + (grdSale("COSTEXCL", iRow).Value * svatind).ToString + "," + (grdSale("COSTINCL", iRow).Value * svatind).ToString + "," + (grdSale("UPRICE", iRow).Value * svatind).ToString + "," + (grdSale("NETTSELLEXCL", iRow).Value * svatind).ToString + ", " + (grdSale("NETTSELLINCL", iRow).Value * svatind).ToString + "," + (grdSale("DISCAMNT", iRow).Value * svatind).ToString + "," + (grdSale("TOTAL", iRow).Value * svatind).ToString + "," + (dCOSIP * svatind).ToString + ",@TAXIND,@TAXC,@TAXPCT," + (grdSale("VATVAL", iRow).Value * svatind).ToString + ",@SERVITM,@MATRIX,@SIZEC,@COLC,@DEPC,@ONPROMO,@ITEMCOMM,@REPC,@REPN,@REPC,@STKWH,'" + ilineno.ToString + "')", mySQLconn)
+                            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,ACCPERIOD,CODE,DESCR1,DESCR2,LINENO,QTY,COSTEXCL,COSTINCL,SPRICE,NETTSPRICEEX,NETTSPRICEIN,DISCAMNT,TOTAL,PROFIT,TAXIND,TAXC,TAXPCT,VATAMNT,SERVITM,MATRIX,SIZEC,COLC,DEPC,ONPROMO,ITEMCOMM,REPC,REPN,REPC2,STKWH,HEADCOUNT) VALUES(@CO,@TRANSNO,@TTYPE,'" + Format(dTransDate, "yyyy-MM-dd") + "','" + Format(Now, "HH:mm:ss") + "',@USERC,'" + giTillNo.ToString + "',@ACCPERIOD,@CODE,@DESCR1,@DESCR2,@LINENO," + Convert.ToString(grdSale("QTY", iRow).Value * svatind, CultureInfo.InvariantCulture) + ", " + Convert.ToString(grdSale("COSTEXCL", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + Convert.ToString(grdSale("COSTINCL", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + Convert.ToString(grdSale("UPRICE", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + Convert.ToString(grdSale("NETTSELLEXCL", iRow).Value * svatind, CultureInfo.InvariantCulture) + ", " + Convert.ToString(grdSale("NETTSELLINCL", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + Convert.ToString(grdSale("DISCAMNT", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + Convert.ToString(grdSale("TOTAL", iRow).Value * svatind, CultureInfo.InvariantCulture) + "," + (dCOSIP * svatind).ToString(CultureInfo.InvariantCulture) + ",@TAXIND,@TAXC,@TAXPCT," + Convert.ToString(grdSale("VATVAL", iRow).Value * svatind, CultureInfo.InvariantCulture) + ",@SERVITM,@MATRIX,@SIZEC,@COLC,@DEPC,@ONPROMO,@ITEMCOMM,@REPC,@REPN,@REPC,@STKWH,'" + ilineno.ToString + "')", mySQLconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
                             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
                             mySQLCmd.Parameters.AddWithValue("@TTYPE", If(sTrType, ""))
@@ -177,7 +179,7 @@ Partial Public Class POSFunct
 
                     ' The payment line carries only the signed grand total. Example: a return of
                     ' 57.50 is written as -57.50.
-                    mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,TOTAL,ACCPERIOD,DESCR1) VALUES(@CO,@TRANSNO,@TTYPE,'" & Format(dTransDate, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@USERC,'" & giTillNo.ToString & "'," & (dGrandTotal * svatind).ToString & ",@ACCPERIOD,@DESCR1)", mySQLconn)
+                    mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO DTRANS (CO,TRANSNO,TTYPE,DATE,TIME,USERC,TILLNO,TOTAL,ACCPERIOD,DESCR1) VALUES(@CO,@TRANSNO,@TTYPE,'" & Format(dTransDate, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@USERC,'" & giTillNo.ToString & "'," & (dGrandTotal * svatind).ToString(CultureInfo.InvariantCulture) & ",@ACCPERIOD,@DESCR1)", mySQLconn)
                     mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
                     mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
                     mySQLCmd.Parameters.AddWithValue("@TTYPE", If(sTrType, ""))
@@ -300,7 +302,7 @@ Partial Public Class POSFunct
 
                                         ' The link lookup filters on sStkCo, but the stock line is
                                         ' written under sPOSCo.
-                                        mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO STKTRANS (CO,WH,TRANSNO,TTYPE,STCODE,TDATE,QTY,COSTEXCL,REF1,TILLNO,DESCR,USERC,USERDATE,USERTIME,ACCPERIOD,SIZEC,COLC) VALUES(@CO,@WH,@TRANSNO,@TTYPE,@STCODE,'" & Format(dTransDate, "yyyy-MM-dd") & "'," & dQty.ToString & "," & dcostexcl.ToString & ",@REF1," & giTillNo.ToString & ",@DESCR,@USERC,'" & Format(Now, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@ACCPERIOD,@SIZEC,@COLC)", mySQLStockconn)
+                                        mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO STKTRANS (CO,WH,TRANSNO,TTYPE,STCODE,TDATE,QTY,COSTEXCL,REF1,TILLNO,DESCR,USERC,USERDATE,USERTIME,ACCPERIOD,SIZEC,COLC) VALUES(@CO,@WH,@TRANSNO,@TTYPE,@STCODE,'" & Format(dTransDate, "yyyy-MM-dd") & "'," & dQty.ToString(CultureInfo.InvariantCulture) & "," & dcostexcl.ToString(CultureInfo.InvariantCulture) & ",@REF1," & giTillNo.ToString & ",@DESCR,@USERC,'" & Format(Now, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@ACCPERIOD,@SIZEC,@COLC)", mySQLStockconn)
                                         mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
                                         mySQLCmd.Parameters.AddWithValue("@WH", If(sSalesWHouse, ""))
                                         mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))
@@ -333,7 +335,7 @@ Partial Public Class POSFunct
 
                         Else
 
-                            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO STKTRANS (CO,WH,TRANSNO,TTYPE,STCODE,TDATE,QTY,COSTEXCL,REF1,TILLNO,DESCR,USERC,USERDATE,USERTIME,ACCPERIOD,SIZEC,COLC) VALUES(@CO,@WH,@TRANSNO,@TTYPE,@STCODE,'" & Format(dTransDate, "yyyy-MM-dd") & "'," & dQty.ToString & "," & dcostexcl.ToString & ",@REF1," & giTillNo.ToString & ",@DESCR,@USERC,'" & Format(Now, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@ACCPERIOD,@SIZEC,@COLC)", mySQLStockconn)
+                            mySQLCmd = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO STKTRANS (CO,WH,TRANSNO,TTYPE,STCODE,TDATE,QTY,COSTEXCL,REF1,TILLNO,DESCR,USERC,USERDATE,USERTIME,ACCPERIOD,SIZEC,COLC) VALUES(@CO,@WH,@TRANSNO,@TTYPE,@STCODE,'" & Format(dTransDate, "yyyy-MM-dd") & "'," & dQty.ToString(CultureInfo.InvariantCulture) & "," & dcostexcl.ToString(CultureInfo.InvariantCulture) & ",@REF1," & giTillNo.ToString & ",@DESCR,@USERC,'" & Format(Now, "yyyy-MM-dd") & "','" & Format(Now, "HH:mm:ss") & "',@ACCPERIOD,@SIZEC,@COLC)", mySQLStockconn)
                             mySQLCmd.Parameters.AddWithValue("@CO", If(sPOSCo, ""))
                             mySQLCmd.Parameters.AddWithValue("@WH", If(sSalesWHouse, ""))
                             mySQLCmd.Parameters.AddWithValue("@TRANSNO", If(sTransNo, ""))

@@ -100,6 +100,20 @@ Public Class TillStartTests
         Assert.Contains("THANK YOU FOR SHOPPING", File.ReadAllText(Path.Combine(PrinterDir, "SLIP1.txt")))
     End Sub
 
+    <Fact>
+    Public Sub Tender_OnACommaDecimalMachine_SavesTheSaleWithItsCents()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            SellColaForCash()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("11.5000 1.5000", Scalar("SELECT CONCAT_WS(' ',TOTINCL,VATTOT) FROM POSINVHD WHERE CO = '01'"))
+        Assert.Equal("11.5000 11.5000", Scalar("SELECT GROUP_CONCAT(TOTAL ORDER BY TTYPE SEPARATOR ' ') FROM DTRANS WHERE CO = '01'"))
+        Assert.Equal("-1.0000", Scalar("SELECT QTY FROM STKTRANS WHERE CO = '01' AND STCODE = 'COLA'"))
+    End Sub
+
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
