@@ -164,7 +164,7 @@ Partial Public Class ESCPOSFunct
         End If
 
         'No Qty for Promotional Discounts
-        If CDbl(Qty) = 0 And CDbl(TotalPrice) < 0 Then
+        If Qty <> "" AndAlso CDbl(Qty) = 0 And CDbl(TotalPrice) < 0 Then
             Qty = ""
             SellPrice = ""
             VatPerct = ""
