@@ -24,7 +24,7 @@ Public NotInheritable Class ReportDataService
 
     End Function
     Public Function LoadDetailedReport(ByVal C As MySqlConnection, ByVal str_Key As String, ByVal str_INo As String, ByVal str_Any As String, ByVal str_Value As String, ByVal str_ReportType As String, ByVal str_Title As String, ByVal str_Field As String, ByVal str_Table As String, ByVal str_Caption As String, ByRef ob_rptDoc As ReportDocument) As Boolean
-        Dim oValue As Single
+        Dim oValue As Double
         dir = New System.IO.DirectoryInfo(CallerInspector.GetString(-599098208))
         If dir.Exists = False Then dir.Create()
 
@@ -44,7 +44,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599098688))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599099076) & str_Table & CallerInspector.GetString(-599099091) & str_Table & CallerInspector.GetString(-599099108) & str_Table & CallerInspector.GetString(-599099126) & str_Table & CallerInspector.GetString(-599098885) & str_Table & CallerInspector.GetString(-599098901) & str_Table & CallerInspector.GetString(-599098906) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599098937) & str_Table & CallerInspector.GetString(-599098954) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599099329) & str_Table & CallerInspector.GetString(-599099371) & str_Table & CallerInspector.GetString(-599099143) & str_Table & CallerInspector.GetString(-599099160) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599099076) & str_Table & CallerInspector.GetString(-599099091) & str_Table & CallerInspector.GetString(-599099108) & str_Table & CallerInspector.GetString(-599099126) & str_Table & CallerInspector.GetString(-599098885) & str_Table & CallerInspector.GetString(-599098901) & str_Table & CallerInspector.GetString(-599098906) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599098937) & str_Table & CallerInspector.GetString(-599098954) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599099329) & str_Table & CallerInspector.GetString(-599099371) & str_Table & CallerInspector.GetString(-599099143) & str_Table & CallerInspector.GetString(-599099160) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(Globalization.CultureInfo.InvariantCulture), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599111691))
 
@@ -85,7 +85,7 @@ Public NotInheritable Class ReportDataService
         Return True
     End Function
     Public Function LoadSummaryReport(ByVal C As MySqlConnection, ByVal str_INo As String, ByVal str_Any As String, ByVal str_Value As String, ByVal str_ReportType As String, ByVal str_Title As String, ByRef ob_rptDoc As ReportDocument) As Boolean
-        Dim oValue As Single
+        Dim oValue As Double
         dir = New System.IO.DirectoryInfo(CallerInspector.GetString(-599098208))
         If dir.Exists = False Then dir.Create()
 
@@ -105,7 +105,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599112766))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599112777) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599113447) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599113220) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599112777) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599113447) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599113220) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(Globalization.CultureInfo.InvariantCulture), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599113282))
 
@@ -138,7 +138,7 @@ Public NotInheritable Class ReportDataService
         Return True
     End Function
     Public Function LoadAlternateSummaryReport(ByVal C As MySqlConnection, ByVal str_INo As String, ByVal str_Any As String, ByVal str_Value As String, ByVal str_ReportType As String, ByVal str_Title As String, ByRef ob_rptDoc As ReportDocument) As Boolean
-        Dim oValue As Single
+        Dim oValue As Double
         dir = New System.IO.DirectoryInfo(CallerInspector.GetString(-599098208))
         If dir.Exists = False Then dir.Create()
 
@@ -158,7 +158,7 @@ Public NotInheritable Class ReportDataService
         sda.Fill(ds, CallerInspector.GetString(-599109695))
 
         'For TOTALS
-        cmd = New MySqlCommand(CallerInspector.GetString(-599109711) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599110357) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599110387) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(), C)
+        cmd = New MySqlCommand(CallerInspector.GetString(-599109711) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599110357) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599110387) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111932) & oValue.ToString(Globalization.CultureInfo.InvariantCulture), C)
         sda.SelectCommand = cmd
         sda.Fill(ds, CallerInspector.GetString(-599110199))
 
@@ -235,7 +235,7 @@ Public NotInheritable Class ReportDataService
                 cmd = New MySqlCommand(CallerInspector.GetString(-599111165) & str_Field & CallerInspector.GetString(-599098866) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599098638) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599098662) & str_Key & CallerInspector.GetString(-599098582) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599098608), C)
         End Select
         dredit = cmd.ExecuteReader
-        Dim oValue As Single
+        Dim oValue As Double
         While dredit.Read
             oValue = dredit.Item(CallerInspector.GetString(-599099610))
         End While
@@ -246,11 +246,11 @@ Public NotInheritable Class ReportDataService
         'For TOTALS
         Select Case str_Table
             Case CallerInspector.GetString(-599111334)
-                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599111345) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599111403) & str_Table & CallerInspector.GetString(-599111237) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111571) & oValue.ToString(), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599111345) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599111403) & str_Table & CallerInspector.GetString(-599111237) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111571) & oValue.ToString(Globalization.CultureInfo.InvariantCulture), C)
                 sda.SelectCommand = cmd
                 sda.Fill(ds, CallerInspector.GetString(-599111593))
             Case Else
-                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599111623) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111434) & oValue.ToString(), C)
+                cmd = New MySqlCommand(CallerInspector.GetString(-599098690) & str_Table & CallerInspector.GetString(-599098708) & str_Table & CallerInspector.GetString(-599098727) & str_Table & CallerInspector.GetString(-599098743) & str_Table & CallerInspector.GetString(-599098745) & str_Table & CallerInspector.GetString(-599099019) & str_Table & CallerInspector.GetString(-599099038) & str_Table & CallerInspector.GetString(-599099053) & str_Table & CallerInspector.GetString(-599099072) & str_Table & CallerInspector.GetString(-599098923) & str_Table & CallerInspector.GetString(-599111371) & str_Table & CallerInspector.GetString(-599098998) & str_Table & CallerInspector.GetString(-599111623) & str_Table & CallerInspector.GetString(-599099215) & str_Table & CallerInspector.GetString(-599099259) & str_Table & CallerInspector.GetString(-599111835) & str_Table & CallerInspector.GetString(-599111852) & SqlHelper.EscapeSqlValue(str_INo) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111887) & SqlHelper.EscapeSqlValue(str_Value) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111902) & str_Key & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111915) & SqlHelper.EscapeSqlValue(str_Any) & CallerInspector.GetString(-599111870) & str_Table & CallerInspector.GetString(-599111434) & oValue.ToString(Globalization.CultureInfo.InvariantCulture), C)
                 sda.SelectCommand = cmd
                 sda.Fill(ds, CallerInspector.GetString(-599111593))
         End Select
