@@ -116,7 +116,8 @@ Partial Public Class ButtonGridForm
                         Finally
                             AppErrorDiagnostics.Capture(ex, "Button34_Click", "ButtonGridForm", 2798, String.Empty, String.Empty, String.Empty, -1L, False)
                         End Try
-                        _dataReader.Close() : AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
+                        If _dataReader IsNot Nothing Then _dataReader.Close()
+                        AppContext.Current.MainForm3().CurrentState = TransactionKind.None : Me.Close() : Exit Sub
                     End Try
                 End If
             End If
@@ -297,7 +298,7 @@ Partial Public Class ButtonGridForm
                             Finally
                                 AppErrorDiagnostics.Capture(ex, "Button20_Click", "ButtonGridForm", 3059, String.Empty, String.Empty, String.Empty, -1L, False)
                             End Try
-                            _dataReader.Close()
+                            If _dataReader IsNot Nothing Then _dataReader.Close()
                             AppContext.Current.MainForm3().CurrentState = TransactionKind.None
                             Me.Close()
                             Exit Sub

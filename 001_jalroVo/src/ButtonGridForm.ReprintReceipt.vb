@@ -175,7 +175,7 @@ Partial Public NotInheritable Class ButtonGridForm
                             Finally
                                 jalroVo.AppErrorDiagnostics.Capture(ex, "frmSales_ReversalDisplay.vb", "frmSales_ReversalDisplay.Reversal_Acknowledged_Click", 3299, String.Empty, String.Empty, String.Empty, -1L, False)
                             End Try
-                            _dataReader.Close()
+                            If _dataReader IsNot Nothing Then _dataReader.Close()
                             AppContext.Current.MainScreen.MiscOptionsVal = TransactionKind.None
                             Me.Close()
                             Exit Sub

@@ -423,7 +423,7 @@ Partial Public NotInheritable Class ButtonGridForm
                     Finally
                         AppErrorDiagnostics.Capture(ex, "", "Error!", 2626, String.Empty, String.Empty, String.Empty, -1L, False)
                     End Try
-                    _dataReader.Close()
+                    If _dataReader IsNot Nothing Then _dataReader.Close()
                     AppContext.Current.TillState.CurrentTransactionKind = TransactionKind.None
                     Me.Close()
                     Exit Sub
