@@ -373,8 +373,6 @@ Public Class TillDialogsTests
         Using Drive(closeMessage, closeMessage)
             Till.FRMPOS130.ShowDialog()
         End Using
-        ' The sync's steps with nothing to send leave their connections open, holding the tables the next test drops.
-        GC.Collect() : GC.WaitForPendingFinalizers()
         Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
         Assert.Equal("STARTED (TILL),COMPLETED (TILL)", Scalar("SELECT GROUP_CONCAT(EODPROCESS ORDER BY FLGIND) FROM EODLOG WHERE CO = '01'"))
         Assert.Equal("Y", Scalar("SELECT PROCESSED FROM DTRANS"))
