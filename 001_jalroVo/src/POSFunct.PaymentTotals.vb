@@ -39,20 +39,20 @@ Partial Public Class POSFunct
                         Select Case SalesType
                             Case SalesTrans.DebCashSale
                                 mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV + @PAYMV) WHERE PAYMC = @PAYMC AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                             Case SalesTrans.DebCashRet
                                 mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV - @PAYMV) WHERE PAYMC = @PAYMC AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
 
                             Case SalesTrans.DebPaym
                                 mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV + @PAYMV) WHERE PAYMC = @PAYMC AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
@@ -64,7 +64,7 @@ Partial Public Class POSFunct
                                 ' adding it to a total of zero.
                                 mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES(@PAYMC,@PAYMV,@TILLNO,@CO)", mySQLconn)
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                             Case SalesTrans.DebCashRet
@@ -72,14 +72,14 @@ Partial Public Class POSFunct
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
                                 ' Negated so the new row equals 0 minus the amount, matching the
                                 ' subtracting UPDATE used for returns.
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", (aPaymType(iCount, 2) * -1).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", (aPaymType(iCount, 2) * -1).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
 
                             Case SalesTrans.DebPaym
                                 mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES(@PAYMC,@PAYMV,@TILLNO,@CO)", mySQLconn)
                                 AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                                AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2).ToString)
+                                AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
                                 AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                                 AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                         End Select
@@ -114,18 +114,18 @@ Partial Public Class POSFunct
                     Select Case SalesType
                         Case SalesTrans.DebCashSale
                             mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV - @PAYMV) WHERE PAYMC = 'CASH' AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                         Case SalesTrans.DebCashRet
                             mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV + @PAYMV) WHERE PAYMC = 'CASH' AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
 
                         Case SalesTrans.DebPaym
                             mySQLCmd = New MySqlCommand("UPDATE USERPAYMV SET PAYMV = (PAYMV - @PAYMV) WHERE PAYMC = 'CASH' AND TILLNO = @TILLNO AND CO = @CO", mySQLconn)
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                     End Select
@@ -135,18 +135,18 @@ Partial Public Class POSFunct
                             mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES('CASH',@PAYMV,@TILLNO,@CO)", mySQLconn)
                             ' Inserting minus the change equals subtracting it from a total of
                             ' zero, as the UPDATE branch does.
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                         Case SalesTrans.DebCashRet
                             mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES('CASH',@PAYMV,@TILLNO,@CO)", mySQLconn)
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", dChange.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
 
                         Case SalesTrans.DebPaym
                             mySQLCmd = New MySqlCommand("INSERT INTO USERPAYMV (PAYMC,PAYMV,TILLNO,CO) VALUES('CASH',@PAYMV,@TILLNO,@CO)", mySQLconn)
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                     End Select
@@ -310,8 +310,8 @@ Partial Public Class POSFunct
                             AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                             AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
                             AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2))
-                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
+                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                             AddPaymSQLParam(mySQLCmd, "@DBNAME", sDebAccName)
@@ -324,8 +324,8 @@ Partial Public Class POSFunct
                             AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                             AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
                             AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2))
-                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
+                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                             AddPaymSQLParam(mySQLCmd, "@DBNAME", sDebAccName)
@@ -339,8 +339,8 @@ Partial Public Class POSFunct
                             AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                             AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
                             AddPaymSQLParam(mySQLCmd, "@PAYMC", aPaymType(iCount, 0))
-                            AddPaymSQLParam(mySQLCmd, "@PAYMV", aPaymType(iCount, 2))
-                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString)
+                            AddPaymSQLParam(mySQLCmd, "@PAYMV", CDbl(aPaymType(iCount, 2)).ToString(CultureInfo.InvariantCulture))
+                            AddPaymSQLParam(mySQLCmd, "@CASH", dCash.ToString(CultureInfo.InvariantCulture))
                             AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                             AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                             AddPaymSQLParam(mySQLCmd, "@DBNAME", sDebAccName)
@@ -365,7 +365,7 @@ Partial Public Class POSFunct
                     AddPaymSQLParam(mySQLCmd, "@TTYPE", sTTypeSadex)
                     AddPaymSQLParam(mySQLCmd, "@DATE", Format(dTransDate, "yyyy-MM-dd"))
                     AddPaymSQLParam(mySQLCmd, "@TIME", Format(Now, "HH:mm:ss"))
-                    AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString)
+                    AddPaymSQLParam(mySQLCmd, "@PAYMV", (dChange * -1).ToString(CultureInfo.InvariantCulture))
                     AddPaymSQLParam(mySQLCmd, "@TILLNO", GlbConst.giTillNo.ToString)
                     AddPaymSQLParam(mySQLCmd, "@CO", sDebCo)
                     AddPaymSQLParam(mySQLCmd, "@DBNAME", sDebAccName)
