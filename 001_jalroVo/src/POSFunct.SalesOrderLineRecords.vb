@@ -1,4 +1,5 @@
 Imports MySql.Data.MySqlClient
+Imports System.Globalization
 
 Partial Public Class POSFunct
 
@@ -119,21 +120,21 @@ Partial Public Class POSFunct
                             .AddWithValue("@DESCR1", Convert.ToString(grdSale.Item("DESCR1", i).Value))
                             .AddWithValue("@DESCR2", Convert.ToString(grdSale.Item("DESCR2", i).Value))
                             .AddWithValue("@LINENO", grdSale.Item("LINE", i).Value.ToString)
-                            .AddWithValue("@ORDQTY", grdSale.Item("QTY", i).Value.ToString)
-                            .AddWithValue("@BALQTY", grdSale.Item("QTY", i).Value.ToString)
-                            .AddWithValue("@COSTEXCL", grdSale.Item("COSTEXCL", i).Value.ToString)
-                            .AddWithValue("@COSTINCL", grdSale.Item("COSTINCL", i).Value.ToString)
-                            .AddWithValue("@SPRICE", grdSale.Item("UPRICE", i).Value.ToString)
-                            .AddWithValue("@NETTSPRICEEX", grdSale.Item("NETTSELLEXCL", i).Value.ToString)
-                            .AddWithValue("@NETTSPRICEIN", grdSale.Item("NETTSELLINCL", i).Value.ToString)
-                            .AddWithValue("@DISCAMNT", grdSale.Item("DISCAMNT", i).Value.ToString)
-                            .AddWithValue("@TOTAL", grdSale.Item("TOTAL", i).Value.ToString)
+                            .AddWithValue("@ORDQTY", Convert.ToString(grdSale.Item("QTY", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@BALQTY", Convert.ToString(grdSale.Item("QTY", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@COSTEXCL", Convert.ToString(grdSale.Item("COSTEXCL", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@COSTINCL", Convert.ToString(grdSale.Item("COSTINCL", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@SPRICE", Convert.ToString(grdSale.Item("UPRICE", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@NETTSPRICEEX", Convert.ToString(grdSale.Item("NETTSELLEXCL", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@NETTSPRICEIN", Convert.ToString(grdSale.Item("NETTSELLINCL", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@DISCAMNT", Convert.ToString(grdSale.Item("DISCAMNT", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@TOTAL", Convert.ToString(grdSale.Item("TOTAL", i).Value, CultureInfo.InvariantCulture))
                             ' TAXIND takes the header-level sVATIndicator for every line, while
                             ' MATRIX carries the per-line Y/N.
                             .AddWithValue("@TAXIND", sVATIndicator)
                             .AddWithValue("@TAXC", Convert.ToString(grdSale.Item("TAXCODE", i).Value))
-                            .AddWithValue("@TAXPCT", grdSale.Item("TAXPERCT", i).Value.ToString)
-                            .AddWithValue("@VATAMNT", grdSale.Item("VATVAL", i).Value.ToString)
+                            .AddWithValue("@TAXPCT", Convert.ToString(grdSale.Item("TAXPERCT", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@VATAMNT", Convert.ToString(grdSale.Item("VATVAL", i).Value, CultureInfo.InvariantCulture))
                             .AddWithValue("@SERVITM", Convert.ToString(grdSale.Item("SERVITEM", i).Value))
                             .AddWithValue("@MATRIX", sVatInd)
                             .AddWithValue("@SIZEC", grdSale.Item("SIZEC", i).Value.ToString)
@@ -149,8 +150,8 @@ Partial Public Class POSFunct
                             ' Stores the percentage worked out above, not the raw DISCVAL.
                             .AddWithValue("@DISCPERCT", dDiscPrct)
                             .AddWithValue("@TILEITEM", Convert.ToString(grdSale.Item("TILEITEM", i).Value))
-                            .AddWithValue("@SQMBOX", grdSale.Item("SQMBOX", i).Value.ToString)
-                            .AddWithValue("@BOXES", grdSale.Item("BOXES", i).Value.ToString)
+                            .AddWithValue("@SQMBOX", Convert.ToString(grdSale.Item("SQMBOX", i).Value, CultureInfo.InvariantCulture))
+                            .AddWithValue("@BOXES", Convert.ToString(grdSale.Item("BOXES", i).Value, CultureInfo.InvariantCulture))
                         End With
                         mySQLCmd.Transaction = SQLTrans
 

@@ -32,7 +32,7 @@ Friend Module TestDb
     Friend Function Scalar(query As String) As String
         Using c As New MySqlConnection(Cs)
             c.Open()
-            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar())
+            Return Convert.ToString(New MySqlCommand(query, c).ExecuteScalar(), Globalization.CultureInfo.InvariantCulture)
         End Using
     End Function
 

@@ -190,30 +190,14 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
-    Public Sub TelephoneOrder_BilledOnACommaDecimalMachine_SavesTheDebtorSaleWithItsCents()
-        Sql("INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')", "INSERT INTO DBSALESORDHD (CO,TRANSNO,TTYPE,DBACC,DBNAME,STATUS,VALIDDATE,DELDATE,DELTIME) VALUES ('01','SO9','DSO','C1','JOHN SMITH','A',CURDATE(),CURDATE(),'12:00')",
-            "INSERT INTO DBSALESORDDT (CO,TRANSNO,TTYPE,DBACC,STCODE,DESCR1,LINENO,ORDQTY,BALQTY,SPRICE,TOTAL,TAXC,DISCTYPE,MATRIX) VALUES ('01','SO9','DSO','C1','COLA','COLA 330ML',1,1,1,11.5,11.5,'S','V','N')")
+    Public Sub TelephoneOrder_OnACommaDecimalMachine_IsSavedThenBilledAndPaid()
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
-            LogIn("secret",
-                  Sub(f)
-                      Click(f, "btnTelOrders")
-                      Click(f, "btnTender")
-                  End Sub,
-                  Sub(f) Click(f, "btnDebCashSale"),
-                  Sub(f)
-                      Ctl(f, "txtPaymAmnt1").Text = "20"
-                      Click(f, "btnContinue")
-                  End Sub,
-                  Sub(f) f.Close(),
-                  Sub(f) Click(f, "btnLogout"))
+            TelephoneOrder_IsSavedThenBilledAndPaid()
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
-        Assert.Equal("11.5000 11.5000", Scalar("SELECT CONCAT_WS(' ',(SELECT TOTINCL FROM DBINVHD WHERE DBACC = 'C1'),(SELECT TOTAL FROM DBINVDT WHERE DBACC = 'C1'))"))
-        Assert.Equal("11.5000 11.5000", Scalar("SELECT CONCAT_WS(' ',(SELECT SUM(PAYMV) FROM DBPAYMV WHERE DBACC = 'C1'),(SELECT PAYMV FROM USERPAYMV WHERE PAYMC = 'CASH'))"))
-        Assert.Equal("11.5000 11.5000", Scalar("SELECT GROUP_CONCAT(TOTINCL ORDER BY TTYPE SEPARATOR ' ') FROM DBTRANS WHERE DBACC = 'C1'"))
     End Sub
 
     ''' <summary>The tills super user logs on in the supervisor menu f (FRMPOS164): password boss and Enter, as a card scans.</summary>
