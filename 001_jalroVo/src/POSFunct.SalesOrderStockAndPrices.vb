@@ -145,8 +145,8 @@ Partial Public Class POSFunct
                                                     + " WHERE CO = @CO AND STCODE = @STCODE", mySQLStockconn)
                         ' Only the outstanding balance is released, not the original ordered
                         ' quantity.
-                        mySQLCmd.Parameters.AddWithValue("@BALQTY", .Item("BALQTY").ToString)
-                        mySQLCmd.Parameters.AddWithValue("@BACKQTY", .Item("BACKQTY").ToString)
+                        mySQLCmd.Parameters.AddWithValue("@BALQTY", .Item("BALQTY"))
+                        mySQLCmd.Parameters.AddWithValue("@BACKQTY", .Item("BACKQTY"))
                         mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                         mySQLCmd.Parameters.AddWithValue("@STCODE", Convert.ToString(.Item("STCODE")))
                         If mySQLCmd.ExecuteNonQuery = 0 Then
@@ -168,8 +168,8 @@ Partial Public Class POSFunct
                                                         + "BACKORDER = (BACKORDER - @BACKQTY)  " _
                                                         + " WHERE CO = @CO AND STCODE = @STCODE" _
                                                         + " AND BARCODE = @BARCODE", mySQLStockconn)
-                            mySQLCmd.Parameters.AddWithValue("@BALQTY", .Item("BALQTY").ToString)
-                            mySQLCmd.Parameters.AddWithValue("@BACKQTY", .Item("BACKQTY").ToString)
+                            mySQLCmd.Parameters.AddWithValue("@BALQTY", .Item("BALQTY"))
+                            mySQLCmd.Parameters.AddWithValue("@BACKQTY", .Item("BACKQTY"))
                             mySQLCmd.Parameters.AddWithValue("@CO", sStkCo)
                             mySQLCmd.Parameters.AddWithValue("@STCODE", Convert.ToString(.Item("STCODE")))
                             mySQLCmd.Parameters.AddWithValue("@BARCODE", iBarcode)

@@ -236,6 +236,17 @@ Public Class TillStartTests
     End Sub
 
     <Fact>
+    Public Sub TelephoneOrder_OnACommaDecimalMachine_NextOneDeletedIsRemoved()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            TelephoneOrder_NextOneDeletedFromTheSupervisorMenuIsRemoved()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TelephoneOrder_NextOneDeletedFromTheSupervisorMenuIsRemoved()
         Sql("UPDATE USERM SET TILLSUSR = 'Y', TILLSUSRPWD = SHA1('boss')", "INSERT INTO DBMAST (CO,DBACC,DBNAME,STATUS) VALUES ('01','C1','JOHN SMITH','O')",
             "INSERT INTO DBSALESORDHD (CO,TRANSNO,TTYPE,DBACC,DBNAME,STATUS) VALUES ('01','SO8','DSO','C1','ANN SMITH','A'),('01','SO9','DSO','C1','JOHN SMITH','A')",
