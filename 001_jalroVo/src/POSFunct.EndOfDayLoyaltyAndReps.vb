@@ -362,9 +362,9 @@ Partial Public Class POSFunct
                 mySQLCmd.Parameters.AddWithValue("@DESCR2", grdSale.Item("DESCR2", iLine).Value & "")
                 ' Value.ToString raises on an empty QTY or price cell. The Catch then reports it
                 ' and the function returns False.
-                mySQLCmd.Parameters.AddWithValue("@QTY", grdSale.Item("QTY", iLine).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", grdSale.Item("NETTSELLEXCL", iLine).Value.ToString)
-                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", grdSale.Item("NETTSELLINCL", iLine).Value.ToString)
+                mySQLCmd.Parameters.AddWithValue("@QTY", Convert.ToString(grdSale.Item("QTY", iLine).Value, Globalization.CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEEX", Convert.ToString(grdSale.Item("NETTSELLEXCL", iLine).Value, Globalization.CultureInfo.InvariantCulture))
+                mySQLCmd.Parameters.AddWithValue("@NETTSPRICEIN", Convert.ToString(grdSale.Item("NETTSELLINCL", iLine).Value, Globalization.CultureInfo.InvariantCulture))
                 ' The return reason, contact and cell number must be set before this call. Every
                 ' line gets the same values.
                 mySQLCmd.Parameters.AddWithValue("@FLD1", sRetReasonCode & "")

@@ -359,6 +359,17 @@ Public Class TillDialogsTests
     End Sub
 
     <Fact>
+    Public Sub EndOfDayOnACommaDecimalMachineSendsTheBranchsRowsToHeadOffice()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice()
         Dim branch = Cs
         FreshDb("t_tilldialogs_ho")
