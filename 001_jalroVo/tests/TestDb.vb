@@ -20,6 +20,17 @@ Friend Module TestDb
         Cs = Server & ";database=" & db
     End Sub
 
+    ''' <summary>Runs job as on a machine whose regional settings write a decimal comma (de-DE).</summary>
+    Friend Sub OnACommaDecimalMachine(job As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            job()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     Friend Sub Sql(ParamArray statements As String())
         Using c As New MySqlConnection(Cs)
             c.Open()

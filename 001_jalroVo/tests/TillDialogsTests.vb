@@ -360,13 +360,7 @@ Public Class TillDialogsTests
 
     <Fact>
     Public Sub EndOfDayOnACommaDecimalMachineSendsTheBranchsRowsToHeadOffice()
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OnACommaDecimalMachine(AddressOf EndOfDayPostsTheDayLogsItAndSendsTheBranchsRowsToHeadOffice)
     End Sub
 
     <Fact>

@@ -102,13 +102,7 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub Tender_OnACommaDecimalMachine_SavesTheSaleWithItsCents()
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            SellColaForCash()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OnACommaDecimalMachine(AddressOf SellColaForCash)
         Assert.Equal("11.5000 1.5000", Scalar("SELECT CONCAT_WS(' ',TOTINCL,VATTOT) FROM POSINVHD WHERE CO = '01'"))
         Assert.Equal("11.5000 11.5000", Scalar("SELECT GROUP_CONCAT(TOTAL ORDER BY TTYPE SEPARATOR ' ') FROM DTRANS WHERE CO = '01'"))
         Assert.Equal("-1.0000", Scalar("SELECT QTY FROM STKTRANS WHERE CO = '01' AND STCODE = 'COLA'"))
@@ -191,13 +185,7 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub TelephoneOrder_OnACommaDecimalMachine_IsSavedThenBilledAndPaid()
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            TelephoneOrder_IsSavedThenBilledAndPaid()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OnACommaDecimalMachine(AddressOf TelephoneOrder_IsSavedThenBilledAndPaid)
     End Sub
 
     ''' <summary>The tills super user logs on in the supervisor menu f (FRMPOS164): password boss and Enter, as a card scans.</summary>
@@ -237,13 +225,7 @@ Public Class TillStartTests
 
     <Fact>
     Public Sub TelephoneOrder_OnACommaDecimalMachine_NextOneDeletedIsRemoved()
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            TelephoneOrder_NextOneDeletedFromTheSupervisorMenuIsRemoved()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OnACommaDecimalMachine(AddressOf TelephoneOrder_NextOneDeletedFromTheSupervisorMenuIsRemoved)
     End Sub
 
     <Fact>
