@@ -395,16 +395,12 @@ Public Class TillDialogsTests
             "INSERT INTO STKPACKLINKDT (CO,STCODE,DESCR1,LINKCODE,POS,UNITS) VALUES ('01','PACK','ONE','ONE',1,2)",
             "INSERT INTO STKWHSEONHANDS (CO,WH,STCODE,ONHAND) VALUES ('01','W1','PACK',10),('01','W1','ONE',-6)")
         Till.FRMPOS100.iSalesTrans = SalesTrans.EndOfDay
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim closeMessage As Action(Of Form) = Sub(f) If TypeOf f Is FRMPOS118 Then f.Close()
-        Try
-            Using Drive(closeMessage, closeMessage)
-                Till.FRMPOS130.ShowDialog()
-            End Using
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OnACommaDecimalMachine(Sub()
+                                   Using Drive(closeMessage, closeMessage)
+                                       Till.FRMPOS130.ShowDialog()
+                                   End Using
+                               End Sub)
         Assert.True(Till.FRMPOS101.bEndOFDayOK, String.Join(" | ", Boxes))
         Assert.Equal("7.0000 1.5000", Scalar("SELECT GROUP_CONCAT(ONHAND ORDER BY STCODE DESC SEPARATOR ' ') FROM STKWHSEONHANDS"))
         Assert.Equal("7.0000 1.5000", Scalar("SELECT GROUP_CONCAT(ONHAND ORDER BY STCODE DESC SEPARATOR ' ') FROM STKMAST"))

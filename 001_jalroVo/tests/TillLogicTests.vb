@@ -92,18 +92,12 @@ Public Class TillLogicTests
         ' Then 1.5 kits of ITEM1, each of 2 x COMP, at a changed price: ITEM1's ONHAND stays, COMP's drops by 3.
         Sql("INSERT INTO STKMAST (CO,STCODE,DESCR1,ONHAND) VALUES('CO1','COMP','PART',10); INSERT INTO STKKITLINKDT (CO,STCODE,LINKCODE,UNITS) VALUES('CO1','ITEM1','COMP',2)")
         g("QTY", 0).Value = 1.5 : g("KITTYPE", 0).Value = "3"
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Using c As New MySqlConnection(Cs)
             c.Open()
             For Each fld In {"mySQLconn", "mySQLStockconn"}
                 GetType(POSFunct).GetField(fld, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(pos, c)
             Next
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            Try
-                Assert.True(GetType(POSFunct).GetMethod("STKMASTCashSaleRetDebtorLaybyeupdate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pos, {Nothing, g, SalesTrans.CashSale}))
-            Finally
-                Threading.Thread.CurrentThread.CurrentCulture = culture
-            End Try
+            OnACommaDecimalMachine(Sub() Assert.True(GetType(POSFunct).GetMethod("STKMASTCashSaleRetDebtorLaybyeupdate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pos, {Nothing, g, SalesTrans.CashSale})))
         End Using
         Assert.Equal("8.0000 3.5000 7.0000", Scalar("SELECT CONCAT_WS(' ',A.ONHAND,A.DQTYSOLD,B.ONHAND) FROM STKMAST A, STKMAST B WHERE A.STCODE = 'ITEM1' AND B.STCODE = 'COMP'"))
         Assert.Equal("1.5000 11.5000", Scalar("SELECT CONCAT_WS(' ',QTY,ADJVAL) FROM USERAUDIT ORDER BY QTY LIMIT 1"))
